@@ -1,0 +1,4 @@
+Partial Public Class frmProduct
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,604 @@
+Imports LoginAssistant.Common
+Imports System.Data.OleDb
+Imports LAProducts
+
+Partial Public Class frmProduct
+    Inherits System.Windows.Forms.Form
+
+    Private Sub btnCombo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCombo.Click
+        'Clear up Combo before comboing
+        Dim cmdClearCombo As New OleDbCommand
+        Dim drProduct As OleDbDataReader
+        Dim ds As DataSet
+        Dim shtTotalProductLoaded As Short
+        Dim LogError As New Logger
+
+        ds = New DataSet
+        Dim objProduct As LAProducts.Product
+        Dim strComboQuery(1) As String
+        Dim strProductCode As String
+        Dim objDB As New LAProducts.DBSQL
+
+        Try
+            If Not ValidateBasicInput() Then
+                Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
+                ' The Combo table is emptied before the count and the validations. A run that
+                ' stops early therefore leaves Combo empty.
+                strComboQuery(0) = "Delete * from Combo"
+
+                objDB.ExecuteNonSql(strComboQuery)
+
+                shtTotalProductLoaded = CType(objDB.ExecuteSQLQuery("Select Count(*) from Product where ProductAlreadyLoaded = True", DBSQL.ReturnType.rtInteger), Short)
+
+                ' With two or more products loaded, the first product switches to combo mode;
+                ' otherwise combo mode is switched off.
+                If shtTotalProductLoaded >= 2 Then
+                    objFirstProduct.Combo = True
+                Else
+                    objFirstProduct.Combo = False
+                End If
+
+                objProduct = CType(Me.assignObjectFromControl(""), LAProducts.Product)
+
+                If objProduct.ValidateInputData = False Then
+                    If drProduct IsNot Nothing Then drProduct.Close()
+                    Return
+                End If
+
+                objProduct.EBI_Generate()
+
+                'Combined premium should not be less than 6000 annually
+                If shtTotalProductLoaded >= 2 And SumOfProducts() < 6000 And objFirstProduct.BaseProdPaymentMode.ToUpper <> "YEARLY" Then
+                    MessageBox.Show("Combined Premium should be greater than 6000 Annually", "Combo Validation")
+                    Me.Cursor = System.Windows.Forms.Cursors.Default
+                    Return
+
+                End If
+
+                ' When the first product raises a pop-up, the run stops and focus goes back to the
+                ' product picker.
+                If objFirstProduct.ShowPopUp = True Then
+                    cmbProduct.Focus()
+                    Me.Cursor = System.Windows.Forms.Cursors.Default
+                    Return
+                End If
+
+                strProductCode = strProductCode.Remove(0, 1)
+
+                objProduct.GenerateComboEBI(strProductCode)
+            End If
+        Catch ex As Exception
+            Me.Cursor = System.Windows.Forms.Cursors.Default
+            LogError.WriteException(ex)
+            MessageBox.Show("Please Contact Administrator", "Error")
+        Finally
+            If drProduct IsNot Nothing Then drProduct.Close()
+            Me.Cursor = System.Windows.Forms.Cursors.Default
+        End Try
+
+    End Sub
+
+    ''' <summary>
+    ''' Marks every control that getObject resolves to a product as part of a combo; other controls
+    ''' are passed over.
+    ''' </summary>
+    Private Sub SetCombo()
+        Dim i As Integer
+        Dim ctrlTemp As New Object
+
+        i = 0
+        While i <= Me.Controls.Count - 1
+            ctrlTemp = getObject(Me.Controls.Item(i).Name, "", "")
+            If ctrlTemp Is Nothing Then
+                i += 1
+            Else
+                ctrlTemp.Combo = True
+                i += 1
+            End If
+        End While
+
+    End Sub
+
+    Public Sub LoadProduct(ByVal strProductName As String, ByVal ProductSeq As Integer, ByVal blnNewData As Boolean, Optional ByVal strAppNo As String = "")
+        Dim ctrlTemp As New Object
+
+        ' SetLADetails runs on the first product load only.
+        If blnFirstTimeLADetails = True Then
+            objFirstProduct.SetLADetails()
+            blnFirstTimeLADetails = False
+        End If
+
+        ' The application-number group is shown only when ProdType contains "products", in any
+        ' letter case.
+        If ProdType.ToLower.Contains("products") Then
+            isIcareII = True
+            gbIsIcareII.Visible = True
+            lblIcareIIAppNo.Visible = True
+            txtIcareIIAppNo.Visible = True
+        Else
+            isIcareII = False
+            gbIsIcareII.Visible = False
+            lblIcareIIAppNo.Visible = False
+            txtIcareIIAppNo.Visible = False
+        End If
+
+        ctrlTemp = getObject(strProductName, "", "")
+        If Not ctrlTemp Is Nothing Then
+            ctrlTemp.objFrmProduct = Me
+            If blnNewData Then
+                ' New data gets an empty application number; existing data passes strAppNo
+                ' through.
+                SetControlsLocation(ctrlTemp, strProductName, ProductSeq, blnNewData, "")
+            Else
+                SetControlsLocation(ctrlTemp, strProductName, ProductSeq, blnNewData, strAppNo)
+            End If
+        End If
+
+    End Sub
+
+    Private Sub LoadDataAgain()
+        '**Function: Re-Load, Re-Calculate data in case user comes from Step 4
+        Dim i As Integer
+        Dim objProduct As LAProducts.Product
+        Dim strProdType As Object
+
+        i = 0
+        While i <= Me.Controls.Count - 1
+            objProduct = CType(getObject(Me.Controls.Item(i).Name, "", strProdType), LAProducts.Product)
+            If Not objProduct Is Nothing Then
+                objProduct.LoadDataonProduct(GetApplicationNumber(strProdType))
+            End If
+            i += 1
+        End While
+
+    End Sub
+
+    ''' <summary>
+    ''' Calls UpdateLASection on every loaded product in sequence order, skipping rows flagged 1 at
+    ''' index 3 and names with no control.
+    ''' </summary>
+    Public Sub UpdateLADataINALLPRODUCT()
+
+        Dim drProduct As OleDbDataReader
+        Dim ObjProduct As Object
+
+        Dim strControlName As String
+        ObjProduct = New Object
+
+        'Use a separate connection here instead of cn
+        Dim tempCn As New OleDbConnection
+        Dim tempCd As New OleDbCommand
+        Dim StrCn As String
+
+        StrCn = dbUtility.getDbPath()
+        tempCn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & StrCn & ";Persist Security Info=False"
+        tempCn.Open()
+
+        tempCd.CommandText = "Select * from Product where ProductAlreadyLoaded = True order by ProductSequence"
+        tempCd.Connection = tempCn
+
+        drProduct = tempCd.ExecuteReader
+
+        While drProduct.Read
+            ' Columns are read by position. ProductName must stay at index 1 and the field tested
+            ' here at index 3.
+            If drProduct.Item(3) = 1 Then Continue While
+
+            ObjProduct = getObject(CStr(drProduct.Item(1)), "", strControlName)
+
+            If ObjProduct Is Nothing Then
+                Continue While
+            End If
+
+            ObjProduct.UpdateLASection()
+        End While
+
+        ' The reader is closed before its connection.
+        drProduct.Close()
+        tempCd.Dispose()
+        tempCn.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Same walk as UpdateLADataINALLPRODUCT, but each product refreshes its payment mode.
+    ''' </summary>
+    Public Sub UpdatePayMode()
+
+        Dim drProduct As OleDbDataReader
+        Dim ObjProduct As Object
+
+        ObjProduct = New Object
+
+        'Use a separate connection here instead of cn
+        Dim tempCn As New OleDbConnection
+        Dim tempCd As New OleDbCommand
+        Dim StrCn As String
+
+        StrCn = dbUtility.getDbPath()
+        tempCn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & StrCn & ";Persist Security Info=False"
+        tempCn.Open()
+
+        tempCd.CommandText = "Select * from Product where ProductAlreadyLoaded = True order by ProductSequence"
+        tempCd.Connection = tempCn
+
+        drProduct = tempCd.ExecuteReader
+
+        While drProduct.Read
+            If drProduct.Item(3) = 1 Then Continue While
+
+            ObjProduct = getObject(CStr(drProduct.Item(1)), "", "")
+
+            If ObjProduct Is Nothing Then
+                Continue While
+            End If
+
+            ObjProduct.UpdateMode()
+        End While
+
+        drProduct.Close()
+        tempCd.Dispose()
+        tempCn.Close()
+    End Sub
+
+    Public Sub UpdateProductList(ByVal strProductName As String)
+
+        Dim cmd As New OleDbCommand
+        Dim drProduct As OleDbDataReader
+
+        ' Display names of variants are folded onto the name held in the Product table, so the
+        ' UPDATE below hits that row. For example, "Assure Wealth Plus" and "Assure Wealth Super"
+        ' both mark "Assure Wealth" as loaded.
+        If strProductName = "Diabetes Care Plus" Then strProductName = "Diabetes Care"
+        If strProductName = "Cancer Care Plus" Then strProductName = "Cancer Care"
+        If strProductName = "Assure Wealth Plus" Then strProductName = "Assure Wealth"
+        If strProductName = "Assure Wealth Super" Then strProductName = "Assure Wealth"
+        If strProductName = "Health Assure Plus" Then strProductName = "Health Assure"
+        If strProductName = "Pinnacle II" Then strProductName = "PinnacleII"
+        If strProductName = "LifeStage Wealth II" Then strProductName = "LifeStage WealthII"
+        If strProductName = "Systematic Retirement Solution" Then strProductName = "Systematic Retirement Solution"
+
+        cmd.CommandText = "UPDATE Product SET ProductAlreadyLoaded = True WHERE ProductName=?"
+        cmd.CommandType = CommandType.Text
+        cmd.Connection = cn
+        cmd.Parameters.AddWithValue("@ProductName", If(strProductName, ""))
+        cmd.ExecuteNonQuery()
+
+        ' This second command reuses the ProductName parameter added above, which is why
+        ' Parameters.Clear runs only after both statements.
+        cmd.CommandText = "UPDATE Product SET ProductSequence = " & CStr(intSequenceNumber) & " WHERE ProductName=?"
+        cmd.ExecuteNonQuery()
+        cmd.Parameters.Clear()
+
+        intSequenceNumber += 1
+        cmbProduct.Items.Clear()
+        cmbProduct.Text = ""
+
+        ' Once the counter reaches 5 the picker is left empty, so no further product can be added.
+        If intSequenceNumber >= 5 Then Return
+
+        ' After either of these products nothing else is offered; the picker stays empty.
+        If strProductName = "Save N Protect Mass" Or strProductName = "Immediate Annuity" Then Return
+
+        ' These are the combination rules. After a Diabetes product, only Cancer Care or another
+        ' Diabetes product is offered. After Health Assure, Hospital Care, Hospital Care II or
+        ' Crisis Cover, no Diabetes product is offered. Cancer Care follows whichever group came
+        ' just before it.
+        If strProductName = "Diabetes Care" Or strProductName = "Diabetes Assure" Or strProductName = "Diabetes Care Active" Then
+            cmd.CommandText = "select * from Product WHERE (ProductAlreadyLoaded = False) and (ProductAdd = True) and ((ProductName='Cancer Care') or (ProductName like 'Diabetes%'))"
+
+        ElseIf strProductName = "Health Assure" Or strProductName = "Hospital Care" Or strProductName = "Hospital Care II" Or strProductName = "Crisis Cover" Then
+            cmd.CommandText = "select * from Product WHERE (ProductAlreadyLoaded = False) and (ProductAdd = True) and (ProductName not like 'Diabetes%')"
+
+        ElseIf strProductName = "Cancer Care" And (strPreviousProductName = "Diabetes Care" Or strPreviousProductName = "Diabetes Assure" Or strPreviousProductName = "Diabetes Care Active") Then
+            cmd.CommandText = "select * from Product WHERE (ProductAlreadyLoaded = False) and (ProductAdd = True) and (ProductName like 'Diabetes%')"
+
+        ElseIf strProductName = "Cancer Care" And (strPreviousProductName = "Health Assure" Or strPreviousProductName = "Hospital Care" Or strPreviousProductName = "Hospital Care II" Or strPreviousProductName = "Crisis Cover") Then
+            cmd.CommandText = "select * from Product WHERE (ProductAlreadyLoaded = False) and (ProductAdd = True) and (ProductName not like 'Diabetes%')"
+
+        Else
+            cmd.CommandText = "select * from Product WHERE (ProductAlreadyLoaded = False) and (ProductAdd = True)"
+        End If
+
+        ' The folded name is stored, so the Cancer Care branches above compare against table
+        ' names, not display names.
+        strPreviousProductName = strProductName
+
+        cmd.CommandType = CommandType.Text
+        cmd.Connection = cn
+        drProduct = cmd.ExecuteReader
+
+        While drProduct.Read
+            ' The table row "Health Assure" is offered as "Health Assure Plus". UpdateProductList
+            ' folds it back when it is chosen.
+            If drProduct.Item(1) = "Health Assure" Then
+                cmbProduct.Items.Add("Health Assure Plus")
+            Else
+                cmbProduct.Items.Add(drProduct.Item(1))
+            End If
+        End While
+
+        drProduct.Close()
+        cmd.Dispose()
+
+    End Sub
+
+    ''' <summary>
+    ''' Returns True when producttosearch is among the first noofproduct entries. A count of 0
+    ''' returns False.
+    ''' </summary>
+    Private Function ProductExit(ByVal productlist() As String, ByVal noofproduct As Integer, ByVal producttosearch As String) As Boolean
+        Dim i As Integer
+        Dim ext As Boolean
+        ext = False
+        i = 0
+        Do While i <= noofproduct - 1
+
+            If productlist(i) = producttosearch Then
+                ext = True
+            End If
+            i += 1
+        Loop
+        Return ext
+
+    End Function
+
+    ''' <summary>
+    ''' Returns the application number saved for this product under the current form number. Cancer
+    ''' Care and Diabetes Care also match rows saved under their "Plus" names.
+    ''' </summary>
+    Private Function GetApplicationNumber(ByVal strProdName As String) As String
+        Dim cmd As New OleDbCommand
+        Dim strOtherProdName As String = strProdName
+
+        If strProdName = "Cancer Care" Then strOtherProdName = "Cancer Care Plus"
+        If strProdName = "Diabetes Care" Then strOtherProdName = "Diabetes Care Plus"
+        cmd.CommandText = "Select APPLICATION_NUMBER from PQS_LA_PRODUCT_DETAILS WHERE PQS_LA_PRODUCT_DETAILS.APPLICATION_FORM_NO=? and PROD_NAME in (?, ?)"
+        cmd.CommandType = CommandType.Text
+        ' OLE DB parameters bind by position, so these must stay in the order of the ? marks.
+        cmd.Parameters.AddWithValue("@ApplicationFormNo", If(strApplicationNoToLoad, ""))
+        cmd.Parameters.AddWithValue("@ProdName", If(strProdName, ""))
+        cmd.Parameters.AddWithValue("@OtherProdName", If(strOtherProdName, ""))
+
+        cmd.Connection = Me.cn
+
+        Return CStr(cmd.ExecuteScalar)
+    End Function
+
+    Private Sub cmbPDYear_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbPDYear.SelectedIndexChanged
+        Dim AcceleratedCriticalBenefitFiftyAndCratered As Boolean
+
+        ' Age is recomputed only after blnLoadDateFirstTime is set; before that, selection changes
+        ' are ignored.
+        If blnLoadDateFirstTime = True Then
+            If CheckDOB() = True Then
+                ' When isACB is set the age comes from ageCalculation_IA, otherwise from
+                ' ageCalculation.
+                AcceleratedCriticalBenefitFiftyAndCratered = checkACBeligibility()
+                If AcceleratedCriticalBenefitFiftyAndCratered = True Then
+                    ' The text is built as month/day/year and read by Date.Parse in the current
+                    ' culture's date order.
+                    txtPDCurrentAge.Text = Common.ageCalculation_IA(Date.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & cmbPDYear.Text)).ToString()
+                Else
+                    txtPDCurrentAge.Text = Common.ageCalculation(Date.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & cmbPDYear.Text)).ToString()
+                End If
+                ' A negative age means the birth date lies after today.
+                If Convert.ToInt32(txtPDCurrentAge.Text) < 0 Then
+                    MessageBox.Show("Invalid Date, on or before " & Date.Now.ToString("dd/MM/yyyy"), "Login Assistant")
+                    cmbPDYear.Focus()
+                End If
+            Else
+
+                cmbPDYear.Focus()
+
+            End If
+        End If
+
+
+    End Sub
+
+    Private Function checkACBeligibility() As Boolean
+        If isACB = True Then
+            Return True
+        Else
+            Return False
+        End If
+    End Function
+
+    Private Sub cmbPDDay_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbPDDay.SelectedIndexChanged
+        Dim AcceleratedCriticalBenefitFiftyAndCratered As Boolean
+
+        ' Same rule as the year handler; focus returns to the day list.
+        If blnLoadDateFirstTime = True Then
+            If CheckDOB() = True Then
+                AcceleratedCriticalBenefitFiftyAndCratered = checkACBeligibility()
+                If AcceleratedCriticalBenefitFiftyAndCratered = True Then
+                    txtPDCurrentAge.Text = Common.ageCalculation_IA(Date.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & cmbPDYear.Text)).ToString()
+                Else
+                    txtPDCurrentAge.Text = Common.ageCalculation(Date.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & cmbPDYear.Text)).ToString()
+                End If
+                If Convert.ToInt32(txtPDCurrentAge.Text) < 0 Then
+                    MessageBox.Show("Invalid Date, on or before " & Date.Now.ToString("dd/MM/yyyy"), "Login Assistant")
+                    cmbPDDay.Focus()
+                End If
+            Else
+
+                cmbPDDay.Focus()
+
+            End If
+        End If
+
+    End Sub
+
+    Private Sub cmbPDMonth_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbPDMonth.SelectedIndexChanged
+        Dim AcceleratedCriticalBenefitFiftyAndCratered As Boolean
+
+        ' Same rule as the year handler; focus returns to the month list.
+        If blnLoadDateFirstTime = True Then
+            If CheckDOB() = True Then
+                AcceleratedCriticalBenefitFiftyAndCratered = checkACBeligibility()
+                If AcceleratedCriticalBenefitFiftyAndCratered = True Then
+                    txtPDCurrentAge.Text = Common.ageCalculation_IA(Date.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & cmbPDYear.Text)).ToString()
+                Else
+                    txtPDCurrentAge.Text = Common.ageCalculation(Date.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & cmbPDYear.Text)).ToString()
+                End If
+                If Convert.ToInt32(txtPDCurrentAge.Text) < 0 Then
+                    MessageBox.Show("Invalid Date, on or before " & Date.Now.ToString("dd/MM/yyyy"), "Login Assistant")
+                    cmbPDMonth.Focus()
+                End If
+            Else
+
+                cmbPDMonth.Focus()
+
+            End If
+        End If
+
+    End Sub
+
+    Public Sub SetControlsAfterDeleteButton(ByVal strProductName As String)
+        '* After some Delete button on a specific product has been pressed then
+        '* the page should reload the rest of the product using the correct
+        '* sequence number from the database.
+        Dim cmd As OleDbCommand
+        Dim drProdName As OleDbDataReader
+        Dim i, intTotalProductLoaded As Integer
+        Dim ctrlThisCtrl As LAProducts.Product
+        Dim ctrlNextCtrl As LAProducts.Product
+        Dim strProductNameThis As String
+        Dim strProductsNameNext As String
+        Dim positionx, positiony As Integer
+        ' This local hides the form-level counter; the shared counter changes only at the end,
+        ' through Me.
+        Dim intSequenceNumber As Integer
+        Dim amount As Object
+
+        ' Cancel leaves before any database change or control removal.
+        If MessageBox.Show("Are You Sure You Want To Delete This Product", "Login Assistant", MessageBoxButtons.OKCancel) = DialogResult.Cancel Then Exit Sub
+
+        cmd = New OleDbCommand
+        cmd.CommandText = "Select Max(ProductSequence) from Product"
+        cmd.CommandType = CommandType.Text
+
+        cmd.Connection = cn
+        ' Max(ProductSequence) is taken as the number of loaded products. That holds only while
+        ' sequences run 1, 2, 3 with no gaps, which the renumbering loop below keeps.
+        intTotalProductLoaded = CInt(cmd.ExecuteScalar)
+
+        ctrlThisCtrl = CType(getObject(strProductName, "", strProductsNameNext), LAProducts.Product)
+
+        ' Two or fewer products before the delete means at most one remains, so combo mode is
+        ' switched off.
+        If intTotalProductLoaded <= 2 Then
+            objFirstProduct.Combo = False
+        End If
+
+        '* Checks for the Product Sequence for the record that needs to be deleted.
+        cmd.CommandText = "Select Max(ProductSequence) from Product where ProductName = ?"
+        cmd.Parameters.AddWithValue("@ProductName", If(strProductsNameNext, ""))
+
+        ' Moved controls stack from the deleted control's top-left corner, each placed one control
+        ' height lower.
+        positionx = ctrlThisCtrl.Location.X
+        positiony = ctrlThisCtrl.Location.Y
+
+        intSequenceNumber = CInt(cmd.ExecuteScalar)
+        intSequenceNumber += 1
+
+        ' Every product after the deleted one moves up one slot. For example, deleting sequence 2
+        ' of 4 renumbers 3 to 2 and 4 to 3, and each control takes the place of the one before it.
+        Do While intSequenceNumber <= intTotalProductLoaded
+            cmd.Parameters.Clear()
+            cmd.CommandText = "Select ProductName from Product where ProductSequence = " & CStr(intSequenceNumber)
+            strProductNameThis = CStr(cmd.ExecuteScalar)
+
+            ctrlNextCtrl = CType(getObject(strProductNameThis, "", strProductsNameNext), LAProducts.Product)
+
+            If ctrlNextCtrl Is Nothing Then
+                amount += 1
+                Continue Do
+            End If
+
+            ctrlNextCtrl.Location = New System.Drawing.Point(positionx, positiony)
+            positiony = positiony + ctrlNextCtrl.Height
+
+            cmd.CommandText = "Update Product set ProductSequence = " & CStr(intSequenceNumber - 1) & " where ProductName =?"
+            cmd.Parameters.AddWithValue("@ProductName", If(strProductNameThis, ""))
+            cmd.ExecuteNonQuery()
+
+            intSequenceNumber = intSequenceNumber + 1
+        Loop
+
+        ' The lower group box goes directly under the last moved control.
+        GPBelow.Location = New System.Drawing.Point(positionx, positiony)
+
+        cmd.Parameters.Clear()
+        ' The deleted product drops out of the sequence and is marked not loaded. Both statements
+        ' share the one parameter.
+        cmd.CommandText = "Update Product set ProductSequence = 0 where ProductName =?"
+        cmd.Parameters.AddWithValue("@ProductName", If(strProductsNameNext, ""))
+        cmd.ExecuteNonQuery()
+
+        cmd.CommandText = "Update Product set ProductAlreadyLoaded = False where ProductName =?"
+        cmd.ExecuteNonQuery()
+        cmd.Parameters.Clear()
+
+        ctrlThisCtrl.Dispose()
+        If ctrlNextCtrl IsNot Nothing Then ctrlNextCtrl.Dispose()
+
+        cmbProduct.Items.Clear()
+        cmbProduct.Text = ""
+        cmbProduct.Text = "Select Product"
+
+        Dim strAddedProduct(3) As String
+        Dim intAddedProduct(3) As Integer
+        i = 0
+
+        cmd.CommandText = "select * from Product WHERE (ProductAlreadyLoaded = True) order by ProductSequence"
+        drProdName = cmd.ExecuteReader
+
+        While drProdName.Read
+            strAddedProduct(i) = CStr(drProdName.Item(1))
+            intAddedProduct(i) = CInt(drProdName.Item(3))
+            i += 1
+        End While
+
+        drProdName.Close()
+
+
+        ' The picker is rebuilt with the same rules as UpdateProductList, keyed on the last loaded
+        ' product. The Cancer Care branches check the whole loaded list, not only the previous
+        ' entry.
+        If strAddedProduct(i - 1) = "Diabetes" Then
+            cmd.CommandText = "select * from Product WHERE (ProductAlreadyLoaded = False) and (ProductAdd = True) and ((ProductName='Cancer Care') or (ProductName like 'Diabetes%'))"
+        ElseIf strAddedProduct(i - 1) = "Health Assure" Or strAddedProduct(i - 1) = "Hospital Care" Or strAddedProduct(i - 1) = "Hospital Care II" Or strAddedProduct(i - 1) = "Crisis Cover" Then
+            cmd.CommandText = "select * from Product WHERE (ProductAlreadyLoaded = False) and (ProductAdd = True) and (ProductName not like 'Diabetes%')"
+        ElseIf strAddedProduct(i - 1) = "Cancer Care" And (ProductExit(strAddedProduct, i, "Diabetes Care") Or ProductExit(strAddedProduct, i, "Diabetes Assure") Or ProductExit(strAddedProduct, i, "Diabetes Care Active")) Then
+            cmd.CommandText = "select * from Product WHERE (ProductAlreadyLoaded = False) and (ProductAdd = True) and (ProductName like 'Diabetes%')"
+        ElseIf strAddedProduct(i - 1) = "Cancer Care" And (ProductExit(strAddedProduct, i, "Health Assure") Or ProductExit(strAddedProduct, i, "Hospital Care") Or ProductExit(strAddedProduct, i, "Hospital Care II") Or ProductExit(strAddedProduct, i, "Crisis Cover")) Then
+            cmd.CommandText = "select * from Product WHERE (ProductAlreadyLoaded = False) and (ProductAdd = True) and (ProductName not like 'Diabetes%')"
+        Else
+            cmd.CommandText = "select * from Product WHERE (ProductAlreadyLoaded = False) and (ProductAdd = True)"
+        End If
+
+        cmd.CommandType = CommandType.Text
+        cmd.Connection = cn
+
+        drProdName = cmd.ExecuteReader
+
+        While drProdName.Read
+            If drProdName.Item(1) = "Health Assure" Then
+                cmbProduct.Items.Add("Health Assure Plus")
+            Else
+                cmbProduct.Items.Add(drProdName.Item(1))
+            End If
+        End While
+
+        drProdName.Close()
+        cmd.Dispose()
+        cmd.Dispose()
+
+        ' The next product added takes the slot freed at the end of the sequence.
+        Me.intSequenceNumber = Me.intSequenceNumber - 1
+
+    End Sub
+
+End Class

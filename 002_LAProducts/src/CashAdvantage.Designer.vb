@@ -1,0 +1,44 @@
+Partial Public Class CashAdvantage
+    Inherits LAProducts.Product
+    Friend WithEvents ChkNRI As System.Windows.Forms.CheckBox
+    Friend WithEvents chkFrm60 As System.Windows.Forms.CheckBox
+    Friend WithEvents txtPODModalPremium As System.Windows.Forms.TextBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents cmbSalesChannel As System.Windows.Forms.ComboBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents lblPODECSCity As System.Windows.Forms.Label
+    Friend WithEvents cmbPODECSCity As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbLAPayModeFPD As System.Windows.Forms.ComboBox
+    Friend WithEvents lblPayModefpd As System.Windows.Forms.Label
+    Friend WithEvents txtLACollectedFirstPremium As System.Windows.Forms.TextBox
+    Friend WithEvents lblLACollectedFirstPremium As System.Windows.Forms.Label
+    Friend WithEvents chkLAEBIProofProvided As System.Windows.Forms.CheckBox
+    Friend WithEvents btnDelete As System.Windows.Forms.Button
+    Friend WithEvents cmbLAIncomeProof As System.Windows.Forms.ComboBox
+    Friend WithEvents lblLAIncomeProof As System.Windows.Forms.Label
+    Friend WithEvents txtLAMICRCode As System.Windows.Forms.TextBox
+    Friend WithEvents txtLAPinCode As System.Windows.Forms.TextBox
+    Friend WithEvents cmbLAIdentityProof As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbLAAddressProof As System.Windows.Forms.ComboBox
+    Friend WithEvents txtLAApplicationNo As System.Windows.Forms.TextBox
+    Friend WithEvents chkLANomProposerAppointee As System.Windows.Forms.CheckBox
+    Friend WithEvents chkLAHtWt As System.Windows.Forms.CheckBox
+    Friend WithEvents lblLAMICRCode As System.Windows.Forms.Label
+    Friend WithEvents lblLAPinCode As System.Windows.Forms.Label
+    Friend WithEvents lblLAIdentityProof As System.Windows.Forms.Label
+    Friend WithEvents lblLAAddressProof As System.Windows.Forms.Label
+    Friend WithEvents lblLAApplicationNo As System.Windows.Forms.Label
+    Friend WithEvents lblLAMain As System.Windows.Forms.Label
+    Friend WithEvents txtPODSumAssured As System.Windows.Forms.TextBox
+    Friend WithEvents lblPODSumAssured As System.Windows.Forms.Label
+    Friend WithEvents cmbPODPaymentMode As System.Windows.Forms.ComboBox
+    Friend WithEvents lblPODPaymentMode As System.Windows.Forms.Label
+    Friend WithEvents btnGenerateEBI As System.Windows.Forms.Button
+    Friend WithEvents btnGenerateQPE As System.Windows.Forms.Button
+    Friend WithEvents lblPODInfoMain As System.Windows.Forms.Label
+    Friend WithEvents lblInfo As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents GPSNP As System.Windows.Forms.GroupBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents txtTotalFirstPremium As System.Windows.Forms.TextBox
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class CashrichWealthSolution
+    Inherits LAProducts.Product
+
+End Class

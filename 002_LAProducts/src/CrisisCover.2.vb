@@ -1,0 +1,3 @@
+Partial Public Class CrisisCover : Inherits Product
+
+End Class

@@ -1,0 +1,5 @@
+Partial Public Class DiabetesCare : Inherits Product
+#Region " Windows Form Designer generated code "
+
+#End Region
+End Class

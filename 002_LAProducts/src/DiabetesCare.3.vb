@@ -1,0 +1,9 @@
+Option Explicit On
+
+Imports System
+Imports System.Windows.Forms
+
+
+Partial Public Class DiabetesCare
+    Inherits Product
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class EasyRetirement
+    Inherits Product
+    'POD Controles
+End Class

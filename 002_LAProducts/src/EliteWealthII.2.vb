@@ -1,0 +1,3 @@
+Partial Public Class EliteWealthII
+    Inherits Product
+End Class

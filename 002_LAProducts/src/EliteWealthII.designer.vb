@@ -1,0 +1,57 @@
+Partial Public Class EliteWealthII
+    Inherits Product
+
+    Friend WithEvents lblLACollectedFirstPremium As System.Windows.Forms.Label
+    Friend WithEvents chkLAEBIProofProvided As System.Windows.Forms.CheckBox
+    Friend WithEvents btnDelete As System.Windows.Forms.Button
+    Friend WithEvents cmbLAIncomeProof As System.Windows.Forms.ComboBox
+    Friend WithEvents lblLAIncomeProof As System.Windows.Forms.Label
+    Friend WithEvents txtLAMICRCode As System.Windows.Forms.TextBox
+    Friend WithEvents txtLAPinCode As System.Windows.Forms.TextBox
+    Friend WithEvents cmbLAIdentityProof As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbLAAddressProof As System.Windows.Forms.ComboBox
+    Friend WithEvents txtLAApplicationNo As System.Windows.Forms.TextBox
+    Friend WithEvents chkLANomProposerAppointee As System.Windows.Forms.CheckBox
+    Friend WithEvents chkLAHtWt As System.Windows.Forms.CheckBox
+    Friend WithEvents lblLAMICRCode As System.Windows.Forms.Label
+    Friend WithEvents lblLAPinCode As System.Windows.Forms.Label
+    Friend WithEvents lblLAIdentityProof As System.Windows.Forms.Label
+    Friend WithEvents lblLAAddressProof As System.Windows.Forms.Label
+    Friend WithEvents lblLAApplicationNo As System.Windows.Forms.Label
+    Friend WithEvents lblLAMain As System.Windows.Forms.Label
+    Friend WithEvents btnGenerateEBI As System.Windows.Forms.Button
+    Friend WithEvents btnGenerateQPE As System.Windows.Forms.Button
+    Friend WithEvents txtPODTotalFirstpremium As System.Windows.Forms.TextBox
+    Friend WithEvents lblPODTotalFirstPremium As System.Windows.Forms.Label
+    Friend WithEvents lblPODECSCity As System.Windows.Forms.Label
+    Friend WithEvents cmbPODECSCity As System.Windows.Forms.ComboBox
+    Friend WithEvents txtPODSumAssured As System.Windows.Forms.TextBox
+    Friend WithEvents txtPODAnnualPremium As System.Windows.Forms.TextBox
+    Friend WithEvents cmbPODPaymentMode As System.Windows.Forms.ComboBox
+    Friend WithEvents txtPODModalPremium As System.Windows.Forms.TextBox
+    Friend WithEvents lblPODInfo As System.Windows.Forms.Label
+    Friend WithEvents lblPODSumAssured As System.Windows.Forms.Label
+    Friend WithEvents lblPODAnnualPremium As System.Windows.Forms.Label
+    Friend WithEvents lblPODTermofIllustration As System.Windows.Forms.Label
+    Friend WithEvents lblPODModalPremium As System.Windows.Forms.Label
+    Friend WithEvents lblPODPaymentMode As System.Windows.Forms.Label
+    Friend WithEvents lblPODInfoMain As System.Windows.Forms.Label
+    Friend WithEvents lblInfo As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents CmbPPo As System.Windows.Forms.ComboBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents txtPODPPT As System.Windows.Forms.TextBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents cmbPortfolio As System.Windows.Forms.ComboBox
+    Friend WithEvents txtFRDRICH As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDMultiplier As System.Windows.Forms.TextBox
+    Friend WithEvents lblFRDRICH As System.Windows.Forms.Label
+    Friend WithEvents lblFRDMultiplier As System.Windows.Forms.Label
+    Friend WithEvents txtFRDProtecter As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDBalance As System.Windows.Forms.TextBox
+End Class

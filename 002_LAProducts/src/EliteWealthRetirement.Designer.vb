@@ -1,0 +1,62 @@
+Partial Public Class EliteWealthRetirement
+    Inherits LAProducts.Product
+
+    Friend WithEvents txtFRDMultiplier As System.Windows.Forms.TextBox
+    Friend WithEvents lblFRDFlexiBal As System.Windows.Forms.Label
+    Friend WithEvents lblFRDRICH As System.Windows.Forms.Label
+    Friend WithEvents lblFRDMultiplier As System.Windows.Forms.Label
+    Friend WithEvents txtFRDPreserver As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDProtecter As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDBalance As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDGrowth As System.Windows.Forms.TextBox
+    Friend WithEvents lblFRDPreserver As System.Windows.Forms.Label
+    Friend WithEvents lblFRDProtecter As System.Windows.Forms.Label
+    Friend WithEvents lblFRDBalanced As System.Windows.Forms.Label
+    Friend WithEvents lblFRDGrowth As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents SecondPanel As System.Windows.Forms.Panel
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents txtFRDPreserver2 As System.Windows.Forms.TextBox
+    Friend WithEvents lblFRDPreserver2 As System.Windows.Forms.Label
+    Friend WithEvents txtFRDFlexiBal2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRICH2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDMultiplier2 As System.Windows.Forms.TextBox
+    Friend WithEvents lblFRDFlexiBal2 As System.Windows.Forms.Label
+    Friend WithEvents lblFRDRICH2 As System.Windows.Forms.Label
+    Friend WithEvents lblFRDMultiplier2 As System.Windows.Forms.Label
+    Friend WithEvents txtFRDProtecter2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDBalance2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDGrowth2 As System.Windows.Forms.TextBox
+    Friend WithEvents lblFRDProtecter2 As System.Windows.Forms.Label
+    Friend WithEvents lblFRDBalanced2 As System.Windows.Forms.Label
+    Friend WithEvents lblFRDGrowth2 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents txtFRDMaxV As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDMaxV2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents cmbPlannedAge As System.Windows.Forms.ComboBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txtppTerm As System.Windows.Forms.TextBox
+    Friend WithEvents cmbPortfolio As System.Windows.Forms.ComboBox
+    Friend WithEvents chkAnnualincome As System.Windows.Forms.RadioButton
+    Friend WithEvents RDModal As System.Windows.Forms.RadioButton
+    Friend WithEvents txtPODModalPremium As System.Windows.Forms.TextBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents txtAnnualIncome As System.Windows.Forms.TextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents txtFundName As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents cmbFunds As System.Windows.Forms.ComboBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents CmbTransferMonth As System.Windows.Forms.ComboBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents CmbAtpFund As System.Windows.Forms.ComboBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents PnlFundAllc As System.Windows.Forms.Panel
+    Friend WithEvents PnlATPATS As System.Windows.Forms.Panel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents RdbATPATS As System.Windows.Forms.RadioButton
+    Friend WithEvents RdbFundAllc As System.Windows.Forms.RadioButton
+    Friend WithEvents ChkNRI As System.Windows.Forms.CheckBox
+
+End Class

@@ -1,0 +1,64 @@
+Partial Public Class EliteAdvantage
+    Inherits LAProducts.Product
+
+    Friend WithEvents txtFRDRICH As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDMultiplier As System.Windows.Forms.TextBox
+    Friend WithEvents lblFRDFlexiBal As System.Windows.Forms.Label
+    Friend WithEvents lblFRDRICH As System.Windows.Forms.Label
+    Friend WithEvents lblFRDMultiplier As System.Windows.Forms.Label
+    Friend WithEvents txtFRDPreserver As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDProtecter As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDBalance As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDGrowth As System.Windows.Forms.TextBox
+    Friend WithEvents lblFRDPreserver As System.Windows.Forms.Label
+    Friend WithEvents lblFRDProtecter As System.Windows.Forms.Label
+    Friend WithEvents lblFRDBalanced As System.Windows.Forms.Label
+    Friend WithEvents lblFRDGrowth As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents btntopup As System.Windows.Forms.Button
+    Friend WithEvents txtFRDRiderNSAGE As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRiderST As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRiderEC As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRiderTotalPremium As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRiderTerm3 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRiderSA3 As System.Windows.Forms.TextBox
+    Friend WithEvents lblFRDinfo3 As System.Windows.Forms.Label
+    Friend WithEvents lblFRDinfo2 As System.Windows.Forms.Label
+    Friend WithEvents chkFRDRider3 As System.Windows.Forms.CheckBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents txtFRDRiderPremium3 As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents txtFRDNAVA As System.Windows.Forms.TextBox
+    Friend WithEvents lblFRDNAVA As System.Windows.Forms.Label
+    Friend WithEvents lblFRDNAVB As System.Windows.Forms.Label
+    Friend WithEvents txtFRDNAVB As System.Windows.Forms.TextBox
+    Friend WithEvents lblFRDNAVC As System.Windows.Forms.Label
+    Friend WithEvents txtFRDNAVC As System.Windows.Forms.TextBox
+    Friend WithEvents lblFRDRGFFund5 As System.Windows.Forms.Label
+    Friend WithEvents txtFRDRGFFund5 As System.Windows.Forms.TextBox
+    Friend WithEvents lblFRDRGFFund10 As System.Windows.Forms.Label
+    Friend WithEvents txtFRDRGFFund10 As System.Windows.Forms.TextBox
+    Friend WithEvents SecondPanel As System.Windows.Forms.Panel
+    Friend WithEvents txtFRDFlexiBal2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRICH2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDMultiplier2 As System.Windows.Forms.TextBox
+    Friend WithEvents lblFRDFlexiBal2 As System.Windows.Forms.Label
+    Friend WithEvents lblFRDRICH2 As System.Windows.Forms.Label
+    Friend WithEvents lblFRDMultiplier2 As System.Windows.Forms.Label
+    Friend WithEvents txtFRDProtecter2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDBalance2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDGrowth2 As System.Windows.Forms.TextBox
+    Friend WithEvents lblFRDProtecter2 As System.Windows.Forms.Label
+    Friend WithEvents lblFRDBalanced2 As System.Windows.Forms.Label
+    Friend WithEvents lblFRDGrowth2 As System.Windows.Forms.Label
+    Friend WithEvents lblFRDPreserver2 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents cmbTerm As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbPODSAPerc As System.Windows.Forms.ComboBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+
+End Class

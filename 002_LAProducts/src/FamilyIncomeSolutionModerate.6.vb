@@ -1,0 +1,511 @@
+Imports iTextSharp.text
+Imports iTextSharp.text.pdf
+
+
+Partial Public Class FamilyIncomeSolutionModerate
+
+    Inherits Product
+
+
+    ''' <summary>
+    ''' Builds the benefit-illustration lines for both insured lives. Each positive fund share
+    ''' becomes "Name :percent %" in the first free numbered slot. Fund1 to Fund13 hold the first
+    ''' life, and Fund1_2 to Fund8_2 hold the second. It also appends the first life's allocations
+    ''' to Fund_allocation as XML.
+    ''' </summary>
+    Private Sub ArrangeFunds()
+        ' Every slot must start empty because slot choice tests Len(...) = 0. Text left over from
+        ' an earlier call would make funds skip Fund1 and land in later slots.
+        Fund1 = ""
+        Fund2 = ""
+        Fund3 = ""
+        Fund4 = ""
+        Fund5 = ""
+        Fund6 = ""
+        Fund7 = ""
+        Fund8 = ""
+        Fund9 = ""
+        Fund10 = ""
+        Fund11 = ""
+        Fund12 = ""
+        Fund13 = ""
+
+        Fund1_2 = ""
+        Fund2_2 = ""
+        Fund3_2 = ""
+        Fund4_2 = ""
+        Fund5_2 = ""
+        Fund6_2 = ""
+        Fund7_2 = ""
+        Fund8_2 = ""
+
+        ' This method only appends to Fund_allocation and never clears it. Each call adds another
+        ' <FundAllocations> block after whatever the builder already holds.
+        Fund_allocation.Append("<FundAllocations>")
+        ' Shares are fractions and are shown multiplied by 100, so 0.25 prints as 25. A share of
+        ' zero or below gets no line.
+        If EbiInput.MultiCapGrowthPCT > 0 Then
+            Fund1 = "MultiCap Growth Fund :" & CStr((EbiInput.MultiCapGrowthPCT * 100))
+            Fund_allocation.Append("<Fund>")
+            Fund_allocation.Append("<Name>" & "MultiCap Growth Fund" & "</Name>")
+            ' CStr formats with the current culture, so a fractional percentage can show a comma
+            ' as the decimal separator. The XML <Value> holds only the number, because the percent
+            ' sign is added to the slot text alone.
+            Fund_allocation.Append("<Value>" & CStr((EbiInput.MultiCapGrowthPCT * 100)) & "</Value>")
+            Fund_allocation.Append("</Fund>")
+        End If
+
+        ' Slot rule used for every fund below: a positive share takes the lowest empty slot among
+        ' those its branch tests. Funds are tested in a fixed order, so the slots fill without
+        ' gaps from Fund1 in that order. Example: Bluechip 0.6 and Income 0.4 with every other
+        ' share zero give Fund1 = "Bluechip Fund :60" and Fund2 = "Income Fund :40".
+        If EbiInput.BluechipPCT > 0 And Len(Fund1) = 0 Then
+            Fund1 = "Bluechip Fund :" & CStr((EbiInput.BluechipPCT * 100))
+        ElseIf EbiInput.BluechipPCT > 0 Then
+            Fund2 = "Bluechip Fund :" & CStr((EbiInput.BluechipPCT * 100))
+        End If
+        Fund_allocation.Append("<Fund>")
+        Fund_allocation.Append("<Name>" & "Bluechip Fund" & "</Name>")
+        Fund_allocation.Append("<Value>" & CStr((EbiInput.BluechipPCT * 100)) & "</Value>")
+        Fund_allocation.Append("</Fund>")
+
+        If EbiInput.OpportunityPCT > 0 And Len(Fund1) = 0 And Len(Fund2) = 0 Then
+            Fund1 = "Opportunities Fund :" & CStr((EbiInput.OpportunityPCT * 100))
+        ElseIf EbiInput.OpportunityPCT > 0 And Len(Fund2) = 0 Then
+            Fund2 = "Opportunities Fund :" & CStr((EbiInput.OpportunityPCT * 100))
+        ElseIf EbiInput.OpportunityPCT > 0 Then
+            Fund3 = "Opportunities Fund :" & CStr((EbiInput.OpportunityPCT * 100))
+        End If
+        Fund_allocation.Append("<Fund>")
+        Fund_allocation.Append("<Name>" & "Opportunities Fund" & "</Name>")
+        Fund_allocation.Append("<Value>" & CStr((EbiInput.OpportunityPCT * 100)) & "</Value>")
+        Fund_allocation.Append("</Fund>")
+
+        If EbiInput.DynamicPEPCT > 0 And Len(Fund1) = 0 And Len(Fund2) = 0 And Len(Fund3) = 0 Then
+            Fund1 = "Dynamic P/E Fund :" & CStr((EbiInput.DynamicPEPCT * 100))
+
+        ElseIf EbiInput.DynamicPEPCT > 0 And Len(Fund2) = 0 Then
+            Fund2 = "Dynamic P/E Fund :" & CStr((EbiInput.DynamicPEPCT * 100))
+
+        ElseIf EbiInput.DynamicPEPCT > 0 And Len(Fund3) = 0 Then
+            Fund3 = "Dynamic P/E Fund :" & CStr((EbiInput.DynamicPEPCT * 100))
+
+        ElseIf EbiInput.DynamicPEPCT > 0 Then
+            Fund4 = "Dynamic P/E Fund :" & CStr((EbiInput.DynamicPEPCT * 100))
+
+        End If
+        Fund_allocation.Append("<Fund>")
+        Fund_allocation.Append("<Name>" & "Dynamic P/E Fund" & "</Name>")
+        Fund_allocation.Append("<Value>" & CStr((EbiInput.DynamicPEPCT * 100)) & "</Value>")
+        Fund_allocation.Append("</Fund>")
+
+        If EbiInput.MultiCapBalPCT > 0 And Len(Fund1) = 0 And Len(Fund2) = 0 And Len(Fund3) = 0 And Len(Fund4) = 0 Then
+            Fund1 = "MultiCap Balanced Fund :" & CStr((EbiInput.MultiCapBalPCT * 100))
+        ElseIf EbiInput.MultiCapBalPCT > 0 And Len(Fund2) = 0 Then
+            Fund2 = "MultiCap Balanced Fund :" & CStr((EbiInput.MultiCapBalPCT * 100))
+        ElseIf EbiInput.MultiCapBalPCT > 0 And Len(Fund3) = 0 Then
+            Fund3 = "MultiCap Balanced Fund :" & CStr((EbiInput.MultiCapBalPCT * 100))
+        ElseIf EbiInput.MultiCapBalPCT > 0 And Len(Fund4) = 0 Then
+            Fund4 = "MultiCap Balanced Fund :" & CStr((EbiInput.MultiCapBalPCT * 100))
+        ElseIf EbiInput.MultiCapBalPCT > 0 Then
+            Fund5 = "MultiCap Balanced Fund :" & CStr((EbiInput.MultiCapBalPCT * 100))
+
+        End If
+        Fund_allocation.Append("<Fund>")
+        Fund_allocation.Append("<Name>" & "MultiCap Balanced Fund" & "</Name>")
+        Fund_allocation.Append("<Value>" & CStr((EbiInput.MultiCapBalPCT * 100)) & "</Value>")
+        Fund_allocation.Append("</Fund>")
+
+        If EbiInput.IncomePCT > 0 And Len(Fund1) = 0 And Len(Fund2) = 0 And Len(Fund3) = 0 And Len(Fund4) = 0 And Len(Fund5) = 0 Then
+            Fund1 = "Income Fund :" & CStr((EbiInput.IncomePCT * 100))
+        ElseIf EbiInput.IncomePCT > 0 And Len(Fund2) = 0 Then
+            Fund2 = "Income Fund :" & CStr((EbiInput.IncomePCT * 100))
+        ElseIf EbiInput.IncomePCT > 0 And Len(Fund3) = 0 Then
+            Fund3 = "Income Fund :" & CStr((EbiInput.IncomePCT * 100))
+        ElseIf EbiInput.IncomePCT > 0 And Len(Fund4) = 0 Then
+            Fund4 = "Income Fund :" & CStr((EbiInput.IncomePCT * 100))
+        ElseIf EbiInput.IncomePCT > 0 And Len(Fund5) = 0 Then
+            Fund5 = "Income Fund :" & CStr((EbiInput.IncomePCT * 100))
+        ElseIf EbiInput.IncomePCT > 0 Then
+            Fund6 = "Income Fund :" & CStr((EbiInput.IncomePCT * 100))
+
+        End If
+        Fund_allocation.Append("<Fund>")
+        Fund_allocation.Append("<Name>" & "Income Fund" & "</Name>")
+        Fund_allocation.Append("<Value>" & CStr((EbiInput.IncomePCT * 100)) & "</Value>")
+        Fund_allocation.Append("</Fund>")
+
+        If EbiInput.MoneyMarketPCT > 0 And Len(Fund1) = 0 And Len(Fund2) = 0 And Len(Fund3) = 0 And Len(Fund4) = 0 And Len(Fund5) = 0 And Len(Fund6) = 0 Then
+            Fund1 = "Money Market Fund :" & CStr((EbiInput.MoneyMarketPCT * 100))
+        ElseIf EbiInput.MoneyMarketPCT > 0 And Len(Fund2) = 0 Then
+            Fund2 = "Money Market Fund :" & CStr((EbiInput.MoneyMarketPCT * 100))
+        ElseIf EbiInput.MoneyMarketPCT > 0 And Len(Fund3) = 0 Then
+            Fund3 = "Money Market Fund :" & CStr((EbiInput.MoneyMarketPCT * 100))
+        ElseIf EbiInput.MoneyMarketPCT > 0 And Len(Fund4) = 0 Then
+            Fund4 = "Money Market Fund :" & CStr((EbiInput.MoneyMarketPCT * 100))
+        ElseIf EbiInput.MoneyMarketPCT > 0 And Len(Fund5) = 0 Then
+            Fund5 = "Money Market Fund :" & CStr((EbiInput.MoneyMarketPCT * 100))
+        ElseIf EbiInput.MoneyMarketPCT > 0 And Len(Fund6) = 0 Then
+            Fund6 = "Money Market Fund :" & CStr((EbiInput.MoneyMarketPCT * 100))
+        ElseIf EbiInput.MoneyMarketPCT > 0 Then
+            Fund7 = "Money Market Fund :" & CStr((EbiInput.MoneyMarketPCT * 100))
+
+        End If
+        Fund_allocation.Append("<Fund>")
+        Fund_allocation.Append("<Name>" & "Money Market Fund" & "</Name>")
+        Fund_allocation.Append("<Value>" & CStr((EbiInput.MoneyMarketPCT * 100)) & "</Value>")
+        Fund_allocation.Append("</Fund>")
+
+        If EbiInput.HighNAVAPCT > 0 And Len(Fund1) = 0 And Len(Fund2) = 0 And Len(Fund3) = 0 And Len(Fund4) = 0 And Len(Fund5) = 0 And Len(Fund6) = 0 And Len(Fund7) = 0 Then
+            Fund1 = "Highest NAV Fund A :" & CStr((EbiInput.HighNAVAPCT * 100))
+        ElseIf EbiInput.HighNAVAPCT > 0 And Len(Fund2) = 0 Then
+            Fund2 = "Highest NAV Fund A :" & CStr((EbiInput.HighNAVAPCT * 100))
+        ElseIf EbiInput.HighNAVAPCT > 0 And Len(Fund3) = 0 Then
+            Fund3 = "Highest NAV Fund A :" & CStr((EbiInput.HighNAVAPCT * 100))
+        ElseIf EbiInput.HighNAVAPCT > 0 And Len(Fund4) = 0 Then
+            Fund4 = "Highest NAV Fund A :" & CStr((EbiInput.HighNAVAPCT * 100))
+        ElseIf EbiInput.HighNAVAPCT > 0 And Len(Fund5) = 0 Then
+            Fund5 = "Highest NAV Fund A :" & CStr((EbiInput.HighNAVAPCT * 100))
+        ElseIf EbiInput.HighNAVAPCT > 0 And Len(Fund6) = 0 Then
+            Fund6 = "Highest NAV Fund A :" & CStr((EbiInput.HighNAVAPCT * 100))
+        ElseIf EbiInput.HighNAVAPCT > 0 And Len(Fund7) = 0 Then
+            Fund7 = "Highest NAV Fund A :" & CStr((EbiInput.HighNAVAPCT * 100))
+        ElseIf EbiInput.HighNAVAPCT > 0 Then
+            Fund8 = "Highest NAV Fund A :" & CStr((EbiInput.HighNAVAPCT * 100))
+
+        End If
+        Fund_allocation.Append("<Fund>")
+        Fund_allocation.Append("<Name>" & "Highest NAV Fund A" & "</Name>")
+        Fund_allocation.Append("<Value>" & CStr((EbiInput.HighNAVAPCT * 100)) & "</Value>")
+        Fund_allocation.Append("</Fund>")
+
+        If EbiInput.HighNAVBPCT > 0 And Len(Fund1) = 0 And Len(Fund2) = 0 And Len(Fund3) = 0 And Len(Fund4) = 0 And Len(Fund5) = 0 And Len(Fund6) = 0 And Len(Fund7) = 0 And Len(Fund8) = 0 Then
+            Fund1 = "Highest NAV Fund B :" & CStr((EbiInput.HighNAVBPCT * 100))
+        ElseIf EbiInput.HighNAVBPCT > 0 And Len(Fund2) = 0 Then
+            Fund2 = "Highest NAV Fund B :" & CStr((EbiInput.HighNAVBPCT * 100))
+        ElseIf EbiInput.HighNAVBPCT > 0 And Len(Fund3) = 0 Then
+            Fund3 = "Highest NAV Fund B :" & CStr((EbiInput.HighNAVBPCT * 100))
+        ElseIf EbiInput.HighNAVBPCT > 0 And Len(Fund4) = 0 Then
+            Fund4 = "Highest NAV Fund B :" & CStr((EbiInput.HighNAVBPCT * 100))
+        ElseIf EbiInput.HighNAVBPCT > 0 And Len(Fund5) = 0 Then
+            Fund5 = "Highest NAV Fund B :" & CStr((EbiInput.HighNAVBPCT * 100))
+        ElseIf EbiInput.HighNAVBPCT > 0 And Len(Fund6) = 0 Then
+            Fund6 = "Highest NAV Fund B :" & CStr((EbiInput.HighNAVBPCT * 100))
+        ElseIf EbiInput.HighNAVBPCT > 0 And Len(Fund7) = 0 Then
+            Fund7 = "Highest NAV Fund B :" & CStr((EbiInput.HighNAVBPCT * 100))
+        ElseIf EbiInput.HighNAVBPCT > 0 And Len(Fund8) = 0 Then
+            Fund8 = "Highest NAV Fund B :" & CStr((EbiInput.HighNAVBPCT * 100))
+        ElseIf EbiInput.HighNAVBPCT > 0 Then
+            Fund9 = "Highest NAV Fund B :" & CStr((EbiInput.HighNAVBPCT * 100))
+
+        End If
+        Fund_allocation.Append("<Fund>")
+        Fund_allocation.Append("<Name>" & "Highest NAV Fund B" & "</Name>")
+        Fund_allocation.Append("<Value>" & CStr((EbiInput.HighNAVBPCT * 100)) & "</Value>")
+        Fund_allocation.Append("</Fund>")
+
+        If EbiInput.HighNAVCPCT > 0 And Len(Fund1) = 0 And Len(Fund2) = 0 And Len(Fund3) = 0 And Len(Fund4) = 0 And Len(Fund5) = 0 And Len(Fund6) = 0 And Len(Fund7) = 0 And Len(Fund8) = 0 And Len(Fund9) = 0 Then
+            Fund1 = "Highest NAV Fund C :" & CStr((EbiInput.HighNAVCPCT * 100))
+        ElseIf EbiInput.HighNAVCPCT > 0 And Len(Fund2) = 0 Then
+            Fund2 = "Highest NAV Fund C :" & CStr((EbiInput.HighNAVCPCT * 100))
+        ElseIf EbiInput.HighNAVCPCT > 0 And Len(Fund3) = 0 Then
+            Fund3 = "Highest NAV Fund C :" & CStr((EbiInput.HighNAVCPCT * 100))
+        ElseIf EbiInput.HighNAVCPCT > 0 And Len(Fund4) = 0 Then
+            Fund4 = "Highest NAV Fund C :" & CStr((EbiInput.HighNAVCPCT * 100))
+        ElseIf EbiInput.HighNAVCPCT > 0 And Len(Fund5) = 0 Then
+            Fund5 = "Highest NAV Fund C :" & CStr((EbiInput.HighNAVCPCT * 100))
+        ElseIf EbiInput.HighNAVCPCT > 0 And Len(Fund6) = 0 Then
+            Fund6 = "Highest NAV Fund C :" & CStr((EbiInput.HighNAVCPCT * 100))
+        ElseIf EbiInput.HighNAVCPCT > 0 And Len(Fund7) = 0 Then
+            Fund7 = "Highest NAV Fund C :" & CStr((EbiInput.HighNAVCPCT * 100))
+        ElseIf EbiInput.HighNAVCPCT > 0 And Len(Fund8) = 0 Then
+            Fund8 = "Highest NAV Fund C :" & CStr((EbiInput.HighNAVCPCT * 100))
+        ElseIf EbiInput.HighNAVCPCT > 0 And Len(Fund9) = 0 Then
+            Fund9 = "Highest NAV Fund C :" & CStr((EbiInput.HighNAVCPCT * 100))
+        ElseIf EbiInput.HighNAVCPCT > 0 Then
+            Fund10 = "Highest NAV Fund C :" & CStr((EbiInput.HighNAVCPCT * 100))
+
+        End If
+
+        If EbiInput.RGF5PCT > 0 And Len(Fund1) = 0 And Len(Fund2) = 0 And Len(Fund3) = 0 And Len(Fund4) = 0 And Len(Fund5) = 0 And Len(Fund6) = 0 And Len(Fund7) = 0 And Len(Fund8) = 0 And Len(Fund9) = 0 And Len(Fund10) = 0 Then
+            Fund1 = "Return Guarantee Fund 5 :" & CStr((EbiInput.RGF5PCT * 100))
+        ElseIf EbiInput.RGF5PCT > 0 And Len(Fund2) = 0 Then
+            Fund2 = "Return Guarantee Fund 5 :" & CStr((EbiInput.RGF5PCT * 100))
+        ElseIf EbiInput.RGF5PCT > 0 And Len(Fund3) = 0 Then
+            Fund3 = "Return Guarantee Fund 5 :" & CStr((EbiInput.RGF5PCT * 100))
+        ElseIf EbiInput.RGF5PCT > 0 And Len(Fund4) = 0 Then
+            Fund4 = "Return Guarantee Fund 5 :" & CStr((EbiInput.RGF5PCT * 100))
+        ElseIf EbiInput.RGF5PCT > 0 And Len(Fund5) = 0 Then
+            Fund5 = "Return Guarantee Fund 5 :" & CStr((EbiInput.RGF5PCT * 100))
+        ElseIf EbiInput.RGF5PCT > 0 And Len(Fund6) = 0 Then
+            Fund6 = "Return Guarantee Fund 5 :" & CStr((EbiInput.RGF5PCT * 100))
+        ElseIf EbiInput.RGF5PCT > 0 And Len(Fund7) = 0 Then
+            Fund7 = "Return Guarantee Fund 5 :" & CStr((EbiInput.RGF5PCT * 100))
+        ElseIf EbiInput.RGF5PCT > 0 And Len(Fund8) = 0 Then
+            Fund8 = "Return Guarantee Fund 5 :" & CStr((EbiInput.RGF5PCT * 100))
+        ElseIf EbiInput.RGF5PCT > 0 And Len(Fund9) = 0 Then
+            Fund9 = "Return Guarantee Fund 5 :" & CStr((EbiInput.RGF5PCT * 100))
+        ElseIf EbiInput.RGF5PCT > 0 And Len(Fund10) = 0 Then
+            Fund10 = "Return Guarantee Fund 5 :" & CStr((EbiInput.RGF5PCT * 100))
+        ElseIf EbiInput.RGF5PCT > 0 Then
+            Fund11 = "Return Guarantee Fund 5 :" & CStr((EbiInput.RGF5PCT * 100))
+
+        End If
+
+        If EbiInput.RGF10PCT > 0 And Len(Fund1) = 0 And Len(Fund2) = 0 And Len(Fund3) = 0 And Len(Fund4) = 0 And Len(Fund5) = 0 And Len(Fund6) = 0 And Len(Fund7) = 0 And Len(Fund8) = 0 And Len(Fund9) = 0 And Len(Fund10) = 0 And Len(Fund11) = 0 Then
+            Fund1 = "Return Guarantee Fund 10 :" & CStr((EbiInput.RGF10PCT * 100))
+        ElseIf EbiInput.RGF10PCT > 0 And Len(Fund2) = 0 Then
+            Fund2 = "Return Guarantee Fund 10 :" & CStr((EbiInput.RGF10PCT * 100))
+        ElseIf EbiInput.RGF10PCT > 0 And Len(Fund3) = 0 Then
+            Fund3 = "Return Guarantee Fund 10 :" & CStr((EbiInput.RGF10PCT * 100))
+        ElseIf EbiInput.RGF10PCT > 0 And Len(Fund4) = 0 Then
+            Fund4 = "Return Guarantee Fund 10 :" & CStr((EbiInput.RGF10PCT * 100))
+        ElseIf EbiInput.RGF10PCT > 0 And Len(Fund5) = 0 Then
+            Fund5 = "Return Guarantee Fund 10 :" & CStr((EbiInput.RGF10PCT * 100))
+        ElseIf EbiInput.RGF10PCT > 0 And Len(Fund6) = 0 Then
+            Fund6 = "Return Guarantee Fund 10 :" & CStr((EbiInput.RGF10PCT * 100))
+        ElseIf EbiInput.RGF10PCT > 0 And Len(Fund7) = 0 Then
+            Fund7 = "Return Guarantee Fund 10 :" & CStr((EbiInput.RGF10PCT * 100))
+        ElseIf EbiInput.RGF10PCT > 0 And Len(Fund8) = 0 Then
+            Fund8 = "Return Guarantee Fund 10 :" & CStr((EbiInput.RGF10PCT * 100))
+        ElseIf EbiInput.RGF10PCT > 0 And Len(Fund9) = 0 Then
+            Fund9 = "Return Guarantee Fund 10 :" & CStr((EbiInput.RGF10PCT * 100))
+        ElseIf EbiInput.RGF10PCT > 0 And Len(Fund10) = 0 Then
+            Fund10 = "Return Guarantee Fund 10 :" & CStr((EbiInput.RGF10PCT * 100))
+        ElseIf EbiInput.RGF10PCT > 0 And Len(Fund11) = 0 Then
+            Fund11 = "Return Guarantee Fund 10 :" & CStr((EbiInput.RGF10PCT * 100))
+        ElseIf EbiInput.RGF10PCT > 0 Then
+            Fund12 = "Return Guarantee Fund 10 :" & CStr((EbiInput.RGF10PCT * 100))
+
+        End If
+        'MaximizerPCT
+        If EbiInput.MaximizerPCT > 0 And Len(Fund1) = 0 And Len(Fund2) = 0 And Len(Fund3) = 0 And Len(Fund4) = 0 And Len(Fund5) = 0 And Len(Fund6) = 0 And Len(Fund7) = 0 And Len(Fund8) = 0 And Len(Fund9) = 0 And Len(Fund10) = 0 And Len(Fund11) = 0 And Len(Fund12) = 0 And Len(Fund13) = 0 Then
+            Fund1 = "Maximiser V :" & CStr((EbiInput.MaximizerPCT * 100))
+        ElseIf EbiInput.MaximizerPCT > 0 And Len(Fund2) = 0 Then
+            Fund2 = "Maximiser V :" & CStr((EbiInput.MaximizerPCT * 100))
+        ElseIf EbiInput.MaximizerPCT > 0 And Len(Fund3) = 0 Then
+            Fund3 = "Maximiser V :" & CStr((EbiInput.MaximizerPCT * 100))
+        ElseIf EbiInput.MaximizerPCT > 0 And Len(Fund4) = 0 Then
+            Fund4 = "Maximiser V :" & CStr((EbiInput.MaximizerPCT * 100))
+        ElseIf EbiInput.MaximizerPCT > 0 And Len(Fund5) = 0 Then
+            Fund5 = "Maximiser V :" & CStr((EbiInput.MaximizerPCT * 100))
+        ElseIf EbiInput.MaximizerPCT > 0 And Len(Fund6) = 0 Then
+            Fund6 = "Maximiser V :" & CStr((EbiInput.MaximizerPCT * 100))
+        ElseIf EbiInput.MaximizerPCT > 0 And Len(Fund7) = 0 Then
+            Fund7 = "Maximiser V :" & CStr((EbiInput.MaximizerPCT * 100))
+        ElseIf EbiInput.MaximizerPCT > 0 And Len(Fund8) = 0 Then
+            Fund8 = "Maximiser V :" & CStr((EbiInput.MaximizerPCT * 100))
+        ElseIf EbiInput.MaximizerPCT > 0 And Len(Fund9) = 0 Then
+            Fund9 = "Maximiser V :" & CStr((EbiInput.MaximizerPCT * 100))
+        ElseIf EbiInput.MaximizerPCT > 0 And Len(Fund10) = 0 Then
+            Fund10 = "Maximiser V :" & CStr((EbiInput.MaximizerPCT * 100))
+        ElseIf EbiInput.MaximizerPCT > 0 And Len(Fund11) = 0 Then
+            Fund11 = "Maximiser V :" & CStr((EbiInput.MaximizerPCT * 100))
+        ElseIf EbiInput.MaximizerPCT > 0 Then
+            Fund12 = "Maximiser V :" & CStr((EbiInput.MaximizerPCT * 100))
+        ElseIf EbiInput.MaximizerPCT > 0 Then
+            Fund13 = "Maximiser V :" & CStr((EbiInput.MaximizerPCT * 100))
+
+        End If
+        Fund_allocation.Append("<Fund>")
+        Fund_allocation.Append("<Name>" & "Maximiser V Fund :" & "</Name>")
+        Fund_allocation.Append("<Value>" & CStr((EbiInput.MaximizerPCT * 100)) & "</Value>")
+        Fund_allocation.Append("</Fund>")
+
+        ' Second life: the same lowest-empty-slot rule fills Fund1_2 to Fund8_2, using its own
+        ' *PCT2 shares and a shorter fund list.
+        If EbiInput.MultiCapGrowthPCT2 > 0 Then
+            Fund1_2 = "MultiCap Growth Fund :" & CStr((EbiInput.MultiCapGrowthPCT2 * 100))
+
+        End If
+
+        If EbiInput.BluechipPCT2 > 0 And Len(Fund1_2) = 0 Then
+            Fund1_2 = "Bluechip Fund :" & CStr((EbiInput.BluechipPCT2 * 100))
+        ElseIf EbiInput.BluechipPCT2 > 0 Then
+            Fund2_2 = "Bluechip Fund :" & CStr((EbiInput.BluechipPCT2 * 100))
+
+        End If
+
+        If EbiInput.OpportunityPCT2 > 0 And Len(Fund1_2) = 0 And Len(Fund2_2) = 0 Then
+            Fund1_2 = "Opportunities Fund :" & CStr((EbiInput.OpportunityPCT2 * 100))
+        ElseIf EbiInput.OpportunityPCT2 > 0 And Len(Fund2_2) = 0 Then
+            Fund2_2 = "Opportunities Fund :" & CStr((EbiInput.OpportunityPCT2 * 100))
+        ElseIf EbiInput.OpportunityPCT2 > 0 Then
+            Fund3_2 = "Opportunities Fund :" & CStr((EbiInput.OpportunityPCT2 * 100))
+
+        End If
+
+        If EbiInput.DynamicPEPCT2 > 0 And Len(Fund1_2) = 0 And Len(Fund2_2) = 0 And Len(Fund3_2) = 0 Then
+            Fund1_2 = "Dynamic P/E Fund :" & CStr((EbiInput.DynamicPEPCT2 * 100))
+
+        ElseIf EbiInput.DynamicPEPCT2 > 0 And Len(Fund2_2) = 0 Then
+            Fund2_2 = "Dynamic P/E Fund :" & CStr((EbiInput.DynamicPEPCT2 * 100))
+
+        ElseIf EbiInput.DynamicPEPCT2 > 0 And Len(Fund3_2) = 0 Then
+            Fund3_2 = "Dynamic P/E Fund :" & CStr((EbiInput.DynamicPEPCT2 * 100))
+
+        ElseIf EbiInput.DynamicPEPCT2 > 0 Then
+            Fund4_2 = "Dynamic P/E Fund :" & CStr((EbiInput.DynamicPEPCT2 * 100))
+
+        End If
+
+        If EbiInput.MultiCapBalPCT2 > 0 And Len(Fund1_2) = 0 And Len(Fund2_2) = 0 And Len(Fund3_2) = 0 And Len(Fund4_2) = 0 Then
+            Fund1_2 = "MultiCap Balanced Fund :" & CStr((EbiInput.MultiCapBalPCT2 * 100))
+        ElseIf EbiInput.MultiCapBalPCT2 > 0 And Len(Fund2_2) = 0 Then
+            Fund2_2 = "MultiCap Balanced Fund :" & CStr((EbiInput.MultiCapBalPCT2 * 100))
+        ElseIf EbiInput.MultiCapBalPCT2 > 0 And Len(Fund3_2) = 0 Then
+            Fund3_2 = "MultiCap Balanced Fund :" & CStr((EbiInput.MultiCapBalPCT2 * 100))
+        ElseIf EbiInput.MultiCapBalPCT2 > 0 And Len(Fund4_2) = 0 Then
+            Fund4_2 = "MultiCap Balanced Fund :" & CStr((EbiInput.MultiCapBalPCT2 * 100))
+        ElseIf EbiInput.MultiCapBalPCT2 > 0 Then
+            Fund5_2 = "MultiCap Balanced Fund :" & CStr((EbiInput.MultiCapBalPCT2 * 100))
+
+        End If
+
+        If EbiInput.IncomePCT2 > 0 And Len(Fund1_2) = 0 And Len(Fund2_2) = 0 And Len(Fund3_2) = 0 And Len(Fund4_2) = 0 And Len(Fund5_2) = 0 Then
+            Fund1_2 = "Income Fund :" & CStr((EbiInput.IncomePCT2 * 100))
+        ElseIf EbiInput.IncomePCT2 > 0 And Len(Fund2_2) = 0 Then
+            Fund2_2 = "Income Fund :" & CStr((EbiInput.IncomePCT2 * 100))
+        ElseIf EbiInput.IncomePCT2 > 0 And Len(Fund3_2) = 0 Then
+            Fund3_2 = "Income Fund :" & CStr((EbiInput.IncomePCT2 * 100))
+        ElseIf EbiInput.IncomePCT2 > 0 And Len(Fund4_2) = 0 Then
+            Fund4_2 = "Income Fund :" & CStr((EbiInput.IncomePCT2 * 100))
+        ElseIf EbiInput.IncomePCT2 > 0 And Len(Fund5_2) = 0 Then
+            Fund5_2 = "Income Fund :" & CStr((EbiInput.IncomePCT2 * 100))
+        ElseIf EbiInput.IncomePCT2 > 0 Then
+            Fund6_2 = "Income Fund :" & CStr((EbiInput.IncomePCT2 * 100))
+
+        End If
+
+        If EbiInput.MoneyMarketPCT2 > 0 And Len(Fund1_2) = 0 And Len(Fund2_2) = 0 And Len(Fund3_2) = 0 And Len(Fund4_2) = 0 And Len(Fund5_2) = 0 And Len(Fund6_2) = 0 Then
+            Fund1_2 = "Money Market Fund :" & CStr((EbiInput.MoneyMarketPCT2 * 100))
+
+        ElseIf EbiInput.MoneyMarketPCT2 > 0 And Len(Fund2_2) = 0 Then
+            Fund2_2 = "Money Market Fund :" & CStr((EbiInput.MoneyMarketPCT2 * 100))
+        ElseIf EbiInput.MoneyMarketPCT2 > 0 And Len(Fund3_2) = 0 Then
+            Fund3_2 = "Money Market Fund :" & CStr((EbiInput.MoneyMarketPCT2 * 100))
+        ElseIf EbiInput.MoneyMarketPCT2 > 0 And Len(Fund4_2) = 0 Then
+            Fund4_2 = "Money Market Fund :" & CStr((EbiInput.MoneyMarketPCT2 * 100))
+        ElseIf EbiInput.MoneyMarketPCT2 > 0 And Len(Fund5_2) = 0 Then
+            Fund5_2 = "Money Market Fund :" & CStr((EbiInput.MoneyMarketPCT2 * 100))
+        ElseIf EbiInput.MoneyMarketPCT2 > 0 And Len(Fund6_2) = 0 Then
+            Fund6_2 = "Money Market Fund :" & CStr((EbiInput.MoneyMarketPCT2 * 100))
+        ElseIf EbiInput.MoneyMarketPCT2 > 0 Then
+            Fund7_2 = "Money Market Fund :" & CStr((EbiInput.MoneyMarketPCT2 * 100))
+
+        End If
+
+        If EbiInput.MaximizerPCT2 > 0 And Len(Fund1_2) = 0 And Len(Fund2_2) = 0 And Len(Fund3_2) = 0 And Len(Fund4_2) = 0 And Len(Fund5_2) = 0 And Len(Fund6_2) = 0 Then
+            Fund1_2 = "Maximiser V :" & CStr((EbiInput.MaximizerPCT2 * 100))
+        ElseIf EbiInput.MaximizerPCT2 > 0 And Len(Fund2_2) = 0 Then
+            Fund2_2 = "Maximiser V :" & CStr((EbiInput.MaximizerPCT2 * 100))
+        ElseIf EbiInput.MaximizerPCT2 > 0 And Len(Fund3_2) = 0 Then
+            Fund3_2 = "Maximiser V :" & CStr((EbiInput.MaximizerPCT2 * 100))
+        ElseIf EbiInput.MaximizerPCT2 > 0 And Len(Fund4_2) = 0 Then
+            Fund4_2 = "Maximiser V :" & CStr((EbiInput.MaximizerPCT2 * 100))
+        ElseIf EbiInput.MaximizerPCT2 > 0 And Len(Fund5_2) = 0 Then
+            Fund5_2 = "Maximiser V :" & CStr((EbiInput.MaximizerPCT2 * 100))
+        ElseIf EbiInput.MaximizerPCT2 > 0 And Len(Fund6_2) = 0 Then
+            Fund6_2 = "Maximiser V :" & CStr((EbiInput.MaximizerPCT2 * 100))
+        ElseIf EbiInput.MaximizerPCT2 > 0 Then
+            Fund7_2 = "Maximiser V :" & CStr((EbiInput.MaximizerPCT2 * 100))
+        ElseIf EbiInput.MaximizerPCT2 > 0 Then
+            Fund8_2 = "Maximiser V :" & CStr((EbiInput.MaximizerPCT2 * 100))
+
+        End If
+
+
+        ' The list is closed here, and no second-life share is ever written into it, so the XML
+        ' carries only the first life's allocations.
+        Fund_allocation.Append("</FundAllocations>")
+        ' The " %" suffix goes only on slots that hold text, so unused slots stay empty strings.
+        ' Example: "Income Fund :40" becomes "Income Fund :40 %".
+        If Fund1.Length > 0 Then
+            Fund1 = Fund1 & " %"
+        End If
+
+        If Fund2.Length > 0 Then
+            Fund2 = Fund2 & " %"
+        End If
+
+        If Fund3.Length > 0 Then
+            Fund3 = Fund3 & " %"
+        End If
+
+        If Fund4.Length > 0 Then
+            Fund4 = Fund4 & " %"
+        End If
+
+        If Fund5.Length > 0 Then
+            Fund5 = Fund5 & " %"
+        End If
+
+        If Fund6.Length > 0 Then
+            Fund6 = Fund6 & " %"
+        End If
+
+        If Fund7.Length > 0 Then
+            Fund7 = Fund7 & " %"
+        End If
+
+        If Fund8.Length > 0 Then
+            Fund8 = Fund8 & " %"
+        End If
+
+        If Fund9.Length > 0 Then
+            Fund9 = Fund9 & " %"
+        End If
+
+        If Fund10.Length > 0 Then
+            Fund10 = Fund10 & " %"
+        End If
+
+        If Fund11.Length > 0 Then
+            Fund11 = Fund11 & " %"
+        End If
+
+        If Fund12.Length > 0 Then
+            Fund12 = Fund12 & " %"
+        End If
+
+        If Fund13.Length > 0 Then
+            Fund13 = Fund13 & " %"
+        End If
+
+
+        If Fund1_2.Length > 0 Then
+            Fund1_2 = Fund1_2 & " %"
+        End If
+
+        If Fund2_2.Length > 0 Then
+            Fund2_2 = Fund2_2 & " %"
+        End If
+
+        If Fund3_2.Length > 0 Then
+            Fund3_2 = Fund3_2 & " %"
+        End If
+
+        If Fund4_2.Length > 0 Then
+            Fund4_2 = Fund4_2 & " %"
+        End If
+
+        If Fund5_2.Length > 0 Then
+            Fund5_2 = Fund5_2 & " %"
+        End If
+
+        If Fund6_2.Length > 0 Then
+            Fund6_2 = Fund6_2 & " %"
+        End If
+
+        If Fund7_2.Length > 0 Then
+            Fund7_2 = Fund7_2 & " %"
+        End If
+
+        If Fund8_2.Length > 0 Then
+            Fund8_2 = Fund8_2 & " %"
+        End If
+
+
+    End Sub
+
+End Class

@@ -1,0 +1,9 @@
+Partial Public Class ForeverLife
+    Inherits LAProducts.Product
+
+
+#Region "Form Designer Code"
+
+#End Region
+
+End Class

@@ -1,0 +1,52 @@
+Partial Public Class ForeverLife
+    Inherits LAProducts.Product
+
+    Friend WithEvents btnGenerateQPE As System.Windows.Forms.Button
+    Friend WithEvents cmbPODTermofIllustration As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbPODPaymentMode As System.Windows.Forms.ComboBox
+    Friend WithEvents lblPODTermofIllustration As System.Windows.Forms.Label
+    Friend WithEvents lblPODPaymentMode As System.Windows.Forms.Label
+    Friend WithEvents lblPODInfoMain As System.Windows.Forms.Label
+    Friend WithEvents lblInfo As System.Windows.Forms.Label
+    Friend WithEvents cmbFRDSpouseAge As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbFRDFrequencyofPension As System.Windows.Forms.ComboBox
+    Friend WithEvents lblFRDSpouseAge As System.Windows.Forms.Label
+    Friend WithEvents lblFRDFrequencyofPension As System.Windows.Forms.Label
+    Friend WithEvents cmbFRDAnnuityLifeGuarented As System.Windows.Forms.ComboBox
+    Friend WithEvents optFRDAnnuityLifeGuarented As System.Windows.Forms.RadioButton
+    Friend WithEvents optFRDAnnuityJointWoRPP As System.Windows.Forms.RadioButton
+    Friend WithEvents optFRDAnnuityJointWRPP As System.Windows.Forms.RadioButton
+    Friend WithEvents optFRDAnnuityLifeWRPP As System.Windows.Forms.RadioButton
+    Friend WithEvents optFRDAnnuityLifeWoRPP As System.Windows.Forms.RadioButton
+    Friend WithEvents lblFRDinfo1 As System.Windows.Forms.Label
+    Friend WithEvents GPFEL As System.Windows.Forms.GroupBox
+    Friend WithEvents lblFRDinfo5 As System.Windows.Forms.Label
+    Friend WithEvents lblFRDinfo2 As System.Windows.Forms.Label
+    Friend WithEvents lblFRDinfo3 As System.Windows.Forms.Label
+    Friend WithEvents lblFRDinfo4 As System.Windows.Forms.Label
+    Friend WithEvents txtFRDRiderCoverageAge4 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRiderCoverageAge3 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRiderCoverageAge2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRiderCoverageAge1 As System.Windows.Forms.TextBox
+    Friend WithEvents chkFRDRider4 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkFRDRider3 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkFRDRider2 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkFRDRider1 As System.Windows.Forms.CheckBox
+    Friend WithEvents txtFRDRiderCoverageTerm4 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRiderCoverageTerm3 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRiderCoverageTerm2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRiderCoverageTerm1 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRiderSumAssured4 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRiderSumAssured3 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRiderSumAssured2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRiderSumAssured1 As System.Windows.Forms.TextBox
+    Friend WithEvents lblFRDTotal As System.Windows.Forms.Label
+    Friend WithEvents txtFRDTotal As System.Windows.Forms.TextBox
+    Friend WithEvents cmbPODPCYear As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbPODPCMonth As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbPODPCDay As System.Windows.Forms.ComboBox
+    Friend WithEvents lblPODECSCity As System.Windows.Forms.Label
+    Friend WithEvents cmbPODECSCity As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbLAPayModeFPD As System.Windows.Forms.ComboBox
+    Friend WithEvents lblPayModefpd As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,50 @@
+Partial Class GSIP
+    Inherits LAProducts.Product
+
+    Friend WithEvents txtLAApplicationNo As System.Windows.Forms.TextBox
+    Friend WithEvents chkLANomProposerAppointee As System.Windows.Forms.CheckBox
+    Friend WithEvents chkLAHtWt As System.Windows.Forms.CheckBox
+    Friend WithEvents lblLAMICRCode As System.Windows.Forms.Label
+    Friend WithEvents lblLAPinCode As System.Windows.Forms.Label
+    Friend WithEvents lblLAIdentityProof As System.Windows.Forms.Label
+    Friend WithEvents lblLAAddressProof As System.Windows.Forms.Label
+    Friend WithEvents lblLAApplicationNo As System.Windows.Forms.Label
+    Friend WithEvents lblLAMain As System.Windows.Forms.Label
+    Friend WithEvents lblPODECSCity As System.Windows.Forms.Label
+    Friend WithEvents cmbPODECSCity As System.Windows.Forms.ComboBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txtTotFirstPrem As System.Windows.Forms.TextBox
+    Friend WithEvents txtInterestAmt As System.Windows.Forms.TextBox
+    Friend WithEvents txtSTAndEduCess As System.Windows.Forms.TextBox
+    Friend WithEvents txtPremArrear As System.Windows.Forms.TextBox
+    Friend WithEvents txtEduCess As System.Windows.Forms.TextBox
+    Friend WithEvents txtServiceTax As System.Windows.Forms.TextBox
+    Friend WithEvents txtPremInst As System.Windows.Forms.TextBox
+    Friend WithEvents txtNSAP As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txtCIR As System.Windows.Forms.TextBox
+    Friend WithEvents txtABRRider As System.Windows.Forms.TextBox
+    Friend WithEvents txtADBRRider As System.Windows.Forms.TextBox
+    Friend WithEvents txtSnPPremInst As System.Windows.Forms.TextBox
+    Friend WithEvents cmbSalesChannel As System.Windows.Forms.ComboBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents cmbPODPPT As System.Windows.Forms.ComboBox
+    Friend WithEvents txtPODModalPremium As System.Windows.Forms.TextBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents txtPODTerm As System.Windows.Forms.TextBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents txtAnnualPremium As System.Windows.Forms.TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents txtSTCess As System.Windows.Forms.TextBox
+    Friend WithEvents ChkPan As System.Windows.Forms.CheckBox
+    Friend WithEvents chkFrm60 As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkNRI As System.Windows.Forms.CheckBox
+End Class

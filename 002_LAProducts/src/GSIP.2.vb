@@ -1,0 +1,1085 @@
+Partial Public Class GSIP
+    Inherits Product
+
+#Region " Windows Form Designer generated code "
+
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Me.GPSNP = New System.Windows.Forms.GroupBox
+        Me.ChkPan = New System.Windows.Forms.CheckBox
+        Me.ChkNRI = New System.Windows.Forms.CheckBox
+        Me.chkFrm60 = New System.Windows.Forms.CheckBox
+        Me.Label14 = New System.Windows.Forms.Label
+        Me.txtSTCess = New System.Windows.Forms.TextBox
+        Me.Label13 = New System.Windows.Forms.Label
+        Me.txtAnnualPremium = New System.Windows.Forms.TextBox
+        Me.txtPODTerm = New System.Windows.Forms.TextBox
+        Me.txtPODModalPremium = New System.Windows.Forms.TextBox
+        Me.Label12 = New System.Windows.Forms.Label
+        Me.cmbSalesChannel = New System.Windows.Forms.ComboBox
+        Me.Label10 = New System.Windows.Forms.Label
+        Me.txtSnPPremInst = New System.Windows.Forms.TextBox
+        Me.Label9 = New System.Windows.Forms.Label
+        Me.Label8 = New System.Windows.Forms.Label
+        Me.Label7 = New System.Windows.Forms.Label
+        Me.Label6 = New System.Windows.Forms.Label
+        Me.Label5 = New System.Windows.Forms.Label
+        Me.Label4 = New System.Windows.Forms.Label
+        Me.Label3 = New System.Windows.Forms.Label
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.txtTotFirstPrem = New System.Windows.Forms.TextBox
+        Me.txtInterestAmt = New System.Windows.Forms.TextBox
+        Me.txtSTAndEduCess = New System.Windows.Forms.TextBox
+        Me.txtPremArrear = New System.Windows.Forms.TextBox
+        Me.txtEduCess = New System.Windows.Forms.TextBox
+        Me.txtServiceTax = New System.Windows.Forms.TextBox
+        Me.txtPremInst = New System.Windows.Forms.TextBox
+        Me.txtNSAP = New System.Windows.Forms.TextBox
+        Me.txtCIR = New System.Windows.Forms.TextBox
+        Me.txtABRRider = New System.Windows.Forms.TextBox
+        Me.txtADBRRider = New System.Windows.Forms.TextBox
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.lblPODECSCity = New System.Windows.Forms.Label
+        Me.cmbPODECSCity = New System.Windows.Forms.ComboBox
+        Me.cmbLAPayModeFPD = New System.Windows.Forms.ComboBox
+        Me.lblPayModefpd = New System.Windows.Forms.Label
+        Me.txtLACollectedFirstPremium = New System.Windows.Forms.TextBox
+        Me.lblLACollectedFirstPremium = New System.Windows.Forms.Label
+        Me.chkLAEBIProofProvided = New System.Windows.Forms.CheckBox
+        Me.btnDelete = New System.Windows.Forms.Button
+        Me.cmbLAIncomeProof = New System.Windows.Forms.ComboBox
+        Me.lblLAIncomeProof = New System.Windows.Forms.Label
+        Me.txtLAMICRCode = New System.Windows.Forms.TextBox
+        Me.txtLAPinCode = New System.Windows.Forms.TextBox
+        Me.cmbLAIdentityProof = New System.Windows.Forms.ComboBox
+        Me.cmbLAAddressProof = New System.Windows.Forms.ComboBox
+        Me.txtLAApplicationNo = New System.Windows.Forms.TextBox
+        Me.chkLANomProposerAppointee = New System.Windows.Forms.CheckBox
+        Me.chkLAHtWt = New System.Windows.Forms.CheckBox
+        Me.lblLAMICRCode = New System.Windows.Forms.Label
+        Me.lblLAPinCode = New System.Windows.Forms.Label
+        Me.lblLAIdentityProof = New System.Windows.Forms.Label
+        Me.lblLAAddressProof = New System.Windows.Forms.Label
+        Me.lblLAApplicationNo = New System.Windows.Forms.Label
+        Me.lblLAMain = New System.Windows.Forms.Label
+        Me.cmbPODPCYear = New System.Windows.Forms.ComboBox
+        Me.cmbPODPCMonth = New System.Windows.Forms.ComboBox
+        Me.cmbPODPCDay = New System.Windows.Forms.ComboBox
+        Me.txtPODSumAssured = New System.Windows.Forms.TextBox
+        Me.lblPODPolicyDate = New System.Windows.Forms.Label
+        Me.lblPODSumAssured = New System.Windows.Forms.Label
+        Me.cmbPODPaymentMode = New System.Windows.Forms.ComboBox
+        Me.lblPODTermofIllustration = New System.Windows.Forms.Label
+        Me.lblPODPaymentMode = New System.Windows.Forms.Label
+        Me.lblFRDinfo4 = New System.Windows.Forms.Label
+        Me.txtFRDRiderCoverageAge4 = New System.Windows.Forms.TextBox
+        Me.txtFRDRiderCoverageAge3 = New System.Windows.Forms.TextBox
+        Me.txtFRDRiderCoverageAge2 = New System.Windows.Forms.TextBox
+        Me.txtFRDRiderCoverageAge1 = New System.Windows.Forms.TextBox
+        Me.chkFRDRider4 = New System.Windows.Forms.CheckBox
+        Me.chkFRDRider3 = New System.Windows.Forms.CheckBox
+        Me.chkFRDRider2 = New System.Windows.Forms.CheckBox
+        Me.chkFRDRider1 = New System.Windows.Forms.CheckBox
+        Me.lblFRDinfo3 = New System.Windows.Forms.Label
+        Me.txtFRDRiderCoverageTerm4 = New System.Windows.Forms.TextBox
+        Me.txtFRDRiderCoverageTerm3 = New System.Windows.Forms.TextBox
+        Me.txtFRDRiderCoverageTerm2 = New System.Windows.Forms.TextBox
+        Me.txtFRDRiderCoverageTerm1 = New System.Windows.Forms.TextBox
+        Me.lblFRDinfo2 = New System.Windows.Forms.Label
+        Me.txtFRDRiderSumAssured4 = New System.Windows.Forms.TextBox
+        Me.txtFRDRiderSumAssured3 = New System.Windows.Forms.TextBox
+        Me.txtFRDRiderSumAssured2 = New System.Windows.Forms.TextBox
+        Me.txtFRDRiderSumAssured1 = New System.Windows.Forms.TextBox
+        Me.lblFRDinfo1 = New System.Windows.Forms.Label
+        Me.btnGenerateEBI = New System.Windows.Forms.Button
+        Me.btnGenerateQPE = New System.Windows.Forms.Button
+        Me.lblPODInfoMain = New System.Windows.Forms.Label
+        Me.lblInfo = New System.Windows.Forms.Label
+        Me.cmbPODPPT = New System.Windows.Forms.ComboBox
+        Me.Label11 = New System.Windows.Forms.Label
+        Me.GPSNP.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'GPSNP
+        '
+        Me.GPSNP.BackColor = System.Drawing.Color.White
+        Me.GPSNP.Controls.AddRange(New System.Windows.Forms.Control() {Me.ChkPan, Me.ChkNRI, Me.chkFrm60, Me.Label14, Me.txtSTCess, Me.Label13, Me.txtAnnualPremium, Me.txtPODTerm, Me.txtPODModalPremium, Me.Label12, Me.cmbSalesChannel, Me.Label10, Me.txtSnPPremInst, Me.Label9, Me.Label8, Me.Label7, Me.Label6, Me.Label5, Me.Label4, Me.Label3, Me.Label2, Me.txtTotFirstPrem, Me.txtInterestAmt, Me.txtSTAndEduCess, Me.txtPremArrear, Me.txtEduCess, Me.txtServiceTax, Me.txtPremInst, Me.txtNSAP, Me.txtCIR, Me.txtABRRider, Me.txtADBRRider, Me.Label1, Me.lblPODECSCity, Me.cmbPODECSCity, Me.cmbLAPayModeFPD, Me.lblPayModefpd, Me.txtLACollectedFirstPremium, Me.lblLACollectedFirstPremium, Me.chkLAEBIProofProvided, Me.btnDelete, Me.cmbLAIncomeProof, Me.lblLAIncomeProof, Me.txtLAMICRCode, Me.txtLAPinCode, Me.cmbLAIdentityProof, Me.cmbLAAddressProof, Me.txtLAApplicationNo, Me.chkLANomProposerAppointee, Me.chkLAHtWt, Me.lblLAMICRCode, Me.lblLAPinCode, Me.lblLAIdentityProof, Me.lblLAAddressProof, Me.lblLAApplicationNo, Me.lblLAMain, Me.cmbPODPCYear, Me.cmbPODPCMonth, Me.cmbPODPCDay, Me.txtPODSumAssured, Me.lblPODPolicyDate, Me.lblPODSumAssured, Me.cmbPODPaymentMode, Me.lblPODTermofIllustration, Me.lblPODPaymentMode, Me.lblFRDinfo4, Me.txtFRDRiderCoverageAge4, Me.txtFRDRiderCoverageAge3, Me.txtFRDRiderCoverageAge2, Me.txtFRDRiderCoverageAge1, Me.chkFRDRider4, Me.chkFRDRider3, Me.chkFRDRider2, Me.chkFRDRider1, Me.lblFRDinfo3, Me.txtFRDRiderCoverageTerm4, Me.txtFRDRiderCoverageTerm3, Me.txtFRDRiderCoverageTerm2, Me.txtFRDRiderCoverageTerm1, Me.lblFRDinfo2, Me.txtFRDRiderSumAssured4, Me.txtFRDRiderSumAssured3, Me.txtFRDRiderSumAssured2, Me.txtFRDRiderSumAssured1, Me.lblFRDinfo1, Me.btnGenerateEBI, Me.btnGenerateQPE, Me.lblPODInfoMain, Me.lblInfo, Me.cmbPODPPT, Me.Label11})
+        Me.GPSNP.Location = New System.Drawing.Point(-2, -4)
+        Me.GPSNP.Name = "GPSNP"
+        Me.GPSNP.Size = New System.Drawing.Size(764, 548)
+        Me.GPSNP.TabIndex = 0
+        Me.GPSNP.TabStop = False
+        '
+        'ChkPan
+        '
+        Me.ChkPan.BackColor = System.Drawing.Color.FromArgb(CType(255, Byte), CType(192, Byte), CType(128, Byte))
+        Me.ChkPan.Enabled = False
+        Me.ChkPan.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ChkPan.Location = New System.Drawing.Point(440, 512)
+        Me.ChkPan.Name = "ChkPan"
+        Me.ChkPan.Size = New System.Drawing.Size(48, 15)
+        Me.ChkPan.TabIndex = 56
+        Me.ChkPan.Text = "PAN"
+        '
+        'ChkNRI
+        '
+        Me.ChkNRI.BackColor = System.Drawing.Color.FromArgb(CType(255, Byte), CType(192, Byte), CType(128, Byte))
+        Me.ChkNRI.Enabled = False
+        Me.ChkNRI.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ChkNRI.Location = New System.Drawing.Point(600, 512)
+        Me.ChkNRI.Name = "ChkNRI"
+        Me.ChkNRI.Size = New System.Drawing.Size(168, 15)
+        Me.ChkNRI.TabIndex = 56
+        Me.ChkNRI.Text = "PAN Declaration (for NRI’s)"
+        '
+        'chkFrm60
+        '
+        Me.chkFrm60.BackColor = System.Drawing.Color.FromArgb(CType(255, Byte), CType(192, Byte), CType(128, Byte))
+        Me.chkFrm60.Enabled = False
+        Me.chkFrm60.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.chkFrm60.Location = New System.Drawing.Point(496, 512)
+        Me.chkFrm60.Name = "chkFrm60"
+        Me.chkFrm60.Size = New System.Drawing.Size(88, 15)
+        Me.chkFrm60.TabIndex = 57
+        Me.chkFrm60.Text = "FORM60/61"
+        '
+        'Label14
+        '
+        Me.Label14.Location = New System.Drawing.Point(312, 320)
+        Me.Label14.Name = "Label14"
+        Me.Label14.Size = New System.Drawing.Size(140, 20)
+        Me.Label14.TabIndex = 128
+        Me.Label14.Text = "Total ST and " & labelCess & ""
+        Me.Label14.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'txtSTCess
+        '
+        Me.txtSTCess.Enabled = False
+        Me.txtSTCess.Location = New System.Drawing.Point(458, 320)
+        Me.txtSTCess.Name = "txtSTCess"
+        Me.txtSTCess.ReadOnly = True
+        Me.txtSTCess.Size = New System.Drawing.Size(92, 20)
+        Me.txtSTCess.TabIndex = 127
+        Me.txtSTCess.TabStop = False
+        Me.txtSTCess.Text = "0"
+        '
+        'Label13
+        '
+        Me.Label13.Location = New System.Drawing.Point(312, 224)
+        Me.Label13.Name = "Label13"
+        Me.Label13.Size = New System.Drawing.Size(140, 20)
+        Me.Label13.TabIndex = 126
+        Me.Label13.Text = "Annual Premium"
+        Me.Label13.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'txtAnnualPremium
+        '
+        Me.txtAnnualPremium.Enabled = False
+        Me.txtAnnualPremium.Location = New System.Drawing.Point(458, 224)
+        Me.txtAnnualPremium.Name = "txtAnnualPremium"
+        Me.txtAnnualPremium.ReadOnly = True
+        Me.txtAnnualPremium.Size = New System.Drawing.Size(92, 20)
+        Me.txtAnnualPremium.TabIndex = 125
+        Me.txtAnnualPremium.TabStop = False
+        Me.txtAnnualPremium.Text = "0"
+        '
+        'txtPODTerm
+        '
+        Me.txtPODTerm.Location = New System.Drawing.Point(472, 80)
+        Me.txtPODTerm.MaxLength = 8
+        Me.txtPODTerm.Name = "txtPODTerm"
+        Me.txtPODTerm.ReadOnly = True
+        Me.txtPODTerm.Size = New System.Drawing.Size(64, 20)
+        Me.txtPODTerm.TabIndex = 124
+        Me.txtPODTerm.Text = ""
+        '
+        'txtPODModalPremium
+        '
+        Me.txtPODModalPremium.Location = New System.Drawing.Point(160, 104)
+        Me.txtPODModalPremium.MaxLength = 8
+        Me.txtPODModalPremium.Name = "txtPODModalPremium"
+        Me.txtPODModalPremium.Size = New System.Drawing.Size(146, 20)
+        Me.txtPODModalPremium.TabIndex = 123
+        Me.txtPODModalPremium.Text = ""
+        '
+        'Label12
+        '
+        Me.Label12.Location = New System.Drawing.Point(8, 104)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(148, 20)
+        Me.Label12.TabIndex = 122
+        Me.Label12.Text = "Modal Premium"
+        '
+        'cmbSalesChannel
+        '
+        Me.cmbSalesChannel.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbSalesChannel.Items.AddRange(New Object() {"Proprietary", "Agency", "CA, Brokers & Others"})
+        Me.cmbSalesChannel.Location = New System.Drawing.Point(160, 128)
+        Me.cmbSalesChannel.Name = "cmbSalesChannel"
+        Me.cmbSalesChannel.Size = New System.Drawing.Size(96, 21)
+        Me.cmbSalesChannel.TabIndex = 121
+        '
+        'Label10
+        '
+        Me.Label10.Location = New System.Drawing.Point(8, 128)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(88, 20)
+        Me.Label10.TabIndex = 120
+        Me.Label10.Text = "Sales Channel"
+        '
+        'txtSnPPremInst
+        '
+        Me.txtSnPPremInst.Enabled = False
+        Me.txtSnPPremInst.Location = New System.Drawing.Point(458, 192)
+        Me.txtSnPPremInst.Name = "txtSnPPremInst"
+        Me.txtSnPPremInst.ReadOnly = True
+        Me.txtSnPPremInst.Size = New System.Drawing.Size(92, 20)
+        Me.txtSnPPremInst.TabIndex = 119
+        Me.txtSnPPremInst.TabStop = False
+        Me.txtSnPPremInst.Text = "0"
+        '
+        'Label9
+        '
+        Me.Label9.Location = New System.Drawing.Point(552, 216)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(140, 20)
+        Me.Label9.TabIndex = 118
+        Me.Label9.Text = "Premium Arrear"
+        Me.Label9.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Label9.Visible = False
+        '
+        'Label8
+        '
+        Me.Label8.Location = New System.Drawing.Point(312, 344)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(140, 20)
+        Me.Label8.TabIndex = 117
+        Me.Label8.Text = "Total First Premium"
+        Me.Label8.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label7
+        '
+        Me.Label7.Location = New System.Drawing.Point(552, 288)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(140, 20)
+        Me.Label7.TabIndex = 116
+        Me.Label7.Text = "Interest Amt."
+        Me.Label7.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Label7.Visible = False
+        '
+        'Label6
+        '
+        Me.Label6.Location = New System.Drawing.Point(552, 264)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(140, 20)
+        Me.Label6.TabIndex = 115
+        Me.Label6.Text = "ST and  " & labelCess & " Arrears"
+        Me.Label6.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Label6.Visible = False
+        '
+        'Label5
+        '
+        Me.Label5.Location = New System.Drawing.Point(312, 296)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(140, 20)
+        Me.Label5.TabIndex = 114
+        Me.Label5.Text = labelCess
+        Me.Label5.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label4
+        '
+        Me.Label4.Location = New System.Drawing.Point(312, 272)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(140, 20)
+        Me.Label4.TabIndex = 113
+        Me.Label4.Text = "Service Tax"
+        Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label3
+        '
+        Me.Label3.Location = New System.Drawing.Point(312, 248)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(140, 20)
+        Me.Label3.TabIndex = 112
+        Me.Label3.Text = "Premium Installment"
+        Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label2
+        '
+        Me.Label2.Location = New System.Drawing.Point(0, 232)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(140, 20)
+        Me.Label2.TabIndex = 111
+        Me.Label2.Text = "Non-Std. Age Proof  Extra"
+        Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Label2.Visible = False
+        '
+        'txtTotFirstPrem
+        '
+        Me.txtTotFirstPrem.Enabled = False
+        Me.txtTotFirstPrem.Location = New System.Drawing.Point(458, 344)
+        Me.txtTotFirstPrem.Name = "txtTotFirstPrem"
+        Me.txtTotFirstPrem.ReadOnly = True
+        Me.txtTotFirstPrem.Size = New System.Drawing.Size(92, 20)
+        Me.txtTotFirstPrem.TabIndex = 110
+        Me.txtTotFirstPrem.TabStop = False
+        Me.txtTotFirstPrem.Text = "0"
+        '
+        'txtInterestAmt
+        '
+        Me.txtInterestAmt.Enabled = False
+        Me.txtInterestAmt.Location = New System.Drawing.Point(696, 288)
+        Me.txtInterestAmt.Name = "txtInterestAmt"
+        Me.txtInterestAmt.ReadOnly = True
+        Me.txtInterestAmt.Size = New System.Drawing.Size(56, 20)
+        Me.txtInterestAmt.TabIndex = 109
+        Me.txtInterestAmt.TabStop = False
+        Me.txtInterestAmt.Text = "0"
+        Me.txtInterestAmt.Visible = False
+        '
+        'txtSTAndEduCess
+        '
+        Me.txtSTAndEduCess.Enabled = False
+        Me.txtSTAndEduCess.Location = New System.Drawing.Point(696, 264)
+        Me.txtSTAndEduCess.Name = "txtSTAndEduCess"
+        Me.txtSTAndEduCess.ReadOnly = True
+        Me.txtSTAndEduCess.Size = New System.Drawing.Size(56, 20)
+        Me.txtSTAndEduCess.TabIndex = 108
+        Me.txtSTAndEduCess.TabStop = False
+        Me.txtSTAndEduCess.Text = "0"
+        Me.txtSTAndEduCess.Visible = False
+        '
+        'txtPremArrear
+        '
+        Me.txtPremArrear.Enabled = False
+        Me.txtPremArrear.Location = New System.Drawing.Point(696, 240)
+        Me.txtPremArrear.Name = "txtPremArrear"
+        Me.txtPremArrear.ReadOnly = True
+        Me.txtPremArrear.Size = New System.Drawing.Size(56, 20)
+        Me.txtPremArrear.TabIndex = 107
+        Me.txtPremArrear.TabStop = False
+        Me.txtPremArrear.Text = "0"
+        Me.txtPremArrear.Visible = False
+        '
+        'txtEduCess
+        '
+        Me.txtEduCess.Enabled = False
+        Me.txtEduCess.Location = New System.Drawing.Point(458, 296)
+        Me.txtEduCess.Name = "txtEduCess"
+        Me.txtEduCess.ReadOnly = True
+        Me.txtEduCess.Size = New System.Drawing.Size(92, 20)
+        Me.txtEduCess.TabIndex = 106
+        Me.txtEduCess.TabStop = False
+        Me.txtEduCess.Text = "0"
+        '
+        'txtServiceTax
+        '
+        Me.txtServiceTax.Enabled = False
+        Me.txtServiceTax.Location = New System.Drawing.Point(458, 272)
+        Me.txtServiceTax.Name = "txtServiceTax"
+        Me.txtServiceTax.ReadOnly = True
+        Me.txtServiceTax.Size = New System.Drawing.Size(92, 20)
+        Me.txtServiceTax.TabIndex = 105
+        Me.txtServiceTax.TabStop = False
+        Me.txtServiceTax.Text = "0"
+        '
+        'txtPremInst
+        '
+        Me.txtPremInst.Enabled = False
+        Me.txtPremInst.Location = New System.Drawing.Point(458, 248)
+        Me.txtPremInst.Name = "txtPremInst"
+        Me.txtPremInst.ReadOnly = True
+        Me.txtPremInst.Size = New System.Drawing.Size(92, 20)
+        Me.txtPremInst.TabIndex = 104
+        Me.txtPremInst.TabStop = False
+        Me.txtPremInst.Text = "0"
+        '
+        'txtNSAP
+        '
+        Me.txtNSAP.Enabled = False
+        Me.txtNSAP.Location = New System.Drawing.Point(144, 232)
+        Me.txtNSAP.Name = "txtNSAP"
+        Me.txtNSAP.ReadOnly = True
+        Me.txtNSAP.Size = New System.Drawing.Size(92, 20)
+        Me.txtNSAP.TabIndex = 103
+        Me.txtNSAP.TabStop = False
+        Me.txtNSAP.Text = "0"
+        Me.txtNSAP.Visible = False
+        '
+        'txtCIR
+        '
+        Me.txtCIR.Enabled = False
+        Me.txtCIR.Location = New System.Drawing.Point(176, 368)
+        Me.txtCIR.Name = "txtCIR"
+        Me.txtCIR.ReadOnly = True
+        Me.txtCIR.Size = New System.Drawing.Size(46, 20)
+        Me.txtCIR.TabIndex = 102
+        Me.txtCIR.TabStop = False
+        Me.txtCIR.Text = "0"
+        Me.txtCIR.Visible = False
+        '
+        'txtABRRider
+        '
+        Me.txtABRRider.Enabled = False
+        Me.txtABRRider.Location = New System.Drawing.Point(176, 352)
+        Me.txtABRRider.Name = "txtABRRider"
+        Me.txtABRRider.ReadOnly = True
+        Me.txtABRRider.Size = New System.Drawing.Size(46, 20)
+        Me.txtABRRider.TabIndex = 101
+        Me.txtABRRider.TabStop = False
+        Me.txtABRRider.Text = "0"
+        Me.txtABRRider.Visible = False
+        '
+        'txtADBRRider
+        '
+        Me.txtADBRRider.Enabled = False
+        Me.txtADBRRider.Location = New System.Drawing.Point(176, 328)
+        Me.txtADBRRider.Name = "txtADBRRider"
+        Me.txtADBRRider.ReadOnly = True
+        Me.txtADBRRider.Size = New System.Drawing.Size(46, 20)
+        Me.txtADBRRider.TabIndex = 100
+        Me.txtADBRRider.TabStop = False
+        Me.txtADBRRider.Text = "0"
+        Me.txtADBRRider.Visible = False
+        '
+        'Label1
+        '
+        Me.Label1.BackColor = System.Drawing.Color.White
+        Me.Label1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.Location = New System.Drawing.Point(460, 160)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(90, 30)
+        Me.Label1.TabIndex = 99
+        Me.Label1.Text = "Premium Installment"
+        Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'lblPODECSCity
+        '
+        Me.lblPODECSCity.BackColor = System.Drawing.Color.White
+        Me.lblPODECSCity.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblPODECSCity.Location = New System.Drawing.Point(320, 56)
+        Me.lblPODECSCity.Name = "lblPODECSCity"
+        Me.lblPODECSCity.Size = New System.Drawing.Size(146, 20)
+        Me.lblPODECSCity.TabIndex = 4
+        Me.lblPODECSCity.Text = "ECS City"
+        Me.lblPODECSCity.Visible = False
+        '
+        'cmbPODECSCity
+        '
+        Me.cmbPODECSCity.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbPODECSCity.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmbPODECSCity.ItemHeight = 13
+        Me.cmbPODECSCity.Location = New System.Drawing.Point(472, 56)
+        Me.cmbPODECSCity.Name = "cmbPODECSCity"
+        Me.cmbPODECSCity.Size = New System.Drawing.Size(148, 21)
+        Me.cmbPODECSCity.TabIndex = 5
+        Me.cmbPODECSCity.Visible = False
+        '
+        'cmbLAPayModeFPD
+        '
+        Me.cmbLAPayModeFPD.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbLAPayModeFPD.Location = New System.Drawing.Point(496, 480)
+        Me.cmbLAPayModeFPD.Name = "cmbLAPayModeFPD"
+        Me.cmbLAPayModeFPD.Size = New System.Drawing.Size(100, 21)
+        Me.cmbLAPayModeFPD.TabIndex = 52
+        '
+        'lblPayModefpd
+        '
+        Me.lblPayModefpd.BackColor = System.Drawing.Color.FromArgb(CType(255, Byte), CType(192, Byte), CType(128, Byte))
+        Me.lblPayModefpd.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblPayModefpd.Location = New System.Drawing.Point(320, 480)
+        Me.lblPayModefpd.Name = "lblPayModefpd"
+        Me.lblPayModefpd.Size = New System.Drawing.Size(166, 14)
+        Me.lblPayModefpd.TabIndex = 51
+        Me.lblPayModefpd.Text = "Mode of First Premium Payment"
+        '
+        'txtLACollectedFirstPremium
+        '
+        Me.txtLACollectedFirstPremium.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!)
+        Me.txtLACollectedFirstPremium.Location = New System.Drawing.Point(216, 480)
+        Me.txtLACollectedFirstPremium.MaxLength = 10
+        Me.txtLACollectedFirstPremium.Name = "txtLACollectedFirstPremium"
+        Me.txtLACollectedFirstPremium.Size = New System.Drawing.Size(98, 20)
+        Me.txtLACollectedFirstPremium.TabIndex = 50
+        Me.TotalFPD = ""
+        '
+        'lblLACollectedFirstPremium
+        '
+        Me.lblLACollectedFirstPremium.BackColor = System.Drawing.Color.FromArgb(CType(255, Byte), CType(192, Byte), CType(128, Byte))
+        Me.lblLACollectedFirstPremium.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLACollectedFirstPremium.ImageAlign = System.Drawing.ContentAlignment.TopCenter
+        Me.lblLACollectedFirstPremium.Location = New System.Drawing.Point(88, 472)
+        Me.lblLACollectedFirstPremium.Name = "lblLACollectedFirstPremium"
+        Me.lblLACollectedFirstPremium.Size = New System.Drawing.Size(126, 26)
+        Me.lblLACollectedFirstPremium.TabIndex = 49
+        Me.lblLACollectedFirstPremium.Text = "Collected Product First Premium Deposit"
+        '
+        'chkLAEBIProofProvided
+        '
+        Me.chkLAEBIProofProvided.BackColor = System.Drawing.Color.FromArgb(CType(255, Byte), CType(192, Byte), CType(128, Byte))
+        Me.chkLAEBIProofProvided.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.chkLAEBIProofProvided.Location = New System.Drawing.Point(600, 448)
+        Me.chkLAEBIProofProvided.Name = "chkLAEBIProofProvided"
+        Me.chkLAEBIProofProvided.Size = New System.Drawing.Size(164, 16)
+        Me.chkLAEBIProofProvided.TabIndex = 53
+        Me.chkLAEBIProofProvided.Text = "Signed BI Provided"
+        '
+        'btnDelete
+        '
+        Me.btnDelete.BackColor = System.Drawing.Color.Gray
+        Me.btnDelete.Location = New System.Drawing.Point(8, 480)
+        Me.btnDelete.Name = "btnDelete"
+        Me.btnDelete.Size = New System.Drawing.Size(68, 22)
+        Me.btnDelete.TabIndex = 56
+        Me.btnDelete.Text = "Delete"
+        '
+        'cmbLAIncomeProof
+        '
+        Me.cmbLAIncomeProof.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbLAIncomeProof.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmbLAIncomeProof.ItemHeight = 13
+        Me.cmbLAIncomeProof.Items.AddRange(New Object() {"Yes", "No"})
+        Me.cmbLAIncomeProof.Location = New System.Drawing.Point(80, 448)
+        Me.cmbLAIncomeProof.Name = "cmbLAIncomeProof"
+        Me.cmbLAIncomeProof.Size = New System.Drawing.Size(160, 21)
+        Me.cmbLAIncomeProof.TabIndex = 44
+        '
+        'lblLAIncomeProof
+        '
+        Me.lblLAIncomeProof.BackColor = System.Drawing.Color.FromArgb(CType(255, Byte), CType(192, Byte), CType(128, Byte))
+        Me.lblLAIncomeProof.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLAIncomeProof.Location = New System.Drawing.Point(8, 448)
+        Me.lblLAIncomeProof.Name = "lblLAIncomeProof"
+        Me.lblLAIncomeProof.Size = New System.Drawing.Size(72, 16)
+        Me.lblLAIncomeProof.TabIndex = 43
+        Me.lblLAIncomeProof.Text = "Income Proof"
+        '
+        'txtLAMICRCode
+        '
+        Me.txtLAMICRCode.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtLAMICRCode.Location = New System.Drawing.Point(408, 456)
+        Me.txtLAMICRCode.MaxLength = 9
+        Me.txtLAMICRCode.Name = "txtLAMICRCode"
+        Me.txtLAMICRCode.Size = New System.Drawing.Size(77, 20)
+        Me.txtLAMICRCode.TabIndex = 46
+        Me.MicrCode = ""
+        '
+        'txtLAPinCode
+        '
+        Me.txtLAPinCode.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtLAPinCode.Location = New System.Drawing.Point(544, 456)
+        Me.txtLAPinCode.MaxLength = 6
+        Me.txtLAPinCode.Name = "txtLAPinCode"
+        Me.txtLAPinCode.Size = New System.Drawing.Size(46, 20)
+        Me.txtLAPinCode.TabIndex = 48
+        Me.PinCode = ""
+        '
+        'cmbLAIdentityProof
+        '
+        Me.cmbLAIdentityProof.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbLAIdentityProof.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmbLAIdentityProof.ItemHeight = 13
+        Me.cmbLAIdentityProof.Items.AddRange(New Object() {"Yes", "No"})
+        Me.cmbLAIdentityProof.Location = New System.Drawing.Point(528, 424)
+        Me.cmbLAIdentityProof.Name = "cmbLAIdentityProof"
+        Me.cmbLAIdentityProof.Size = New System.Drawing.Size(220, 21)
+        Me.cmbLAIdentityProof.TabIndex = 42
+        '
+        'cmbLAAddressProof
+        '
+        Me.cmbLAAddressProof.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbLAAddressProof.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmbLAAddressProof.ItemHeight = 13
+        Me.cmbLAAddressProof.Items.AddRange(New Object() {"Yes", "No"})
+        Me.cmbLAAddressProof.Location = New System.Drawing.Point(288, 424)
+        Me.cmbLAAddressProof.Name = "cmbLAAddressProof"
+        Me.cmbLAAddressProof.Size = New System.Drawing.Size(170, 21)
+        Me.cmbLAAddressProof.TabIndex = 40
+        '
+        'txtLAApplicationNo
+        '
+        Me.txtLAApplicationNo.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtLAApplicationNo.Location = New System.Drawing.Point(112, 424)
+        Me.txtLAApplicationNo.MaxLength = 15
+        Me.txtLAApplicationNo.Name = "txtLAApplicationNo"
+        Me.txtLAApplicationNo.Size = New System.Drawing.Size(62, 20)
+        Me.txtLAApplicationNo.TabIndex = 38
+        Me.AppNo = ""
+        '
+        'chkLANomProposerAppointee
+        '
+        Me.chkLANomProposerAppointee.BackColor = System.Drawing.Color.FromArgb(CType(255, Byte), CType(192, Byte), CType(128, Byte))
+        Me.chkLANomProposerAppointee.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.chkLANomProposerAppointee.Location = New System.Drawing.Point(600, 488)
+        Me.chkLANomProposerAppointee.Name = "chkLANomProposerAppointee"
+        Me.chkLANomProposerAppointee.Size = New System.Drawing.Size(164, 12)
+        Me.chkLANomProposerAppointee.TabIndex = 55
+        Me.chkLANomProposerAppointee.Text = "Nom / Proposer / Appointee"
+        '
+        'chkLAHtWt
+        '
+        Me.chkLAHtWt.BackColor = System.Drawing.Color.FromArgb(CType(255, Byte), CType(192, Byte), CType(128, Byte))
+        Me.chkLAHtWt.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.chkLAHtWt.Location = New System.Drawing.Point(600, 472)
+        Me.chkLAHtWt.Name = "chkLAHtWt"
+        Me.chkLAHtWt.Size = New System.Drawing.Size(164, 16)
+        Me.chkLAHtWt.TabIndex = 54
+        Me.chkLAHtWt.Text = "Ht / Wt & Med Qs Answered"
+        '
+        'lblLAMICRCode
+        '
+        Me.lblLAMICRCode.BackColor = System.Drawing.Color.FromArgb(CType(255, Byte), CType(192, Byte), CType(128, Byte))
+        Me.lblLAMICRCode.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLAMICRCode.Location = New System.Drawing.Point(240, 456)
+        Me.lblLAMICRCode.Name = "lblLAMICRCode"
+        Me.lblLAMICRCode.Size = New System.Drawing.Size(162, 14)
+        Me.lblLAMICRCode.TabIndex = 45
+        Me.lblLAMICRCode.Text = "MICR Code from ECS Mandate"
+        '
+        'lblLAPinCode
+        '
+        Me.lblLAPinCode.BackColor = System.Drawing.Color.FromArgb(CType(255, Byte), CType(192, Byte), CType(128, Byte))
+        Me.lblLAPinCode.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLAPinCode.Location = New System.Drawing.Point(488, 456)
+        Me.lblLAPinCode.Name = "lblLAPinCode"
+        Me.lblLAPinCode.Size = New System.Drawing.Size(52, 16)
+        Me.lblLAPinCode.TabIndex = 47
+        Me.lblLAPinCode.Text = "Pin Code"
+        '
+        'lblLAIdentityProof
+        '
+        Me.lblLAIdentityProof.BackColor = System.Drawing.Color.FromArgb(CType(255, Byte), CType(192, Byte), CType(128, Byte))
+        Me.lblLAIdentityProof.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLAIdentityProof.Location = New System.Drawing.Point(464, 424)
+        Me.lblLAIdentityProof.Name = "lblLAIdentityProof"
+        Me.lblLAIdentityProof.Size = New System.Drawing.Size(72, 16)
+        Me.lblLAIdentityProof.TabIndex = 41
+        Me.lblLAIdentityProof.Text = "Identity Proof"
+        '
+        'lblLAAddressProof
+        '
+        Me.lblLAAddressProof.BackColor = System.Drawing.Color.FromArgb(CType(255, Byte), CType(192, Byte), CType(128, Byte))
+        Me.lblLAAddressProof.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLAAddressProof.Location = New System.Drawing.Point(176, 424)
+        Me.lblLAAddressProof.Name = "lblLAAddressProof"
+        Me.lblLAAddressProof.Size = New System.Drawing.Size(110, 14)
+        Me.lblLAAddressProof.TabIndex = 39
+        Me.lblLAAddressProof.Text = "Address/Photo Proof"
+        '
+        'lblLAApplicationNo
+        '
+        Me.lblLAApplicationNo.BackColor = System.Drawing.Color.FromArgb(CType(255, Byte), CType(192, Byte), CType(128, Byte))
+        Me.lblLAApplicationNo.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLAApplicationNo.Location = New System.Drawing.Point(8, 424)
+        Me.lblLAApplicationNo.Name = "lblLAApplicationNo"
+        Me.lblLAApplicationNo.Size = New System.Drawing.Size(112, 18)
+        Me.lblLAApplicationNo.TabIndex = 37
+        Me.lblLAApplicationNo.Text = "Application Form No."
+        '
+        'lblLAMain
+        '
+        Me.lblLAMain.BackColor = System.Drawing.Color.FromArgb(CType(255, Byte), CType(192, Byte), CType(128, Byte))
+        Me.lblLAMain.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLAMain.ForeColor = System.Drawing.Color.Black
+        Me.lblLAMain.Location = New System.Drawing.Point(8, 408)
+        Me.lblLAMain.Name = "lblLAMain"
+        Me.lblLAMain.Size = New System.Drawing.Size(754, 136)
+        Me.lblLAMain.TabIndex = 36
+        Me.lblLAMain.Text = "Please Enter Additional Fields for Login Assistant (To be filled up by Advisors/F" & _
+        "SCs/UMs)"
+        '
+        'cmbPODPCYear
+        '
+        Me.cmbPODPCYear.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbPODPCYear.Location = New System.Drawing.Point(96, 280)
+        Me.cmbPODPCYear.Name = "cmbPODPCYear"
+        Me.cmbPODPCYear.Size = New System.Drawing.Size(56, 21)
+        Me.cmbPODPCYear.TabIndex = 11
+        Me.cmbPODPCYear.Visible = False
+        '
+        'cmbPODPCMonth
+        '
+        Me.cmbPODPCMonth.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbPODPCMonth.Items.AddRange(New Object() {"1", "2", "3", "4", "5", "6", "7", "8", "9", "10", "11", "12"})
+        Me.cmbPODPCMonth.Location = New System.Drawing.Point(56, 280)
+        Me.cmbPODPCMonth.Name = "cmbPODPCMonth"
+        Me.cmbPODPCMonth.Size = New System.Drawing.Size(44, 21)
+        Me.cmbPODPCMonth.TabIndex = 10
+        Me.cmbPODPCMonth.Visible = False
+        '
+        'cmbPODPCDay
+        '
+        Me.cmbPODPCDay.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbPODPCDay.Items.AddRange(New Object() {"1", "2", "3", "4", "5", "6", "7", "8", "9", "10", "11", "12", "13", "14", "15", "16", "17", "18", "19", "20", "21", "22", "23", "24", "25", "26", "27", "28", "29", "30", "31"})
+        Me.cmbPODPCDay.Location = New System.Drawing.Point(8, 280)
+        Me.cmbPODPCDay.Name = "cmbPODPCDay"
+        Me.cmbPODPCDay.Size = New System.Drawing.Size(48, 21)
+        Me.cmbPODPCDay.TabIndex = 9
+        Me.cmbPODPCDay.Visible = False
+        '
+        'txtPODSumAssured
+        '
+        Me.txtPODSumAssured.Enabled = False
+        Me.txtPODSumAssured.Location = New System.Drawing.Point(472, 104)
+        Me.txtPODSumAssured.MaxLength = 8
+        Me.txtPODSumAssured.Name = "txtPODSumAssured"
+        Me.txtPODSumAssured.ReadOnly = True
+        Me.txtPODSumAssured.Size = New System.Drawing.Size(146, 20)
+        Me.txtPODSumAssured.TabIndex = 7
+        Me.txtPODSumAssured.TabStop = False
+        Me.txtPODSumAssured.Text = ""
+        '
+        'lblPODPolicyDate
+        '
+        Me.lblPODPolicyDate.AutoSize = True
+        Me.lblPODPolicyDate.Location = New System.Drawing.Point(8, 264)
+        Me.lblPODPolicyDate.Name = "lblPODPolicyDate"
+        Me.lblPODPolicyDate.Size = New System.Drawing.Size(148, 16)
+        Me.lblPODPolicyDate.TabIndex = 8
+        Me.lblPODPolicyDate.Text = "Policy Commencement Date"
+        Me.lblPODPolicyDate.Visible = False
+        '
+        'lblPODSumAssured
+        '
+        Me.lblPODSumAssured.Location = New System.Drawing.Point(320, 104)
+        Me.lblPODSumAssured.Name = "lblPODSumAssured"
+        Me.lblPODSumAssured.Size = New System.Drawing.Size(148, 20)
+        Me.lblPODSumAssured.TabIndex = 6
+        Me.lblPODSumAssured.Text = "Sum Assured"
+        '
+        'cmbPODPaymentMode
+        '
+        Me.cmbPODPaymentMode.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbPODPaymentMode.Items.AddRange(New Object() {"Yearly", "Half-Yearly", "Monthly-ECS", "Monthly-Cash/Cheque", "Monthly-CC / PDC / DD"})
+        Me.cmbPODPaymentMode.Location = New System.Drawing.Point(160, 56)
+        Me.cmbPODPaymentMode.Name = "cmbPODPaymentMode"
+        Me.cmbPODPaymentMode.Size = New System.Drawing.Size(148, 21)
+        Me.cmbPODPaymentMode.TabIndex = 3
+        '
+        'lblPODTermofIllustration
+        '
+        Me.lblPODTermofIllustration.Location = New System.Drawing.Point(320, 80)
+        Me.lblPODTermofIllustration.Name = "lblPODTermofIllustration"
+        Me.lblPODTermofIllustration.Size = New System.Drawing.Size(148, 20)
+        Me.lblPODTermofIllustration.TabIndex = 12
+        Me.lblPODTermofIllustration.Text = "Term of Illustration"
+        '
+        'lblPODPaymentMode
+        '
+        Me.lblPODPaymentMode.Location = New System.Drawing.Point(10, 58)
+        Me.lblPODPaymentMode.Name = "lblPODPaymentMode"
+        Me.lblPODPaymentMode.Size = New System.Drawing.Size(148, 20)
+        Me.lblPODPaymentMode.TabIndex = 2
+        Me.lblPODPaymentMode.Text = "Premium Frequency"
+        '
+        'lblFRDinfo4
+        '
+        Me.lblFRDinfo4.BackColor = System.Drawing.Color.White
+        Me.lblFRDinfo4.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblFRDinfo4.Location = New System.Drawing.Point(388, 160)
+        Me.lblFRDinfo4.Name = "lblFRDinfo4"
+        Me.lblFRDinfo4.Size = New System.Drawing.Size(68, 30)
+        Me.lblFRDinfo4.TabIndex = 17
+        Me.lblFRDinfo4.Text = "Coverage Till Age"
+        Me.lblFRDinfo4.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'txtFRDRiderCoverageAge4
+        '
+        Me.txtFRDRiderCoverageAge4.Enabled = False
+        Me.txtFRDRiderCoverageAge4.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtFRDRiderCoverageAge4.Location = New System.Drawing.Point(152, 368)
+        Me.txtFRDRiderCoverageAge4.MaxLength = 2
+        Me.txtFRDRiderCoverageAge4.Name = "txtFRDRiderCoverageAge4"
+        Me.txtFRDRiderCoverageAge4.ReadOnly = True
+        Me.txtFRDRiderCoverageAge4.Size = New System.Drawing.Size(20, 20)
+        Me.txtFRDRiderCoverageAge4.TabIndex = 33
+        Me.txtFRDRiderCoverageAge4.TabStop = False
+        Me.txtFRDRiderCoverageAge4.Text = "0"
+        Me.txtFRDRiderCoverageAge4.Visible = False
+        '
+        'txtFRDRiderCoverageAge3
+        '
+        Me.txtFRDRiderCoverageAge3.Enabled = False
+        Me.txtFRDRiderCoverageAge3.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtFRDRiderCoverageAge3.Location = New System.Drawing.Point(152, 352)
+        Me.txtFRDRiderCoverageAge3.MaxLength = 2
+        Me.txtFRDRiderCoverageAge3.Name = "txtFRDRiderCoverageAge3"
+        Me.txtFRDRiderCoverageAge3.ReadOnly = True
+        Me.txtFRDRiderCoverageAge3.Size = New System.Drawing.Size(20, 20)
+        Me.txtFRDRiderCoverageAge3.TabIndex = 29
+        Me.txtFRDRiderCoverageAge3.TabStop = False
+        Me.txtFRDRiderCoverageAge3.Text = "0"
+        Me.txtFRDRiderCoverageAge3.Visible = False
+        '
+        'txtFRDRiderCoverageAge2
+        '
+        Me.txtFRDRiderCoverageAge2.Enabled = False
+        Me.txtFRDRiderCoverageAge2.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtFRDRiderCoverageAge2.Location = New System.Drawing.Point(152, 328)
+        Me.txtFRDRiderCoverageAge2.MaxLength = 2
+        Me.txtFRDRiderCoverageAge2.Name = "txtFRDRiderCoverageAge2"
+        Me.txtFRDRiderCoverageAge2.ReadOnly = True
+        Me.txtFRDRiderCoverageAge2.Size = New System.Drawing.Size(20, 20)
+        Me.txtFRDRiderCoverageAge2.TabIndex = 25
+        Me.txtFRDRiderCoverageAge2.TabStop = False
+        Me.txtFRDRiderCoverageAge2.Text = "0"
+        Me.txtFRDRiderCoverageAge2.Visible = False
+        '
+        'txtFRDRiderCoverageAge1
+        '
+        Me.txtFRDRiderCoverageAge1.Enabled = False
+        Me.txtFRDRiderCoverageAge1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtFRDRiderCoverageAge1.Location = New System.Drawing.Point(388, 192)
+        Me.txtFRDRiderCoverageAge1.MaxLength = 2
+        Me.txtFRDRiderCoverageAge1.Name = "txtFRDRiderCoverageAge1"
+        Me.txtFRDRiderCoverageAge1.ReadOnly = True
+        Me.txtFRDRiderCoverageAge1.Size = New System.Drawing.Size(68, 20)
+        Me.txtFRDRiderCoverageAge1.TabIndex = 21
+        Me.txtFRDRiderCoverageAge1.TabStop = False
+        Me.txtFRDRiderCoverageAge1.Text = "0"
+        '
+        'chkFRDRider4
+        '
+        Me.chkFRDRider4.Location = New System.Drawing.Point(8, 368)
+        Me.chkFRDRider4.Name = "chkFRDRider4"
+        Me.chkFRDRider4.Size = New System.Drawing.Size(78, 20)
+        Me.chkFRDRider4.TabIndex = 30
+        Me.chkFRDRider4.Text = "Critical Illness Rider"
+        Me.chkFRDRider4.Visible = False
+        '
+        'chkFRDRider3
+        '
+        Me.chkFRDRider3.Location = New System.Drawing.Point(8, 344)
+        Me.chkFRDRider3.Name = "chkFRDRider3"
+        Me.chkFRDRider3.Size = New System.Drawing.Size(78, 20)
+        Me.chkFRDRider3.TabIndex = 26
+        Me.chkFRDRider3.Text = "Accident Benefit Rider"
+        Me.chkFRDRider3.Visible = False
+        '
+        'chkFRDRider2
+        '
+        Me.chkFRDRider2.Location = New System.Drawing.Point(8, 320)
+        Me.chkFRDRider2.Name = "chkFRDRider2"
+        Me.chkFRDRider2.Size = New System.Drawing.Size(78, 20)
+        Me.chkFRDRider2.TabIndex = 22
+        Me.chkFRDRider2.Text = "Accident and Disability Benefit Rider"
+        Me.chkFRDRider2.Visible = False
+        '
+        'chkFRDRider1
+        '
+        Me.chkFRDRider1.Checked = True
+        Me.chkFRDRider1.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.chkFRDRider1.Enabled = False
+        Me.chkFRDRider1.Location = New System.Drawing.Point(10, 192)
+        Me.chkFRDRider1.Name = "chkFRDRider1"
+        Me.chkFRDRider1.Size = New System.Drawing.Size(206, 20)
+        Me.chkFRDRider1.TabIndex = 18
+        Me.chkFRDRider1.Text = "Guaranteed Savings Insurance Plan"
+        '
+        'lblFRDinfo3
+        '
+        Me.lblFRDinfo3.BackColor = System.Drawing.Color.White
+        Me.lblFRDinfo3.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblFRDinfo3.Location = New System.Drawing.Point(316, 160)
+        Me.lblFRDinfo3.Name = "lblFRDinfo3"
+        Me.lblFRDinfo3.Size = New System.Drawing.Size(68, 30)
+        Me.lblFRDinfo3.TabIndex = 16
+        Me.lblFRDinfo3.Text = "Coverage Term"
+        Me.lblFRDinfo3.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'txtFRDRiderCoverageTerm4
+        '
+        Me.txtFRDRiderCoverageTerm4.Enabled = False
+        Me.txtFRDRiderCoverageTerm4.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtFRDRiderCoverageTerm4.Location = New System.Drawing.Point(128, 368)
+        Me.txtFRDRiderCoverageTerm4.MaxLength = 2
+        Me.txtFRDRiderCoverageTerm4.Name = "txtFRDRiderCoverageTerm4"
+        Me.txtFRDRiderCoverageTerm4.ReadOnly = True
+        Me.txtFRDRiderCoverageTerm4.Size = New System.Drawing.Size(20, 20)
+        Me.txtFRDRiderCoverageTerm4.TabIndex = 32
+        Me.txtFRDRiderCoverageTerm4.TabStop = False
+        Me.txtFRDRiderCoverageTerm4.Text = "0"
+        Me.txtFRDRiderCoverageTerm4.Visible = False
+        '
+        'txtFRDRiderCoverageTerm3
+        '
+        Me.txtFRDRiderCoverageTerm3.Enabled = False
+        Me.txtFRDRiderCoverageTerm3.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtFRDRiderCoverageTerm3.Location = New System.Drawing.Point(128, 352)
+        Me.txtFRDRiderCoverageTerm3.MaxLength = 2
+        Me.txtFRDRiderCoverageTerm3.Name = "txtFRDRiderCoverageTerm3"
+        Me.txtFRDRiderCoverageTerm3.ReadOnly = True
+        Me.txtFRDRiderCoverageTerm3.Size = New System.Drawing.Size(20, 20)
+        Me.txtFRDRiderCoverageTerm3.TabIndex = 28
+        Me.txtFRDRiderCoverageTerm3.TabStop = False
+        Me.txtFRDRiderCoverageTerm3.Text = "0"
+        Me.txtFRDRiderCoverageTerm3.Visible = False
+        '
+        'txtFRDRiderCoverageTerm2
+        '
+        Me.txtFRDRiderCoverageTerm2.Enabled = False
+        Me.txtFRDRiderCoverageTerm2.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtFRDRiderCoverageTerm2.Location = New System.Drawing.Point(128, 328)
+        Me.txtFRDRiderCoverageTerm2.MaxLength = 2
+        Me.txtFRDRiderCoverageTerm2.Name = "txtFRDRiderCoverageTerm2"
+        Me.txtFRDRiderCoverageTerm2.ReadOnly = True
+        Me.txtFRDRiderCoverageTerm2.Size = New System.Drawing.Size(20, 20)
+        Me.txtFRDRiderCoverageTerm2.TabIndex = 24
+        Me.txtFRDRiderCoverageTerm2.TabStop = False
+        Me.txtFRDRiderCoverageTerm2.Text = "0"
+        Me.txtFRDRiderCoverageTerm2.Visible = False
+        '
+        'txtFRDRiderCoverageTerm1
+        '
+        Me.txtFRDRiderCoverageTerm1.Enabled = False
+        Me.txtFRDRiderCoverageTerm1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtFRDRiderCoverageTerm1.Location = New System.Drawing.Point(316, 192)
+        Me.txtFRDRiderCoverageTerm1.MaxLength = 2
+        Me.txtFRDRiderCoverageTerm1.Name = "txtFRDRiderCoverageTerm1"
+        Me.txtFRDRiderCoverageTerm1.ReadOnly = True
+        Me.txtFRDRiderCoverageTerm1.Size = New System.Drawing.Size(68, 20)
+        Me.txtFRDRiderCoverageTerm1.TabIndex = 20
+        Me.txtFRDRiderCoverageTerm1.TabStop = False
+        Me.txtFRDRiderCoverageTerm1.Text = "0"
+        '
+        'lblFRDinfo2
+        '
+        Me.lblFRDinfo2.BackColor = System.Drawing.Color.White
+        Me.lblFRDinfo2.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblFRDinfo2.Location = New System.Drawing.Point(222, 160)
+        Me.lblFRDinfo2.Name = "lblFRDinfo2"
+        Me.lblFRDinfo2.Size = New System.Drawing.Size(90, 30)
+        Me.lblFRDinfo2.TabIndex = 15
+        Me.lblFRDinfo2.Text = "Sum Assured"
+        Me.lblFRDinfo2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'txtFRDRiderSumAssured4
+        '
+        Me.txtFRDRiderSumAssured4.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtFRDRiderSumAssured4.Location = New System.Drawing.Point(80, 368)
+        Me.txtFRDRiderSumAssured4.MaxLength = 8
+        Me.txtFRDRiderSumAssured4.Name = "txtFRDRiderSumAssured4"
+        Me.txtFRDRiderSumAssured4.ReadOnly = True
+        Me.txtFRDRiderSumAssured4.Size = New System.Drawing.Size(44, 20)
+        Me.txtFRDRiderSumAssured4.TabIndex = 31
+        Me.txtFRDRiderSumAssured4.TabStop = False
+        Me.txtFRDRiderSumAssured4.Text = "0"
+        Me.txtFRDRiderSumAssured4.Visible = False
+        '
+        'txtFRDRiderSumAssured3
+        '
+        Me.txtFRDRiderSumAssured3.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtFRDRiderSumAssured3.Location = New System.Drawing.Point(80, 344)
+        Me.txtFRDRiderSumAssured3.MaxLength = 8
+        Me.txtFRDRiderSumAssured3.Name = "txtFRDRiderSumAssured3"
+        Me.txtFRDRiderSumAssured3.ReadOnly = True
+        Me.txtFRDRiderSumAssured3.Size = New System.Drawing.Size(44, 20)
+        Me.txtFRDRiderSumAssured3.TabIndex = 27
+        Me.txtFRDRiderSumAssured3.TabStop = False
+        Me.txtFRDRiderSumAssured3.Text = "0"
+        Me.txtFRDRiderSumAssured3.Visible = False
+        '
+        'txtFRDRiderSumAssured2
+        '
+        Me.txtFRDRiderSumAssured2.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtFRDRiderSumAssured2.Location = New System.Drawing.Point(80, 320)
+        Me.txtFRDRiderSumAssured2.MaxLength = 8
+        Me.txtFRDRiderSumAssured2.Name = "txtFRDRiderSumAssured2"
+        Me.txtFRDRiderSumAssured2.ReadOnly = True
+        Me.txtFRDRiderSumAssured2.Size = New System.Drawing.Size(44, 20)
+        Me.txtFRDRiderSumAssured2.TabIndex = 23
+        Me.txtFRDRiderSumAssured2.TabStop = False
+        Me.txtFRDRiderSumAssured2.Text = "0"
+        Me.txtFRDRiderSumAssured2.Visible = False
+        '
+        'txtFRDRiderSumAssured1
+        '
+        Me.txtFRDRiderSumAssured1.Enabled = False
+        Me.txtFRDRiderSumAssured1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtFRDRiderSumAssured1.Location = New System.Drawing.Point(220, 192)
+        Me.txtFRDRiderSumAssured1.MaxLength = 8
+        Me.txtFRDRiderSumAssured1.Name = "txtFRDRiderSumAssured1"
+        Me.txtFRDRiderSumAssured1.ReadOnly = True
+        Me.txtFRDRiderSumAssured1.Size = New System.Drawing.Size(92, 20)
+        Me.txtFRDRiderSumAssured1.TabIndex = 19
+        Me.txtFRDRiderSumAssured1.TabStop = False
+        Me.txtFRDRiderSumAssured1.Text = "0"
+        '
+        'lblFRDinfo1
+        '
+        Me.lblFRDinfo1.BackColor = System.Drawing.Color.White
+        Me.lblFRDinfo1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblFRDinfo1.Location = New System.Drawing.Point(10, 160)
+        Me.lblFRDinfo1.Name = "lblFRDinfo1"
+        Me.lblFRDinfo1.Size = New System.Drawing.Size(206, 18)
+        Me.lblFRDinfo1.TabIndex = 14
+        Me.lblFRDinfo1.Text = "Fund Allocation"
+        Me.lblFRDinfo1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblFRDinfo1.Visible = False
+        '
+        'btnGenerateEBI
+        '
+        Me.btnGenerateEBI.BackColor = System.Drawing.Color.Gray
+        Me.btnGenerateEBI.Location = New System.Drawing.Point(392, 376)
+        Me.btnGenerateEBI.Name = "btnGenerateEBI"
+        Me.btnGenerateEBI.Size = New System.Drawing.Size(180, 23)
+        Me.btnGenerateEBI.TabIndex = 35
+        Me.btnGenerateEBI.Text = "Generate EBI"
+        '
+        'btnGenerateQPE
+        '
+        Me.btnGenerateQPE.BackColor = System.Drawing.Color.Gray
+        Me.btnGenerateQPE.Location = New System.Drawing.Point(232, 376)
+        Me.btnGenerateQPE.Name = "btnGenerateQPE"
+        Me.btnGenerateQPE.Size = New System.Drawing.Size(152, 23)
+        Me.btnGenerateQPE.TabIndex = 34
+        Me.btnGenerateQPE.Text = "Generate InstaQuote"
+        '
+        'lblPODInfoMain
+        '
+        Me.lblPODInfoMain.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblPODInfoMain.Location = New System.Drawing.Point(6, 31)
+        Me.lblPODInfoMain.Name = "lblPODInfoMain"
+        Me.lblPODInfoMain.Size = New System.Drawing.Size(752, 16)
+        Me.lblPODInfoMain.TabIndex = 1
+        Me.lblPODInfoMain.Text = "Please Enter Product Details"
+        '
+        'lblInfo
+        '
+        Me.lblInfo.Font = New System.Drawing.Font("Arial", 11.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblInfo.Location = New System.Drawing.Point(6, 10)
+        Me.lblInfo.Name = "lblInfo"
+        Me.lblInfo.Size = New System.Drawing.Size(752, 22)
+        Me.lblInfo.TabIndex = 0
+        Me.lblInfo.Text = "OBTERO Talnerix Guaranteed Savings Insurance Plan(E05)"
+        Me.lblInfo.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'cmbPODPPT
+        '
+        Me.cmbPODPPT.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbPODPPT.Items.AddRange(New Object() {"7", "10"})
+        Me.cmbPODPPT.Location = New System.Drawing.Point(160, 80)
+        Me.cmbPODPPT.Name = "cmbPODPPT"
+        Me.cmbPODPPT.Size = New System.Drawing.Size(96, 21)
+        Me.cmbPODPPT.TabIndex = 13
+        '
+        'Label11
+        '
+        Me.Label11.Location = New System.Drawing.Point(10, 80)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(148, 20)
+        Me.Label11.TabIndex = 12
+        Me.Label11.Text = "Premium Payment Term"
+        '
+        'GSIP
+        '
+        Me.BackColor = System.Drawing.Color.White
+        Me.Controls.Add(Me.GPSNP)
+        Me.Name = "GSIP"
+        Me.Size = New System.Drawing.Size(764, 552)
+        Me.GPSNP.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+
+#End Region
+End Class

@@ -1,0 +1,45 @@
+Partial Public Class GSIP
+    Inherits LAProducts.Product
+
+    Friend WithEvents lblFRDinfo4 As System.Windows.Forms.Label
+    Friend WithEvents lblFRDinfo3 As System.Windows.Forms.Label
+    Friend WithEvents lblFRDinfo2 As System.Windows.Forms.Label
+    Friend WithEvents lblFRDinfo1 As System.Windows.Forms.Label
+    Friend WithEvents txtPODSumAssured As System.Windows.Forms.TextBox
+    Friend WithEvents lblPODPolicyDate As System.Windows.Forms.Label
+    Friend WithEvents lblPODSumAssured As System.Windows.Forms.Label
+    Friend WithEvents cmbPODPaymentMode As System.Windows.Forms.ComboBox
+    Friend WithEvents lblPODTermofIllustration As System.Windows.Forms.Label
+    Friend WithEvents lblPODPaymentMode As System.Windows.Forms.Label
+    Friend WithEvents txtFRDRiderCoverageAge4 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRiderCoverageAge3 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRiderCoverageAge2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRiderCoverageAge1 As System.Windows.Forms.TextBox
+    Friend WithEvents chkFRDRider4 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkFRDRider3 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkFRDRider2 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkFRDRider1 As System.Windows.Forms.CheckBox
+    Friend WithEvents txtFRDRiderCoverageTerm4 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRiderCoverageTerm3 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRiderCoverageTerm2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRiderCoverageTerm1 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRiderSumAssured4 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRiderSumAssured3 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRiderSumAssured2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRiderSumAssured1 As System.Windows.Forms.TextBox
+    Friend WithEvents cmbPODPCYear As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbPODPCMonth As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbPODPCDay As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbLAPayModeFPD As System.Windows.Forms.ComboBox
+    Friend WithEvents lblPayModefpd As System.Windows.Forms.Label
+    Friend WithEvents txtLACollectedFirstPremium As System.Windows.Forms.TextBox
+    Friend WithEvents lblLACollectedFirstPremium As System.Windows.Forms.Label
+    Friend WithEvents chkLAEBIProofProvided As System.Windows.Forms.CheckBox
+    Friend WithEvents btnDelete As System.Windows.Forms.Button
+    Friend WithEvents cmbLAIncomeProof As System.Windows.Forms.ComboBox
+    Friend WithEvents lblLAIncomeProof As System.Windows.Forms.Label
+    Friend WithEvents txtLAMICRCode As System.Windows.Forms.TextBox
+    Friend WithEvents txtLAPinCode As System.Windows.Forms.TextBox
+    Friend WithEvents cmbLAIdentityProof As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbLAAddressProof As System.Windows.Forms.ComboBox
+End Class

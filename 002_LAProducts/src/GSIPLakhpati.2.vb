@@ -1,0 +1,4 @@
+Partial Public Class GSIPLakhpati
+    Inherits Product
+
+End Class

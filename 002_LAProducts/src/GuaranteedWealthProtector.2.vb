@@ -1,0 +1,4 @@
+Partial Public Class GuaranteedWealthProtector
+    Inherits LAProducts.Product
+
+End Class

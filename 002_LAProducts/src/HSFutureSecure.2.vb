@@ -1,0 +1,6 @@
+Imports System.Data.SqlClient
+Imports Microsoft.VisualBasic
+
+Partial Public Class HSFutureSecure
+    Inherits Product
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class HSFutureSecure
+    Inherits LAProducts.Product
+
+End Class

@@ -1,0 +1,54 @@
+Partial Public Class HealthSaver
+    Inherits LAProducts.Product
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents chkChild3 As System.Windows.Forms.CheckBox
+    Friend WithEvents lblSelf As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txtSpouse As System.Windows.Forms.TextBox
+    Friend WithEvents txtChild1 As System.Windows.Forms.TextBox
+    Friend WithEvents txtChild2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtChild3 As System.Windows.Forms.TextBox
+    Friend WithEvents txtSelf As System.Windows.Forms.TextBox
+    Friend WithEvents cmbSelfGender As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbSelfYear As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbSelfMonth As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbSelfDay As System.Windows.Forms.ComboBox
+    Friend WithEvents txtSelfCurrentAge As System.Windows.Forms.TextBox
+    Friend WithEvents lblChild1Month As System.Windows.Forms.Label
+    Friend WithEvents lblChild2Month As System.Windows.Forms.Label
+    Friend WithEvents lblChild3Month As System.Windows.Forms.Label
+    Friend WithEvents cmbChild1Gender As System.Windows.Forms.ComboBox
+    Friend WithEvents GPHS As System.Windows.Forms.GroupBox
+    Friend WithEvents lblPODCurrentAge As System.Windows.Forms.Label
+    Friend WithEvents lblPODGender As System.Windows.Forms.Label
+    Friend WithEvents lblPODDOB As System.Windows.Forms.Label
+    Friend WithEvents lblPODName As System.Windows.Forms.Label
+    Friend WithEvents lblPODAnnualLimit As System.Windows.Forms.Label
+    Friend WithEvents cmbPODAnnualLimit As System.Windows.Forms.ComboBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents pnlFundAllocation As System.Windows.Forms.Panel
+    Friend WithEvents txtFRDPreserver As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDProtecter As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDBalance As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDGrowth As System.Windows.Forms.TextBox
+    Friend WithEvents lblFRDPreserver As System.Windows.Forms.Label
+    Friend WithEvents lblFRDProtecter As System.Windows.Forms.Label
+    Friend WithEvents lblFRDBalanced As System.Windows.Forms.Label
+    Friend WithEvents lblFRDGrowth As System.Windows.Forms.Label
+    Friend WithEvents lblFRDinfo1 As System.Windows.Forms.Label
+    Friend WithEvents cmbPODPortfolioStratergy As System.Windows.Forms.ComboBox
+    Friend WithEvents lblPODPortfolioStratergy As System.Windows.Forms.Label
+    Friend WithEvents txtPODAnnualPremium As System.Windows.Forms.TextBox
+    Friend WithEvents txtPODTerm As System.Windows.Forms.TextBox
+    Friend WithEvents txtPODTotalFirstPremium As System.Windows.Forms.TextBox
+    Friend WithEvents lblPODTotalFirstPremium As System.Windows.Forms.Label
+    Friend WithEvents txtPODModalPremium As System.Windows.Forms.TextBox
+    Friend WithEvents lblPODModalPremium As System.Windows.Forms.Label
+    Friend WithEvents chkRGF As System.Windows.Forms.CheckBox
+    Friend WithEvents cmbSalesChannel As System.Windows.Forms.ComboBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents ChkPan As System.Windows.Forms.CheckBox
+    Friend WithEvents chkFrm60 As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkNRI As System.Windows.Forms.CheckBox
+
+End Class

@@ -1,0 +1,51 @@
+Partial Class HealthSaver
+    Inherits LAProducts.Product
+
+    Friend WithEvents lblLACollectedFirstPremium As System.Windows.Forms.Label
+    Friend WithEvents chkLAEBIProofProvided As System.Windows.Forms.CheckBox
+    Friend WithEvents btnDelete As System.Windows.Forms.Button
+    Friend WithEvents cmbLAIncomeProof As System.Windows.Forms.ComboBox
+    Friend WithEvents lblLAIncomeProof As System.Windows.Forms.Label
+    Friend WithEvents txtLAMICRCode As System.Windows.Forms.TextBox
+    Friend WithEvents txtLAPinCode As System.Windows.Forms.TextBox
+    Friend WithEvents cmbLAIdentityProof As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbLAAddressProof As System.Windows.Forms.ComboBox
+    Friend WithEvents txtLAApplicationNo As System.Windows.Forms.TextBox
+    Friend WithEvents chkLANomProposerAppointee As System.Windows.Forms.CheckBox
+    Friend WithEvents chkLAHtWt As System.Windows.Forms.CheckBox
+    Friend WithEvents lblLAMICRCode As System.Windows.Forms.Label
+    Friend WithEvents lblLAPinCode As System.Windows.Forms.Label
+    Friend WithEvents lblLAIdentityProof As System.Windows.Forms.Label
+    Friend WithEvents lblLAAddressProof As System.Windows.Forms.Label
+    Friend WithEvents lblLAApplicationNo As System.Windows.Forms.Label
+    Friend WithEvents lblLAMain As System.Windows.Forms.Label
+    Friend WithEvents lblPODECSCity As System.Windows.Forms.Label
+    Friend WithEvents cmbPODECSCity As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbLAPayModeFPD As System.Windows.Forms.ComboBox
+    Friend WithEvents lblPayModefpd As System.Windows.Forms.Label
+    Friend WithEvents lblSpouse As System.Windows.Forms.Label
+    Friend WithEvents chkSpouse As System.Windows.Forms.CheckBox
+    Friend WithEvents cmbSpouseGender As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbSpouseYear As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbSpouseMonth As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbSpouseDay As System.Windows.Forms.ComboBox
+    Friend WithEvents txtSpouseCurrentAge As System.Windows.Forms.TextBox
+    Friend WithEvents cmbChild1Year As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbChild1Month As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbChild1Day As System.Windows.Forms.ComboBox
+    Friend WithEvents txtChild1CurrentAge As System.Windows.Forms.TextBox
+    Friend WithEvents lblChild1 As System.Windows.Forms.Label
+    Friend WithEvents chkChild1 As System.Windows.Forms.CheckBox
+    Friend WithEvents cmbChild2Year As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbChild2Month As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbChild2Day As System.Windows.Forms.ComboBox
+    Friend WithEvents txtChild2CurrentAge As System.Windows.Forms.TextBox
+    Friend WithEvents cmbChild2Gender As System.Windows.Forms.ComboBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents chkChild2 As System.Windows.Forms.CheckBox
+    Friend WithEvents cmbChild3Year As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbChild3Month As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbChild3Day As System.Windows.Forms.ComboBox
+    Friend WithEvents txtChild3CurrentAge As System.Windows.Forms.TextBox
+    Friend WithEvents cmbChild3Gender As System.Windows.Forms.ComboBox
+End Class

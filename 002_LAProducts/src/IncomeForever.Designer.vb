@@ -1,0 +1,660 @@
+Partial Public Class IncomeForever
+    Inherits LAProducts.Product
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+        Me.GPLG = New System.Windows.Forms.GroupBox
+        Me.cmbCashBenefitMode = New System.Windows.Forms.ComboBox
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.Label12 = New System.Windows.Forms.Label
+        Me.txtTerm = New System.Windows.Forms.TextBox
+        Me.Label11 = New System.Windows.Forms.Label
+        Me.cmbPODSPYear = New System.Windows.Forms.ComboBox
+        Me.lblPODSpouseDataofBirth = New System.Windows.Forms.Label
+        Me.txtPODSpouseAge = New System.Windows.Forms.TextBox
+        Me.lblSpouseAGe = New System.Windows.Forms.Label
+        Me.cmbPODSPDay = New System.Windows.Forms.ComboBox
+        Me.cmbPODSPMonth = New System.Windows.Forms.ComboBox
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.txtInvestmentDuration = New System.Windows.Forms.TextBox
+        Me.cmbSalesChannel = New System.Windows.Forms.ComboBox
+        Me.Label9 = New System.Windows.Forms.Label
+        Me.txtTotalFirstPremium = New System.Windows.Forms.TextBox
+        Me.Label8 = New System.Windows.Forms.Label
+        Me.txtPODModalPremium = New System.Windows.Forms.TextBox
+        Me.Label10 = New System.Windows.Forms.Label
+        Me.Label4 = New System.Windows.Forms.Label
+        Me.ChkNRI = New System.Windows.Forms.CheckBox
+        Me.ChkPan = New System.Windows.Forms.CheckBox
+        Me.chkFrm60 = New System.Windows.Forms.CheckBox
+        Me.lblPODAnnualPremium = New System.Windows.Forms.Label
+        Me.txtAnnualPremium = New System.Windows.Forms.TextBox
+        Me.btnGenerateEBI = New System.Windows.Forms.Button
+        Me.lblInfo = New System.Windows.Forms.Label
+        Me.cmbLAAddressProof = New System.Windows.Forms.ComboBox
+        Me.cmbLAIdentityProof = New System.Windows.Forms.ComboBox
+        Me.txtLAPinCode = New System.Windows.Forms.TextBox
+        Me.txtLAMICRCode = New System.Windows.Forms.TextBox
+        Me.lblLAIncomeProof = New System.Windows.Forms.Label
+        Me.cmbLAIncomeProof = New System.Windows.Forms.ComboBox
+        Me.btnDelete = New System.Windows.Forms.Button
+        Me.chkLAEBIProofProvided = New System.Windows.Forms.CheckBox
+        Me.lblLACollectedFirstPremium = New System.Windows.Forms.Label
+        Me.txtLACollectedFirstPremium = New System.Windows.Forms.TextBox
+        Me.lblPayModefpd = New System.Windows.Forms.Label
+        Me.cmbLAPayModeFPD = New System.Windows.Forms.ComboBox
+        Me.txtLAApplicationNo = New System.Windows.Forms.TextBox
+        Me.chkLANomProposerAppointee = New System.Windows.Forms.CheckBox
+        Me.chkLAHtWt = New System.Windows.Forms.CheckBox
+        Me.lblLAMICRCode = New System.Windows.Forms.Label
+        Me.lblLAPinCode = New System.Windows.Forms.Label
+        Me.lblLAIdentityProof = New System.Windows.Forms.Label
+        Me.lblLAAddressProof = New System.Windows.Forms.Label
+        Me.lblLAApplicationNo = New System.Windows.Forms.Label
+        Me.lblLAMain = New System.Windows.Forms.Label
+        Me.ErrorProvider1 = New System.Windows.Forms.ErrorProvider(Me.components)
+        Me.cmbPODPaymentMode = New System.Windows.Forms.ComboBox
+        Me.lblPODPaymentMode = New System.Windows.Forms.Label
+        Me.lblPODECSCity = New System.Windows.Forms.Label
+        Me.cmbPODECSCity = New System.Windows.Forms.ComboBox
+        Me.GPLG.SuspendLayout()
+        CType(Me.ErrorProvider1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'GPLG
+        '
+        Me.GPLG.BackColor = System.Drawing.Color.White
+        Me.GPLG.Controls.Add(Me.lblPODPaymentMode)
+        Me.GPLG.Controls.Add(Me.cmbPODPaymentMode)
+        Me.GPLG.Controls.Add(Me.cmbCashBenefitMode)
+        Me.GPLG.Controls.Add(Me.Label2)
+        Me.GPLG.Controls.Add(Me.lblPODECSCity)
+        Me.GPLG.Controls.Add(Me.Label12)
+        Me.GPLG.Controls.Add(Me.cmbPODECSCity)
+        Me.GPLG.Controls.Add(Me.txtTerm)
+        Me.GPLG.Controls.Add(Me.Label11)
+        Me.GPLG.Controls.Add(Me.cmbPODSPYear)
+        Me.GPLG.Controls.Add(Me.lblPODSpouseDataofBirth)
+        Me.GPLG.Controls.Add(Me.txtPODSpouseAge)
+        Me.GPLG.Controls.Add(Me.lblSpouseAGe)
+        Me.GPLG.Controls.Add(Me.cmbPODSPDay)
+        Me.GPLG.Controls.Add(Me.cmbPODSPMonth)
+        Me.GPLG.Controls.Add(Me.Label1)
+        Me.GPLG.Controls.Add(Me.txtInvestmentDuration)
+        Me.GPLG.Controls.Add(Me.cmbSalesChannel)
+        Me.GPLG.Controls.Add(Me.Label9)
+        Me.GPLG.Controls.Add(Me.txtTotalFirstPremium)
+        Me.GPLG.Controls.Add(Me.Label8)
+        Me.GPLG.Controls.Add(Me.txtPODModalPremium)
+        Me.GPLG.Controls.Add(Me.Label10)
+        Me.GPLG.Controls.Add(Me.Label4)
+        Me.GPLG.Controls.Add(Me.ChkNRI)
+        Me.GPLG.Controls.Add(Me.ChkPan)
+        Me.GPLG.Controls.Add(Me.chkFrm60)
+        Me.GPLG.Controls.Add(Me.lblPODAnnualPremium)
+        Me.GPLG.Controls.Add(Me.txtAnnualPremium)
+        Me.GPLG.Controls.Add(Me.btnGenerateEBI)
+        Me.GPLG.Controls.Add(Me.lblInfo)
+        Me.GPLG.Controls.Add(Me.cmbLAAddressProof)
+        Me.GPLG.Controls.Add(Me.cmbLAIdentityProof)
+        Me.GPLG.Controls.Add(Me.txtLAPinCode)
+        Me.GPLG.Controls.Add(Me.txtLAMICRCode)
+        Me.GPLG.Controls.Add(Me.lblLAIncomeProof)
+        Me.GPLG.Controls.Add(Me.cmbLAIncomeProof)
+        Me.GPLG.Controls.Add(Me.btnDelete)
+        Me.GPLG.Controls.Add(Me.chkLAEBIProofProvided)
+        Me.GPLG.Controls.Add(Me.lblLACollectedFirstPremium)
+        Me.GPLG.Controls.Add(Me.txtLACollectedFirstPremium)
+        Me.GPLG.Controls.Add(Me.lblPayModefpd)
+        Me.GPLG.Controls.Add(Me.cmbLAPayModeFPD)
+        Me.GPLG.Controls.Add(Me.txtLAApplicationNo)
+        Me.GPLG.Controls.Add(Me.chkLANomProposerAppointee)
+        Me.GPLG.Controls.Add(Me.chkLAHtWt)
+        Me.GPLG.Controls.Add(Me.lblLAMICRCode)
+        Me.GPLG.Controls.Add(Me.lblLAPinCode)
+        Me.GPLG.Controls.Add(Me.lblLAIdentityProof)
+        Me.GPLG.Controls.Add(Me.lblLAAddressProof)
+        Me.GPLG.Controls.Add(Me.lblLAApplicationNo)
+        Me.GPLG.Controls.Add(Me.lblLAMain)
+        Me.GPLG.Location = New System.Drawing.Point(8, 0)
+        Me.GPLG.Name = "GPLG"
+        Me.GPLG.Size = New System.Drawing.Size(764, 476)
+        Me.GPLG.TabIndex = 1
+        Me.GPLG.TabStop = False
+        '
+        'cmbCashBenefitMode
+        '
+        Me.cmbCashBenefitMode.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbCashBenefitMode.Items.AddRange(New Object() {"Annual", "Monthly"})
+        Me.cmbCashBenefitMode.Location = New System.Drawing.Point(565, 186)
+        Me.cmbCashBenefitMode.Name = "cmbCashBenefitMode"
+        Me.cmbCashBenefitMode.Size = New System.Drawing.Size(152, 21)
+        Me.cmbCashBenefitMode.TabIndex = 227
+        '
+        'Label2
+        '
+        Me.Label2.BackColor = System.Drawing.Color.White
+        Me.Label2.Location = New System.Drawing.Point(392, 193)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(176, 20)
+        Me.Label2.TabIndex = 226
+        Me.Label2.Text = "Cash Benefit Mode"
+        '
+        'Label12
+        '
+        Me.Label12.Location = New System.Drawing.Point(392, 89)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(140, 16)
+        Me.Label12.TabIndex = 225
+        Me.Label12.Text = "Term"
+        '
+        'txtTerm
+        '
+        Me.txtTerm.BackColor = System.Drawing.SystemColors.InactiveBorder
+        Me.txtTerm.Enabled = False
+        Me.txtTerm.Location = New System.Drawing.Point(567, 88)
+        Me.txtTerm.MaxLength = 8
+        Me.txtTerm.Name = "txtTerm"
+        Me.txtTerm.ReadOnly = True
+        Me.txtTerm.Size = New System.Drawing.Size(49, 20)
+        Me.txtTerm.TabIndex = 224
+        Me.txtTerm.TabStop = False
+        Me.txtTerm.Text = "20"
+        '
+        'Label11
+        '
+        Me.Label11.Font = New System.Drawing.Font("Arial", 11.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label11.ForeColor = System.Drawing.Color.Red
+        Me.Label11.Location = New System.Drawing.Point(320, 32)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(216, 18)
+        Me.Label11.TabIndex = 223
+        Me.Label11.Text = "Benefit Illustration"
+        Me.Label11.TextAlign = System.Drawing.ContentAlignment.TopRight
+        '
+        'cmbPODSPYear
+        '
+        Me.cmbPODSPYear.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbPODSPYear.Location = New System.Drawing.Point(296, 229)
+        Me.cmbPODSPYear.Name = "cmbPODSPYear"
+        Me.cmbPODSPYear.Size = New System.Drawing.Size(56, 21)
+        Me.cmbPODSPYear.TabIndex = 220
+        '
+        'lblPODSpouseDataofBirth
+        '
+        Me.lblPODSpouseDataofBirth.Location = New System.Drawing.Point(16, 229)
+        Me.lblPODSpouseDataofBirth.Name = "lblPODSpouseDataofBirth"
+        Me.lblPODSpouseDataofBirth.Size = New System.Drawing.Size(120, 16)
+        Me.lblPODSpouseDataofBirth.TabIndex = 217
+        Me.lblPODSpouseDataofBirth.Text = "Spouse Date of Birth"
+        '
+        'txtPODSpouseAge
+        '
+        Me.txtPODSpouseAge.Enabled = False
+        Me.txtPODSpouseAge.Location = New System.Drawing.Point(568, 225)
+        Me.txtPODSpouseAge.Name = "txtPODSpouseAge"
+        Me.txtPODSpouseAge.ReadOnly = True
+        Me.txtPODSpouseAge.Size = New System.Drawing.Size(96, 20)
+        Me.txtPODSpouseAge.TabIndex = 221
+        Me.txtPODSpouseAge.TabStop = False
+        Me.txtPODSpouseAge.Text = "0"
+        '
+        'lblSpouseAGe
+        '
+        Me.lblSpouseAGe.BackColor = System.Drawing.Color.White
+        Me.lblSpouseAGe.Location = New System.Drawing.Point(393, 231)
+        Me.lblSpouseAGe.Name = "lblSpouseAGe"
+        Me.lblSpouseAGe.Size = New System.Drawing.Size(112, 16)
+        Me.lblSpouseAGe.TabIndex = 222
+        Me.lblSpouseAGe.Text = "Spouse Age"
+        '
+        'cmbPODSPDay
+        '
+        Me.cmbPODSPDay.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbPODSPDay.Items.AddRange(New Object() {"1", "2", "3", "4", "5", "6", "7", "8", "9", "10", "11", "12", "13", "14", "15", "16", "17", "18", "19", "20", "21", "22", "23", "24", "25", "26", "27", "28", "29", "30", "31"})
+        Me.cmbPODSPDay.Location = New System.Drawing.Point(184, 229)
+        Me.cmbPODSPDay.Name = "cmbPODSPDay"
+        Me.cmbPODSPDay.Size = New System.Drawing.Size(48, 21)
+        Me.cmbPODSPDay.TabIndex = 218
+        '
+        'cmbPODSPMonth
+        '
+        Me.cmbPODSPMonth.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbPODSPMonth.Items.AddRange(New Object() {"1", "2", "3", "4", "5", "6", "7", "8", "9", "10", "11", "12"})
+        Me.cmbPODSPMonth.Location = New System.Drawing.Point(242, 229)
+        Me.cmbPODSPMonth.Name = "cmbPODSPMonth"
+        Me.cmbPODSPMonth.Size = New System.Drawing.Size(44, 21)
+        Me.cmbPODSPMonth.TabIndex = 219
+        '
+        'Label1
+        '
+        Me.Label1.BackColor = System.Drawing.Color.White
+        Me.Label1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.Location = New System.Drawing.Point(18, 88)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(140, 24)
+        Me.Label1.TabIndex = 209
+        Me.Label1.Text = "Investment Duration"
+        '
+        'txtInvestmentDuration
+        '
+        Me.txtInvestmentDuration.BackColor = System.Drawing.SystemColors.InactiveBorder
+        Me.txtInvestmentDuration.Enabled = False
+        Me.txtInvestmentDuration.Location = New System.Drawing.Point(184, 88)
+        Me.txtInvestmentDuration.MaxLength = 8
+        Me.txtInvestmentDuration.Name = "txtInvestmentDuration"
+        Me.txtInvestmentDuration.Size = New System.Drawing.Size(48, 20)
+        Me.txtInvestmentDuration.TabIndex = 208
+        Me.txtInvestmentDuration.Text = "10"
+        '
+        'cmbSalesChannel
+        '
+        Me.cmbSalesChannel.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbSalesChannel.Items.AddRange(New Object() {"Proprietary", "Agency", "CA and Brokers"})
+        Me.cmbSalesChannel.Location = New System.Drawing.Point(184, 152)
+        Me.cmbSalesChannel.Name = "cmbSalesChannel"
+        Me.cmbSalesChannel.Size = New System.Drawing.Size(152, 21)
+        Me.cmbSalesChannel.TabIndex = 207
+        '
+        'Label9
+        '
+        Me.Label9.Location = New System.Drawing.Point(17, 153)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(140, 16)
+        Me.Label9.TabIndex = 206
+        Me.Label9.Text = "Sales Channel"
+        '
+        'txtTotalFirstPremium
+        '
+        Me.txtTotalFirstPremium.BackColor = System.Drawing.SystemColors.InactiveBorder
+        Me.txtTotalFirstPremium.Enabled = False
+        Me.txtTotalFirstPremium.Location = New System.Drawing.Point(184, 192)
+        Me.txtTotalFirstPremium.MaxLength = 8
+        Me.txtTotalFirstPremium.Name = "txtTotalFirstPremium"
+        Me.txtTotalFirstPremium.ReadOnly = True
+        Me.txtTotalFirstPremium.Size = New System.Drawing.Size(152, 20)
+        Me.txtTotalFirstPremium.TabIndex = 205
+        Me.txtTotalFirstPremium.TabStop = False
+        '
+        'Label8
+        '
+        Me.Label8.BackColor = System.Drawing.Color.White
+        Me.Label8.Location = New System.Drawing.Point(16, 192)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(176, 20)
+        Me.Label8.TabIndex = 204
+        Me.Label8.Text = "Total First Premium (Rs.)"
+        '
+        'txtPODModalPremium
+        '
+        Me.txtPODModalPremium.Location = New System.Drawing.Point(184, 120)
+        Me.txtPODModalPremium.MaxLength = 8
+        Me.txtPODModalPremium.Name = "txtPODModalPremium"
+        Me.txtPODModalPremium.Size = New System.Drawing.Size(152, 20)
+        Me.txtPODModalPremium.TabIndex = 197
+        '
+        'Label10
+        '
+        Me.Label10.BackColor = System.Drawing.Color.White
+        Me.Label10.Location = New System.Drawing.Point(17, 120)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(136, 20)
+        Me.Label10.TabIndex = 196
+        Me.Label10.Text = "Modal Premium (Rs.)"
+        '
+        'Label4
+        '
+        Me.Label4.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label4.Location = New System.Drawing.Point(8, 64)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(752, 16)
+        Me.Label4.TabIndex = 187
+        Me.Label4.Text = "Please Enter Product Details"
+        '
+        'ChkNRI
+        '
+        Me.ChkNRI.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.ChkNRI.Enabled = False
+        Me.ChkNRI.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ChkNRI.Location = New System.Drawing.Point(594, 436)
+        Me.ChkNRI.Name = "ChkNRI"
+        Me.ChkNRI.Size = New System.Drawing.Size(162, 15)
+        Me.ChkNRI.TabIndex = 176
+        Me.ChkNRI.Text = "PAN Declaration (for NRI’s)"
+        Me.ChkNRI.UseVisualStyleBackColor = False
+        '
+        'ChkPan
+        '
+        Me.ChkPan.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.ChkPan.Enabled = False
+        Me.ChkPan.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ChkPan.Location = New System.Drawing.Point(404, 438)
+        Me.ChkPan.Name = "ChkPan"
+        Me.ChkPan.Size = New System.Drawing.Size(72, 15)
+        Me.ChkPan.TabIndex = 166
+        Me.ChkPan.Text = "PAN"
+        Me.ChkPan.UseVisualStyleBackColor = False
+        '
+        'chkFrm60
+        '
+        Me.chkFrm60.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.chkFrm60.Enabled = False
+        Me.chkFrm60.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.chkFrm60.Location = New System.Drawing.Point(494, 438)
+        Me.chkFrm60.Name = "chkFrm60"
+        Me.chkFrm60.Size = New System.Drawing.Size(88, 15)
+        Me.chkFrm60.TabIndex = 167
+        Me.chkFrm60.Text = "FORM60/61"
+        Me.chkFrm60.UseVisualStyleBackColor = False
+        '
+        'lblPODAnnualPremium
+        '
+        Me.lblPODAnnualPremium.BackColor = System.Drawing.Color.White
+        Me.lblPODAnnualPremium.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblPODAnnualPremium.Location = New System.Drawing.Point(392, 121)
+        Me.lblPODAnnualPremium.Name = "lblPODAnnualPremium"
+        Me.lblPODAnnualPremium.Size = New System.Drawing.Size(140, 24)
+        Me.lblPODAnnualPremium.TabIndex = 157
+        Me.lblPODAnnualPremium.Text = "Annual Investment Amount"
+        '
+        'txtAnnualPremium
+        '
+        Me.txtAnnualPremium.BackColor = System.Drawing.SystemColors.InactiveBorder
+        Me.txtAnnualPremium.Enabled = False
+        Me.txtAnnualPremium.Location = New System.Drawing.Point(566, 115)
+        Me.txtAnnualPremium.MaxLength = 8
+        Me.txtAnnualPremium.Name = "txtAnnualPremium"
+        Me.txtAnnualPremium.Size = New System.Drawing.Size(168, 20)
+        Me.txtAnnualPremium.TabIndex = 121
+        '
+        'btnGenerateEBI
+        '
+        Me.btnGenerateEBI.BackColor = System.Drawing.Color.Gray
+        Me.btnGenerateEBI.Location = New System.Drawing.Point(328, 296)
+        Me.btnGenerateEBI.Name = "btnGenerateEBI"
+        Me.btnGenerateEBI.Size = New System.Drawing.Size(180, 23)
+        Me.btnGenerateEBI.TabIndex = 24
+        Me.btnGenerateEBI.Text = "Generate EBI"
+        Me.btnGenerateEBI.UseVisualStyleBackColor = False
+        '
+        'lblInfo
+        '
+        Me.lblInfo.Font = New System.Drawing.Font("Arial", 11.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblInfo.Location = New System.Drawing.Point(232, 8)
+        Me.lblInfo.Name = "lblInfo"
+        Me.lblInfo.Size = New System.Drawing.Size(384, 48)
+        Me.lblInfo.TabIndex = 0
+        Me.lblInfo.Text = "OBTERO Life Income Forever Solution"
+        Me.lblInfo.TextAlign = System.Drawing.ContentAlignment.TopRight
+        '
+        'cmbLAAddressProof
+        '
+        Me.cmbLAAddressProof.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbLAAddressProof.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmbLAAddressProof.ItemHeight = 13
+        Me.cmbLAAddressProof.Items.AddRange(New Object() {"Yes", "No"})
+        Me.cmbLAAddressProof.Location = New System.Drawing.Point(286, 354)
+        Me.cmbLAAddressProof.Name = "cmbLAAddressProof"
+        Me.cmbLAAddressProof.Size = New System.Drawing.Size(170, 21)
+        Me.cmbLAAddressProof.TabIndex = 61
+        '
+        'cmbLAIdentityProof
+        '
+        Me.cmbLAIdentityProof.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbLAIdentityProof.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmbLAIdentityProof.ItemHeight = 13
+        Me.cmbLAIdentityProof.Items.AddRange(New Object() {"Yes", "No"})
+        Me.cmbLAIdentityProof.Location = New System.Drawing.Point(528, 354)
+        Me.cmbLAIdentityProof.Name = "cmbLAIdentityProof"
+        Me.cmbLAIdentityProof.Size = New System.Drawing.Size(220, 21)
+        Me.cmbLAIdentityProof.TabIndex = 63
+        '
+        'txtLAPinCode
+        '
+        Me.txtLAPinCode.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtLAPinCode.Location = New System.Drawing.Point(544, 382)
+        Me.txtLAPinCode.MaxLength = 6
+        Me.txtLAPinCode.Name = "txtLAPinCode"
+        Me.txtLAPinCode.Size = New System.Drawing.Size(46, 20)
+        Me.txtLAPinCode.TabIndex = 69
+        '
+        'txtLAMICRCode
+        '
+        Me.txtLAMICRCode.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtLAMICRCode.Location = New System.Drawing.Point(404, 382)
+        Me.txtLAMICRCode.MaxLength = 9
+        Me.txtLAMICRCode.Name = "txtLAMICRCode"
+        Me.txtLAMICRCode.Size = New System.Drawing.Size(77, 20)
+        Me.txtLAMICRCode.TabIndex = 67
+        '
+        'lblLAIncomeProof
+        '
+        Me.lblLAIncomeProof.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.lblLAIncomeProof.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLAIncomeProof.Location = New System.Drawing.Point(4, 378)
+        Me.lblLAIncomeProof.Name = "lblLAIncomeProof"
+        Me.lblLAIncomeProof.Size = New System.Drawing.Size(72, 16)
+        Me.lblLAIncomeProof.TabIndex = 64
+        Me.lblLAIncomeProof.Text = "Income Proof"
+        '
+        'cmbLAIncomeProof
+        '
+        Me.cmbLAIncomeProof.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbLAIncomeProof.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmbLAIncomeProof.ItemHeight = 13
+        Me.cmbLAIncomeProof.Items.AddRange(New Object() {"Yes", "No"})
+        Me.cmbLAIncomeProof.Location = New System.Drawing.Point(76, 376)
+        Me.cmbLAIncomeProof.Name = "cmbLAIncomeProof"
+        Me.cmbLAIncomeProof.Size = New System.Drawing.Size(160, 21)
+        Me.cmbLAIncomeProof.TabIndex = 65
+        '
+        'btnDelete
+        '
+        Me.btnDelete.BackColor = System.Drawing.Color.Gray
+        Me.btnDelete.Location = New System.Drawing.Point(4, 406)
+        Me.btnDelete.Name = "btnDelete"
+        Me.btnDelete.Size = New System.Drawing.Size(68, 22)
+        Me.btnDelete.TabIndex = 77
+        Me.btnDelete.Text = "Delete"
+        Me.btnDelete.UseVisualStyleBackColor = False
+        '
+        'chkLAEBIProofProvided
+        '
+        Me.chkLAEBIProofProvided.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.chkLAEBIProofProvided.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.chkLAEBIProofProvided.Location = New System.Drawing.Point(594, 378)
+        Me.chkLAEBIProofProvided.Name = "chkLAEBIProofProvided"
+        Me.chkLAEBIProofProvided.Size = New System.Drawing.Size(164, 16)
+        Me.chkLAEBIProofProvided.TabIndex = 74
+        Me.chkLAEBIProofProvided.Text = "Signed BI Provided"
+        Me.chkLAEBIProofProvided.UseVisualStyleBackColor = False
+        '
+        'lblLACollectedFirstPremium
+        '
+        Me.lblLACollectedFirstPremium.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.lblLACollectedFirstPremium.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLACollectedFirstPremium.ImageAlign = System.Drawing.ContentAlignment.TopCenter
+        Me.lblLACollectedFirstPremium.Location = New System.Drawing.Point(88, 400)
+        Me.lblLACollectedFirstPremium.Name = "lblLACollectedFirstPremium"
+        Me.lblLACollectedFirstPremium.Size = New System.Drawing.Size(126, 26)
+        Me.lblLACollectedFirstPremium.TabIndex = 70
+        Me.lblLACollectedFirstPremium.Text = "Collected Product First Premium Deposit"
+        '
+        'txtLACollectedFirstPremium
+        '
+        Me.txtLACollectedFirstPremium.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!)
+        Me.txtLACollectedFirstPremium.Location = New System.Drawing.Point(218, 406)
+        Me.txtLACollectedFirstPremium.MaxLength = 10
+        Me.txtLACollectedFirstPremium.Name = "txtLACollectedFirstPremium"
+        Me.txtLACollectedFirstPremium.Size = New System.Drawing.Size(98, 20)
+        Me.txtLACollectedFirstPremium.TabIndex = 71
+        '
+        'lblPayModefpd
+        '
+        Me.lblPayModefpd.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.lblPayModefpd.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblPayModefpd.Location = New System.Drawing.Point(320, 408)
+        Me.lblPayModefpd.Name = "lblPayModefpd"
+        Me.lblPayModefpd.Size = New System.Drawing.Size(166, 14)
+        Me.lblPayModefpd.TabIndex = 72
+        Me.lblPayModefpd.Text = "Mode of First Premium Payment"
+        '
+        'cmbLAPayModeFPD
+        '
+        Me.cmbLAPayModeFPD.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbLAPayModeFPD.Location = New System.Drawing.Point(492, 404)
+        Me.cmbLAPayModeFPD.Name = "cmbLAPayModeFPD"
+        Me.cmbLAPayModeFPD.Size = New System.Drawing.Size(100, 21)
+        Me.cmbLAPayModeFPD.TabIndex = 73
+        '
+        'txtLAApplicationNo
+        '
+        Me.txtLAApplicationNo.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtLAApplicationNo.Location = New System.Drawing.Point(114, 356)
+        Me.txtLAApplicationNo.MaxLength = 15
+        Me.txtLAApplicationNo.Name = "txtLAApplicationNo"
+        Me.txtLAApplicationNo.Size = New System.Drawing.Size(62, 20)
+        Me.txtLAApplicationNo.TabIndex = 59
+        '
+        'chkLANomProposerAppointee
+        '
+        Me.chkLANomProposerAppointee.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.chkLANomProposerAppointee.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.chkLANomProposerAppointee.Location = New System.Drawing.Point(594, 414)
+        Me.chkLANomProposerAppointee.Name = "chkLANomProposerAppointee"
+        Me.chkLANomProposerAppointee.Size = New System.Drawing.Size(164, 12)
+        Me.chkLANomProposerAppointee.TabIndex = 76
+        Me.chkLANomProposerAppointee.Text = "Nom / Proposer / Appointee"
+        Me.chkLANomProposerAppointee.UseVisualStyleBackColor = False
+        '
+        'chkLAHtWt
+        '
+        Me.chkLAHtWt.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.chkLAHtWt.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.chkLAHtWt.Location = New System.Drawing.Point(594, 396)
+        Me.chkLAHtWt.Name = "chkLAHtWt"
+        Me.chkLAHtWt.Size = New System.Drawing.Size(164, 16)
+        Me.chkLAHtWt.TabIndex = 75
+        Me.chkLAHtWt.Text = "Ht / Wt & Med Qs Answered"
+        Me.chkLAHtWt.UseVisualStyleBackColor = False
+        '
+        'lblLAMICRCode
+        '
+        Me.lblLAMICRCode.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.lblLAMICRCode.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLAMICRCode.Location = New System.Drawing.Point(238, 382)
+        Me.lblLAMICRCode.Name = "lblLAMICRCode"
+        Me.lblLAMICRCode.Size = New System.Drawing.Size(162, 14)
+        Me.lblLAMICRCode.TabIndex = 66
+        Me.lblLAMICRCode.Text = "MICR Code from ECS Mandate"
+        '
+        'lblLAPinCode
+        '
+        Me.lblLAPinCode.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.lblLAPinCode.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLAPinCode.Location = New System.Drawing.Point(488, 380)
+        Me.lblLAPinCode.Name = "lblLAPinCode"
+        Me.lblLAPinCode.Size = New System.Drawing.Size(52, 16)
+        Me.lblLAPinCode.TabIndex = 68
+        Me.lblLAPinCode.Text = "Pin Code"
+        '
+        'lblLAIdentityProof
+        '
+        Me.lblLAIdentityProof.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.lblLAIdentityProof.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLAIdentityProof.Location = New System.Drawing.Point(460, 354)
+        Me.lblLAIdentityProof.Name = "lblLAIdentityProof"
+        Me.lblLAIdentityProof.Size = New System.Drawing.Size(72, 16)
+        Me.lblLAIdentityProof.TabIndex = 62
+        Me.lblLAIdentityProof.Text = "Identity Proof"
+        '
+        'lblLAAddressProof
+        '
+        Me.lblLAAddressProof.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.lblLAAddressProof.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLAAddressProof.Location = New System.Drawing.Point(176, 354)
+        Me.lblLAAddressProof.Name = "lblLAAddressProof"
+        Me.lblLAAddressProof.Size = New System.Drawing.Size(110, 14)
+        Me.lblLAAddressProof.TabIndex = 60
+        Me.lblLAAddressProof.Text = "Address/Photo Proof"
+        '
+        'lblLAApplicationNo
+        '
+        Me.lblLAApplicationNo.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.lblLAApplicationNo.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLAApplicationNo.Location = New System.Drawing.Point(4, 354)
+        Me.lblLAApplicationNo.Name = "lblLAApplicationNo"
+        Me.lblLAApplicationNo.Size = New System.Drawing.Size(112, 18)
+        Me.lblLAApplicationNo.TabIndex = 58
+        Me.lblLAApplicationNo.Text = "Application Form No."
+        '
+        'lblLAMain
+        '
+        Me.lblLAMain.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.lblLAMain.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLAMain.ForeColor = System.Drawing.Color.Black
+        Me.lblLAMain.Location = New System.Drawing.Point(0, 328)
+        Me.lblLAMain.Name = "lblLAMain"
+        Me.lblLAMain.Size = New System.Drawing.Size(864, 200)
+        Me.lblLAMain.TabIndex = 57
+        Me.lblLAMain.Text = "Please Enter Additional Fields for Login Assistant (To be filled up by Advisors/F" & _
+            "SCs/UMs)"
+        '
+        'ErrorProvider1
+        '
+        Me.ErrorProvider1.ContainerControl = Me
+        '
+        'cmbPODPaymentMode
+        '
+        Me.cmbPODPaymentMode.AllowDrop = True
+        Me.cmbPODPaymentMode.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbPODPaymentMode.Items.AddRange(New Object() {"Yearly", "Half Yearly", "Monthly-ECS", "Monthly-Direct Debit", "Monthly-CC"})
+        Me.cmbPODPaymentMode.Location = New System.Drawing.Point(565, 150)
+        Me.cmbPODPaymentMode.Name = "cmbPODPaymentMode"
+        Me.cmbPODPaymentMode.Size = New System.Drawing.Size(144, 21)
+        Me.cmbPODPaymentMode.TabIndex = 192
+        '
+        'lblPODPaymentMode
+        '
+        Me.lblPODPaymentMode.Location = New System.Drawing.Point(393, 153)
+        Me.lblPODPaymentMode.Name = "lblPODPaymentMode"
+        Me.lblPODPaymentMode.Size = New System.Drawing.Size(147, 22)
+        Me.lblPODPaymentMode.TabIndex = 191
+        Me.lblPODPaymentMode.Text = "Premium Payment Mode"
+        '
+        'lblPODECSCity
+        '
+        Me.lblPODECSCity.Location = New System.Drawing.Point(393, 264)
+        Me.lblPODECSCity.Name = "lblPODECSCity"
+        Me.lblPODECSCity.Size = New System.Drawing.Size(51, 20)
+        Me.lblPODECSCity.TabIndex = 189
+        Me.lblPODECSCity.Text = "ECS City"
+        Me.lblPODECSCity.Visible = False
+        '
+        'cmbPODECSCity
+        '
+        Me.cmbPODECSCity.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbPODECSCity.Location = New System.Drawing.Point(566, 264)
+        Me.cmbPODECSCity.Name = "cmbPODECSCity"
+        Me.cmbPODECSCity.Size = New System.Drawing.Size(156, 21)
+        Me.cmbPODECSCity.TabIndex = 190
+        Me.cmbPODECSCity.Visible = False
+        '
+        'IncomeForever
+        '
+        Me.BackColor = System.Drawing.Color.White
+        Me.Controls.Add(Me.GPLG)
+        Me.Name = "IncomeForever"
+        Me.Size = New System.Drawing.Size(936, 512)
+        Me.GPLG.ResumeLayout(False)
+        Me.GPLG.PerformLayout()
+        CType(Me.ErrorProvider1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class LifeLinkPensionSP
+    Inherits LAProducts.Product
+
+End Class

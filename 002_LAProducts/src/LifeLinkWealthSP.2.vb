@@ -1,0 +1,7 @@
+Partial Public Class LifeLinkWealthSP : Inherits Product
+
+#Region " Windows Form Designer generated code "
+
+#End Region
+
+End Class

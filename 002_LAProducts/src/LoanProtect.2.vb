@@ -1,0 +1,8 @@
+Partial Public Class LoanProtect
+    Inherits Product
+
+#Region "InitializeComponent"
+
+#End Region
+
+End Class

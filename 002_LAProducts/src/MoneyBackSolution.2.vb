@@ -1,0 +1,6 @@
+Option Strict Off
+Option Explicit On
+Imports System.Data.SqlClient
+Partial Public Class MoneyBackSolution
+    Inherits LAProducts.Product
+End Class

@@ -1,0 +1,56 @@
+Partial Public Class MultipleWealthBuilder
+    Inherits Product
+
+    Friend WithEvents txtLACollectedFirstPremium As System.Windows.Forms.TextBox
+    Friend WithEvents lblLACollectedFirstPremium As System.Windows.Forms.Label
+    Friend WithEvents chkLAEBIProofProvided As System.Windows.Forms.CheckBox
+    Friend WithEvents btnDelete As System.Windows.Forms.Button
+    Friend WithEvents cmbLAIncomeProof As System.Windows.Forms.ComboBox
+    Friend WithEvents lblLAIncomeProof As System.Windows.Forms.Label
+    Friend WithEvents txtLAMICRCode As System.Windows.Forms.TextBox
+    Friend WithEvents txtLAPinCode As System.Windows.Forms.TextBox
+    Friend WithEvents cmbLAIdentityProof As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbLAAddressProof As System.Windows.Forms.ComboBox
+    Friend WithEvents txtLAApplicationNo As System.Windows.Forms.TextBox
+    Friend WithEvents chkLANomProposerAppointee As System.Windows.Forms.CheckBox
+    Friend WithEvents chkLAHtWt As System.Windows.Forms.CheckBox
+    Friend WithEvents lblLAMICRCode As System.Windows.Forms.Label
+    Friend WithEvents lblLAPinCode As System.Windows.Forms.Label
+    Friend WithEvents lblLAIdentityProof As System.Windows.Forms.Label
+    Friend WithEvents lblLAAddressProof As System.Windows.Forms.Label
+    Friend WithEvents lblLAApplicationNo As System.Windows.Forms.Label
+    Friend WithEvents lblLAMain As System.Windows.Forms.Label
+    Friend WithEvents ChkPan As System.Windows.Forms.CheckBox
+    Friend WithEvents chkFrm60 As System.Windows.Forms.CheckBox
+    Friend WithEvents cmbSalesChannel As System.Windows.Forms.ComboBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents RDModal As System.Windows.Forms.RadioButton
+    Friend WithEvents chkAnnualincome As System.Windows.Forms.RadioButton
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents CmbAtpFund As System.Windows.Forms.ComboBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents CmbTransferMonth As System.Windows.Forms.ComboBox
+    Friend WithEvents txtPODModalPremium As System.Windows.Forms.TextBox
+    Friend WithEvents txtAnnualIncome As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents cmbFunds As System.Windows.Forms.ComboBox
+    Friend WithEvents txtFundName As System.Windows.Forms.TextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents cmbPODSPYear As System.Windows.Forms.ComboBox
+    Friend WithEvents lblSpouseAGe As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lblPODSpouseDataofBirth As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents txtPODSpouseAge As System.Windows.Forms.TextBox
+    Friend WithEvents CmbPPT As System.Windows.Forms.ComboBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txtMinIncome As System.Windows.Forms.TextBox
+    Friend WithEvents lblPODPaymentMode As System.Windows.Forms.Label
+    Friend WithEvents txtPODTerm As System.Windows.Forms.TextBox
+    Friend WithEvents cmbPODPaymentMode As System.Windows.Forms.ComboBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents txtMaxIncome As System.Windows.Forms.TextBox
+    Friend WithEvents cmbPODSPDay As System.Windows.Forms.ComboBox
+End Class

@@ -1,0 +1,47 @@
+Partial Public Class RetirementBenefit
+    Inherits LAProducts.Product
+    Friend WithEvents txtFRDNAVA As System.Windows.Forms.TextBox
+    Friend WithEvents lblFRDNAVA As System.Windows.Forms.Label
+    Friend WithEvents lblFRDNAVB As System.Windows.Forms.Label
+    Friend WithEvents txtFRDNAVB As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDNAVC As System.Windows.Forms.TextBox
+    Friend WithEvents lblFRDRGFFund5 As System.Windows.Forms.Label
+    Friend WithEvents txtFRDRGFFund5 As System.Windows.Forms.TextBox
+    Friend WithEvents lblFRDRGFFund10 As System.Windows.Forms.Label
+    Friend WithEvents txtFRDRGFFund10 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDFlexiBal As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRICH As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDMultiplier As System.Windows.Forms.TextBox
+    Friend WithEvents lblFRDFlexiBal As System.Windows.Forms.Label
+    Friend WithEvents lblFRDRICH As System.Windows.Forms.Label
+    Friend WithEvents lblFRDMultiplier As System.Windows.Forms.Label
+    Friend WithEvents txtFRDPreserver As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDProtecter As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDBalance As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDGrowth As System.Windows.Forms.TextBox
+    Friend WithEvents lblFRDPreserver As System.Windows.Forms.Label
+    Friend WithEvents lblFRDProtecter As System.Windows.Forms.Label
+    Friend WithEvents lblFRDBalanced As System.Windows.Forms.Label
+    Friend WithEvents lblFRDGrowth As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents SecondPanel As System.Windows.Forms.Panel
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents txtFRDPreserver2 As System.Windows.Forms.TextBox
+    Friend WithEvents lblFRDPreserver2 As System.Windows.Forms.Label
+    Friend WithEvents txtFRDFlexiBal2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRICH2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDMultiplier2 As System.Windows.Forms.TextBox
+    Friend WithEvents lblFRDFlexiBal2 As System.Windows.Forms.Label
+    Friend WithEvents lblFRDRICH2 As System.Windows.Forms.Label
+    Friend WithEvents lblFRDMultiplier2 As System.Windows.Forms.Label
+    Friend WithEvents txtFRDProtecter2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDBalance2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDGrowth2 As System.Windows.Forms.TextBox
+    Friend WithEvents lblFRDProtecter2 As System.Windows.Forms.Label
+    Friend WithEvents lblFRDBalanced2 As System.Windows.Forms.Label
+    Friend WithEvents lblFRDGrowth2 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents txtFRDMaxV As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDMaxV2 As System.Windows.Forms.TextBox
+    Friend WithEvents ChkNRI As System.Windows.Forms.CheckBox
+End Class

@@ -1,0 +1,6 @@
+Imports System.Data.SqlClient
+
+Partial Public Class RetirementIncomeSolutionIV
+    Inherits Product
+
+End Class

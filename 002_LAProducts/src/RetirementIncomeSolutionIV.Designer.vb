@@ -1,0 +1,705 @@
+Partial Public Class RetirementIncomeSolutionIV
+    Inherits Product
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.GPLG = New System.Windows.Forms.GroupBox
+        Me.cmbPremiumPaymentTerm = New System.Windows.Forms.ComboBox
+        Me.cmbPolicyTerm = New System.Windows.Forms.ComboBox
+        Me.lblSpouseAGe = New System.Windows.Forms.Label
+        Me.txtPODSpouseAge = New System.Windows.Forms.TextBox
+        Me.txtPlannedRetiredAge = New System.windows.forms.TextBox
+        Me.lblPremiumPaymentTerm = New System.Windows.Forms.Label
+        Me.cmbSAMult = New System.Windows.Forms.ComboBox
+        Me.lblSumAssuredMultiple = New System.Windows.Forms.Label
+        Me.cmbPODSPYear = New System.Windows.Forms.ComboBox
+        Me.cmbPODSPMonth = New System.Windows.Forms.ComboBox
+        Me.cmbPODSPDay = New System.Windows.Forms.ComboBox
+        Me.lblPODSpouseDataofBirth = New System.Windows.Forms.Label
+        Me.lblPolicyTerm = New System.Windows.Forms.Label
+        Me.lblPlannedRetiredAge = New System.Windows.Forms.Label
+        Me.cmbSalesChannel = New System.Windows.Forms.ComboBox
+        Me.lblSalesChannel = New System.Windows.Forms.Label
+        Me.txtTotalFirstPremium = New System.windows.Forms.TextBox
+        Me.lblTotalFirstPremium = New System.Windows.Forms.Label
+        Me.lblPODECSCity = New System.Windows.Forms.Label
+        Me.cmbPODECSCity = New System.Windows.Forms.ComboBox
+        Me.txtPODModalPremium = New System.Windows.Forms.TextBox
+        Me.lblModalPremium = New System.Windows.Forms.Label
+        Me.Label4 = New System.Windows.Forms.Label
+        Me.cmbPremiumPaymentOption = New System.Windows.Forms.ComboBox
+        Me.lblPremiumPaymentOption = New System.Windows.Forms.Label
+        Me.txtSumAssured = New System.Windows.Forms.TextBox
+        Me.ChkNRI = New System.Windows.Forms.CheckBox
+        Me.lblSumAssured = New System.Windows.Forms.Label
+        Me.ChkPan = New System.Windows.Forms.CheckBox
+        Me.chkFrm60 = New System.Windows.Forms.CheckBox
+        Me.lblPODAnnualPremium = New System.Windows.Forms.Label
+        Me.txtAnnualPremium = New System.windows.forms.TextBox
+        Me.cmbPODPaymentMode = New System.Windows.Forms.ComboBox
+        Me.lblPaymode = New System.Windows.Forms.Label
+        Me.btnGenerateEBI = New System.Windows.Forms.Button
+        Me.lblInfo = New System.Windows.Forms.Label
+        Me.cmbLAAddressProof = New System.Windows.Forms.ComboBox
+        Me.cmbLAIdentityProof = New System.Windows.Forms.ComboBox
+        Me.txtLAPinCode = New System.Windows.Forms.TextBox
+        Me.txtLAMICRCode = New System.Windows.Forms.TextBox
+        Me.lblLAIncomeProof = New System.Windows.Forms.Label
+        Me.cmbLAIncomeProof = New System.Windows.Forms.ComboBox
+        Me.btnDelete = New System.Windows.Forms.Button
+        Me.chkLAEBIProofProvided = New System.Windows.Forms.CheckBox
+        Me.lblLACollectedFirstPremium = New System.Windows.Forms.Label
+        Me.txtLACollectedFirstPremium = New System.Windows.Forms.TextBox
+        Me.lblPayModefpd = New System.Windows.Forms.Label
+        Me.cmbLAPayModeFPD = New System.Windows.Forms.ComboBox
+        Me.txtLAApplicationNo = New System.Windows.Forms.TextBox
+        Me.chkLANomProposerAppointee = New System.Windows.Forms.CheckBox
+        Me.chkLAHtWt = New System.Windows.Forms.CheckBox
+        Me.lblLAMICRCode = New System.Windows.Forms.Label
+        Me.lblLAPinCode = New System.Windows.Forms.Label
+        Me.lblLAIdentityProof = New System.Windows.Forms.Label
+        Me.lblLAAddressProof = New System.Windows.Forms.Label
+        Me.lblLAApplicationNo = New System.Windows.Forms.Label
+        Me.lblLAMain = New System.Windows.Forms.Label
+        Me.ErrorProvider1 = New System.Windows.Forms.ErrorProvider
+        Me.GPLG.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'GPLG
+        '
+        Me.GPLG.BackColor = System.Drawing.Color.White
+        Me.GPLG.Controls.Add(Me.cmbPremiumPaymentTerm)
+        Me.GPLG.Controls.Add(Me.cmbPolicyTerm)
+        Me.GPLG.Controls.Add(Me.lblSpouseAGe)
+        Me.GPLG.Controls.Add(Me.txtPODSpouseAge)
+        Me.GPLG.Controls.Add(Me.txtPlannedRetiredAge)
+        Me.GPLG.Controls.Add(Me.lblPremiumPaymentTerm)
+        Me.GPLG.Controls.Add(Me.cmbSAMult)
+        Me.GPLG.Controls.Add(Me.lblSumAssuredMultiple)
+        Me.GPLG.Controls.Add(Me.cmbPODSPYear)
+        Me.GPLG.Controls.Add(Me.cmbPODSPMonth)
+        Me.GPLG.Controls.Add(Me.cmbPODSPDay)
+        Me.GPLG.Controls.Add(Me.lblPODSpouseDataofBirth)
+        Me.GPLG.Controls.Add(Me.lblPolicyTerm)
+        Me.GPLG.Controls.Add(Me.lblPlannedRetiredAge)
+        Me.GPLG.Controls.Add(Me.cmbSalesChannel)
+        Me.GPLG.Controls.Add(Me.lblSalesChannel)
+        Me.GPLG.Controls.Add(Me.txtTotalFirstPremium)
+        Me.GPLG.Controls.Add(Me.lblTotalFirstPremium)
+        Me.GPLG.Controls.Add(Me.lblPODECSCity)
+        Me.GPLG.Controls.Add(Me.cmbPODECSCity)
+        Me.GPLG.Controls.Add(Me.txtPODModalPremium)
+        Me.GPLG.Controls.Add(Me.lblModalPremium)
+        Me.GPLG.Controls.Add(Me.Label4)
+        Me.GPLG.Controls.Add(Me.cmbPremiumPaymentOption)
+        Me.GPLG.Controls.Add(Me.lblPremiumPaymentOption)
+        Me.GPLG.Controls.Add(Me.txtSumAssured)
+        Me.GPLG.Controls.Add(Me.ChkNRI)
+        Me.GPLG.Controls.Add(Me.lblSumAssured)
+        Me.GPLG.Controls.Add(Me.ChkPan)
+        Me.GPLG.Controls.Add(Me.chkFrm60)
+        Me.GPLG.Controls.Add(Me.lblPODAnnualPremium)
+        Me.GPLG.Controls.Add(Me.txtAnnualPremium)
+        Me.GPLG.Controls.Add(Me.cmbPODPaymentMode)
+        Me.GPLG.Controls.Add(Me.lblPaymode)
+        Me.GPLG.Controls.Add(Me.btnGenerateEBI)
+        Me.GPLG.Controls.Add(Me.lblInfo)
+        Me.GPLG.Controls.Add(Me.cmbLAAddressProof)
+        Me.GPLG.Controls.Add(Me.cmbLAIdentityProof)
+        Me.GPLG.Controls.Add(Me.txtLAPinCode)
+        Me.GPLG.Controls.Add(Me.txtLAMICRCode)
+        Me.GPLG.Controls.Add(Me.lblLAIncomeProof)
+        Me.GPLG.Controls.Add(Me.cmbLAIncomeProof)
+        Me.GPLG.Controls.Add(Me.btnDelete)
+        Me.GPLG.Controls.Add(Me.chkLAEBIProofProvided)
+        Me.GPLG.Controls.Add(Me.lblLACollectedFirstPremium)
+        Me.GPLG.Controls.Add(Me.txtLACollectedFirstPremium)
+        Me.GPLG.Controls.Add(Me.lblPayModefpd)
+        Me.GPLG.Controls.Add(Me.cmbLAPayModeFPD)
+        Me.GPLG.Controls.Add(Me.txtLAApplicationNo)
+        Me.GPLG.Controls.Add(Me.chkLANomProposerAppointee)
+        Me.GPLG.Controls.Add(Me.chkLAHtWt)
+        Me.GPLG.Controls.Add(Me.lblLAMICRCode)
+        Me.GPLG.Controls.Add(Me.lblLAPinCode)
+        Me.GPLG.Controls.Add(Me.lblLAIdentityProof)
+        Me.GPLG.Controls.Add(Me.lblLAAddressProof)
+        Me.GPLG.Controls.Add(Me.lblLAApplicationNo)
+        Me.GPLG.Controls.Add(Me.lblLAMain)
+        Me.GPLG.Location = New System.Drawing.Point(0, -8)
+        Me.GPLG.Name = "GPLG"
+        Me.GPLG.Size = New System.Drawing.Size(764, 476)
+        Me.GPLG.TabIndex = 0
+        Me.GPLG.TabStop = False
+        '
+        'cmbPremiumPaymentTerm
+        '
+        Me.cmbPremiumPaymentTerm.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbPremiumPaymentTerm.Items.AddRange(New Object() {"5", "7", "10"})
+        Me.cmbPremiumPaymentTerm.Location = New System.Drawing.Point(184, 168)
+        Me.cmbPremiumPaymentTerm.Name = "cmbPremiumPaymentTerm"
+        Me.cmbPremiumPaymentTerm.Size = New System.Drawing.Size(152, 21)
+        Me.cmbPremiumPaymentTerm.TabIndex = 227
+        '
+        'cmbPolicyTerm
+        '
+        Me.cmbPolicyTerm.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbPolicyTerm.Items.AddRange(New Object() {"15"})
+        Me.cmbPolicyTerm.Location = New System.Drawing.Point(576, 168)
+        Me.cmbPolicyTerm.Name = "cmbPolicyTerm"
+        Me.cmbPolicyTerm.Size = New System.Drawing.Size(128, 21)
+        Me.cmbPolicyTerm.TabIndex = 226
+        '
+        'lblSpouseAGe
+        '
+        Me.lblSpouseAGe.BackColor = System.Drawing.Color.White
+        Me.lblSpouseAGe.Location = New System.Drawing.Point(24, 264)
+        Me.lblSpouseAGe.Name = "lblSpouseAGe"
+        Me.lblSpouseAGe.Size = New System.Drawing.Size(112, 16)
+        Me.lblSpouseAGe.TabIndex = 225
+        Me.lblSpouseAGe.Text = "Spouse Age"
+        '
+        'txtPODSpouseAge
+        '
+        Me.txtPODSpouseAge.Enabled = False
+        Me.txtPODSpouseAge.Location = New System.Drawing.Point(184, 264)
+        Me.txtPODSpouseAge.Name = "txtPODSpouseAge"
+        Me.txtPODSpouseAge.ReadOnly = True
+        Me.txtPODSpouseAge.Size = New System.Drawing.Size(152, 20)
+        Me.txtPODSpouseAge.TabIndex = 224
+        Me.txtPODSpouseAge.TabStop = False
+        Me.txtPODSpouseAge.Text = "0"
+        '
+        'txtPlannedRetiredAge
+        '
+        Me.txtPlannedRetiredAge.BackColor = System.Drawing.SystemColors.InactiveBorder
+        Me.txtPlannedRetiredAge.Enabled = False
+        Me.txtPlannedRetiredAge.Location = New System.Drawing.Point(184, 200)
+        Me.txtPlannedRetiredAge.MaxLength = 8
+        Me.txtPlannedRetiredAge.Name = "txtPlannedRetiredAge"
+        Me.txtPlannedRetiredAge.Size = New System.Drawing.Size(152, 20)
+        Me.txtPlannedRetiredAge.TabIndex = 223
+        Me.txtPlannedRetiredAge.Text = ""
+        '
+        'lblPremiumPaymentTerm
+        '
+        Me.lblPremiumPaymentTerm.Location = New System.Drawing.Point(24, 168)
+        Me.lblPremiumPaymentTerm.Name = "lblPremiumPaymentTerm"
+        Me.lblPremiumPaymentTerm.Size = New System.Drawing.Size(160, 23)
+        Me.lblPremiumPaymentTerm.TabIndex = 220
+        Me.lblPremiumPaymentTerm.Text = "Premium Payment Term (Yrs)"
+        '
+        'cmbSAMult
+        '
+        Me.cmbSAMult.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbSAMult.Items.AddRange(New Object() {"7", "10"})
+        Me.cmbSAMult.Location = New System.Drawing.Point(576, 136)
+        Me.cmbSAMult.Name = "cmbSAMult"
+        Me.cmbSAMult.Size = New System.Drawing.Size(128, 21)
+        Me.cmbSAMult.TabIndex = 219
+        '
+        'lblSumAssuredMultiple
+        '
+        Me.lblSumAssuredMultiple.Location = New System.Drawing.Point(392, 136)
+        Me.lblSumAssuredMultiple.Name = "lblSumAssuredMultiple"
+        Me.lblSumAssuredMultiple.Size = New System.Drawing.Size(154, 16)
+        Me.lblSumAssuredMultiple.TabIndex = 218
+        Me.lblSumAssuredMultiple.Text = "Sum Assured Multiple"
+        '
+        'cmbPODSPYear
+        '
+        Me.cmbPODSPYear.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbPODSPYear.Location = New System.Drawing.Point(280, 232)
+        Me.cmbPODSPYear.Name = "cmbPODSPYear"
+        Me.cmbPODSPYear.Size = New System.Drawing.Size(56, 21)
+        Me.cmbPODSPYear.TabIndex = 215
+        '
+        'cmbPODSPMonth
+        '
+        Me.cmbPODSPMonth.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbPODSPMonth.Items.AddRange(New Object() {"1", "2", "3", "4", "5", "6", "7", "8", "9", "10", "11", "12"})
+        Me.cmbPODSPMonth.Location = New System.Drawing.Point(232, 232)
+        Me.cmbPODSPMonth.Name = "cmbPODSPMonth"
+        Me.cmbPODSPMonth.Size = New System.Drawing.Size(44, 21)
+        Me.cmbPODSPMonth.TabIndex = 214
+        '
+        'cmbPODSPDay
+        '
+        Me.cmbPODSPDay.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbPODSPDay.Items.AddRange(New Object() {"1", "2", "3", "4", "5", "6", "7", "8", "9", "10", "11", "12", "13", "14", "15", "16", "17", "18", "19", "20", "21", "22", "23", "24", "25", "26", "27", "28", "29", "30", "31"})
+        Me.cmbPODSPDay.Location = New System.Drawing.Point(184, 232)
+        Me.cmbPODSPDay.Name = "cmbPODSPDay"
+        Me.cmbPODSPDay.Size = New System.Drawing.Size(48, 21)
+        Me.cmbPODSPDay.TabIndex = 213
+        '
+        'lblPODSpouseDataofBirth
+        '
+        Me.lblPODSpouseDataofBirth.Location = New System.Drawing.Point(24, 232)
+        Me.lblPODSpouseDataofBirth.Name = "lblPODSpouseDataofBirth"
+        Me.lblPODSpouseDataofBirth.Size = New System.Drawing.Size(120, 16)
+        Me.lblPODSpouseDataofBirth.TabIndex = 212
+        Me.lblPODSpouseDataofBirth.Text = "Spouse Date of Birth"
+        '
+        'lblPolicyTerm
+        '
+        Me.lblPolicyTerm.Location = New System.Drawing.Point(392, 168)
+        Me.lblPolicyTerm.Name = "lblPolicyTerm"
+        Me.lblPolicyTerm.TabIndex = 210
+        Me.lblPolicyTerm.Text = "Policy Term (Yrs)"
+        '
+        'lblPlannedRetiredAge
+        '
+        Me.lblPlannedRetiredAge.Location = New System.Drawing.Point(24, 200)
+        Me.lblPlannedRetiredAge.Name = "lblPlannedRetiredAge"
+        Me.lblPlannedRetiredAge.Size = New System.Drawing.Size(136, 16)
+        Me.lblPlannedRetiredAge.TabIndex = 208
+        Me.lblPlannedRetiredAge.Text = "Planned Retirement Age"
+        '
+        'cmbSalesChannel
+        '
+        Me.cmbSalesChannel.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbSalesChannel.Items.AddRange(New Object() {"Proprietary", "Agency", "CA and Brokers"})
+        Me.cmbSalesChannel.Location = New System.Drawing.Point(576, 200)
+        Me.cmbSalesChannel.Name = "cmbSalesChannel"
+        Me.cmbSalesChannel.Size = New System.Drawing.Size(128, 21)
+        Me.cmbSalesChannel.TabIndex = 207
+        Me.cmbSalesChannel.Visible = False
+        '
+        'lblSalesChannel
+        '
+        Me.lblSalesChannel.Location = New System.Drawing.Point(392, 200)
+        Me.lblSalesChannel.Name = "lblSalesChannel"
+        Me.lblSalesChannel.Size = New System.Drawing.Size(140, 16)
+        Me.lblSalesChannel.TabIndex = 206
+        Me.lblSalesChannel.Text = "Sales Channel"
+        Me.lblSalesChannel.Visible = False
+        '
+        'txtTotalFirstPremium
+        '
+        Me.txtTotalFirstPremium.BackColor = System.Drawing.SystemColors.InactiveBorder
+        Me.txtTotalFirstPremium.Enabled = False
+        Me.txtTotalFirstPremium.Location = New System.Drawing.Point(576, 232)
+        Me.txtTotalFirstPremium.MaxLength = 8
+        Me.txtTotalFirstPremium.Name = "txtTotalFirstPremium"
+        Me.txtTotalFirstPremium.ReadOnly = True
+        Me.txtTotalFirstPremium.Size = New System.Drawing.Size(128, 20)
+        Me.txtTotalFirstPremium.TabIndex = 205
+        Me.txtTotalFirstPremium.TabStop = False
+        Me.txtTotalFirstPremium.Text = ""
+        '
+        'lblTotalFirstPremium
+        '
+        Me.lblTotalFirstPremium.BackColor = System.Drawing.Color.White
+        Me.lblTotalFirstPremium.Location = New System.Drawing.Point(392, 232)
+        Me.lblTotalFirstPremium.Name = "lblTotalFirstPremium"
+        Me.lblTotalFirstPremium.Size = New System.Drawing.Size(176, 20)
+        Me.lblTotalFirstPremium.TabIndex = 204
+        Me.lblTotalFirstPremium.Text = "Total First Premium (Rs.)"
+        '
+        'lblPODECSCity
+        '
+        Me.lblPODECSCity.BackColor = System.Drawing.Color.White
+        Me.lblPODECSCity.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblPODECSCity.Location = New System.Drawing.Point(392, 272)
+        Me.lblPODECSCity.Name = "lblPODECSCity"
+        Me.lblPODECSCity.Size = New System.Drawing.Size(120, 20)
+        Me.lblPODECSCity.TabIndex = 198
+        Me.lblPODECSCity.Text = "ECS City"
+        Me.lblPODECSCity.Visible = False
+        '
+        'cmbPODECSCity
+        '
+        Me.cmbPODECSCity.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbPODECSCity.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmbPODECSCity.ItemHeight = 13
+        Me.cmbPODECSCity.Location = New System.Drawing.Point(576, 272)
+        Me.cmbPODECSCity.Name = "cmbPODECSCity"
+        Me.cmbPODECSCity.Size = New System.Drawing.Size(128, 21)
+        Me.cmbPODECSCity.TabIndex = 199
+        Me.cmbPODECSCity.Visible = False
+        '
+        'txtPODModalPremium
+        '
+        Me.txtPODModalPremium.Location = New System.Drawing.Point(184, 104)
+        Me.txtPODModalPremium.MaxLength = 8
+        Me.txtPODModalPremium.Name = "txtPODModalPremium"
+        Me.txtPODModalPremium.Size = New System.Drawing.Size(152, 20)
+        Me.txtPODModalPremium.TabIndex = 197
+        Me.txtPODModalPremium.Text = ""
+        '
+        'lblModalPremium
+        '
+        Me.lblModalPremium.BackColor = System.Drawing.Color.White
+        Me.lblModalPremium.Location = New System.Drawing.Point(24, 104)
+        Me.lblModalPremium.Name = "lblModalPremium"
+        Me.lblModalPremium.Size = New System.Drawing.Size(136, 20)
+        Me.lblModalPremium.TabIndex = 196
+        Me.lblModalPremium.Text = "Modal Premium (Rs.)"
+        '
+        'Label4
+        '
+        Me.Label4.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label4.Location = New System.Drawing.Point(8, 40)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(248, 16)
+        Me.Label4.TabIndex = 187
+        Me.Label4.Text = "Please Enter Product Details"
+        '
+        'cmbPremiumPaymentOption
+        '
+        Me.cmbPremiumPaymentOption.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbPremiumPaymentOption.Items.AddRange(New Object() {"Limited Pay"})
+        Me.cmbPremiumPaymentOption.Location = New System.Drawing.Point(184, 136)
+        Me.cmbPremiumPaymentOption.Name = "cmbPremiumPaymentOption"
+        Me.cmbPremiumPaymentOption.Size = New System.Drawing.Size(152, 21)
+        Me.cmbPremiumPaymentOption.TabIndex = 185
+        '
+        'lblPremiumPaymentOption
+        '
+        Me.lblPremiumPaymentOption.Location = New System.Drawing.Point(24, 136)
+        Me.lblPremiumPaymentOption.Name = "lblPremiumPaymentOption"
+        Me.lblPremiumPaymentOption.Size = New System.Drawing.Size(136, 16)
+        Me.lblPremiumPaymentOption.TabIndex = 184
+        Me.lblPremiumPaymentOption.Text = "Premium Payment Option"
+        '
+        'txtSumAssured
+        '
+        Me.txtSumAssured.BackColor = System.Drawing.SystemColors.InactiveBorder
+        Me.txtSumAssured.Enabled = False
+        Me.txtSumAssured.Location = New System.Drawing.Point(576, 104)
+        Me.txtSumAssured.Name = "txtSumAssured"
+        Me.txtSumAssured.Size = New System.Drawing.Size(128, 20)
+        Me.txtSumAssured.TabIndex = 183
+        Me.txtSumAssured.Text = ""
+        '
+        'ChkNRI
+        '
+        Me.ChkNRI.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.ChkNRI.Enabled = False
+        Me.ChkNRI.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ChkNRI.Location = New System.Drawing.Point(594, 436)
+        Me.ChkNRI.Name = "ChkNRI"
+        Me.ChkNRI.Size = New System.Drawing.Size(162, 15)
+        Me.ChkNRI.TabIndex = 176
+        Me.ChkNRI.Text = "PAN Declaration (for NRI’s)"
+        '
+        'lblSumAssured
+        '
+        Me.lblSumAssured.Location = New System.Drawing.Point(392, 104)
+        Me.lblSumAssured.Name = "lblSumAssured"
+        Me.lblSumAssured.Size = New System.Drawing.Size(154, 16)
+        Me.lblSumAssured.TabIndex = 170
+        Me.lblSumAssured.Text = "Sum Assured (Rs.)"
+        '
+        'ChkPan
+        '
+        Me.ChkPan.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.ChkPan.Enabled = False
+        Me.ChkPan.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ChkPan.Location = New System.Drawing.Point(404, 438)
+        Me.ChkPan.Name = "ChkPan"
+        Me.ChkPan.Size = New System.Drawing.Size(72, 15)
+        Me.ChkPan.TabIndex = 166
+        Me.ChkPan.Text = "PAN"
+        '
+        'chkFrm60
+        '
+        Me.chkFrm60.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.chkFrm60.Enabled = False
+        Me.chkFrm60.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.chkFrm60.Location = New System.Drawing.Point(494, 438)
+        Me.chkFrm60.Name = "chkFrm60"
+        Me.chkFrm60.Size = New System.Drawing.Size(88, 15)
+        Me.chkFrm60.TabIndex = 167
+        Me.chkFrm60.Text = "FORM60/61"
+        '
+        'lblPODAnnualPremium
+        '
+        Me.lblPODAnnualPremium.BackColor = System.Drawing.Color.White
+        Me.lblPODAnnualPremium.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblPODAnnualPremium.Location = New System.Drawing.Point(392, 72)
+        Me.lblPODAnnualPremium.Name = "lblPODAnnualPremium"
+        Me.lblPODAnnualPremium.Size = New System.Drawing.Size(140, 24)
+        Me.lblPODAnnualPremium.TabIndex = 157
+        Me.lblPODAnnualPremium.Text = "Annual Premium (Rs.)"
+        '
+        'txtAnnualPremium
+        '
+        Me.txtAnnualPremium.BackColor = System.Drawing.SystemColors.InactiveBorder
+        Me.txtAnnualPremium.Enabled = False
+        Me.txtAnnualPremium.Location = New System.Drawing.Point(576, 72)
+        Me.txtAnnualPremium.MaxLength = 8
+        Me.txtAnnualPremium.Name = "txtAnnualPremium"
+        Me.txtAnnualPremium.Size = New System.Drawing.Size(128, 20)
+        Me.txtAnnualPremium.TabIndex = 121
+        Me.txtAnnualPremium.Text = ""
+        '
+        'cmbPODPaymentMode
+        '
+        Me.cmbPODPaymentMode.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbPODPaymentMode.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmbPODPaymentMode.ItemHeight = 13
+        Me.cmbPODPaymentMode.Items.AddRange(New Object() {"Yearly", "Half-Yearly", "Monthly-Cash/Cheque", "Monthly-ECS", "Monthly-CC / PDC / DD"})
+        Me.cmbPODPaymentMode.Location = New System.Drawing.Point(184, 72)
+        Me.cmbPODPaymentMode.Name = "cmbPODPaymentMode"
+        Me.cmbPODPaymentMode.Size = New System.Drawing.Size(152, 21)
+        Me.cmbPODPaymentMode.TabIndex = 113
+        '
+        'lblPaymode
+        '
+        Me.lblPaymode.Location = New System.Drawing.Point(24, 72)
+        Me.lblPaymode.Name = "lblPaymode"
+        Me.lblPaymode.Size = New System.Drawing.Size(154, 16)
+        Me.lblPaymode.TabIndex = 103
+        Me.lblPaymode.Text = "Mode of Premium Payment"
+        '
+        'btnGenerateEBI
+        '
+        Me.btnGenerateEBI.BackColor = System.Drawing.Color.Gray
+        Me.btnGenerateEBI.Location = New System.Drawing.Point(312, 304)
+        Me.btnGenerateEBI.Name = "btnGenerateEBI"
+        Me.btnGenerateEBI.Size = New System.Drawing.Size(180, 23)
+        Me.btnGenerateEBI.TabIndex = 24
+        Me.btnGenerateEBI.Text = "Generate EBI"
+        '
+        'lblInfo
+        '
+        Me.lblInfo.Font = New System.Drawing.Font("Arial", 11.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblInfo.Location = New System.Drawing.Point(232, 8)
+        Me.lblInfo.Name = "lblInfo"
+        Me.lblInfo.Size = New System.Drawing.Size(368, 22)
+        Me.lblInfo.TabIndex = 0
+        Me.lblInfo.Text = "OBTERO Prudential Retirement Income Solution IV "
+        Me.lblInfo.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'cmbLAAddressProof
+        '
+        Me.cmbLAAddressProof.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbLAAddressProof.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmbLAAddressProof.ItemHeight = 13
+        Me.cmbLAAddressProof.Items.AddRange(New Object() {"Yes", "No"})
+        Me.cmbLAAddressProof.Location = New System.Drawing.Point(286, 354)
+        Me.cmbLAAddressProof.Name = "cmbLAAddressProof"
+        Me.cmbLAAddressProof.Size = New System.Drawing.Size(170, 21)
+        Me.cmbLAAddressProof.TabIndex = 61
+        '
+        'cmbLAIdentityProof
+        '
+        Me.cmbLAIdentityProof.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbLAIdentityProof.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmbLAIdentityProof.ItemHeight = 13
+        Me.cmbLAIdentityProof.Items.AddRange(New Object() {"Yes", "No"})
+        Me.cmbLAIdentityProof.Location = New System.Drawing.Point(528, 354)
+        Me.cmbLAIdentityProof.Name = "cmbLAIdentityProof"
+        Me.cmbLAIdentityProof.Size = New System.Drawing.Size(220, 21)
+        Me.cmbLAIdentityProof.TabIndex = 63
+        '
+        'txtLAPinCode
+        '
+        Me.txtLAPinCode.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtLAPinCode.Location = New System.Drawing.Point(544, 382)
+        Me.txtLAPinCode.MaxLength = 6
+        Me.txtLAPinCode.Name = "txtLAPinCode"
+        Me.txtLAPinCode.Size = New System.Drawing.Size(46, 20)
+        Me.txtLAPinCode.TabIndex = 69
+        Me.PinCode = ""
+        '
+        'txtLAMICRCode
+        '
+        Me.txtLAMICRCode.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtLAMICRCode.Location = New System.Drawing.Point(404, 382)
+        Me.txtLAMICRCode.MaxLength = 9
+        Me.txtLAMICRCode.Name = "txtLAMICRCode"
+        Me.txtLAMICRCode.Size = New System.Drawing.Size(77, 20)
+        Me.txtLAMICRCode.TabIndex = 67
+        Me.MicrCode = ""
+        '
+        'lblLAIncomeProof
+        '
+        Me.lblLAIncomeProof.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.lblLAIncomeProof.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLAIncomeProof.Location = New System.Drawing.Point(4, 378)
+        Me.lblLAIncomeProof.Name = "lblLAIncomeProof"
+        Me.lblLAIncomeProof.Size = New System.Drawing.Size(72, 16)
+        Me.lblLAIncomeProof.TabIndex = 64
+        Me.lblLAIncomeProof.Text = "Income Proof"
+        '
+        'cmbLAIncomeProof
+        '
+        Me.cmbLAIncomeProof.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbLAIncomeProof.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmbLAIncomeProof.ItemHeight = 13
+        Me.cmbLAIncomeProof.Items.AddRange(New Object() {"Yes", "No"})
+        Me.cmbLAIncomeProof.Location = New System.Drawing.Point(76, 376)
+        Me.cmbLAIncomeProof.Name = "cmbLAIncomeProof"
+        Me.cmbLAIncomeProof.Size = New System.Drawing.Size(160, 21)
+        Me.cmbLAIncomeProof.TabIndex = 65
+        '
+        'btnDelete
+        '
+        Me.btnDelete.BackColor = System.Drawing.Color.Gray
+        Me.btnDelete.Location = New System.Drawing.Point(4, 406)
+        Me.btnDelete.Name = "btnDelete"
+        Me.btnDelete.Size = New System.Drawing.Size(68, 22)
+        Me.btnDelete.TabIndex = 77
+        Me.btnDelete.Text = "Delete"
+        '
+        'chkLAEBIProofProvided
+        '
+        Me.chkLAEBIProofProvided.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.chkLAEBIProofProvided.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.chkLAEBIProofProvided.Location = New System.Drawing.Point(594, 378)
+        Me.chkLAEBIProofProvided.Name = "chkLAEBIProofProvided"
+        Me.chkLAEBIProofProvided.Size = New System.Drawing.Size(164, 16)
+        Me.chkLAEBIProofProvided.TabIndex = 74
+        Me.chkLAEBIProofProvided.Text = "Signed BI Provided"
+        '
+        'lblLACollectedFirstPremium
+        '
+        Me.lblLACollectedFirstPremium.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.lblLACollectedFirstPremium.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLACollectedFirstPremium.ImageAlign = System.Drawing.ContentAlignment.TopCenter
+        Me.lblLACollectedFirstPremium.Location = New System.Drawing.Point(88, 400)
+        Me.lblLACollectedFirstPremium.Name = "lblLACollectedFirstPremium"
+        Me.lblLACollectedFirstPremium.Size = New System.Drawing.Size(126, 26)
+        Me.lblLACollectedFirstPremium.TabIndex = 70
+        Me.lblLACollectedFirstPremium.Text = "Collected Product First Premium Deposit"
+        '
+        'txtLACollectedFirstPremium
+        '
+        Me.txtLACollectedFirstPremium.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!)
+        Me.txtLACollectedFirstPremium.Location = New System.Drawing.Point(218, 406)
+        Me.txtLACollectedFirstPremium.MaxLength = 10
+        Me.txtLACollectedFirstPremium.Name = "txtLACollectedFirstPremium"
+        Me.txtLACollectedFirstPremium.Size = New System.Drawing.Size(98, 20)
+        Me.txtLACollectedFirstPremium.TabIndex = 71
+        Me.TotalFPD = ""
+        '
+        'lblPayModefpd
+        '
+        Me.lblPayModefpd.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.lblPayModefpd.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblPayModefpd.Location = New System.Drawing.Point(320, 408)
+        Me.lblPayModefpd.Name = "lblPayModefpd"
+        Me.lblPayModefpd.Size = New System.Drawing.Size(166, 14)
+        Me.lblPayModefpd.TabIndex = 72
+        Me.lblPayModefpd.Text = "Mode of First Premium Payment"
+        '
+        'cmbLAPayModeFPD
+        '
+        Me.cmbLAPayModeFPD.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbLAPayModeFPD.Location = New System.Drawing.Point(492, 404)
+        Me.cmbLAPayModeFPD.Name = "cmbLAPayModeFPD"
+        Me.cmbLAPayModeFPD.Size = New System.Drawing.Size(100, 21)
+        Me.cmbLAPayModeFPD.TabIndex = 73
+        '
+        'txtLAApplicationNo
+        '
+        Me.txtLAApplicationNo.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtLAApplicationNo.Location = New System.Drawing.Point(114, 356)
+        Me.txtLAApplicationNo.MaxLength = 15
+        Me.txtLAApplicationNo.Name = "txtLAApplicationNo"
+        Me.txtLAApplicationNo.Size = New System.Drawing.Size(62, 20)
+        Me.txtLAApplicationNo.TabIndex = 59
+        Me.AppNo = ""
+        '
+        'chkLANomProposerAppointee
+        '
+        Me.chkLANomProposerAppointee.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.chkLANomProposerAppointee.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.chkLANomProposerAppointee.Location = New System.Drawing.Point(594, 414)
+        Me.chkLANomProposerAppointee.Name = "chkLANomProposerAppointee"
+        Me.chkLANomProposerAppointee.Size = New System.Drawing.Size(164, 12)
+        Me.chkLANomProposerAppointee.TabIndex = 76
+        Me.chkLANomProposerAppointee.Text = "Nom / Proposer / Appointee"
+        '
+        'chkLAHtWt
+        '
+        Me.chkLAHtWt.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.chkLAHtWt.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.chkLAHtWt.Location = New System.Drawing.Point(594, 396)
+        Me.chkLAHtWt.Name = "chkLAHtWt"
+        Me.chkLAHtWt.Size = New System.Drawing.Size(164, 16)
+        Me.chkLAHtWt.TabIndex = 75
+        Me.chkLAHtWt.Text = "Ht / Wt & Med Qs Answered"
+        '
+        'lblLAMICRCode
+        '
+        Me.lblLAMICRCode.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.lblLAMICRCode.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLAMICRCode.Location = New System.Drawing.Point(238, 382)
+        Me.lblLAMICRCode.Name = "lblLAMICRCode"
+        Me.lblLAMICRCode.Size = New System.Drawing.Size(162, 14)
+        Me.lblLAMICRCode.TabIndex = 66
+        Me.lblLAMICRCode.Text = "MICR Code from ECS Mandate"
+        '
+        'lblLAPinCode
+        '
+        Me.lblLAPinCode.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.lblLAPinCode.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLAPinCode.Location = New System.Drawing.Point(488, 380)
+        Me.lblLAPinCode.Name = "lblLAPinCode"
+        Me.lblLAPinCode.Size = New System.Drawing.Size(52, 16)
+        Me.lblLAPinCode.TabIndex = 68
+        Me.lblLAPinCode.Text = "Pin Code"
+        '
+        'lblLAIdentityProof
+        '
+        Me.lblLAIdentityProof.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.lblLAIdentityProof.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLAIdentityProof.Location = New System.Drawing.Point(460, 354)
+        Me.lblLAIdentityProof.Name = "lblLAIdentityProof"
+        Me.lblLAIdentityProof.Size = New System.Drawing.Size(72, 16)
+        Me.lblLAIdentityProof.TabIndex = 62
+        Me.lblLAIdentityProof.Text = "Identity Proof"
+        '
+        'lblLAAddressProof
+        '
+        Me.lblLAAddressProof.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.lblLAAddressProof.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLAAddressProof.Location = New System.Drawing.Point(176, 354)
+        Me.lblLAAddressProof.Name = "lblLAAddressProof"
+        Me.lblLAAddressProof.Size = New System.Drawing.Size(110, 14)
+        Me.lblLAAddressProof.TabIndex = 60
+        Me.lblLAAddressProof.Text = "Address/Photo Proof"
+        '
+        'lblLAApplicationNo
+        '
+        Me.lblLAApplicationNo.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.lblLAApplicationNo.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLAApplicationNo.Location = New System.Drawing.Point(4, 354)
+        Me.lblLAApplicationNo.Name = "lblLAApplicationNo"
+        Me.lblLAApplicationNo.Size = New System.Drawing.Size(112, 18)
+        Me.lblLAApplicationNo.TabIndex = 58
+        Me.lblLAApplicationNo.Text = "Application Form No."
+        '
+        'lblLAMain
+        '
+        Me.lblLAMain.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.lblLAMain.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLAMain.ForeColor = System.Drawing.Color.Black
+        Me.lblLAMain.Location = New System.Drawing.Point(4, 332)
+        Me.lblLAMain.Name = "lblLAMain"
+        Me.lblLAMain.Size = New System.Drawing.Size(754, 136)
+        Me.lblLAMain.TabIndex = 57
+        Me.lblLAMain.Text = "Please Enter Additional Fields for Login Assistant (To be filled up by Advisors/F" & _
+        "SCs/UMs)"
+        '
+        'ErrorProvider1
+        '
+        Me.ErrorProvider1.ContainerControl = Me
+        '
+        'RetirementIncomeSolutionIV
+        '
+        Me.BackColor = System.Drawing.Color.White
+        Me.Controls.Add(Me.GPLG)
+        Me.Name = "RetirementIncomeSolutionIV"
+        Me.Size = New System.Drawing.Size(764, 480)
+        Me.GPLG.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class

@@ -1,0 +1,55 @@
+Partial Public Class SaveNProtectMass
+    Inherits LAProducts.Product
+
+    Friend WithEvents cmbPODMonthlyPremium As System.Windows.Forms.ComboBox
+    Friend WithEvents txtFRDRiderCoverageAge1 As System.Windows.Forms.TextBox
+    Friend WithEvents chkFRDRider1 As System.Windows.Forms.CheckBox
+    Friend WithEvents txtFRDRiderCoverageTerm1 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRiderSumAssured1 As System.Windows.Forms.TextBox
+    Friend WithEvents cmbPODPCYear As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbPODPCMonth As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbPODPCDay As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbLAPayModeFPD As System.Windows.Forms.ComboBox
+    Friend WithEvents lblPayModefpd As System.Windows.Forms.Label
+    Friend WithEvents txtLACollectedFirstPremium As System.Windows.Forms.TextBox
+    Friend WithEvents lblLACollectedFirstPremium As System.Windows.Forms.Label
+    Friend WithEvents chkLAEBIProofProvided As System.Windows.Forms.CheckBox
+    Friend WithEvents btnDelete As System.Windows.Forms.Button
+    Friend WithEvents cmbLAIncomeProof As System.Windows.Forms.ComboBox
+    Friend WithEvents lblLAIncomeProof As System.Windows.Forms.Label
+    Friend WithEvents txtLAMICRCode As System.Windows.Forms.TextBox
+    Friend WithEvents txtLAPinCode As System.Windows.Forms.TextBox
+    Friend WithEvents cmbLAIdentityProof As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbLAAddressProof As System.Windows.Forms.ComboBox
+    Friend WithEvents txtLAApplicationNo As System.Windows.Forms.TextBox
+    Friend WithEvents chkLANomProposerAppointee As System.Windows.Forms.CheckBox
+    Friend WithEvents chkLAHtWt As System.Windows.Forms.CheckBox
+    Friend WithEvents lblLAMICRCode As System.Windows.Forms.Label
+    Friend WithEvents lblLAPinCode As System.Windows.Forms.Label
+    Friend WithEvents lblLAIdentityProof As System.Windows.Forms.Label
+    Friend WithEvents lblLAAddressProof As System.Windows.Forms.Label
+    Friend WithEvents lblLAApplicationNo As System.Windows.Forms.Label
+    Friend WithEvents lblLAMain As System.Windows.Forms.Label
+    Friend WithEvents lblPODECSCity As System.Windows.Forms.Label
+    Friend WithEvents cmbPODECSCity As System.Windows.Forms.ComboBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txtTotFirstPrem As System.Windows.Forms.TextBox
+    Friend WithEvents txtInterestAmt As System.Windows.Forms.TextBox
+    Friend WithEvents txtSTAndEduCess As System.Windows.Forms.TextBox
+    Friend WithEvents txtPremArrear As System.Windows.Forms.TextBox
+    Friend WithEvents txtEduCess As System.Windows.Forms.TextBox
+    Friend WithEvents txtServiceTax As System.Windows.Forms.TextBox
+    Friend WithEvents txtPremInst As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txtModalPrem As System.Windows.Forms.TextBox
+    Friend WithEvents ChkPan As System.Windows.Forms.CheckBox
+    Friend WithEvents chkFrm60 As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkNRI As System.Windows.Forms.CheckBox
+End Class

@@ -1,0 +1,41 @@
+Partial Public Class SavingSuraksha
+    Inherits LAProducts.Product
+    Friend WithEvents cmbLAAddressProof As System.Windows.Forms.ComboBox
+    Friend WithEvents txtLAApplicationNo As System.Windows.Forms.TextBox
+    Friend WithEvents chkLANomProposerAppointee As System.Windows.Forms.CheckBox
+    Friend WithEvents chkLAHtWt As System.Windows.Forms.CheckBox
+    Friend WithEvents lblLAMICRCode As System.Windows.Forms.Label
+    Friend WithEvents lblLAPinCode As System.Windows.Forms.Label
+    Friend WithEvents lblLAIdentityProof As System.Windows.Forms.Label
+    Friend WithEvents lblLAAddressProof As System.Windows.Forms.Label
+    Friend WithEvents lblLAApplicationNo As System.Windows.Forms.Label
+    Friend WithEvents lblLAMain As System.Windows.Forms.Label
+    Friend WithEvents ChkPan As System.Windows.Forms.CheckBox
+    Friend WithEvents chkFrm60 As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkNRI As System.Windows.Forms.CheckBox
+    Friend WithEvents lblPolicyTerm As System.Windows.Forms.Label
+    Friend WithEvents lblModalPremium As System.Windows.Forms.Label
+    Friend WithEvents txtModalPremium As System.Windows.Forms.TextBox
+    Friend WithEvents lblPremiumPaymentMode As System.Windows.Forms.Label
+    Friend WithEvents cmbPremiumPaymentMode As System.Windows.Forms.ComboBox
+    Friend WithEvents lblPPT As System.Windows.Forms.Label
+    Friend WithEvents txtAnnualizedPremium As System.Windows.Forms.TextBox
+    Friend WithEvents lblAnnualizedPremium As System.Windows.Forms.Label
+    Friend WithEvents txtSumAssured As System.Windows.Forms.TextBox
+    Friend WithEvents lblSumAssured As System.Windows.Forms.Label
+    Friend WithEvents lblPODInfoMain As System.Windows.Forms.Label
+    Friend WithEvents cmbPPO As System.Windows.Forms.ComboBox
+    Friend WithEvents lblPPO As System.Windows.Forms.Label
+    Friend WithEvents lblPrmumPaymntMode As System.Windows.Forms.GroupBox
+    Friend WithEvents cmbPolicyTerm As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbSalesChannel As System.Windows.Forms.ComboBox
+    Friend WithEvents lblSalesChannel As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents cmbSAMult As System.Windows.Forms.ComboBox
+    Friend WithEvents txtTotalFirstPremium As System.Windows.Forms.TextBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents lblPODECSCity As System.Windows.Forms.Label
+    Friend WithEvents cmbPODECSCity As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbPPT As System.Windows.Forms.ComboBox
+    Friend WithEvents txtPPT As System.Windows.Forms.TextBox
+End Class

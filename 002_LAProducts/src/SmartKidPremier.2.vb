@@ -1,0 +1,3 @@
+Partial Public Class SmartKidPremier
+    Inherits LAProducts.Product
+End Class

@@ -1,0 +1,53 @@
+Partial Public Class SmartKidPremier
+    Inherits LAProducts.Product
+
+    Friend WithEvents lblFRDMultiplier As System.Windows.Forms.Label
+    Friend WithEvents btntopup As System.Windows.Forms.Button
+    Friend WithEvents chkFRDRGF As System.Windows.Forms.CheckBox
+    Friend WithEvents btnWithDrawal As System.Windows.Forms.Button
+    Friend WithEvents cmbPODTermOfIllustration As System.Windows.Forms.TextBox
+    Friend WithEvents cmbLAPayModeFPD As System.Windows.Forms.ComboBox
+    Friend WithEvents lblPayModefpd As System.Windows.Forms.Label
+    Friend WithEvents txtLACollectedFirstPremium As System.Windows.Forms.TextBox
+    Friend WithEvents lblLACollectedFirstPremium As System.Windows.Forms.Label
+    Friend WithEvents chkLAEBIProofProvided As System.Windows.Forms.CheckBox
+    Friend WithEvents btnDelete As System.Windows.Forms.Button
+    Friend WithEvents cmbLAIncomeProof As System.Windows.Forms.ComboBox
+    Friend WithEvents lblLAIncomeProof As System.Windows.Forms.Label
+    Friend WithEvents txtLAMICRCode As System.Windows.Forms.TextBox
+    Friend WithEvents txtLAPinCode As System.Windows.Forms.TextBox
+    Friend WithEvents cmbLAIdentityProof As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbLAAddressProof As System.Windows.Forms.ComboBox
+    Friend WithEvents txtLAApplicationNo As System.Windows.Forms.TextBox
+    Friend WithEvents chkLANomProposerAppointee As System.Windows.Forms.CheckBox
+    Friend WithEvents chkLAHtWt As System.Windows.Forms.CheckBox
+    Friend WithEvents lblLAMICRCode As System.Windows.Forms.Label
+    Friend WithEvents lblLAPinCode As System.Windows.Forms.Label
+    Friend WithEvents lblLAIdentityProof As System.Windows.Forms.Label
+    Friend WithEvents lblLAAddressProof As System.Windows.Forms.Label
+    Friend WithEvents lblLAApplicationNo As System.Windows.Forms.Label
+    Friend WithEvents lblLAMain As System.Windows.Forms.Label
+    Friend WithEvents txtFRDRiderTerm2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRiderTerm1 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRiderSA2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDRiderSA1 As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDPreserver As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDProtecter As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDBalance As System.Windows.Forms.TextBox
+    Friend WithEvents txtFRDGrowth As System.Windows.Forms.TextBox
+    Friend WithEvents lblFRDinfo3 As System.Windows.Forms.Label
+    Friend WithEvents lblFRDinfo2 As System.Windows.Forms.Label
+    Friend WithEvents chkFRDRider2 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkFRDRider1 As System.Windows.Forms.CheckBox
+    Friend WithEvents lblFRDPreserver As System.Windows.Forms.Label
+    Friend WithEvents lblFRDProtecter As System.Windows.Forms.Label
+    Friend WithEvents lblFRDBalanced As System.Windows.Forms.Label
+    Friend WithEvents lblFRDGrowth As System.Windows.Forms.Label
+    Friend WithEvents lblFRDinfo1 As System.Windows.Forms.Label
+    Friend WithEvents lblFRDMain As System.Windows.Forms.Label
+    Friend WithEvents btnGenerateEBI As System.Windows.Forms.Button
+    Friend WithEvents btnGenerateQPE As System.Windows.Forms.Button
+    Friend WithEvents txtPODTotalFirstPremium As System.Windows.Forms.TextBox
+    Friend WithEvents lblPODTotalFirstPremium As System.Windows.Forms.Label
+    Friend WithEvents lblPODECSCity As System.Windows.Forms.Label
+End Class

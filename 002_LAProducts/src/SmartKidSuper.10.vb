@@ -1,0 +1,552 @@
+Imports System.Data.OleDb
+
+
+Partial Public Class SmartKidSuper
+    Inherits Product
+
+    ''' <summary>
+    ''' Each row read overwrites the controls and fields, so when several rows match, the last one
+    ''' wins.
+    ''' </summary>
+    Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
+        Dim objconn As New OleDbConnection()
+        Dim objcmd As New OleDbCommand()
+        objconn.ConnectionString = ConnectionString
+        objconn.Open()
+        ' OleDb binds ? placeholders by position, so the parameter name is not used for matching.
+        objcmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
+        objcmd.Parameters.AddWithValue("@APPLICATION_NUMBER", strAppNo)
+        objcmd.Connection = objconn
+        Dim drJade As OleDbDataReader = objcmd.ExecuteReader
+        While drJade.Read
+            ' The payment-mode combo is reset to its first entry on every row. The stored mode
+            ' only decides whether the ECS city controls are shown.
+            cmbPODPaymentMode.SelectedIndex = 0
+            If drJade("MODEOFPAYMENT") = "Monthly-ECS" Then
+                cmbPODECSCity.Visible = True
+                lblPODECSCity.Visible = True
+                cmbPODECSCity.SelectedIndex = GetComboText(CStr(drJade("ECSCITY_UI")), cmbPODECSCity)
+            Else
+                cmbPODECSCity.Visible = False
+                lblPODECSCity.Visible = False
+            End If
+            txtPODModalPremium.Text = drJade("MODALPREMIUM")
+            txtPODAnnualPremium.Text = drJade("ANNUALPREMIUM")
+            txtPODSumAssured.Text = drJade("BASEPLANSUMASSURED")
+            txtPODTotalFirstpremium.Text = drJade("TOTAL_FIRST_PREMIUM")
+            cmbSalesChannel.SelectedIndex = GetComboText(CStr(drJade("SalesChannel")), cmbSalesChannel)
+            AppNo = drJade("APPLICATION_FORM_NO")
+
+            'New Addition
+            cmbLAAddressProof.SelectedIndex = GetComboText(CStr(drJade.Item("ADDRESS_PROOF").ToString), cmbLAAddressProof)
+            cmbLAIdentityProof.SelectedIndex = GetComboText(CStr(drJade.Item("IDENTITY_PROOF").ToString), cmbLAIdentityProof)
+            cmbLAIncomeProof.SelectedIndex = GetComboText(CStr(drJade.Item("INCOME_PROOF").ToString), cmbLAIncomeProof)
+            MicrCode = drJade("MICR_CODE")
+            PinCode = drJade("PIN_CODE")
+            TotalFPD = drJade("COLLECTEDPRODUCTFPD")
+            cmbLAPayModeFPD.SelectedIndex = GetComboText(CStr(drJade.Item("MODEOFPAYMENTFPD")), cmbLAPayModeFPD)
+            ' Only the text "Submitted" sets a flag. Any other stored value clears it.
+            IsSignedBI = IIf(drJade.Item("EBI_PROOF") = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(drJade.Item("HT_WT") = "Submitted", True, False)
+            IsNomPropAppointee = IIf(drJade.Item("NOM_AP") = "Submitted", True, False)
+
+            ' Regular pay is checked first, so its payment term is ignored. For other options, a
+            ' 5-year payment term selects index 1 and any other term selects index 2.
+            If drJade("Premium_Option") = "Regular pay" Then
+                CmbPPo.SelectedIndex = 0
+            ElseIf CDbl(drJade("PAYMENTTERM")) = 5 Then
+                CmbPPo.SelectedIndex = 1
+            Else
+                CmbPPo.SelectedIndex = 2
+            End If
+            cmbTerm.SelectedIndex = GetComboText(CStr(drJade("PRODUCTTERM")), cmbTerm)
+            txtPODAnnualPremium.Text = drJade("ANNUALPREMIUM")
+            cmbSalesChannel.SelectedIndex = GetComboText(CStr(drJade("SalesChannel")), cmbSalesChannel)
+
+            txtFRDGrowth.Text = drJade("MAXIMISER")
+            txtFRDBalance.Text = drJade("BALANCER")
+            txtFRDProtecter.Text = drJade("PROTECTOR")
+            txtFRDPreserver.Text = drJade("PRESERVER")
+            ' A null MULTIPLIER or RICH column is shown as 0.
+            txtFRDMultiplier.Text = IIf(IsDBNull(drJade("MULTIPLIER")), 0, drJade("MULTIPLIER"))
+            txtFRDRICH.Text = IIf(IsDBNull(drJade("RICH")), 0, drJade("RICH"))
+
+            txtFRDRiderSA3.Text = drJade("WOPR_SA")
+            txtFRDRiderTerm3.Text = drJade("WOPR_TERM")
+            AppNo = drJade.Item("APPLICATION_FORM_NO")
+
+            'New Addition
+            cmbLAAddressProof.SelectedIndex = GetComboText(CStr(drJade.Item("ADDRESS_PROOF").ToString), cmbLAAddressProof)
+            cmbLAIdentityProof.SelectedIndex = GetComboText(CStr(drJade.Item("IDENTITY_PROOF").ToString), cmbLAIdentityProof)
+            cmbLAIncomeProof.SelectedIndex = GetComboText(CStr(drJade.Item("INCOME_PROOF").ToString), cmbLAIncomeProof)
+            MicrCode = drJade("MICR_CODE")
+            PinCode = drJade("PIN_CODE")
+            TotalFPD = drJade("COLLECTEDPRODUCTFPD")
+            cmbLAPayModeFPD.SelectedIndex = GetComboText(CStr(drJade.Item("MODEOFPAYMENTFPD")), cmbLAPayModeFPD)
+            IsSignedBI = IIf(drJade.Item("EBI_PROOF") = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(drJade.Item("HT_WT") = "Submitted", True, False)
+            IsNomPropAppointee = IIf(drJade.Item("NOM_AP") = "Submitted", True, False)
+            cmbPortfolio.SelectedIndex = GetComboText(drJade.Item("LSRP_PORTFOLIO").ToString, cmbPortfolio)
+
+            'End New
+
+            '''Addition for form60/61 24072015
+            IsPan = IIf(drJade.Item("PAN").ToString.Trim.ToUpper = "PAN", True, False)
+            IsForm60 = IIf(drJade.Item("PAN").ToString.Trim.ToUpper = "FORM60/61", True, False)
+            IsPanDeclarationNRI = IIf(drJade.Item("PAN").ToString.Trim.ToUpper = "PAN DECLARATION (FOR NRI’S)", True, False)
+            '''end Addition for form60/61 24072015
+
+        End While
+        drJade.Close()
+        objcmd.Dispose()
+        objconn.Close()
+    End Sub
+    ''' <summary>
+    ''' blnSetData is cleared and local details are set before the push, so other products receive
+    ''' this panel's current values.
+    ''' </summary>
+    Private Sub ChangeInLASection()
+        blnSetData = False
+        SetLADetails()
+        objFrmProduct.UpdateLADataINALLPRODUCT()
+    End Sub
+    Private Sub cmbLAAddressProof_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbLAAddressProof.SelectedIndexChanged
+        ChangeInLASection()
+    End Sub
+    Private Sub cmbLAIdentityProof_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbLAIdentityProof.SelectedIndexChanged
+        ChangeInLASection()
+    End Sub
+    Private Sub cmbLAIncomeProof_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbLAIncomeProof.SelectedIndexChanged
+        ChangeInLASection()
+    End Sub
+    Private Sub txtLAMICRCode_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtLAMICRCode.TextChanged
+        ChangeInLASection()
+    End Sub
+    Private Sub txtLAPinCode_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtLAPinCode.TextChanged
+        ChangeInLASection()
+    End Sub
+    Private Sub chkLAEBIProofProvided_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkLAEBIProofProvided.CheckedChanged
+        ChangeInLASection()
+    End Sub
+    Private Sub chkLAHtWt_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkLAHtWt.CheckedChanged
+        ChangeInLASection()
+    End Sub
+    Private Sub chkLANomProposerAppointee_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkLANomProposerAppointee.CheckedChanged
+        ChangeInLASection()
+    End Sub
+    ''' <summary>
+    ''' Shared values are copied in and the controls are locked, so this panel shows them read-only.
+    ''' Setting a combo index to a new value raises its SelectedIndexChanged handler above, which
+    ''' calls ChangeInLASection.
+    ''' </summary>
+    Public Sub UpdateLASection()
+        AppNo = strApplicationNumber
+        txtLAApplicationNo.Enabled = False
+        cmbLAAddressProof.SelectedIndex = intAddressOrPhotoProof
+        cmbLAAddressProof.Enabled = False
+        cmbLAIdentityProof.SelectedIndex = intIdentityProof
+        cmbLAIdentityProof.Enabled = False
+        cmbLAIncomeProof.SelectedIndex = intIncomeProof
+        cmbLAIncomeProof.Enabled = False
+        IsSignedBI = blnEBIProof
+        MicrCode = strMICRCode
+        txtLAMICRCode.Enabled = False
+        PinCode = strPINCode
+        txtLAPinCode.Enabled = False
+        IsHtWtSubmitted = blnHTWT
+        chkLAHtWt.Enabled = False
+        IsNomPropAppointee = blnNominee
+        chkLANomProposerAppointee.Enabled = False
+    End Sub
+    Private Sub CmbPPo_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        If LoadComplete Then
+            If CmbPPo.Text = "Regular pay" Then
+                txtPODPPT.Text = CStr(cmbTerm.SelectedItem)
+            End If
+        End If
+    End Sub
+    ''' <summary>
+    ''' The year combos 1 to 10 are refilled with the years 1 to the selected term. cmbTerm.Text
+    ''' must parse as an integer or Integer.Parse throws.
+    ''' </summary>
+    Private Sub btntopup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btntopup.Click
+        If IsNothing(frmtopup_WB) Then
+            frmtopup_WB = New frmTopUpNew
+            frmtopup_WB.CloseMe = False
+            frmtopup_WB.AnnualPremium = CDbl(txtPODAnnualPremium.Text)
+            frmtopup_WB.PensionProduct = False
+            For i As Integer = 1 To 10 Step 1
+                Dim m_SelectedIndex As Integer
+                If frmtopup_WB.GetRequiredTopUp_YearCombo(i).Items.Count > 0 Then
+                    m_SelectedIndex = frmtopup_WB.GetRequiredTopUp_YearCombo(i).SelectedIndex
+                End If
+
+                frmtopup_WB.GetRequiredTopUp_YearCombo(i).Items.Clear()
+                ' A term of 15 gives the items 1 to 15.
+                For intCount As Integer = 1 To Integer.Parse(cmbTerm.Text) Step 1
+                    frmtopup_WB.GetRequiredTopUp_YearCombo(i).Items.Add(intCount)
+                Next
+                frmtopup_WB.GetRequiredTopUp_YearCombo(i).SelectedIndex = m_SelectedIndex
+            Next
+        End If
+        ' ShowDialog blocks until the top-up form closes, so the flags below reflect what the user
+        ' did there.
+        frmtopup_WB.ShowDialog()
+        ' White marks top-ups as saved and grey marks them as cleared.
+        If CBool(frmtopup_WB.SavedSuccessfully) Then
+            btntopup.BackColor = Color.White
+        End If
+        If CBool(frmtopup_WB.CloseMe) Then
+            frmtopup_WB = Nothing
+            btntopup.BackColor = Color.Gray
+        End If
+        ' The reference is released after every call, so each click builds and fills a new top-up
+        ' form.
+        frmtopup_WB = Nothing
+    End Sub
+    Private Sub cmbPortfolio_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbPortfolio.SelectedIndexChanged
+        If LoadComplete Then
+            setFundGrid()
+        End If
+    End Sub
+    ''' <summary>
+    ''' For a lifecycle portfolio the manual fund fields are hidden and the split is fixed by age
+    ''' band: under 26 is 80/20 growth/protector, then 75/25, 65/35, 55/45, 45/55, and 66 or over is
+    ''' 35/65. Each pair sums to 100, and EbiInput gets the same split as fractions. Any other
+    ''' portfolio shows the fields and zeroes them all, so the user enters a fresh split.
+    ''' </summary>
+    Private Sub setFundGrid()
+        If cmbPortfolio.Text.ToUpper.Contains("LIFECYCLE") Then
+            lblFundAllocation.Visible = False
+            lblFRDGrowth.Visible = False
+            lblFRDMultiplier.Visible = False
+            lblFRDRICH.Visible = False
+            lblFRDPreserver.Visible = False
+            lblFRDProtecter.Visible = False
+            Label14.Visible = False
+            lblFRDBalanced.Visible = False
+            txtFRDBalance.Visible = False
+            lblMaximizeindiaFnd.Visible = False
+            txtFRDGrowth.Visible = False
+            txtFRDMultiplier.Visible = False
+            txtFRDPreserver.Visible = False
+            txtFRDProtecter.Visible = False
+            txtFRDRICH.Visible = False
+            txtMaximiserV.Visible = False
+            txtMaximizeIndiaFund.Visible = False
+
+            ' Age 40 falls in the 36 to 45 band, giving 65/35 on screen and 0.65/0.35 in EbiInput.
+            If Age < 26 Then
+                txtFRDGrowth.Text = 80
+                txtFRDProtecter.Text = 20
+
+                EbiInput.MultiCapGrowthPCT = 0.8
+                EbiInput.IncomePCT = 0.2
+
+            ElseIf Age >= 26 And Age < 36 Then
+
+                txtFRDGrowth.Text = 75
+                txtFRDProtecter.Text = 25
+
+                EbiInput.MultiCapGrowthPCT = 0.75
+                EbiInput.IncomePCT = 0.25
+
+            ElseIf Age >= 36 And Age < 46 Then
+
+                txtFRDGrowth.Text = 65
+                txtFRDProtecter.Text = 35
+
+                EbiInput.MultiCapGrowthPCT = 0.65
+                EbiInput.IncomePCT = 0.35
+
+            ElseIf Age >= 46 And Age < 56 Then
+
+                txtFRDGrowth.Text = 55
+                txtFRDProtecter.Text = 45
+
+                EbiInput.MultiCapGrowthPCT = 0.55
+
+                EbiInput.IncomePCT = 0.45
+
+            ElseIf Age >= 56 And Age < 66 Then
+
+                txtFRDGrowth.Text = 45
+                txtFRDProtecter.Text = 55
+
+                EbiInput.MultiCapGrowthPCT = 0.45
+
+                EbiInput.IncomePCT = 0.55
+
+
+            ElseIf Age >= 66 Then
+
+                txtFRDGrowth.Text = 35
+                txtFRDProtecter.Text = 65
+
+                EbiInput.MultiCapGrowthPCT = 0.35
+                EbiInput.IncomePCT = 0.65
+
+            End If
+            ' Lifecycle uses only growth and protector, so every other fund is forced to 0.
+            txtFRDBalance.Text = 0
+            txtFRDMultiplier.Text = 0
+            txtFRDPreserver.Text = 0
+            txtFRDRICH.Text = 0
+            txtMaximiserV.Text = 0
+            txtMaximizeIndiaFund.Text = 0
+
+        Else
+            lblFundAllocation.Visible = True
+            lblFRDGrowth.Visible = True
+            lblFRDMultiplier.Visible = True
+            lblFRDRICH.Visible = True
+            lblFRDPreserver.Visible = True
+            lblFRDProtecter.Visible = True
+            Label14.Visible = True
+            lblFRDBalanced.Visible = True
+            lblMaximizeindiaFnd.Visible = True
+            txtFRDBalance.Visible = True
+            txtFRDGrowth.Visible = True
+            txtFRDMultiplier.Visible = True
+            txtFRDPreserver.Visible = True
+            txtFRDProtecter.Visible = True
+            txtFRDRICH.Visible = True
+            txtMaximiserV.Visible = True
+            txtMaximizeIndiaFund.Visible = True
+
+            txtFRDBalance.Text = 0
+            txtFRDGrowth.Text = 0
+            txtFRDMultiplier.Text = 0
+            txtFRDPreserver.Text = 0
+            txtFRDProtecter.Text = 0
+            txtFRDRICH.Text = 0
+            txtMaximiserV.Text = 0
+            txtMaximizeIndiaFund.Text = 0
+
+        End If
+
+    End Sub
+    ''' <summary>
+    ''' The min check assigns the result in both of its branches, so it decides the return value.
+    ''' When LoadComplete is False the function returns False.
+    ''' </summary>
+    Function SumAssuredSustability() As Boolean
+        If LoadComplete Then
+            ' An empty sum assured is treated as 0 so that CDbl does not throw.
+            If txtPODSumAssured.Text = "" Then
+                txtPODSumAssured.Text = 0
+            End If
+            calculateSAmultiple()
+
+            setBoundaryValues()
+            If CDbl(txtPODSumAssured.Text) > intMaxSumAssured Then
+                SumAssuredSustability = False
+                MessageBox.Show("Sum Assured should not be greater than " & intMaxSumAssured.ToString, StrProductName)
+                txtPODSumAssured.Text = intMaxSA
+            Else
+                SumAssuredSustability = True
+            End If
+
+            ' A value above the maximum is replaced before this check runs, so this check compares
+            ' against the replaced value.
+            If CDbl(txtPODSumAssured.Text) < intMinSumAssured Then
+                SumAssuredSustability = False
+                MessageBox.Show("Sum Assured should not be less then " & intMinSumAssured.ToString, StrProductName)
+                txtPODSumAssured.Text = intMinSumAssured
+            Else
+                SumAssuredSustability = True
+            End If
+        End If
+    End Function
+    Private Sub txtPODSumAssured_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPODSumAssured.Validated
+        If LoadComplete Then
+            ' Riders are repopulated only when the sum assured passed the checks.
+            If SumAssuredSustability() Then
+                populateRider()
+            End If
+        End If
+    End Sub
+    ''' <summary>
+    ''' onlynumber decides which keys are suppressed, and a handled key never reaches the text box.
+    ''' </summary>
+    Private Sub txtFRDGrowth_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtFRDGrowth.KeyPress, txtFRDProtecter.KeyPress, txtFRDMultiplier.KeyPress, txtFRDPreserver.KeyPress, txtFRDRICH.KeyPress
+        Dim keychar As Integer = Asc(e.KeyChar)
+        e.Handled = onlynumber(keychar)
+    End Sub
+    Private Sub cmbTerm_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbTerm.SelectedIndexChanged
+        If LoadComplete Then
+            setBoundaryValues()
+            PopulateUpfront()
+            populateRider()
+        End If
+    End Sub
+    Private Sub txtLACollectedFirstPremium_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtLACollectedFirstPremium.TextChanged
+        Enable_PAn()
+    End Sub
+    Private Sub cmbLAPayModeFPD_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbLAPayModeFPD.SelectedIndexChanged
+        Enable_PAn()
+    End Sub
+    ''' <summary>
+    ''' PAN options are enabled only when the first-premium pay mode is index 0 and the collected
+    ''' amount is at least 45000. For example, 50000 at index 0 enables them and 44999 does not.
+    ''' Otherwise all three are disabled and cleared. An empty TotalFPD leaves them unchanged.
+    ''' </summary>
+    Sub Enable_PAn()
+        If TotalFPD <> "" Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(CStr(TotalFPD)) >= 45000 Then
+                ChkPan.Enabled = True
+                chkFrm60.Enabled = True
+                ChkNRI.Enabled = True
+            Else
+                ChkPan.Enabled = False
+                chkFrm60.Enabled = False
+                IsPan = False
+                IsForm60 = False
+                IsPanDeclarationNRI = False
+                ChkNRI.Enabled = False
+            End If
+        End If
+    End Sub
+    ''' <summary>
+    ''' PAN, Form 60/61 and NRI declaration exclude each other, so checking one clears the other
+    ''' two.
+    ''' </summary>
+    Private Sub ChkPan_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ChkPan.CheckedChanged
+        If IsPan = True Then
+            IsForm60 = False
+            IsPanDeclarationNRI = False
+        End If
+    End Sub
+    Private Sub chkFrm60_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkFrm60.CheckedChanged
+        If IsForm60 = True Then
+            IsPan = False
+            IsPanDeclarationNRI = False
+        End If
+    End Sub
+    Private Sub chkNRI_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ChkNRI.CheckedChanged
+        If IsPanDeclarationNRI = True Then
+            IsPan = False
+            IsForm60 = False
+        End If
+    End Sub
+    ''' <summary>
+    ''' The order matters: the term list is rebuilt before the boundaries and validation that read
+    ''' it. Premium and riders follow the sum-assured multiple, and the fund grid comes last so the
+    ''' lifecycle split uses the new age.
+    ''' </summary>
+    Public Overrides Sub AgeorPCDChange()
+        If LoadComplete Then
+            If cmbTerm.SelectedIndex > -1 Then
+                Dim abc As Integer = 0
+                abc = CInt(cmbTerm.SelectedItem)
+            End If
+
+            PopulateTerm()
+            setBoundaryValues()
+            ValidateInputData()
+            calculateSAmultiple()
+
+            populatePremiumAmount()
+            populateRider()
+
+            setFundGrid()
+
+        End If
+    End Sub
+    Private Sub cmbRider_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbRider.SelectedIndexChanged
+        If LoadComplete Then
+            ' Choosing Yes shows the income rider controls and resets every rider value to 0, with
+            ' the checkbox unchecked. Choosing No hides them and also zeroes the values, so no
+            ' earlier rider amounts carry over.
+            If cmbRider.Text.ToUpper = "YES" Then
+                chkIncomeRider.Visible = True
+                lblFRDinfo2.Visible = True
+                lblFRDinfo3.Visible = True
+                txtIncomeSArider.Visible = True
+                txtIncomeriderTerm.Visible = True
+                txtFRDRiderSA3.Clear()
+                txtFRDRiderTerm3.Clear()
+                txtIncomeSArider.Clear()
+                txtIncomeriderTerm.Clear()
+                chkIncomeRider.CheckState = CheckState.Unchecked
+                txtFRDRiderSA3.Text = 0
+                txtFRDRiderTerm3.Text = 0
+                txtIncomeSArider.Text = 0
+                txtIncomeriderTerm.Text = 0
+            Else
+                chkAccidentrider.Visible = False
+                chkIncomeRider.Visible = False
+                lblFRDinfo2.Visible = False
+                lblFRDinfo3.Visible = False
+                txtFRDRiderSA3.Visible = False
+                txtFRDRiderTerm3.Visible = False
+                txtIncomeSArider.Visible = False
+                txtIncomeriderTerm.Visible = False
+                txtFRDRiderSA3.Text = 0
+                txtFRDRiderTerm3.Text = 0
+                txtIncomeSArider.Text = 0
+                txtIncomeriderTerm.Text = 0
+
+
+            End If
+        End If
+    End Sub
+    Private Sub cmbPODPaymentMode_SelectedIndexChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbPODPaymentMode.SelectedIndexChanged
+        If LoadComplete Then
+            ' An empty modal premium is set to 0 before recalculation, which reads it as a number.
+            If String.Equals(txtPODModalPremium.Text, String.Empty) Then
+                txtPODModalPremium.Text = 0
+            End If
+            UpDatePremiumAmount()
+        End If
+    End Sub
+    ''' <summary>
+    ''' The boundaries are set before the term list and the SA multiple, because the premium and
+    ''' upfront amounts depend on all three.
+    ''' </summary>
+    Private Sub CmbPPo_SelectedIndexChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmbPPo.SelectedIndexChanged
+
+        If LoadComplete Then
+            setBoundaryValues()
+            PopulateTerm()
+            calculateSAmultiple()
+            populatePremiumAmount()
+            PopulateUpfront()
+        End If
+
+    End Sub
+    Private Sub chkAccidentrider_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkAccidentrider.CheckedChanged
+        If LoadComplete Then
+            populateRider()
+        End If
+    End Sub
+    Private Sub chkIncomeRider_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkIncomeRider.CheckedChanged
+        If LoadComplete Then
+            populateRider()
+        End If
+    End Sub
+    Private Sub cmbPODSAPerc_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbPODSAPerc.SelectedIndexChanged
+        If LoadComplete Then
+            setBoundaryValues()
+            ValidateInputData()
+            populatePremiumAmount()
+        End If
+    End Sub
+    ''' <summary>
+    ''' Errors from PopulateUpfront are shown to the user instead of being passed to the caller.
+    ''' </summary>
+    Sub CalculateSA()
+        If LoadComplete Then
+            Try
+                PopulateUpfront()
+
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
+            End Try
+        End If
+
+    End Sub
+    Private Sub txtPODSumAssured_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPODSumAssured.TextChanged
+
+    End Sub
+End Class

@@ -1,0 +1,3 @@
+Partial Public Class SmartkidNewULRP
+	Inherits LAProducts.Product
+End Class

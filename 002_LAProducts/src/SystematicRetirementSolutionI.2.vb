@@ -1,0 +1,4 @@
+Partial Public Class SystematicRetirementSolutionI
+    Inherits Product
+
+End Class

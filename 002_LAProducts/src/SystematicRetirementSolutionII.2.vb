@@ -1,0 +1,4 @@
+Partial Public Class SystematicRetirementSolutionII
+    Inherits Product
+
+End Class

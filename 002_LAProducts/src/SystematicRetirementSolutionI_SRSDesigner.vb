@@ -1,0 +1,636 @@
+Partial Public Class SystematicRetirementSolutionI
+    Inherits Product
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Me.GPSNP = New System.Windows.Forms.GroupBox
+        Me.Label11 = New System.Windows.Forms.Label
+        Me.txtFundName = New System.Windows.Forms.TextBox
+        Me.Label10 = New System.Windows.Forms.Label
+        Me.cmbFunds = New System.Windows.Forms.ComboBox
+        Me.Label9 = New System.Windows.Forms.Label
+        Me.txtPODSumAssured = New System.Windows.Forms.TextBox
+        Me.txtAnnualIncome = New System.Windows.Forms.TextBox
+        Me.txtPODModalPremium = New System.Windows.Forms.TextBox
+        Me.Label8 = New System.Windows.Forms.Label
+        Me.txtMaxIncome = New System.Windows.Forms.TextBox
+        Me.Label7 = New System.Windows.Forms.Label
+        Me.txtMinIncome = New System.Windows.Forms.TextBox
+        Me.CmbPPT = New System.Windows.Forms.ComboBox
+        Me.Label4 = New System.Windows.Forms.Label
+        Me.CmbTransferMonth = New System.Windows.Forms.ComboBox
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.CmbAtpFund = New System.Windows.Forms.ComboBox
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.chkAnnualincome = New System.Windows.Forms.RadioButton
+        Me.RDModal = New System.Windows.Forms.RadioButton
+        Me.Label15 = New System.Windows.Forms.Label
+        Me.Label3 = New System.Windows.Forms.Label
+        Me.cmbSalesChannel = New System.Windows.Forms.ComboBox
+        Me.Label5 = New System.Windows.Forms.Label
+        Me.ChkPan = New System.Windows.Forms.CheckBox
+        Me.chkFrm60 = New System.Windows.Forms.CheckBox
+        Me.cmbLAPayModeFPD = New System.Windows.Forms.ComboBox
+        Me.lblPayModefpd = New System.Windows.Forms.Label
+        Me.txtLACollectedFirstPremium = New System.Windows.Forms.TextBox
+        Me.lblLACollectedFirstPremium = New System.Windows.Forms.Label
+        Me.chkLAEBIProofProvided = New System.Windows.Forms.CheckBox
+        Me.btnDelete = New System.Windows.Forms.Button
+        Me.cmbLAIncomeProof = New System.Windows.Forms.ComboBox
+        Me.lblLAIncomeProof = New System.Windows.Forms.Label
+        Me.txtLAMICRCode = New System.Windows.Forms.TextBox
+        Me.txtLAPinCode = New System.Windows.Forms.TextBox
+        Me.cmbLAIdentityProof = New System.Windows.Forms.ComboBox
+        Me.cmbLAAddressProof = New System.Windows.Forms.ComboBox
+        Me.txtLAApplicationNo = New System.Windows.Forms.TextBox
+        Me.chkLANomProposerAppointee = New System.Windows.Forms.CheckBox
+        Me.chkLAHtWt = New System.Windows.Forms.CheckBox
+        Me.lblLAMICRCode = New System.Windows.Forms.Label
+        Me.lblLAPinCode = New System.Windows.Forms.Label
+        Me.lblLAIdentityProof = New System.Windows.Forms.Label
+        Me.lblLAAddressProof = New System.Windows.Forms.Label
+        Me.lblLAApplicationNo = New System.Windows.Forms.Label
+        Me.lblLAMain = New System.Windows.Forms.Label
+        Me.btnGenerateEBI = New System.Windows.Forms.Button
+        Me.lblPODInfoMain = New System.Windows.Forms.Label
+        Me.lblInfo = New System.Windows.Forms.Label
+        Me.cmbPODSPYear = New System.Windows.Forms.ComboBox
+        Me.lblPODSpouseDataofBirth = New System.Windows.Forms.Label
+        Me.txtPODSpouseAge = New System.Windows.Forms.TextBox
+        Me.lblSpouseAGe = New System.Windows.Forms.Label
+        Me.lblPODPaymentMode = New System.Windows.Forms.Label
+        Me.txtPODTerm = New System.Windows.Forms.TextBox
+        Me.cmbPODPaymentMode = New System.Windows.Forms.ComboBox
+        Me.cmbPODSPDay = New System.Windows.Forms.ComboBox
+        Me.cmbPODSPMonth = New System.Windows.Forms.ComboBox
+        Me.Label6 = New System.Windows.Forms.Label
+        Me.cmbPlannedAge = New System.Windows.Forms.ComboBox
+        Me.ChkNRI = New System.Windows.Forms.CheckBox
+        Me.GPSNP.SuspendLayout()
+        Me.SuspendLayout()
+
+        Me.GPSNP.BackColor = System.Drawing.Color.White
+        Me.GPSNP.Controls.Add(Me.ChkNRI)
+        Me.GPSNP.Controls.Add(Me.Label11)
+        Me.GPSNP.Controls.Add(Me.txtFundName)
+        Me.GPSNP.Controls.Add(Me.Label10)
+        Me.GPSNP.Controls.Add(Me.cmbFunds)
+        Me.GPSNP.Controls.Add(Me.Label9)
+        Me.GPSNP.Controls.Add(Me.txtPODSumAssured)
+        Me.GPSNP.Controls.Add(Me.txtAnnualIncome)
+        Me.GPSNP.Controls.Add(Me.txtPODModalPremium)
+        Me.GPSNP.Controls.Add(Me.Label8)
+        Me.GPSNP.Controls.Add(Me.txtMaxIncome)
+        Me.GPSNP.Controls.Add(Me.Label7)
+        Me.GPSNP.Controls.Add(Me.txtMinIncome)
+        Me.GPSNP.Controls.Add(Me.CmbPPT)
+        Me.GPSNP.Controls.Add(Me.Label4)
+        Me.GPSNP.Controls.Add(Me.CmbTransferMonth)
+        Me.GPSNP.Controls.Add(Me.Label2)
+        Me.GPSNP.Controls.Add(Me.CmbAtpFund)
+        Me.GPSNP.Controls.Add(Me.Label1)
+        Me.GPSNP.Controls.Add(Me.chkAnnualincome)
+        Me.GPSNP.Controls.Add(Me.RDModal)
+        Me.GPSNP.Controls.Add(Me.Label15)
+        Me.GPSNP.Controls.Add(Me.Label3)
+        Me.GPSNP.Controls.Add(Me.cmbSalesChannel)
+        Me.GPSNP.Controls.Add(Me.Label5)
+        Me.GPSNP.Controls.Add(Me.ChkPan)
+        Me.GPSNP.Controls.Add(Me.chkFrm60)
+        Me.GPSNP.Controls.Add(Me.cmbLAPayModeFPD)
+        Me.GPSNP.Controls.Add(Me.lblPayModefpd)
+        Me.GPSNP.Controls.Add(Me.txtLACollectedFirstPremium)
+        Me.GPSNP.Controls.Add(Me.lblLACollectedFirstPremium)
+        Me.GPSNP.Controls.Add(Me.chkLAEBIProofProvided)
+        Me.GPSNP.Controls.Add(Me.btnDelete)
+        Me.GPSNP.Controls.Add(Me.cmbLAIncomeProof)
+        Me.GPSNP.Controls.Add(Me.lblLAIncomeProof)
+        Me.GPSNP.Controls.Add(Me.txtLAMICRCode)
+        Me.GPSNP.Controls.Add(Me.txtLAPinCode)
+        Me.GPSNP.Controls.Add(Me.cmbLAIdentityProof)
+        Me.GPSNP.Controls.Add(Me.cmbLAAddressProof)
+        Me.GPSNP.Controls.Add(Me.txtLAApplicationNo)
+        Me.GPSNP.Controls.Add(Me.chkLANomProposerAppointee)
+        Me.GPSNP.Controls.Add(Me.chkLAHtWt)
+        Me.GPSNP.Controls.Add(Me.lblLAMICRCode)
+        Me.GPSNP.Controls.Add(Me.lblLAPinCode)
+        Me.GPSNP.Controls.Add(Me.lblLAIdentityProof)
+        Me.GPSNP.Controls.Add(Me.lblLAAddressProof)
+        Me.GPSNP.Controls.Add(Me.lblLAApplicationNo)
+        Me.GPSNP.Controls.Add(Me.lblLAMain)
+        Me.GPSNP.Controls.Add(Me.btnGenerateEBI)
+        Me.GPSNP.Controls.Add(Me.lblPODInfoMain)
+        Me.GPSNP.Controls.Add(Me.lblInfo)
+        Me.GPSNP.Controls.Add(Me.cmbPODSPYear)
+        Me.GPSNP.Controls.Add(Me.lblPODSpouseDataofBirth)
+        Me.GPSNP.Controls.Add(Me.txtPODSpouseAge)
+        Me.GPSNP.Controls.Add(Me.lblSpouseAGe)
+        Me.GPSNP.Controls.Add(Me.lblPODPaymentMode)
+        Me.GPSNP.Controls.Add(Me.txtPODTerm)
+        Me.GPSNP.Controls.Add(Me.cmbPODPaymentMode)
+        Me.GPSNP.Controls.Add(Me.cmbPODSPDay)
+        Me.GPSNP.Controls.Add(Me.cmbPODSPMonth)
+        Me.GPSNP.Controls.Add(Me.Label6)
+        Me.GPSNP.Controls.Add(Me.cmbPlannedAge)
+        Me.GPSNP.Location = New System.Drawing.Point(-2, -4)
+        Me.GPSNP.Name = "GPSNP"
+        Me.GPSNP.Size = New System.Drawing.Size(764, 468)
+        Me.GPSNP.TabIndex = 0
+        Me.GPSNP.TabStop = False
+
+        Me.Label11.Location = New System.Drawing.Point(16, 256)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(148, 20)
+        Me.Label11.TabIndex = 261
+        Me.Label11.Text = "ATP Source Fund"
+
+
+        Me.txtFundName.Enabled = False
+        Me.txtFundName.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtFundName.Location = New System.Drawing.Point(184, 256)
+        Me.txtFundName.MaxLength = 3
+        Me.txtFundName.Name = "txtFundName"
+        Me.txtFundName.Size = New System.Drawing.Size(160, 20)
+        Me.txtFundName.TabIndex = 260
+        Me.txtFundName.Text = ""
+
+
+        Me.Label10.Location = New System.Drawing.Point(16, 232)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(128, 16)
+        Me.Label10.TabIndex = 258
+        Me.Label10.Text = "Select Fund:"
+
+        Me.cmbFunds.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbFunds.Items.AddRange(New Object() {"Income Fund", "Money Market Fund"})
+        Me.cmbFunds.Location = New System.Drawing.Point(184, 232)
+        Me.cmbFunds.Name = "cmbFunds"
+        Me.cmbFunds.Size = New System.Drawing.Size(160, 21)
+        Me.cmbFunds.TabIndex = 259
+
+
+        Me.Label9.Location = New System.Drawing.Point(368, 176)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(148, 20)
+        Me.Label9.TabIndex = 257
+        Me.Label9.Text = "Sum Assured"
+
+        Me.txtPODSumAssured.Location = New System.Drawing.Point(568, 176)
+        Me.txtPODSumAssured.MaxLength = 8
+        Me.txtPODSumAssured.Name = "txtPODSumAssured"
+        Me.txtPODSumAssured.Size = New System.Drawing.Size(160, 20)
+        Me.txtPODSumAssured.TabIndex = 256
+        Me.txtPODSumAssured.Text = "0"
+
+
+        Me.txtAnnualIncome.Location = New System.Drawing.Point(184, 128)
+        Me.txtAnnualIncome.MaxLength = 7
+        Me.txtAnnualIncome.Name = "txtAnnualIncome"
+        Me.txtAnnualIncome.Size = New System.Drawing.Size(160, 20)
+        Me.txtAnnualIncome.TabIndex = 255
+        Me.txtAnnualIncome.Text = "0"
+
+
+        Me.txtPODModalPremium.Location = New System.Drawing.Point(184, 104)
+        Me.txtPODModalPremium.MaxLength = 7
+        Me.txtPODModalPremium.Name = "txtPODModalPremium"
+        Me.txtPODModalPremium.Size = New System.Drawing.Size(160, 20)
+        Me.txtPODModalPremium.TabIndex = 254
+        Me.txtPODModalPremium.Text = "0"
+
+        Me.Label8.Location = New System.Drawing.Point(368, 152)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(176, 20)
+        Me.Label8.TabIndex = 253
+        Me.Label8.Text = "Maximum Annual Income Allowed"
+
+        Me.txtMaxIncome.Location = New System.Drawing.Point(568, 152)
+        Me.txtMaxIncome.MaxLength = 8
+        Me.txtMaxIncome.Name = "txtMaxIncome"
+        Me.txtMaxIncome.ReadOnly = True
+        Me.txtMaxIncome.Size = New System.Drawing.Size(160, 20)
+        Me.txtMaxIncome.TabIndex = 252
+        Me.txtMaxIncome.Text = ""
+
+        Me.Label7.Location = New System.Drawing.Point(368, 128)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(176, 20)
+        Me.Label7.TabIndex = 251
+        Me.Label7.Text = "Minimum Annual Income Allowed"
+
+
+        Me.txtMinIncome.Location = New System.Drawing.Point(568, 128)
+        Me.txtMinIncome.MaxLength = 8
+        Me.txtMinIncome.Name = "txtMinIncome"
+        Me.txtMinIncome.ReadOnly = True
+        Me.txtMinIncome.Size = New System.Drawing.Size(160, 20)
+        Me.txtMinIncome.TabIndex = 250
+        Me.txtMinIncome.Text = ""
+
+
+        Me.CmbPPT.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.CmbPPT.Items.AddRange(New Object() {"5", "10"})
+        Me.CmbPPT.Location = New System.Drawing.Point(568, 104)
+        Me.CmbPPT.Name = "CmbPPT"
+        Me.CmbPPT.Size = New System.Drawing.Size(160, 21)
+        Me.CmbPPT.TabIndex = 249
+
+        Me.Label4.Location = New System.Drawing.Point(16, 184)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(128, 16)
+        Me.Label4.TabIndex = 247
+        Me.Label4.Text = "ATP Transfer Date"
+
+
+        Me.CmbTransferMonth.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.CmbTransferMonth.Items.AddRange(New Object() {"1", "15"})
+        Me.CmbTransferMonth.Location = New System.Drawing.Point(184, 176)
+        Me.CmbTransferMonth.Name = "CmbTransferMonth"
+        Me.CmbTransferMonth.Size = New System.Drawing.Size(160, 21)
+        Me.CmbTransferMonth.TabIndex = 248
+
+
+        Me.Label2.Location = New System.Drawing.Point(16, 160)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(128, 16)
+        Me.Label2.TabIndex = 245
+        Me.Label2.Text = "Target Fund of ATP"
+
+
+        Me.CmbAtpFund.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.CmbAtpFund.Items.AddRange(New Object() {"Bluechip Fund", "Multicapgrowth Fund", "Maximiser V", "Opportunities Fund"})
+        Me.CmbAtpFund.Location = New System.Drawing.Point(184, 152)
+        Me.CmbAtpFund.Name = "CmbAtpFund"
+        Me.CmbAtpFund.Size = New System.Drawing.Size(160, 21)
+        Me.CmbAtpFund.TabIndex = 246
+
+
+        Me.Label1.Location = New System.Drawing.Point(368, 104)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(160, 20)
+        Me.Label1.TabIndex = 244
+        Me.Label1.Text = "Premium Payment Term "
+
+
+        Me.chkAnnualincome.Location = New System.Drawing.Point(16, 128)
+        Me.chkAnnualincome.Name = "chkAnnualincome"
+        Me.chkAnnualincome.Size = New System.Drawing.Size(160, 24)
+        Me.chkAnnualincome.TabIndex = 241
+        Me.chkAnnualincome.Text = "Annual Premium  amount"
+
+
+        Me.RDModal.Location = New System.Drawing.Point(16, 104)
+        Me.RDModal.Name = "RDModal"
+        Me.RDModal.Size = New System.Drawing.Size(160, 24)
+        Me.RDModal.TabIndex = 240
+        Me.RDModal.Text = "Model premium amount"
+
+
+        Me.Label15.BackColor = System.Drawing.Color.White
+        Me.Label15.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label15.Location = New System.Drawing.Point(16, 208)
+        Me.Label15.Name = "Label15"
+        Me.Label15.Size = New System.Drawing.Size(136, 16)
+        Me.Label15.TabIndex = 230
+        Me.Label15.Text = "Fund Allocation"
+
+
+        Me.Label3.Location = New System.Drawing.Point(368, 54)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(148, 20)
+        Me.Label3.TabIndex = 208
+        Me.Label3.Text = "Policy Term "
+
+
+        Me.cmbSalesChannel.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbSalesChannel.Items.AddRange(New Object() {"Proprietary", "Agency", "CA and Brokers"})
+        Me.cmbSalesChannel.Location = New System.Drawing.Point(184, 80)
+        Me.cmbSalesChannel.Name = "cmbSalesChannel"
+        Me.cmbSalesChannel.Size = New System.Drawing.Size(160, 21)
+        Me.cmbSalesChannel.TabIndex = 200
+
+        Me.Label5.BackColor = System.Drawing.Color.White
+        Me.Label5.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label5.Location = New System.Drawing.Point(16, 80)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(80, 20)
+        Me.Label5.TabIndex = 201
+        Me.Label5.Text = "Sales Channel"
+
+
+        Me.ChkPan.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.ChkPan.Enabled = False
+        Me.ChkPan.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ChkPan.Location = New System.Drawing.Point(376, 440)
+        Me.ChkPan.Name = "ChkPan"
+        Me.ChkPan.Size = New System.Drawing.Size(96, 15)
+        Me.ChkPan.TabIndex = 56
+        Me.ChkPan.Text = "PAN"
+
+
+        Me.chkFrm60.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.chkFrm60.Enabled = False
+        Me.chkFrm60.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.chkFrm60.Location = New System.Drawing.Point(496, 440)
+        Me.chkFrm60.Name = "chkFrm60"
+        Me.chkFrm60.Size = New System.Drawing.Size(88, 15)
+        Me.chkFrm60.TabIndex = 57
+        Me.chkFrm60.Text = "FORM60/61"
+
+
+        Me.cmbLAPayModeFPD.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbLAPayModeFPD.Location = New System.Drawing.Point(504, 400)
+        Me.cmbLAPayModeFPD.Name = "cmbLAPayModeFPD"
+        Me.cmbLAPayModeFPD.Size = New System.Drawing.Size(100, 21)
+        Me.cmbLAPayModeFPD.TabIndex = 52
+
+
+        Me.lblPayModefpd.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.lblPayModefpd.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblPayModefpd.Location = New System.Drawing.Point(328, 400)
+        Me.lblPayModefpd.Name = "lblPayModefpd"
+        Me.lblPayModefpd.Size = New System.Drawing.Size(166, 14)
+        Me.lblPayModefpd.TabIndex = 51
+        Me.lblPayModefpd.Text = "Mode of First Premium Payment"
+
+
+        Me.txtLACollectedFirstPremium.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!)
+        Me.txtLACollectedFirstPremium.Location = New System.Drawing.Point(224, 400)
+        Me.txtLACollectedFirstPremium.MaxLength = 10
+        Me.txtLACollectedFirstPremium.Name = "txtLACollectedFirstPremium"
+        Me.txtLACollectedFirstPremium.Size = New System.Drawing.Size(98, 20)
+        Me.txtLACollectedFirstPremium.TabIndex = 50
+        Me.TotalFPD = ""
+
+        Me.lblLACollectedFirstPremium.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.lblLACollectedFirstPremium.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLACollectedFirstPremium.ImageAlign = System.Drawing.ContentAlignment.TopCenter
+        Me.lblLACollectedFirstPremium.Location = New System.Drawing.Point(96, 392)
+        Me.lblLACollectedFirstPremium.Name = "lblLACollectedFirstPremium"
+        Me.lblLACollectedFirstPremium.Size = New System.Drawing.Size(126, 26)
+        Me.lblLACollectedFirstPremium.TabIndex = 49
+        Me.lblLACollectedFirstPremium.Text = "Collected Product First Premium Deposit"
+
+
+        Me.chkLAEBIProofProvided.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.chkLAEBIProofProvided.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.chkLAEBIProofProvided.Location = New System.Drawing.Point(608, 368)
+        Me.chkLAEBIProofProvided.Name = "chkLAEBIProofProvided"
+        Me.chkLAEBIProofProvided.Size = New System.Drawing.Size(164, 16)
+        Me.chkLAEBIProofProvided.TabIndex = 53
+        Me.chkLAEBIProofProvided.Text = "Signed BI Provided"
+
+
+        Me.btnDelete.BackColor = System.Drawing.Color.Gray
+        Me.btnDelete.Location = New System.Drawing.Point(16, 400)
+        Me.btnDelete.Name = "btnDelete"
+        Me.btnDelete.Size = New System.Drawing.Size(68, 22)
+        Me.btnDelete.TabIndex = 56
+        Me.btnDelete.Text = "Delete"
+
+        Me.cmbLAIncomeProof.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbLAIncomeProof.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmbLAIncomeProof.ItemHeight = 13
+        Me.cmbLAIncomeProof.Items.AddRange(New Object() {"Yes", "No"})
+        Me.cmbLAIncomeProof.Location = New System.Drawing.Point(88, 368)
+        Me.cmbLAIncomeProof.Name = "cmbLAIncomeProof"
+        Me.cmbLAIncomeProof.Size = New System.Drawing.Size(160, 21)
+        Me.cmbLAIncomeProof.TabIndex = 44
+
+
+        Me.lblLAIncomeProof.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.lblLAIncomeProof.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLAIncomeProof.Location = New System.Drawing.Point(16, 368)
+        Me.lblLAIncomeProof.Name = "lblLAIncomeProof"
+        Me.lblLAIncomeProof.Size = New System.Drawing.Size(72, 16)
+        Me.lblLAIncomeProof.TabIndex = 43
+        Me.lblLAIncomeProof.Text = "Income Proof"
+
+
+        Me.txtLAMICRCode.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtLAMICRCode.Location = New System.Drawing.Point(416, 376)
+        Me.txtLAMICRCode.MaxLength = 9
+        Me.txtLAMICRCode.Name = "txtLAMICRCode"
+        Me.txtLAMICRCode.Size = New System.Drawing.Size(77, 20)
+        Me.txtLAMICRCode.TabIndex = 46
+        MicrCode = ""
+
+        Me.txtLAPinCode.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtLAPinCode.Location = New System.Drawing.Point(552, 376)
+        Me.txtLAPinCode.MaxLength = 6
+        Me.txtLAPinCode.Name = "txtLAPinCode"
+        Me.txtLAPinCode.Size = New System.Drawing.Size(46, 20)
+        Me.txtLAPinCode.TabIndex = 48
+        PinCode = ""
+
+        Me.cmbLAIdentityProof.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbLAIdentityProof.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmbLAIdentityProof.ItemHeight = 13
+        Me.cmbLAIdentityProof.Items.AddRange(New Object() {"Yes", "No"})
+        Me.cmbLAIdentityProof.Location = New System.Drawing.Point(536, 344)
+        Me.cmbLAIdentityProof.Name = "cmbLAIdentityProof"
+        Me.cmbLAIdentityProof.Size = New System.Drawing.Size(220, 21)
+        Me.cmbLAIdentityProof.TabIndex = 42
+
+        Me.cmbLAAddressProof.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbLAAddressProof.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmbLAAddressProof.ItemHeight = 13
+        Me.cmbLAAddressProof.Items.AddRange(New Object() {"Yes", "No"})
+        Me.cmbLAAddressProof.Location = New System.Drawing.Point(296, 344)
+        Me.cmbLAAddressProof.Name = "cmbLAAddressProof"
+        Me.cmbLAAddressProof.Size = New System.Drawing.Size(170, 21)
+        Me.cmbLAAddressProof.TabIndex = 40
+
+
+        Me.txtLAApplicationNo.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtLAApplicationNo.Location = New System.Drawing.Point(120, 344)
+        Me.txtLAApplicationNo.MaxLength = 15
+        Me.txtLAApplicationNo.Name = "txtLAApplicationNo"
+        Me.txtLAApplicationNo.Size = New System.Drawing.Size(62, 20)
+        Me.txtLAApplicationNo.TabIndex = 38
+        AppNo = ""
+
+        Me.chkLANomProposerAppointee.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.chkLANomProposerAppointee.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.chkLANomProposerAppointee.Location = New System.Drawing.Point(608, 408)
+        Me.chkLANomProposerAppointee.Name = "chkLANomProposerAppointee"
+        Me.chkLANomProposerAppointee.Size = New System.Drawing.Size(164, 12)
+        Me.chkLANomProposerAppointee.TabIndex = 55
+        Me.chkLANomProposerAppointee.Text = "Nom / Proposer / Appointee"
+
+
+        Me.chkLAHtWt.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.chkLAHtWt.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.chkLAHtWt.Location = New System.Drawing.Point(608, 392)
+        Me.chkLAHtWt.Name = "chkLAHtWt"
+        Me.chkLAHtWt.Size = New System.Drawing.Size(164, 16)
+        Me.chkLAHtWt.TabIndex = 54
+        Me.chkLAHtWt.Text = "Ht / Wt & Med Qs Answered"
+
+
+        Me.lblLAMICRCode.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.lblLAMICRCode.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLAMICRCode.Location = New System.Drawing.Point(248, 376)
+        Me.lblLAMICRCode.Name = "lblLAMICRCode"
+        Me.lblLAMICRCode.Size = New System.Drawing.Size(162, 14)
+        Me.lblLAMICRCode.TabIndex = 45
+        Me.lblLAMICRCode.Text = "MICR Code from ECS Mandate"
+
+        Me.lblLAPinCode.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.lblLAPinCode.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLAPinCode.Location = New System.Drawing.Point(496, 376)
+        Me.lblLAPinCode.Name = "lblLAPinCode"
+        Me.lblLAPinCode.Size = New System.Drawing.Size(52, 16)
+        Me.lblLAPinCode.TabIndex = 47
+        Me.lblLAPinCode.Text = "Pin Code"
+
+
+        Me.lblLAIdentityProof.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.lblLAIdentityProof.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLAIdentityProof.Location = New System.Drawing.Point(472, 344)
+        Me.lblLAIdentityProof.Name = "lblLAIdentityProof"
+        Me.lblLAIdentityProof.Size = New System.Drawing.Size(72, 16)
+        Me.lblLAIdentityProof.TabIndex = 41
+        Me.lblLAIdentityProof.Text = "Identity Proof"
+
+
+        Me.lblLAAddressProof.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.lblLAAddressProof.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLAAddressProof.Location = New System.Drawing.Point(184, 344)
+        Me.lblLAAddressProof.Name = "lblLAAddressProof"
+        Me.lblLAAddressProof.Size = New System.Drawing.Size(110, 14)
+        Me.lblLAAddressProof.TabIndex = 39
+        Me.lblLAAddressProof.Text = "Address/Photo Proof"
+
+        Me.lblLAApplicationNo.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.lblLAApplicationNo.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLAApplicationNo.Location = New System.Drawing.Point(16, 344)
+        Me.lblLAApplicationNo.Name = "lblLAApplicationNo"
+        Me.lblLAApplicationNo.Size = New System.Drawing.Size(112, 18)
+        Me.lblLAApplicationNo.TabIndex = 37
+        Me.lblLAApplicationNo.Text = "Application Form No."
+
+        Me.lblLAMain.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.lblLAMain.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblLAMain.ForeColor = System.Drawing.Color.Black
+        Me.lblLAMain.Location = New System.Drawing.Point(16, 328)
+        Me.lblLAMain.Name = "lblLAMain"
+        Me.lblLAMain.Size = New System.Drawing.Size(754, 136)
+        Me.lblLAMain.TabIndex = 36
+        Me.lblLAMain.Text = "Please Enter Additional Fields for Login Assistant (To be filled up by Advisors/F" & _
+        "SCs/UMs)"
+
+        Me.btnGenerateEBI.BackColor = System.Drawing.Color.Gray
+        Me.btnGenerateEBI.Location = New System.Drawing.Point(288, 296)
+        Me.btnGenerateEBI.Name = "btnGenerateEBI"
+        Me.btnGenerateEBI.Size = New System.Drawing.Size(180, 23)
+        Me.btnGenerateEBI.TabIndex = 35
+        Me.btnGenerateEBI.Text = "Generate EBI"
+
+        Me.lblPODInfoMain.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblPODInfoMain.Location = New System.Drawing.Point(6, 31)
+        Me.lblPODInfoMain.Name = "lblPODInfoMain"
+        Me.lblPODInfoMain.Size = New System.Drawing.Size(752, 16)
+        Me.lblPODInfoMain.TabIndex = 1
+        Me.lblPODInfoMain.Text = "Please Enter Product Details"
+
+        Me.lblInfo.Font = New System.Drawing.Font("Arial", 11.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblInfo.Location = New System.Drawing.Point(6, 10)
+        Me.lblInfo.Name = "lblInfo"
+        Me.lblInfo.Size = New System.Drawing.Size(752, 22)
+        Me.lblInfo.TabIndex = 0
+        Me.lblInfo.Text = "OBTERO Prudential Systematic Retirement Solution"
+        Me.lblInfo.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.cmbPODSPYear.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbPODSPYear.Location = New System.Drawing.Point(672, 232)
+        Me.cmbPODSPYear.Name = "cmbPODSPYear"
+        Me.cmbPODSPYear.Size = New System.Drawing.Size(56, 21)
+        Me.cmbPODSPYear.TabIndex = 132
+        Me.lblPODSpouseDataofBirth.Location = New System.Drawing.Point(408, 232)
+        Me.lblPODSpouseDataofBirth.Name = "lblPODSpouseDataofBirth"
+        Me.lblPODSpouseDataofBirth.Size = New System.Drawing.Size(120, 16)
+        Me.lblPODSpouseDataofBirth.TabIndex = 129
+        Me.lblPODSpouseDataofBirth.Text = "Spouse Date of Birth"
+        Me.txtPODSpouseAge.Enabled = False
+        Me.txtPODSpouseAge.Location = New System.Drawing.Point(568, 256)
+        Me.txtPODSpouseAge.Name = "txtPODSpouseAge"
+        Me.txtPODSpouseAge.ReadOnly = True
+        Me.txtPODSpouseAge.Size = New System.Drawing.Size(160, 20)
+        Me.txtPODSpouseAge.TabIndex = 154
+        Me.txtPODSpouseAge.TabStop = False
+        Me.txtPODSpouseAge.Text = "0"
+        Me.lblSpouseAGe.BackColor = System.Drawing.Color.White
+        Me.lblSpouseAGe.Location = New System.Drawing.Point(408, 256)
+        Me.lblSpouseAGe.Name = "lblSpouseAGe"
+        Me.lblSpouseAGe.Size = New System.Drawing.Size(112, 16)
+        Me.lblSpouseAGe.TabIndex = 155
+        Me.lblSpouseAGe.Text = "Spouse Age"
+        Me.lblPODPaymentMode.Location = New System.Drawing.Point(368, 80)
+        Me.lblPODPaymentMode.Name = "lblPODPaymentMode"
+        Me.lblPODPaymentMode.Size = New System.Drawing.Size(128, 20)
+        Me.lblPODPaymentMode.TabIndex = 2
+        Me.lblPODPaymentMode.Text = "Premium Frequency"
+        Me.txtPODTerm.Location = New System.Drawing.Point(568, 54)
+        Me.txtPODTerm.MaxLength = 8
+        Me.txtPODTerm.Name = "txtPODTerm"
+        Me.txtPODTerm.ReadOnly = True
+        Me.txtPODTerm.Size = New System.Drawing.Size(160, 20)
+        Me.txtPODTerm.TabIndex = 124
+        Me.txtPODTerm.Text = ""
+        Me.cmbPODPaymentMode.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbPODPaymentMode.Enabled = False
+        Me.cmbPODPaymentMode.Items.AddRange(New Object() {"Yearly", "Half-Yearly", "Monthly-ECS", "Monthly-Cash/Cheque", "Monthly-CC / PDC / DD"})
+        Me.cmbPODPaymentMode.Location = New System.Drawing.Point(568, 80)
+        Me.cmbPODPaymentMode.Name = "cmbPODPaymentMode"
+        Me.cmbPODPaymentMode.Size = New System.Drawing.Size(160, 21)
+        Me.cmbPODPaymentMode.TabIndex = 3
+        Me.cmbPODSPDay.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbPODSPDay.Items.AddRange(New Object() {"1", "2", "3", "4", "5", "6", "7", "8", "9", "10", "11", "12", "13", "14", "15", "16", "17", "18", "19", "20", "21", "22", "23", "24", "25", "26", "27", "28", "29", "30", "31"})
+        Me.cmbPODSPDay.Location = New System.Drawing.Point(568, 232)
+        Me.cmbPODSPDay.Name = "cmbPODSPDay"
+        Me.cmbPODSPDay.Size = New System.Drawing.Size(48, 21)
+        Me.cmbPODSPDay.TabIndex = 130
+        Me.cmbPODSPMonth.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbPODSPMonth.Items.AddRange(New Object() {"1", "2", "3", "4", "5", "6", "7", "8", "9", "10", "11", "12"})
+        Me.cmbPODSPMonth.Location = New System.Drawing.Point(624, 232)
+        Me.cmbPODSPMonth.Name = "cmbPODSPMonth"
+        Me.cmbPODSPMonth.Size = New System.Drawing.Size(44, 21)
+        Me.cmbPODSPMonth.TabIndex = 131
+
+
+        Me.Label6.Location = New System.Drawing.Point(16, 56)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(128, 16)
+        Me.Label6.TabIndex = 237
+        Me.Label6.Text = "Planned Retirement Age"
+
+
+        Me.cmbPlannedAge.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbPlannedAge.Items.AddRange(New Object() {"7", "10"})
+        Me.cmbPlannedAge.Location = New System.Drawing.Point(184, 54)
+        Me.cmbPlannedAge.Name = "cmbPlannedAge"
+        Me.cmbPlannedAge.Size = New System.Drawing.Size(160, 21)
+        Me.cmbPlannedAge.TabIndex = 238
+
+
+        Me.ChkNRI.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.ChkNRI.Enabled = False
+        Me.ChkNRI.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ChkNRI.Location = New System.Drawing.Point(592, 440)
+        Me.ChkNRI.Name = "ChkNRI"
+        Me.ChkNRI.Size = New System.Drawing.Size(168, 15)
+        Me.ChkNRI.TabIndex = 262
+        Me.ChkNRI.Text = "PAN Declaration (for NRI’s)"
+
+        Me.BackColor = System.Drawing.Color.White
+        Me.Controls.Add(Me.GPSNP)
+        Me.Name = "SystematicRetirementSolutionI"
+        Me.Size = New System.Drawing.Size(764, 480)
+        Me.GPSNP.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class

@@ -1,0 +1,6 @@
+Imports System.Data.Odbc
+
+Partial Public Class iAssure
+    Inherits Product
+
+End Class
