@@ -1,5 +1,4 @@
 Imports LAProducts
-Namespace Global.BrileRio
 ''' <summary>
 ''' Plain holder for illustration inputs and results under the 6% and 10% return scenarios. No
 ''' member validates, rounds or derives anything. Every setter stores exactly what it is given and
@@ -936,4 +935,3 @@ Public Class Ad_EBIInput
 #End Region
 
 End Class
-End Namespace

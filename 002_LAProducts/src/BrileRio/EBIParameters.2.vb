@@ -2,7 +2,6 @@ Option Strict Off
 Option Explicit On
 
 Imports LAProducts
-Namespace Global.BrileRio
 Partial Public Class EBIParameters
 
     Public Enum Scenario
@@ -1021,4 +1020,3 @@ Partial Public Class EBIParameters
     End Function
 
 End Class
-End Namespace

@@ -1,5 +1,4 @@
 Imports LAProducts
-Namespace Global.BrileRio
 Partial Public Class EBIParameters
 
 #Region "Charges"
@@ -927,4 +926,3 @@ Partial Public Class EBIParameters
 #End Region
 
 End Class
-End Namespace

@@ -1,5 +1,4 @@
 Imports LAProducts
-Namespace Global.BrileRio
 Partial Public Class HealthSaver
     Inherits Product
     Dim intSpouseAge, intChild1Age, intChild2Age, intChild3Age As Integer
@@ -345,4 +344,3 @@ Partial Public Class HealthSaver
     End Sub
 
 End Class
-End Namespace

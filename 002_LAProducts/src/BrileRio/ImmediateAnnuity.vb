@@ -1,7 +1,6 @@
 Imports LAProducts
 Imports iTextSharp
 
-Namespace Global.BrileRio
 Partial Public Class ImmediateAnnuity
     Inherits Product
     Private ReadOnly strProductCode As String
@@ -117,4 +116,3 @@ Partial Public Class ImmediateAnnuity
         dt.Tables("products").AcceptChanges()
     End Sub
 End Class
-End Namespace

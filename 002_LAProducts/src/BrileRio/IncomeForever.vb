@@ -7,7 +7,6 @@ Imports iTextSharp.text
 Imports iTextSharp.text.pdf
 
 
-Namespace Global.BrileRio
 Partial Public Class IncomeForever
     Inherits Product
     Private EbiInput As EBIInputParameters
@@ -138,4 +137,3 @@ Partial Public Class IncomeForever
     End Function
 
 End Class
-End Namespace

@@ -6,7 +6,6 @@ Imports iTextSharp.text.html
 Imports System.Windows.Forms.TabPage
 
 
-Namespace Global.BrileRio
 Partial Public Class LifeTimePremier
     Inherits Product
 
@@ -341,4 +340,3 @@ Partial Public Class LifeTimePremier
     Friend WithEvents txtFRDRiderTerm3 As System.Windows.Forms.TextBox
     Friend WithEvents chkFRDRider3 As System.Windows.Forms.CheckBox
 End Class
-End Namespace

@@ -3,7 +3,6 @@ Option Explicit On
 Imports LAProducts
 Imports System.Xml
 
-Namespace Global.BrileRio
 Partial Public Class ForeverIncome
     Inherits Product
 
@@ -657,4 +656,3 @@ Partial Public Class ForeverIncome
 #End Region
 
 End Class
-End Namespace

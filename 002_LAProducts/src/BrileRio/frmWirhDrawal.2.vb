@@ -4,7 +4,6 @@ Imports LAProducts
 Imports CrystalDecisions.Shared
 Imports CrystalDecisions.CrystalReports.Engine
 Imports System.Data.SqlClient
-Namespace Global.BrileRio
 Partial Public Class frmWirhDrawal
 	Inherits System.Windows.Forms.Form
 	
@@ -516,4 +515,3 @@ Partial Public Class frmWirhDrawal
 		End If
 	End Function
 End Class
-End Namespace

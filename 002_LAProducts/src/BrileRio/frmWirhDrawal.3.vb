@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 Imports LAProducts
-Namespace Global.BrileRio
 Partial Public Class frmWirhDrawal
 	Inherits System.Windows.Forms.Form
 
@@ -283,4 +282,3 @@ Partial Public Class frmWirhDrawal
 #End Region
 
 End Class
-End Namespace

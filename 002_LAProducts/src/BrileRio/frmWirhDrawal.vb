@@ -1,5 +1,4 @@
 Imports LAProducts
-Namespace Global.BrileRio
 Partial Class frmWirhDrawal
     Inherits System.Windows.Forms.Form
 
@@ -188,4 +187,3 @@ Partial Class frmWirhDrawal
     End Sub
 
 End Class
-End Namespace

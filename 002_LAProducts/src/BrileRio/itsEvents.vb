@@ -2,7 +2,6 @@ Imports LAProducts
 Imports iTextSharp.text.pdf
 Imports iTextSharp.text
 
-Namespace Global.BrileRio
 Public Class itsEvents
     Inherits PdfPageEventHelper
     Public Overrides Sub OnStartPage(ByVal writer As PdfWriter, ByVal document As Document)
@@ -32,4 +31,3 @@ Public Class itsEvents
 
     End Sub
 End Class
-End Namespace
