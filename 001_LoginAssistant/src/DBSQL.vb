@@ -18,6 +18,9 @@ Public Class DBSQL
     Enum ReturnType
         HasRecords
         DataSet
+        [Boolean] = HasRecords
+        ' frmProduct passes it to LAProducts.DBSQL for a count: that class's single-value type.
+        rtInteger = LAProducts.DBSQL.ReturnType.Scaler
     End Enum
 
     Enum CommandReturnType

@@ -146,9 +146,9 @@ Public Class FrmMain
 
             frmProduct.Tag = "New"
             frmProduct.ProdType = "products"
-            ' LoadProduct gets the display text minus its first 10 characters. This count and the
-            ' prefix added when the list is filled must change together.
-            frmProduct.LoadProduct(cmbProduct.Text.Remove(0, 10), 1, True, "")
+            ' LoadProduct gets the display text minus its first 11 characters, the "OBTERO Pru "
+            ' prefix added when the list is filled. This count and that prefix must change together.
+            frmProduct.LoadProduct(cmbProduct.Text.Remove(0, 11), 1, True, "")
             frmProduct.objfMain = Me
 
             frmProduct.SetDefault()
@@ -295,9 +295,9 @@ Public Class FrmMain
 
             frmProduct.Tag = "New"
             frmProduct.ProdType = "combo"
-            ' The first 17 characters are cut before the name is passed on. This count is tied to
-            ' the prefix added when the combo list is filled.
-            frmProduct.LoadProduct(cmbCombo.Text.Remove(0, 17), 1, True, "")
+            ' The first 18 characters ("OBTERO Prudential ") are cut before the name is passed on.
+            ' This count is tied to the prefix added when the combo list is filled.
+            frmProduct.LoadProduct(cmbCombo.Text.Remove(0, 18), 1, True, "")
             frmProduct.objfMain = Me
             frmProduct.SetDefault()
         Catch ex As Exception

@@ -99,8 +99,9 @@ Partial Public Class frmProduct
         If ActiveForm.ValidateInputData And ViewProduct.ValidateInputData Then
             ActiveForm.EBI_Generate()
             ViewProduct.EBI_Generate()
-            ' Remove(0, 10) drops the first 10 characters and throws if the text is shorter.
-            ActiveForm.GenerateEBIAttachment("", FrmMain.cmbProduct.Text.Remove(0, 10), Filename)
+            ' Remove(0, 11) drops the "OBTERO Pru " prefix of the main window's pick and throws if
+            ' the text is shorter.
+            ActiveForm.GenerateEBIAttachment("", objfMain.cmbProduct.Text.Remove(0, 11), Filename)
         End If
     End Sub
 

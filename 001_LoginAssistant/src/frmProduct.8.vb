@@ -136,6 +136,189 @@ Partial Public Class frmProduct
 
     End Sub
 
+    ''' <summary>
+    ''' Takes a product's name (as the Product table and the saved application rows name it) or the
+    ''' name of a product screen on this form, and returns that product's screen, kept in its field
+    ''' of this form; the screen is made when first asked for. strReportName gets the product's flag
+    ''' in the EBI report and strProductName its name in the Product table. Returns Nothing for any
+    ''' other name (the form's own controls).
+    ''' </summary>
+    Public Function getObject(ByVal strName As String, ByRef strReportName As String, ByRef strProductName As String) As Object
+        Dim objProduct As Product
+        Dim strReport As String = ""
+
+        Select Case strName
+            Case "Ace" : objProduct = ProductScreen(ACE) : strReport = "AC"
+            Case "Premier Wealth" : objProduct = ProductScreen(PW) : strReport = "PW"
+            Case "Life Time Premier" : objProduct = ProductScreen(LTPR) : strReport = "LTPR"
+            Case "PinnacleII", "Pinnacle II" : strName = "PinnacleII" : objProduct = ProductScreen(PINII) : strReport = "PINII"
+            Case "Pinnacle Super" : objProduct = ProductScreen(PINSUP) : strReport = "PINSUP"
+            Case "LifeStage WealthII", "LifeStage Wealth II" : strName = "LifeStage WealthII" : objProduct = ProductScreen(LSWII) : strReport = "LSWII"
+            Case "Life Stage Assure"
+                If LSA Is Nothing OrElse LSA.IsDisposed Then LSA = New LAProducts.LifeStageAssure
+                objProduct = LSA : strReport = "LSA"
+            Case "Life Stage Pension"
+                If LSP Is Nothing OrElse LSP.IsDisposed Then LSP = New LAProducts.LifeStageRPPension
+                objProduct = LSP : strReport = "LSP"
+            Case "Elite Pension II"
+                If EP2 Is Nothing OrElse EP2.IsDisposed Then EP2 = New LAProducts.EllitePension2
+                objProduct = EP2 : strReport = "EP2"
+            Case "LifeLink Super Pension" : objProduct = ProductScreen(LLSP)
+            Case "LifeLink Pension SP" : objProduct = ProductScreen(LLPSP) : strReport = "LLPSP"
+            Case "LifeLink Wealth SP" : objProduct = ProductScreen(LLW) : strReport = "LLW"
+            Case "SmartKid Premier" : objProduct = ProductScreen(SKP) : strReport = "SKP"
+            Case "SmartKid New ULRP" : objProduct = ProductScreen(SKNULRP) : strReport = "SKULRP"
+            Case "SmartKid New ULSP" : objProduct = ProductScreen(SKNULSP) : strReport = "SKULSP"
+            Case "Smart Life" : objProduct = ProductScreen(SKS) : strReport = "SKS"
+            Case "Elite Life II" : objProduct = ProductScreen(Elite_Life) : strReport = "ELII"
+            Case "Elite Wealth II" : objProduct = ProductScreen(EW) : strReport = "EWII"
+            Case "Wealth Builder II" : objProduct = ProductScreen(WB) : strReport = "WBII"
+            Case "Shubh Life" : objProduct = ProductScreen(ShubhLife) : strReport = "ELII"
+            Case "Guaranteed Wealth Protector" : objProduct = ProductScreen(GWP) : strReport = "GWP"
+            Case "Shubh Retirement" : objProduct = ProductScreen(ShubhRetirement) : strReport = "SR"
+            Case "Shubh Retirement SP" : objProduct = ProductScreen(ShubhRetirementSP) : strReport = "SRSP"
+            Case "Shubh Retirement SP1" : objProduct = ProductScreen(ShubhRetirementSP1) : strReport = "SRSP"
+            Case "Easy Retirement RP" : objProduct = ProductScreen(EasyRetirement) : strReport = "ER"
+            Case "Easy Retirement SP" : objProduct = ProductScreen(EasyRetirementSP) : strReport = "ERSP"
+            Case "Protect Plus" : objProduct = ProductScreen(protectplus)
+            Case "Cash Bak" : objProduct = ProductScreen(CB) : strReport = "CB"
+            Case "Cash Advantage" : objProduct = ProductScreen(CashAdvantage) : strReport = "CashAdvantage"
+            Case "Assured Savings Insurance Plan", "Assured Saving Insurance Plan" : strName = "Assured Savings Insurance Plan" : objProduct = ProductScreen(ASIP) : strReport = "ASIP"
+            Case "ForeverLife RP" : objProduct = ProductScreen(FEL) : strReport = "FEL"
+            Case "Immediate Annuity" : objProduct = ProductScreen(IA) : strReport = "IA"
+            Case "LifeGuard" : objProduct = ProductScreen(LG)
+            Case "PureProtect" : objProduct = ProductScreen(PP) : strReport = "PP"
+            Case "Save N Protect" : objProduct = ProductScreen(SNP) : strReport = "SNP"
+            Case "Save N Protect Mass" : objProduct = ProductScreen(SNPM) : strReport = "SNPM"
+            Case "SmartKid Regular Premium" : objProduct = ProductScreen(SKRP) : strReport = "SKRP"
+            Case "iAssure Single Premium" : objProduct = ProductScreen(iAssure) : strReport = "iAssure"
+            Case "Whole Life" : objProduct = ProductScreen(WL) : strReport = "WL"
+            Case "Future Secure" : objProduct = ProductScreen(FS) : strReport = "FS"
+            Case "Guaranteed Savings Insurance Plan", "Guaranteed SIP" : strName = "Guaranteed Savings Insurance Plan" : objProduct = ProductScreen(GSIP) : strReport = "GSIP"
+            Case "Savings Suraksha" : objProduct = ProductScreen(SaS) : strReport = "SS"
+            Case "Anmol Bachat" : objProduct = ProductScreen(AnmolBachat) : strReport = "AB"
+            Case "HomeProtect" : objProduct = ProductScreen(HP) : strReport = "HP"
+            Case "LoanProtect" : objProduct = ProductScreen(LP) : strReport = "LP"
+            Case "iCare II" : objProduct = ProductScreen(icare2) : strReport = "iCareII"
+            Case "iCare II-attachment" : objProduct = ProductScreen(icare2A) : strReport = "iCareII"
+            Case "iProtect" : objProduct = ProductScreen(iProtect) : strReport = "iProtect"
+            Case "Income Plan" : objProduct = ProductScreen(IPLN) : strReport = "IP"
+            Case "Guaranteed Income Plan" : objProduct = ProductScreen(GIPLN) : strReport = "GIP"
+            Case "Diabetes Care", "Diabetes Care Plus" : strName = "Diabetes Care" : objProduct = ProductScreen(DC) : strReport = "DC"
+            Case "Diabetes Assure" : objProduct = ProductScreen(DC_Assure) : strReport = "DC_Assure"
+            Case "Diabetes Care Active" : objProduct = ProductScreen(DC_Active) : strReport = "DC_Active"
+            Case "Hospital Care II" : objProduct = ProductScreen(HC2) : strReport = "HCII"
+            Case "Crisis Cover" : objProduct = ProductScreen(CriC) : strReport = "CRIS"
+            Case "MediAssure" : objProduct = ProductScreen(MA) : strReport = "MA"
+            Case "Health Saver" : objProduct = ProductScreen(HS) : strReport = "HS"
+            Case "Health Saver Future Secure" : objProduct = ProductScreen(HSFS) : strReport = "HSFS"
+            Case "Health Protector"
+                objProduct = ProductScreen(healthprotector)
+                ' The same screen prints under option I or option II of its coverage.
+                strReport = IIf(objProduct.Controls.Find("cmbCoverageOption", True)(0).Text.ToUpper.Contains("OPTION II"), "HPII", "HPI")
+            Case "Retirement Income Solution" : objProduct = ProductScreen(IncomeForever)
+            Case "Retirement Income Solution II" : objProduct = ProductScreen(RetirmentSolutionII)
+            Case "Retirement Income Solution III" : objProduct = ProductScreen(RetirementIncomeSolutionIII)
+            Case "Retirement Income Solution IV" : objProduct = ProductScreen(RetirementIncomeSolutionIV)
+            Case "Retirement Benefit Solution", "Retirement Benefit Solution(II)" : strName = "Retirement Benefit Solution" : objProduct = ProductScreen(RetirementBenefit)
+            Case "Crorepati Solution" : objProduct = ProductScreen(CRP)
+            Case "Systematic Retirement Solution" : objProduct = ProductScreen(SystematicRetirementSolutionI)
+            Case "Systematic Retirement Solution II" : objProduct = ProductScreen(SystematicRetirementSolutionII)
+            Case "Systematic Income Solution" : objProduct = ProductScreen(MultipleWealthBuilder)
+            Case "Tax Free Income Solution" : objProduct = ProductScreen(TaxFreeIncomeSolution)
+            Case "Lakhpati Solution" : objProduct = ProductScreen(GSIPLakhpati)
+            Case "Elite Retirement Solution" : objProduct = ProductScreen(EliteWealthRetirement)
+            Case "Elite Retirement Solution II" : objProduct = ProductScreen(EliteRetirementSolutionII)
+            Case "Shubh Vivah Solution" : objProduct = ProductScreen(ShubhVivahSolution)
+            Case "Premium Guarantee Retirement Solution" : objProduct = ProductScreen(ShubhRetirementSolution)
+            Case "Cash Rich Wealth Solution" : objProduct = ProductScreen(CashRichWealthSolution)
+            Case "Cash Rich Retirement Solution", "Cashrich Retirement Solution" : strName = "Cash Rich Retirement Solution" : objProduct = ProductScreen(CashrichRetirementSolution)
+            Case "Early Cash Solution" : objProduct = ProductScreen(EarlyCashSolution)
+            Case "Young Genius" : objProduct = ProductScreen(YoungGenius)
+            Case "Income Forever Solution" : objProduct = ProductScreen(incomeforever2)
+            Case "Installment Based Savings Solution" : objProduct = ProductScreen(IBS)
+            Case "Money Back Solution" : objProduct = ProductScreen(MoneyBackSolution)
+            Case "Family Income Solution Aggressive" : objProduct = ProductScreen(FamilyIncomeSolutionAggressive)
+            Case "Family Income Solution Moderate" : objProduct = ProductScreen(FamilyIncomeSolutionModerate)
+            Case "Family Income Solution Conservative" : objProduct = ProductScreen(FamilyIncomeSolutionConservative)
+            Case "Family Income Solution II - Aggressive" : objProduct = ProductScreen(FISIIA)
+            Case "Family Income Solution II - Conservative" : objProduct = ProductScreen(FISIIC)
+            Case "Grand Parent Gifting Solution - Aggressive" : objProduct = ProductScreen(GPGSA)
+            Case "Grand Parent Gifting Solution - Moderate" : objProduct = ProductScreen(GPGSM)
+            Case "Grand Parent Gifting Solution - Conservative" : objProduct = ProductScreen(GPGSC)
+            Case Else
+                Return Nothing
+        End Select
+        strReportName = strReport
+        strProductName = strName
+        Return objProduct
+    End Function
+
+    ''' <summary>
+    ''' The product screen kept in a field of this form, made anew when there is none yet or the one
+    ''' there was deleted.
+    ''' </summary>
+    Private Function ProductScreen(Of T As {Product, New})(ByRef ctrlProduct As T) As T
+        If ctrlProduct Is Nothing OrElse ctrlProduct.IsDisposed Then ctrlProduct = New T
+        Return ctrlProduct
+    End Function
+
+    ''' <summary>
+    ''' Puts a product screen on the form: the first under the personal details (with the iCare II
+    ''' choice under it when the form shows one), every further one where the lower group box stood;
+    ''' the lower group box then moves under it. The screen is named after its product, which is how
+    ''' getObject and the screen's own Delete button find it again. The first product sets the
+    ''' personal-detail defaults that SetDefault and the form's load apply; a product added later
+    ''' goes into the product list bookkeeping. Every product but the first gets its Delete button.
+    ''' </summary>
+    Private Sub SetControlsLocation(ByVal ctrlTemp As Object, ByVal strProductName As String, ByVal ProductSeq As Integer, ByVal blnNewData As Boolean, ByVal strAppNo As String)
+        Dim ctrlProduct As Product = CType(ctrlTemp, Product)
+        Dim strTableName As String = strProductName
+        Dim intTop As Integer
+
+        getObject(strProductName, "", strTableName)
+        ctrlProduct.Name = strTableName
+        ctrlProduct.strApplicationNumber_ForLoad = strAppNo
+        ' Only products added to the first one can be deleted; the first one holds the base
+        ' payment mode.
+        ctrlTemp.ShowDeleteButton = (ProductSeq <> 1)
+        If ProductSeq = 1 Then
+            intTop = GPPersonalDetails.Location.Y + GPPersonalDetails.Height
+        Else
+            intTop = GPBelow.Location.Y
+        End If
+        ctrlProduct.Location = New Point(6, intTop)
+        ctrlProduct.TabIndex = intTabIndex
+        intTabIndex += 1
+        Me.Controls.Add(ctrlProduct)
+        intTop += ctrlProduct.Height
+
+        If ProductSeq = 1 Then
+            strFirstProductName = strTableName
+            objFirstProduct = ctrlProduct
+            lblUserControlName.Text = ctrlProduct.Name
+            If isIcareII Then
+                gbIsIcareII.Location = New Point(6, intTop)
+                intTop += gbIsIcareII.Height
+            End If
+            ' Personal details as per the first product: a sample proposer with the first entry of
+            ' each list; an iSolutions combo is one product, so nothing can be added to it.
+            defaultFName = "SAMPLE"
+            defaultLName = ""
+            defaultGender = 0
+            defaultMaritalStatus = 0
+            defaultAgeProof = 0
+            isServiceTaxVisible = True
+            isNriVisible = False
+            isBtnComboVisible = Not ProdType.ToLower.Contains("combo")
+            isBtnAddProdVisible = isBtnComboVisible
+            isCmbProdVisible = isBtnComboVisible
+        ElseIf blnNewData And Not ctrlProduct Is icare2A Then
+            UpdateProductList(strTableName)
+        End If
+        GPBelow.Location = New Point(6, intTop)
+    End Sub
+
     Private Sub LoadDataAgain()
         '**Function: Re-Load, Re-Calculate data in case user comes from Step 4
         Dim i As Integer
@@ -514,6 +697,7 @@ Partial Public Class frmProduct
 
             If ctrlNextCtrl Is Nothing Then
                 amount += 1
+                intSequenceNumber = intSequenceNumber + 1
                 Continue Do
             End If
 
@@ -542,7 +726,6 @@ Partial Public Class frmProduct
         cmd.Parameters.Clear()
 
         ctrlThisCtrl.Dispose()
-        If ctrlNextCtrl IsNot Nothing Then ctrlNextCtrl.Dispose()
 
         cmbProduct.Items.Clear()
         cmbProduct.Text = ""

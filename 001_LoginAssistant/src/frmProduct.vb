@@ -153,7 +153,7 @@ Partial Public Class frmProduct
     ''' Backing store for ProdType. The property setter converts whatever it receives to String
     ''' before storing it here.
     ''' </summary>
-    Private strProdType As String
+    Private strProdType As String = ""
     Private isIcareII As Boolean
 
     Public objfMain As FrmMain

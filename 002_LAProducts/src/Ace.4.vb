@@ -362,14 +362,14 @@ Partial Public Class Ace
             ' Cancel leaves the entered value and returns False.
             intValueToRound = Double.Parse(txtPODSumAssured.Text) Mod 1000
             If intValueToRound > 0 And intValueToRound < 500 Then
-                If MessageBox.Show("Your Sum Assured has been rounded off to Rs. " & Double.Parse(txtPODSumAssured.Text) - intValueToRound & " Click OK to accept or Cancel to modify.", StrProductName, MessageBoxButtons.OKCancel) = Windows.Forms.DialogResult.OK Then
+                If MessageBox.Show("Your Sum Assured has been rounded off to Rs. " & Double.Parse(txtPODSumAssured.Text) - intValueToRound & " Click OK to accept or Cancel to modify.", StrProductName, MessageBoxButtons.OKCancel) = System.Windows.Forms.DialogResult.OK Then
                     txtPODSumAssured.Text = (Double.Parse(txtPODSumAssured.Text) - intValueToRound).ToString
                 Else
                     ValidateBaseSA = False
                     Exit Function
                 End If
             ElseIf intValueToRound >= 500 Then
-                If MessageBox.Show("Your Sum Assured has been rounded off to Rs. " & Double.Parse(txtPODSumAssured.Text) - intValueToRound + 1000 & " Click OK to accept or Cancel to modify.", StrProductName, MessageBoxButtons.OKCancel) = Windows.Forms.DialogResult.OK Then
+                If MessageBox.Show("Your Sum Assured has been rounded off to Rs. " & Double.Parse(txtPODSumAssured.Text) - intValueToRound + 1000 & " Click OK to accept or Cancel to modify.", StrProductName, MessageBoxButtons.OKCancel) = System.Windows.Forms.DialogResult.OK Then
                     txtPODSumAssured.Text = (Double.Parse(txtPODSumAssured.Text) - intValueToRound + 1000).ToString
                 Else
                     ValidateBaseSA = False
@@ -435,13 +435,13 @@ Partial Public Class Ace
             Dim intValueToRound As Integer
             intValueToRound = Double.Parse(txtRider.Text) Mod 1000
             If intValueToRound > 0 And intValueToRound < 500 Then
-                If MessageBox.Show("Sum Assured has been rounded off to Rs. " & Double.Parse(txtRider.Text) - intValueToRound & " Click OK to accept or Cancel to modify.", StrProductName, MessageBoxButtons.OKCancel) = Windows.Forms.DialogResult.OK Then
+                If MessageBox.Show("Sum Assured has been rounded off to Rs. " & Double.Parse(txtRider.Text) - intValueToRound & " Click OK to accept or Cancel to modify.", StrProductName, MessageBoxButtons.OKCancel) = System.Windows.Forms.DialogResult.OK Then
                     ' Cancel keeps the unrounded amount, but the checks below still run on it.
                     ' This differs from the base sum assured, where Cancel ends validation.
                     douTempSa -= intValueToRound
                 End If
             ElseIf intValueToRound >= 500 Then
-                If MessageBox.Show("Sum Assured has been rounded off to Rs. " & Double.Parse(txtRider.Text) - intValueToRound + 1000 & " Click OK to accept or Cancel to modify.", StrProductName, MessageBoxButtons.OKCancel) = Windows.Forms.DialogResult.OK Then
+                If MessageBox.Show("Sum Assured has been rounded off to Rs. " & Double.Parse(txtRider.Text) - intValueToRound + 1000 & " Click OK to accept or Cancel to modify.", StrProductName, MessageBoxButtons.OKCancel) = System.Windows.Forms.DialogResult.OK Then
                     douTempSa = douTempSa - intValueToRound + 1000
                 End If
             End If
@@ -477,13 +477,13 @@ Partial Public Class Ace
             Dim intValueToRound As Integer
             intValueToRound = Double.Parse(txtRider.Text) Mod 1000
             If intValueToRound > 0 And intValueToRound < 500 Then
-                If MessageBox.Show("Sum Assured has been rounded off to Rs. " & Double.Parse(txtRider.Text) - intValueToRound & " Click OK to accept or Cancel to modify.", StrProductName, MessageBoxButtons.OKCancel) = Windows.Forms.DialogResult.OK Then
+                If MessageBox.Show("Sum Assured has been rounded off to Rs. " & Double.Parse(txtRider.Text) - intValueToRound & " Click OK to accept or Cancel to modify.", StrProductName, MessageBoxButtons.OKCancel) = System.Windows.Forms.DialogResult.OK Then
                     ' As for ADBR, Cancel keeps the unrounded amount and the checks below still
                     ' run.
                     douTempSa -= intValueToRound
                 End If
             ElseIf intValueToRound >= 500 Then
-                If MessageBox.Show("Sum Assured has been rounded off to Rs. " & Double.Parse(txtRider.Text) - intValueToRound + 1000 & " Click OK to accept or Cancel to modify.", StrProductName, MessageBoxButtons.OKCancel) = Windows.Forms.DialogResult.OK Then
+                If MessageBox.Show("Sum Assured has been rounded off to Rs. " & Double.Parse(txtRider.Text) - intValueToRound + 1000 & " Click OK to accept or Cancel to modify.", StrProductName, MessageBoxButtons.OKCancel) = System.Windows.Forms.DialogResult.OK Then
                     douTempSa = douTempSa - intValueToRound + 1000
                 End If
             End If

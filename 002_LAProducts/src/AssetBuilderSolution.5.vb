@@ -231,7 +231,7 @@ Partial Public Class AssetBuilderSolution
             IsSignedBI = IIf(dr("EBI_PROOF") = "Submitted", True, False)
             IsHtWtSubmitted = IIf(dr("HT_WT") = "Submitted", True, False)
             IsNomPropAppointee = IIf(dr("NOM_AP") = "Submitted", True, False)
-            cmbPODPaymentMode.SelectedIndex = CInt("")
+            cmbPODPaymentMode.SelectedIndex = Common.GetComboText(dr("MODEOFPAYMENT").ToString, cmbPODPaymentMode)
         Loop
         dr.Close()
         Command.Dispose()
@@ -254,5 +254,48 @@ Partial Public Class AssetBuilderSolution
         InsertApplicantData1(QPEorPQS, 15, 5, 0.0, ModalPrem, StrProductName, "U94", 1)
         InsertApplicantData1(QPEorPQS, 15, 7, x, ModalPrem, StrProductName, "E05", 2)
 
+    End Sub
+
+    ''' <summary>
+    ''' Saves one part of the combo (strProductCode1: U94 unit-linked or E05 traditional) to the
+    ''' QPE or PQS tables. The first part (ProdSeq 1) writes the customer row, and for PQS first
+    ''' clears the form's earlier rows; each part adds its product row, and for PQS the login
+    ''' details that LoadDataonProduct reads back.
+    ''' </summary>
+    Public Sub InsertApplicantData1(ByVal QPEorPQS As String, ByVal term As Integer, ByVal PPterm As Integer, ByVal SA As Double, ByVal Prem As Double, ByVal strProd_name As String, ByVal strProductCode1 As String, Optional ByVal ProdSeq As Integer = 1)
+        ' The QPE rows always use form number "1"; PQS rows use the application number.
+        Dim formNo As String = IIf(QPEorPQS = "QPE", "1", AppNo)
+        Dim con As New OleDbConnection(ConnectionString)
+        con.Open()
+        Try
+            If ProdSeq = 1 Then
+                If QPEorPQS = "PQS" Then
+                    RunInsertSql(con, "Delete from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO = ?", formNo)
+                    RunInsertSql(con, "Delete from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO = ?", formNo)
+                End If
+                RunInsertSql(con, "insert into " & QPEorPQS & "_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values(?,?,?,?,?,?,?,?,?,?,?)", _
+                    formNo, FirstName, LastName, DateOfBirth, Gender, Age, AgeProof, MaritalStatus, IIf(Staff, "Yes", "No"), IIf(NoServiceTax, "Yes", "No"), IIf(Convert.ToBoolean(DistanceMarket), "Yes", "No"))
+            End If
+            Dim productSql As String = "insert into " & QPEorPQS & "_LA_PRODUCT_DETAILS (APPLICATION_FORM_NO,PROD_SEQUENCE,APPLICATION_NUMBER,PRODUCT_CODE,PROD_NAME,MODEOFPAYMENT,BASEPLANSUMASSURED,PRODUCTTERM,PAYMENTTERM,MODALPREMIUM,ANNUALPREMIUM,TOTAL_FIRST_PREMIUM,SALESCHANNEL"
+            Dim values As New List(Of Object)(New Object() {formNo, ProdSeq, formNo, strProductCode1, strProd_name, cmbPODPaymentMode.Text, SA, term, PPterm, Prem, Prem, Prem, cmbSalesChannel.Text})
+            If QPEorPQS = "PQS" Then
+                productSql &= ",ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP,COLLECTEDPRODUCTFPD,MODEOFPAYMENTFPD"
+                values.AddRange(New Object() {AddressPhotoProof, IdentityProof, PinCode, MicrCode, IIf(IsHtWtSubmitted, "Submitted", "Not Submitted"), IncomeProof, IIf(IsSignedBI, "Submitted", "Not Submitted"), IIf(IsNomPropAppointee, "Submitted", "Not Submitted"), TotalFPD, PayModeFPD})
+            End If
+            productSql &= ") values(" & String.Join(",", Enumerable.Repeat("?", values.Count).ToArray()) & ")"
+            RunInsertSql(con, productSql, values.ToArray())
+        Finally
+            con.Close()
+        End Try
+    End Sub
+
+    ''' <summary>Runs one statement on con with its ? markers bound to values in order.</summary>
+    Private Sub RunInsertSql(ByVal con As OleDbConnection, ByVal sql As String, ByVal ParamArray values() As Object)
+        Using cmd As New OleDbCommand(sql, con)
+            For Each value As Object In values
+                cmd.Parameters.AddWithValue("?", If(value, ""))
+            Next
+            cmd.ExecuteNonQuery()
+        End Using
     End Sub
 End Class

@@ -350,7 +350,7 @@ Partial Public Class AssetBuilderSolution
             Dim cb As PdfContentByte = writer.DirectContent
             Dim pageRect As New iTextSharp.text.Rectangle(document.PageSize)
             cb.SetLineWidth(3)
-            pageRect.BackgroundColor = iTextSharp.text.Color.LIGHT_GRAY
+            pageRect.BackgroundColor = iTextSharp.text.BaseColor.LightGray
             ' The border sits 5 units outside the left and top margins, 5 inside the right margin
             ' and on the bottom margin; on a 595-wide page with 36 margins the sides land at 31
             ' and 554.
@@ -358,7 +358,7 @@ Partial Public Class AssetBuilderSolution
             pageRect.Right -= (document.RightMargin + 5)
             pageRect.Top -= (document.TopMargin - 5)
             pageRect.Bottom += document.BottomMargin
-            cb.SetColorStroke(iTextSharp.text.Color.BLACK)
+            cb.SetColorStroke(iTextSharp.text.BaseColor.Black)
             cb.Rectangle(pageRect.Left, pageRect.Bottom, pageRect.Width, pageRect.Height)
             cb.Stroke()
         End Sub

@@ -1,6 +1,7 @@
 Imports System.ComponentModel
 Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.Shared
+Imports LAProducts.dbUtility
 
 ''' <summary>
 ''' Full-screen viewer for one quotation report held in rd. A caller loads a template with one of
@@ -680,7 +681,7 @@ Public Class CRV
         crDiskFileDestinationOptions = New DiskFileDestinationOptions
 
         ' This path and the one passed to frmMail must name the same file.
-        crDiskFileDestinationOptions.DiskFileName = "C:\Program Files\LoginAssistant\" & "exported.pdf"
+        crDiskFileDestinationOptions.DiskFileName = getWorkingFolderPath() & "exported.pdf"
         crExportOptions = rd.ExportOptions
         With crExportOptions
             .DestinationOptions = crDiskFileDestinationOptions
@@ -691,7 +692,7 @@ Public Class CRV
 
 
         ' Now it is Mail Form
-        Dim secondform As New frmMail("C:\Program Files\LoginAssistant\exported.pdf", strProdName)
+        Dim secondform As New frmMail(getWorkingFolderPath() & "exported.pdf", strProdName)
         'showing the code for the Mail form 
         If secondform.ShowDialog = Windows.Forms.DialogResult.Yes Then
             ' The mail form is closed whether or not it returns Yes.

@@ -336,7 +336,7 @@ Partial Public Class CashrichRetirementSolution : Inherits Product
             Dim rectangle As New iTextSharp.text.Rectangle(document.PageSize)
 
             content.SetLineWidth(3) 'Create a new Line width in the PDF
-            rectangle.BackgroundColor = iTextSharp.text.Color.LIGHT_GRAY
+            rectangle.BackgroundColor = iTextSharp.text.BaseColor.LightGray
             ' The left and top edges sit 5 points outside their margins, the right edge 5 points
             ' inside its margin, and the bottom on the margin. For example, a 595-point width with
             ' 36-point margins gives left 31 and right 554.
@@ -344,7 +344,7 @@ Partial Public Class CashrichRetirementSolution : Inherits Product
             rectangle.Right -= document.RightMargin + 5
             rectangle.Top -= document.TopMargin - 5
             rectangle.Bottom += document.BottomMargin
-            content.SetColorStroke(iTextSharp.text.Color.BLACK)
+            content.SetColorStroke(iTextSharp.text.BaseColor.Black)
             ' Only the outline is stroked, 3 points wide.
             content.Rectangle(rectangle.Left, rectangle.Bottom, rectangle.Width, rectangle.Height) 'Rectangle des pages
             content.Stroke()

@@ -11,7 +11,7 @@ Partial Public Class CashrichWealthSolution
     ''' <returns>Annuity amount</returns>
     Public Function calculateAnnuityAmount(ByVal purchasePrice As Double, ByVal scenario As Integer) As Double
 
-        Dim generalInputs = New EBI.EBIParameters
+        Dim generalInputs = New EBIParameters
         Dim interestFactor, factor, annuityRate8, annuityRate4 As Double
         Dim annuityFactor8 As Double
         Dim lowLevel8, firstTierValue8, secondTierValue8, thirdTierValue8 As Double

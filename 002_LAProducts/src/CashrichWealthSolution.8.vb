@@ -23,13 +23,13 @@ Partial Public Class CashrichWealthSolution
             Dim one As New Rectangle(document.PageSize)
 
             cb.SetLineWidth(3F)
-            one.BackgroundColor = iTextSharp.text.Color.LIGHT_GRAY
+            one.BackgroundColor = iTextSharp.text.BaseColor.LightGray
             ' Boxes drawn
             one.Left += (document.LeftMargin - 5)
             one.Right -= (document.RightMargin + 5)
             one.Top -= (document.TopMargin - 5)
             one.Bottom += (document.BottomMargin + 0)
-            cb.SetColorStroke(iTextSharp.text.Color.BLACK)
+            cb.SetColorStroke(iTextSharp.text.BaseColor.Black)
             cb.Rectangle(one.Left, one.Bottom, one.Width, one.Height)
             cb.Stroke()
         End Sub

@@ -9,6 +9,25 @@ Imports System.Text
 
 Module Common
 
+    ' Gender codes: the callers pass Gender - 1 where 0 means male.
+    Public Enum Gender
+        MALE = 1
+        FEMALE = 2
+    End Enum
+
+    ' Payment modes as the number of premiums a year.
+    Public Enum PaymentMode
+        YEARLY = 1
+        HALFYEARLY = 2
+        QUATERLY12 = 12
+    End Enum
+
+    ' Growth scenarios: Low is the 6% scene (scene 1), High the 10% scene (scene 2).
+    Public Enum Scenario
+        High = 0
+        Low = 1
+    End Enum
+
     Public blnSetData As Boolean
     Public strApplicationNumber As String
     Public intAddressOrPhotoProof As Integer

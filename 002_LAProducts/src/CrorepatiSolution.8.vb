@@ -32,7 +32,7 @@ Partial Public Class CrorepatiSolution
         Dim fSmallText1 As Font = FontFactory.GetFont("Verdana", 7, iTextSharp.text.Font.ITALIC)
         Dim fTopic As Font = FontFactory.GetFont("Verdana", 10, iTextSharp.text.Font.BOLD)
         Dim fTopicSUB As Font = FontFactory.GetFont("Verdana", 8, iTextSharp.text.Font.BOLD Or iTextSharp.text.Font.UNDERLINE)
-        Dim fHeading As Font = FontFactory.GetFont("Verdana", 13, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK)
+        Dim fHeading As Font = FontFactory.GetFont("Verdana", 13, iTextSharp.text.Font.BOLD, iTextSharp.text.BaseColor.Black)
         Dim fTableData As Font = FontFactory.GetFont("Verdana", 8, iTextSharp.text.Font.NORMAL)
         Dim fTableData1 As Font = FontFactory.GetFont("Verdana", 7, iTextSharp.text.Font.NORMAL)
         Dim fPHHeading As Font = FontFactory.GetFont("Verdana", 13, iTextSharp.text.Font.BOLD Or iTextSharp.text.Font.UNDERLINE)
@@ -117,7 +117,7 @@ Partial Public Class CrorepatiSolution
                 .Padding = 4.0
                 .HorizontalAlignment = Element.ALIGN_CENTER
                 .VerticalAlignment = Element.ALIGN_TOP
-                .BackgroundColor = Color.LIGHT_GRAY
+                .BackgroundColor = BaseColor.LightGray
                 .Phrase = TextIntro
             End With
             TableCover.AddCell(cell)
@@ -197,7 +197,7 @@ Partial Public Class CrorepatiSolution
             ' 1 is Element.ALIGN_CENTER.
             cell.HorizontalAlignment = 1
             cell.BorderWidth = 0.0F
-            cell.BackgroundColor = Color.LIGHT_GRAY
+            cell.BackgroundColor = BaseColor.LightGray
             table.AddCell(cell)
             table.SpacingBefore = 15.0F
             table.SpacingAfter = 15.0F
@@ -281,10 +281,10 @@ Partial Public Class CrorepatiSolution
             ctModel.SetSimpleColumn(New Phrase(New Chunk("Maturity benefit 1 to be paid ", fTableData1)), StartPositionX + 232, StartPositionY + 30, 560, 36, 5, Element.ALIGN_TOP)
             ctModel.Go()
 
-            ctModel.SetSimpleColumn(New Phrase(New Chunk("after " + strTerm + " years", fTableData1)), StartPositionX + 243, StartPositionY + 24, 560, 36, 5, Rectangle.ALIGN_MIDDLE)
+            ctModel.SetSimpleColumn(New Phrase(New Chunk("after " + strTerm + " years", fTableData1)), StartPositionX + 243, StartPositionY + 24, 560, 36, 5, Element.ALIGN_MIDDLE)
             ctModel.Go()
 
-            ctModel.SetSimpleColumn(New Phrase(New Chunk(dsSNP.Tables("PremiumSummary").Rows(0).Item("Age").ToString + " years", fTableData1)), StartPositionX + 32, StartPositionY + 32, 560, 36, 5, Rectangle.ALIGN_MIDDLE)
+            ctModel.SetSimpleColumn(New Phrase(New Chunk(dsSNP.Tables("PremiumSummary").Rows(0).Item("Age").ToString + " years", fTableData1)), StartPositionX + 32, StartPositionY + 32, 560, 36, 5, Element.ALIGN_MIDDLE)
             ctModel.Go()
 
             ' This uses iYear while it still holds the maturity age computed above.
@@ -596,7 +596,7 @@ Partial Public Class CrorepatiSolution
             cell = New PdfPCell(ph)
             cell.PaddingLeft = 5
             cell.HorizontalAlignment = 1
-            cell.BackgroundColor = Color.LIGHT_GRAY
+            cell.BackgroundColor = BaseColor.LightGray
             table.AddCell(cell)
 
             table.SpacingAfter = 20
@@ -611,43 +611,43 @@ Partial Public Class CrorepatiSolution
             cell = New PdfPCell(New Phrase(New Chunk("Product name", fSmallTextData)))
             cell.PaddingLeft = 5
             cell.HorizontalAlignment = ALIGN_CENTER
-            cell.BackgroundColor = Color.LIGHT_GRAY
+            cell.BackgroundColor = BaseColor.LightGray
             table.AddCell(cell)
 
             cell = New PdfPCell(New Phrase(New Chunk("Policy term", fSmallTextData)))
             cell.PaddingLeft = 5
             cell.HorizontalAlignment = ALIGN_CENTER
-            cell.BackgroundColor = Color.LIGHT_GRAY
+            cell.BackgroundColor = BaseColor.LightGray
             table.AddCell(cell)
 
             cell = New PdfPCell(New Phrase(New Chunk("Premium payment term", fSmallTextData)))
             cell.PaddingLeft = 5
             cell.HorizontalAlignment = ALIGN_CENTER
-            cell.BackgroundColor = Color.LIGHT_GRAY
+            cell.BackgroundColor = BaseColor.LightGray
             table.AddCell(cell)
 
             cell = New PdfPCell(New Phrase(New Chunk("Premium payment mode", fSmallTextData)))
             cell.PaddingLeft = 5
             cell.HorizontalAlignment = ALIGN_CENTER
-            cell.BackgroundColor = Color.LIGHT_GRAY
+            cell.BackgroundColor = BaseColor.LightGray
             table.AddCell(cell)
 
             cell = New PdfPCell(New Phrase(New Chunk("Modal premium", fSmallTextData)))
             cell.PaddingLeft = 5
             cell.HorizontalAlignment = ALIGN_CENTER
-            cell.BackgroundColor = Color.LIGHT_GRAY
+            cell.BackgroundColor = BaseColor.LightGray
             table.AddCell(cell)
 
             cell = New PdfPCell(New Phrase(New Chunk("Annual premium", fSmallTextData)))
             cell.PaddingLeft = 5
             cell.HorizontalAlignment = ALIGN_CENTER
-            cell.BackgroundColor = Color.LIGHT_GRAY
+            cell.BackgroundColor = BaseColor.LightGray
             table.AddCell(cell)
 
             cell = New PdfPCell(New Phrase(New Chunk("Sum Assured", fSmallTextData)))
             cell.PaddingLeft = 5
             cell.HorizontalAlignment = ALIGN_CENTER
-            cell.BackgroundColor = Color.LIGHT_GRAY
+            cell.BackgroundColor = BaseColor.LightGray
             table.AddCell(cell)
 
             cell = New PdfPCell(New Phrase(New Chunk("OBTERO Save n Protect", fSmallTextData)))

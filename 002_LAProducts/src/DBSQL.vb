@@ -75,6 +75,8 @@ Public Class DBSQL
         HasRecords
         DataSet
         Scaler
+        ' Single value (frmProduct's sum of the combo premiums).
+        AgentName = Scaler
     End Enum
     Public Function ExecuteStoredProcedure(ByVal sStoredProcedureName As String, _
     ByVal sParameter() As OleDbParameter, ByVal sReturnType As CommandReturnType) As Object

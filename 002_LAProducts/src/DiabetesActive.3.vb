@@ -179,6 +179,11 @@ Partial Public Class DiabetesActive
         Return (sign * temp) / roundFactor
     End Function
 
+    ''' <summary>Decimals RoundCommon keeps: Round rounds to whole rupees.</summary>
+    Public Enum RoundOffType
+        Round = 0
+    End Enum
+
     Public Overrides Sub PopulateTerm()
 
         cmbPODTermofIllustration.Items.Clear()

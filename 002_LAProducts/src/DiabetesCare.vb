@@ -164,6 +164,11 @@ Partial Public Class DiabetesCare
         End If
     End Sub
 
+    ''' <summary>TabIndex of this screen when it is the LA (login) tab; the LA handlers test it as 1.</summary>
+    Private Enum tabSelectedIndex
+        LA = 1
+    End Enum
+
     Public Sub New()
         MyBase.New()
         InitializeComponent()

@@ -1064,4 +1064,14 @@ Public Class EBIInputParameters
             strPremiumOption = Value
         End Set
     End Property
+    ' Codes written to the SRSP illustration rows: the growth rate of the scenario and
+    ' whether its return is guaranteed.
+    Public Enum IllustrationOption
+        Four = 4
+        Eight = 8
+    End Enum
+    Public Enum ProductType
+        NonGuarenteeReturn = 0
+        Guarenteed = 1
+    End Enum
 End Class

@@ -306,7 +306,7 @@ Partial Public Class EarlyCashSolution : Inherits Product
             ' The width is set before stroking so it applies to the border.
             cb.SetLineWidth(3)
 
-            rectGlobe.BackgroundColor = iTextSharp.text.Color.LIGHT_GRAY
+            rectGlobe.BackgroundColor = iTextSharp.text.BaseColor.LightGray
 
             'Move our box in on both sides according to the 
             'marginds of the document
@@ -324,7 +324,7 @@ Partial Public Class EarlyCashSolution : Inherits Product
                 .Bottom += document.BottomMargin
             End With
 
-            cb.SetColorStroke(iTextSharp.text.Color.BLACK)
+            cb.SetColorStroke(iTextSharp.text.BaseColor.Black)
             cb.Rectangle(rectGlobe.Left, rectGlobe.Bottom, rectGlobe.Width, rectGlobe.Height)
             cb.Stroke()
 

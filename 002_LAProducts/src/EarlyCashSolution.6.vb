@@ -86,5 +86,36 @@ Partial Public Class EarlyCashSolution
         Me.Cursor = Cursors.Default
     End Sub
 
-
+    ''' <summary>
+    ''' Empty illustration tables that EBI_Generate clones and fills: one entry per table, its
+    ''' columns after the colon. Columns hold the values as written (type Object).
+    ''' </summary>
+    Function create_dataSet() As DataSet
+        Dim dsSchema As New DataSet
+        For Each tableDef As String In New String() { _
+            "EBIResponse:FirstName,LastName,DateOfBirth,ChildAge,PremiumPaymentMode,Gender,PPT2,PolicyTerm," & _
+            "MaritalStatus,Age,Staff,AgeProof,Term_2,ErrorCode,ErrorMessage,Term_1,PPT1", _
+            "BenefitDetails:PremiumPaymentTerm,AnnualPremium_1,SumAssured_1,AnnualisedGuaranteedCashBenefit_1," & _
+            "MonthlyGuaranteedCashBenefit_1,GuaranteedMaturityBenefit_1,GuaranteedSurrenderValue_1," & _
+            "Est_acc_reversionary6_1,Est_acc_reversionary10_1,Est_terminal6_1,Est_terminal10_1," & _
+            "Est_death_benefit6_1,Est_death_benefit10_1,Non_Guaranteed_Surrender6_1," & _
+            "Non_Guaranteed_Surrender10_1,TotalGCB_1,Est_acc_rev6_1,Est_acc_rev10_1,Terminal_bonus6_1," & _
+            "Terminal_bonus10_1,ModalPremium_1,ServiceTax_1,ServiceTax2_1,EduCess_1,EduCess2_1," & _
+            "PremiumInstallment_1,PremiumInstallment2_1,EstimatedTotalMaturityBenefit10_1," & _
+            "EstimatedTotalMaturityBenefit6_1,PolicyYear,Age,AnnualPremium_2,SumAssured_2," & _
+            "AnnualisedGuaranteedCashBenefit_2,MonthlyGuaranteedCashBenefit_2," & _
+            "GuaranteedMaturityBenefit_2,GuaranteedSurrenderValue_2,Est_acc_reversionary6_2," & _
+            "Est_acc_reversionary10_2,Est_terminal6_2,Est_terminal10_2,Est_death_benefit6_2," & _
+            "Est_death_benefit10_2,Non_Guaranteed_Surrender6_2,Non_Guaranteed_Surrender10_2,TotalGCB_2," & _
+            "Est_acc_rev6_2,Est_acc_rev10_2,Terminal_bonus6_2,Terminal_bonus10_2,ModalPremium_2," & _
+            "ServiceTax_2,ServiceTax2_2,EduCess_2,EduCess2_2,PremiumInstallment_2,PremiumInstallment2_2," & _
+            "EstimatedTotalMaturityBenefit10_2,EstimatedTotalMaturityBenefit6_2"}
+            Dim parts() As String = tableDef.Split(":"c)
+            Dim tbl As DataTable = dsSchema.Tables.Add(parts(0))
+            For Each colName As String In parts(1).Split(","c)
+                tbl.Columns.Add(colName, GetType(Object))
+            Next
+        Next
+        Return dsSchema
+    End Function
 End Class

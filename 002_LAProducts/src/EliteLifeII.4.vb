@@ -14,7 +14,7 @@ Partial Public Class EliteLifeII
 
     Private Sub EliteLifeII_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         cmbSalesChannel.Items.Clear()
-        If Not B_ICICI_SaleChannel Then
+        If Not B_OBTERO_SaleChannel Then
             cmbSalesChannel.Items.AddRange(New Object() {"Proprietary", "Agency", "CA and Brokers"})
         Else
             cmbSalesChannel.Items.AddRange(New Object() {"ICICI Bank", "Bluechip", "ICICI Securities", "Brokers", "Bajaj Capital"})

@@ -1684,5 +1684,35 @@ Partial Public Class EliteWealthRetirement
         End Try
     End Sub
 
-
+    ''' <summary>
+    ''' Empty illustration tables that EBI_Generate clones and fills: one entry per table, its
+    ''' columns after the colon. Columns hold the values as written (type Object).
+    ''' </summary>
+    Function create_dataSet() As DataSet
+        Dim dsSchema As New DataSet
+        For Each tableDef As String In New String() { _
+            "EBIResponse:FirstName,LastName,DateOfBirth,Gender,MaritalStatus,Age,SpouseAge,Staff,AgeProof", _
+            "ComboInvestmentReturn:PolicyYear,Age,AnnualPremium,DeathBenefit6,DeathBenefit10,DeathBenefit_IA6," & _
+            "DeathBenefit_IA10,FundValue6,FundValue10,ATF6,ATF10,AnnualIncome6,AnnualIncome10", _
+            "InvestmentReturn:Year,Age,AnnualPremium,PremiumAllocationCharge,PolicyAdminCharge,AmountForInvestment,Topup," & _
+            "Commission,MortalityCharge6,ServiceTax6,GuaranteeCharge6,FMC6,FundBeforeFMC6,TotalCharge6," & _
+            "FundValue6,ATF6,SurrenderValue6,DeathBenefit6,MortalityCharge10,ServiceTax10," & _
+            "GuaranteeCharge10,FMC10,FundBeforeFMC10,TotalCharge10,FundValue10,ATF10,SurrenderValue10," & _
+            "DeathBenefit10", _
+            "AnnuityDetails:Age,SpouseAge,ModeOfPayment,AnnuityOption", _
+            "Annuity6:PurchasePrice,ServiceTax,EduCess,ServiceTaxAndEduCess,AnnuityAmount", _
+            "Annuity10:PurchasePrice,ServiceTax,EduCess,ServiceTaxAndEduCess,AnnuityAmount", _
+            "PremiumSummary:ProductType,ProductName,StoryCode,StoryName,ProductCode,ModeOfPayment,AnnualPremium,Term," & _
+            "DeathBenefit,PremiumInstallmentWithTax,TotalFirstPremium,PremiumPaymentTerm,SalesChannel," & _
+            "PortfolioStrategy,Yield6,Yield10,AnnuityScene6,AnnuityScene10,TargetFundATP,ATPTransferDate," & _
+            "ATPAmount", _
+            "Fund:Name,Value"}
+            Dim parts() As String = tableDef.Split(":"c)
+            Dim tbl As DataTable = dsSchema.Tables.Add(parts(0))
+            For Each colName As String In parts(1).Split(","c)
+                tbl.Columns.Add(colName, GetType(Object))
+            Next
+        Next
+        Return dsSchema
+    End Function
 End Class

@@ -84,7 +84,7 @@ Partial Public Class FamilyIncomeSolution2Aggressive
             Dim cb As PdfContentByte = writer.DirectContent
             Dim rect As New iTextSharp.text.Rectangle(document.PageSize)
             cb.SetLineWidth(3)
-            rect.BackgroundColor = iTextSharp.text.Color.LIGHT_GRAY
+            rect.BackgroundColor = iTextSharp.text.BaseColor.LightGray
             ' The frame sits 5 units outside the left, right and top margins, and on the bottom
             ' margin. For example, on a 595-wide page with 36 margins, it runs from 31 to 564.
             rect.Left += document.LeftMargin - 5
@@ -92,7 +92,7 @@ Partial Public Class FamilyIncomeSolution2Aggressive
             rect.Top -= document.TopMargin - 5
 
             rect.Bottom += document.BottomMargin
-            cb.SetColorStroke(iTextSharp.text.Color.BLACK)
+            cb.SetColorStroke(iTextSharp.text.BaseColor.Black)
 
             cb.Rectangle(rect.Left, rect.Bottom, rect.Width, rect.Height)
             cb.Stroke()

@@ -76,8 +76,8 @@ Partial Public Class FamilyIncomeSolution2Aggressive
             ' The final-year fund of each scenario is the amount turned into the survivor annuity.
             _FundValue4_combo = objUlipOutput8(EbiInput.Term - 1).fundAtEnd_Scene2
             _FundValue10_combo = objUlipOutput8(EbiInput.Term - 1).fundAtEnd_Scene1
-            _etiiaAnnuiyIA4 = objAnnuity.calculateAnnuity(_FundValue10_combo, 0, ebiInputIA.PremiumPaymentFrequencyDesc, EbiInput.Term, EbiInput, 4)
-            tiia4 = objAnnuity.calculateAnnuity(_FundValue4_combo, 0, ebiInputIA.PremiumPaymentFrequencyDesc, EbiInput.Term, EbiInput, 4)
+            _etiiaAnnuiyIA4 = objAnnuity.calculateAnnuity(_FundValue10_combo, 0, ebiInputIA.PremiumPaymentFrequencyDesc, EbiInput.Term, EbiInput, 4, 0)
+            tiia4 = objAnnuity.calculateAnnuity(_FundValue4_combo, 0, ebiInputIA.PremiumPaymentFrequencyDesc, EbiInput.Term, EbiInput, 4, 0)
             ' The death-benefit annuities are priced at age 45. Age and date of birth are set on
             ' the object returned by Copy, not on EbiInput.
             objTradEbiInput7 = EbiInput.Copy()
@@ -87,8 +87,8 @@ Partial Public Class FamilyIncomeSolution2Aggressive
             ' and the outer handler only shows the message.
             DeathBeniftITRBG = objUlipOutput8(2).deathBenefit_Scene2
             deathBenefitITRBG = objUlipOutput8(2).deathBenefit_Scene1
-            _etiiaAnnuiyIA8 = objAnnuity.calculateAnnuity(deathBenefitITRBG, 0, ebiInputIA.PremiumPaymentFrequencyDesc, 0, objTradEbiInput7, 1)
-            tiia8 = objAnnuity.calculateAnnuity(DeathBeniftITRBG, 0, ebiInputIA.PremiumPaymentFrequencyDesc, 0, objTradEbiInput7, 1)
+            _etiiaAnnuiyIA8 = objAnnuity.calculateAnnuity(deathBenefitITRBG, 0, ebiInputIA.PremiumPaymentFrequencyDesc, 0, objTradEbiInput7, 1, 0)
+            tiia8 = objAnnuity.calculateAnnuity(DeathBeniftITRBG, 0, ebiInputIA.PremiumPaymentFrequencyDesc, 0, objTradEbiInput7, 1, 0)
 
             ' These copies fix the tag numbering used in the illustration. Tags ending in 8 carry
             ' Scene1 results and tags ending in 4 carry Scene2 results, whatever the names of the

@@ -37,7 +37,7 @@ Partial Public Class FamilyIncomeSolution2Conservative
             Dim rectangle As iTextSharp.text.Rectangle = New iTextSharp.text.Rectangle(document.PageSize)
 
             direct.SetLineWidth(3)
-            rectangle.BackgroundColor = iTextSharp.text.Color.LIGHT_GRAY
+            rectangle.BackgroundColor = iTextSharp.text.BaseColor.LightGray
             ' The border sits 5 points outside the left and top margins, 5 points inside the right
             ' margin and on the bottom margin; e.g. a 595-point page with 36-point margins gives
             ' left 31 and right 554.
@@ -45,7 +45,7 @@ Partial Public Class FamilyIncomeSolution2Conservative
             rectangle.Right = rectangle.Right - (document.RightMargin + 5)
             rectangle.Top = rectangle.Top - (document.TopMargin - 5)
             rectangle.Bottom = rectangle.Bottom + document.BottomMargin
-            direct.SetColorStroke(iTextSharp.text.Color.BLACK)
+            direct.SetColorStroke(iTextSharp.text.BaseColor.Black)
             direct.Rectangle(rectangle.Left, rectangle.Bottom, rectangle.Width, rectangle.Height)
             direct.Stroke()
 

@@ -61,14 +61,14 @@ Partial Public Class FamilyIncomeSolutionAggressive
             Dim rect As New Rectangle(document.PageSize)
             ' The page border is 3 points wide.
             cb.SetLineWidth(3)
-            rect.BackgroundColor = iTextSharp.text.Color.LIGHT_GRAY
+            rect.BackgroundColor = iTextSharp.text.BaseColor.LightGray
             ' The border is drawn on every page, inset from the page edge according to the
             ' document margins.
             rect.Left += document.LeftMargin - 5
             rect.Right -= document.RightMargin + 5
             rect.Top -= document.TopMargin - 5
             rect.Bottom += document.BottomMargin
-            cb.SetColorStroke(iTextSharp.text.Color.BLACK)
+            cb.SetColorStroke(iTextSharp.text.BaseColor.Black)
             cb.Rectangle(rect.Left, rect.Bottom, rect.Width, rect.Height)
             cb.Stroke()
         End Sub

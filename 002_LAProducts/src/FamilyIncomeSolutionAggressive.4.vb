@@ -57,6 +57,74 @@ Partial Public Class FamilyIncomeSolutionAggressive
         nCon.Close()
     End Sub
 
+    ''' <summary>
+    ''' Saves the applicant and this product to the QPE (quotation) or PQS (application) tables and
+    ''' the rules-engine decisions, read from dsQPE for QPE and from strFilePath for PQS.
+    ''' </summary>
+    Public Overrides Sub InsertApplicantData(ByVal QPEorPQS As String, Optional ByVal ProdSeq As Integer = 1)
+        Dim strFormNo As String = IIf(QPEorPQS = "PQS", AppNo, "1")
+        Dim strECSCity As String = IIf(cmbPaymentMode.Text = "Monthly-ECS", cmbPODECSCity.Text, "")
+        If QPEorPQS = "PQS" And ProdSeq = 1 Then
+            ExecuteParamSql("Delete from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO=?", AppNo)
+            ExecuteParamSql("Delete from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO=?", AppNo)
+            ExecuteParamSql("Delete from PQS_BRE_DETAILS where [APPLICATION_NO]=?", "CM" & AppNo & "AP0101")
+        End If
+        If QPEorPQS = "QPE" Or ProdSeq = 1 Then
+            ExecuteParamSql("insert into " & QPEorPQS & "_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values(?,?,?,?,?,?,?,?,?,?)", _
+                            strFormNo, Date.Today, FirstName, LastName, DateOfBirth, Gender, Age, AgeProof, MaritalStatus, IIf(Staff, "Yes", "No"))
+        End If
+        ExecuteParamSql("insert into " & QPEorPQS & "_LA_PRODUCT_DETAILS (APPLICATION_FORM_NO,T_ADBR_PREMIUM,T_ABR_PREMIUM,T_CIR_PREMIUM,LSRP_PORTFOLIO,PROD_SEQUENCE,APPLICATION_NUMBER,PRODUCT_CODE,PROD_NAME,MODEOFPAYMENT,TOTAL_FIRST_PREMIUM,ANNUALPREMIUM,MODALPREMIUM,MAXIMISER,BALANCER,PROTECTOR,PRESERVER,MULTIPLIER,RICH,FLEXIBAL,PAYMENTTERM,PRODUCTTERM,BASEPLANSUMASSURED,SalesChannel,ECSCITY_UI,ECSCITY_NAME) values(?,0,0,0,'Fixed',?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)", _
+                        strFormNo, ProdSeq, IIf(QPEorPQS = "PQS", AppNo, "APP1"), strProductCode, StrProductName, cmbPaymentMode.Text, Val(txtModalPremium.Text), Val(txtAnnualPremium.Text), Val(txtModalPremium.Text), _
+                        EbiInput.MultiCapGrowthPCT, EbiInput.MultiCapBalPCT, EbiInput.IncomePCT, EbiInput.MoneyMarketPCT, EbiInput.BluechipPCT, EbiInput.OpportunityPCT, EbiInput.MaximizerPCT, _
+                        EbiInput.PremiumPaymentTerm, EbiInput.Term, dblProduct1SumAssured + dblProduct2SumAssured, cmbSalesChannel.Text, strECSCity, strECSCity)
+
+        Dim dsDecision As New DataSet
+        If QPEorPQS = "QPE" Then
+            dsDecision = dsQPE
+        Else
+            dsDecision.ReadXml(strFilePath)
+            Dim strPAN As String = ""
+            If IsPan Then
+                strPAN = ChkPan.Text
+            ElseIf IsForm60 Then
+                strPAN = chkFrm60.Text
+            ElseIf IsPanDeclarationNRI Then
+                strPAN = ChkNRI.Text
+            End If
+            Dim drApp As DataRow = dsDecision.Tables("finalApplicationDecision").Rows(0)
+            Dim drProd As DataRow = dsDecision.Tables("finalProductDecision").Rows(ProdSeq - 1)
+            ExecuteParamSql("Update PQS_LA_PRODUCT_DETAILS set state=1,ADDRESS_PROOF=?,IDENTITY_PROOF=?,PIN_CODE=?,MICR_CODE=?,HT_WT=?,INCOME_PROOF=?,EBI_PROOF=?,NOM_AP=?,COLLECTEDPRODUCTFPD=?,MODEOFPAYMENTFPD=?,Pan=?,RuleName=?,Decision=?,Comment=?,Requirement=?,APPLICATION_NUMBER=? where APPLICATION_FORM_NO=? and PROD_SEQUENCE=?", _
+                            AddressPhotoProof, IdentityProof, PinCode, MicrCode, IIf(IsHtWtSubmitted, "Submitted", "Not Submitted"), IncomeProof, IIf(IsSignedBI, "Submitted", "Not Submitted"), IIf(IsNomPropAppointee, "Submitted", "Not Submitted"), TotalFPD, PayModeFPD, _
+                            strPAN, drProd("ruleName"), drProd("decision"), drProd("comment"), drProd("requirement"), dsDecision.Tables("products").Rows(ProdSeq - 1)("applicationNumber"), AppNo, ProdSeq)
+            ExecuteParamSql("Update PQS_LA_CUSTOMER_DETAILS set RuleName=?,Decision=?,Comment=?,Requirement=? where APPLICATION_FORM_NO=?", _
+                            drApp("ruleName"), drApp("decision"), drApp("comment"), drApp("requirement"), AppNo)
+            Dim strApplicationNumber As String = dsDecision.Tables("products").Rows(ProdSeq - 1)("applicationNumber")
+            For Each drRule As DataRow In dsDecision.Tables("ruleDecisions").Rows
+                If drRule("products_Id") = ProdSeq - 1 Then
+                    ExecuteParamSql("Insert into PQS_BRE_DETAILS Values (?,?,?,?,?)", strApplicationNumber, drRule("ruleName"), drRule("decision"), drRule("comment"), drRule("requirement"))
+                End If
+            Next
+            ExecuteParamSql("Insert into PQS_BRE_DETAILS Values (?,'','ACCEPTED','Total First Premium',?)", strApplicationNumber, dsDecision.Tables("products").Rows(ProdSeq - 1)("productFPD"))
+        End If
+        SetSummaryFPD(dsDecision.Tables("products").Rows(ProdSeq - 1)("productFPD"), AppNo)
+        dsDecision.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' Runs one statement whose ? marks take the given values in order.
+    ''' </summary>
+    Private Sub ExecuteParamSql(ByVal strSql As String, ByVal ParamArray values() As Object)
+        Using nCon As New OleDbConnection(ConnectionString)
+            nCon.Open()
+            Using nCmd As New OleDbCommand(strSql, nCon)
+                For i As Integer = 0 To values.Length - 1
+                    nCmd.Parameters.AddWithValue("@p" & i, values(i))
+                Next
+                nCmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
     'Function to Calculate Premium for Combo Products
     Public Sub CalculateComboPremium()
 

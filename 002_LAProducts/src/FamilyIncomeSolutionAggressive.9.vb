@@ -360,6 +360,10 @@ Partial Public Class FamilyIncomeSolutionAggressive
     Private Sub cmbLAPayModeFPD_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbLAPayModeFPD.SelectedIndexChanged
         Enable_PAn()
     End Sub
+    ' Index of the first-premium pay mode in cmbLAPayModeFPD (Cheque, Cash, Demand Draft, ...).
+    Private Enum Payment_Mode
+        By_Cheque = 0
+    End Enum
     ''' <summary>
     ''' An empty TotalFPD leaves the declaration boxes as they are. Otherwise a cheque payment of
     ''' 45000 or more enables them; for example, 44999.99 does not. Disabling also clears all three

@@ -19,8 +19,8 @@ Partial Public Class FamilyIncomeSolutionConservative
     ''' </summary>
     Function create_dataSet(ByVal str As StringBuilder) As DataSet
         Dim ds As New DataSet
-        Dim xmlreader As Xml.XmlTextReader
-        xmlreader = New Xml.XmlTextReader(New System.IO.StringReader(str.ToString().Trim()))
+        Dim xmlreader As System.Xml.XmlTextReader
+        xmlreader = New System.Xml.XmlTextReader(New System.IO.StringReader(str.ToString().Trim()))
         Try
             ds.ReadXml(xmlreader, XmlReadMode.Auto)
             Return ds

@@ -50,7 +50,7 @@ Partial Public Class FamilyIncomeSolutionConservative
             ' Set the width of the border
             cb.SetLineWidth(3.0F)
             ' Set the background color to light gray
-            article.BackgroundColor = iTextSharp.text.Color.LIGHT_GRAY
+            article.BackgroundColor = iTextSharp.text.BaseColor.LightGray
             ' Create a smaller rectangle for the contents
             article.Left += document.LeftMargin - 5
             ' The box sits 5 points outside the left and top margins, 5 points inside the right
@@ -59,7 +59,7 @@ Partial Public Class FamilyIncomeSolutionConservative
             article.Top -= document.TopMargin - 5
             article.Bottom += document.BottomMargin
             ' Set the color of the border to Black
-            cb.SetColorStroke(iTextSharp.text.Color.BLACK)
+            cb.SetColorStroke(iTextSharp.text.BaseColor.Black)
             ' Draw the rectangle
             cb.Rectangle(article.Left, article.Bottom, article.Width, article.Height)
             cb.Stroke()

@@ -6,6 +6,13 @@ Imports LAProducts.AttachmentOperations
 Partial Public Class FamilyIncomeSolutionConservative
     Inherits Product
 
+    ' Payments a year, the value EbiInput.premiumFrequency carries.
+    Private Enum Frequency
+        Yearly = 1
+        Half_Yearly = 2
+        Monthly = 12
+    End Enum
+
 #Region " VB.NET Form Designer Generated Code "
 
 #End Region

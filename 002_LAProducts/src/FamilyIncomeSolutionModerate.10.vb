@@ -23,7 +23,7 @@ Partial Public Class FamilyIncomeSolutionModerate
         Dim ds As New DataSet 'Variable For DataSet
         ' Entity and DTD references in the XML are not resolved, so reading the string fetches
         ' nothing from outside it.
-        Dim xmlRead As New Xml.XmlTextReader(New StringReader(str.ToString.Trim))
+        Dim xmlRead As New System.Xml.XmlTextReader(New StringReader(str.ToString.Trim))
         xmlRead.XmlResolver = Nothing
 
         Try

@@ -18,14 +18,14 @@ Partial Public Class FamilyIncomeSolutionModerate
             Dim cb As PdfContentByte = writer.DirectContent
             Dim rect As New Rectangle(document.PageSize)
             cb.SetLineWidth(3)
-            rect.BackgroundColor = Color.LIGHT_GRAY
+            rect.BackgroundColor = BaseColor.LightGray
             ' The frame sits 5 points outside the left and right margins and 5 points above the
             ' top margin. Its bottom edge lies on the bottom margin.
             rect.Left += document.LeftMargin - 5
             rect.Right -= document.RightMargin + 5
             rect.Top -= document.TopMargin - 5
             rect.Bottom += document.BottomMargin
-            cb.SetColorStroke(Color.BLACK)
+            cb.SetColorStroke(BaseColor.Black)
             cb.Rectangle(rect.Left, rect.Bottom, rect.Width, rect.Height)
             cb.Stroke()
 

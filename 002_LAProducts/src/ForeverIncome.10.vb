@@ -82,16 +82,16 @@ Partial Public Class ForeverIncome
         fontThead = FontFactory.GetFont("Verdana", 10, iTextSharp.text.Font.BOLD)
         fontTbodyNormal = FontFactory.GetFont("Verdana", 8, iTextSharp.text.Font.BOLD Or iTextSharp.text.Font.UNDERLINE)
         fontFooter = FontFactory.GetFont("Verdana", 8, iTextSharp.text.Font.UNDERLINE)
-        fontTbodyHighlight = FontFactory.GetFont("Verdana", 13, iTextSharp.text.Font.BOLD, New Color(0, 0, 0))
+        fontTbodyHighlight = FontFactory.GetFont("Verdana", 13, iTextSharp.text.Font.BOLD, New BaseColor(0, 0, 0))
         fontTheadUN = FontFactory.GetFont("Verdana", 10, iTextSharp.text.Font.BOLD Or iTextSharp.text.Font.UNDERLINE)
         fontTheadANI = FontFactory.GetFont("Verdana", 9, iTextSharp.text.Font.BOLD Or iTextSharp.text.Font.UNDERLINE)
         fontContentUN = FontFactory.GetFont("Verdana", 6, iTextSharp.text.Font.NORMAL)
-        fontTheadTitle = FontFactory.GetFont("Verdana", 13, iTextSharp.text.Font.BOLD Or iTextSharp.text.Font.UNDERLINE, New Color(0, 0, 0))
+        fontTheadTitle = FontFactory.GetFont("Verdana", 13, iTextSharp.text.Font.BOLD Or iTextSharp.text.Font.UNDERLINE, New BaseColor(0, 0, 0))
         fontTheadAN = FontFactory.GetFont("Verdana", 8, iTextSharp.text.Font.NORMAL)
         fontTheadANB = FontFactory.GetFont("Verdana", 8, iTextSharp.text.Font.BOLD)
         fontFooter1BNI = FontFactory.GetFont("Verdana", 8, iTextSharp.text.Font.BOLD Or iTextSharp.text.Font.UNDERLINE)
         fontTblUnder = FontFactory.GetFont("Verdana", 10, iTextSharp.text.Font.BOLD)
-        fontTheadFBNI = FontFactory.GetFont("Verdana", 9, New Color(255, 0, 0))
+        fontTheadFBNI = FontFactory.GetFont("Verdana", 9, New BaseColor(255, 0, 0))
         fontFooter9 = FontFactory.GetFont("Verdana", 8, iTextSharp.text.Font.NORMAL)
         fontFooter7 = FontFactory.GetFont("Verdana", 7, iTextSharp.text.Font.ITALIC)
         fontFooter6 = FontFactory.GetFont("Verdana", 6, iTextSharp.text.Font.ITALIC)
@@ -186,7 +186,7 @@ Partial Public Class ForeverIncome
             ' A value of 1 means centre. Elsewhere 0 is left, 2 is right and 3 is justified, for
             ' both cell HorizontalAlignment and Paragraph.Alignment.
             cell_first.HorizontalAlignment = 1
-            cell_first.BackgroundColor = New Color(192, 192, 192)
+            cell_first.BackgroundColor = New BaseColor(192, 192, 192)
             ' Inner borders are removed on the three stacked cells so the title, tagline and
             ' salutation read as one grey box.
             cell_first.BorderWidthBottom = 0
@@ -194,7 +194,7 @@ Partial Public Class ForeverIncome
             cell_first = New PdfPCell(New Phrase(New Chunk("it's like your income never stops", fontFooter7)))
             cell_first.PaddingLeft = 5
             cell_first.HorizontalAlignment = 1
-            cell_first.BackgroundColor = New Color(192, 192, 192)
+            cell_first.BackgroundColor = New BaseColor(192, 192, 192)
             cell_first.BorderWidthBottom = 0
             cell_first.BorderWidthTop = 0
             table_first.AddCell(cell_first)
@@ -202,7 +202,7 @@ Partial Public Class ForeverIncome
             cell_first.PaddingLeft = 5
             cell_first.HorizontalAlignment = 1
             cell_first.VerticalAlignment = 0
-            cell_first.BackgroundColor = New Color(192, 192, 192)
+            cell_first.BackgroundColor = New BaseColor(192, 192, 192)
             cell_first.BorderWidthTop = 0
             table_first.AddCell(cell_first)
             table_first.SpacingAfter = 10
@@ -255,7 +255,7 @@ Partial Public Class ForeverIncome
             cell3.Colspan = 2
             cell3.PaddingLeft = 5
             cell3.HorizontalAlignment = 1
-            cell3.BackgroundColor = New Color(192, 192, 192)
+            cell3.BackgroundColor = New BaseColor(192, 192, 192)
 
             table3.AddCell(cell3)
             cell3 = New PdfPCell(New Phrase(New Chunk("Year 1 to " + dsEBI.Tables("PremiumSummary").Rows(0)("PremiumPaymentTerm").ToString(), fontTheadA)))
@@ -394,7 +394,7 @@ Partial Public Class ForeverIncome
             cell3.Colspan = 4
             cell3.PaddingLeft = 5
             cell3.HorizontalAlignment = 1
-            cell3.BackgroundColor = New Color(192, 192, 192)
+            cell3.BackgroundColor = New BaseColor(192, 192, 192)
             table3.AddCell(cell3)
             cell3 = New PdfPCell(New Phrase(New Chunk("Assumed rate of return", fontTheadA)))
             cell3.PaddingLeft = 5
@@ -604,7 +604,7 @@ Partial Public Class ForeverIncome
             cell3 = New PdfPCell(New Phrase(New Chunk(heading, fontTheadF)))
             cell3.PaddingLeft = 5
             cell3.HorizontalAlignment = 1
-            cell3.BackgroundColor = New Color(192, 192, 192)
+            cell3.BackgroundColor = New BaseColor(192, 192, 192)
             table3.AddCell(cell3)
             table3.SpacingAfter = 10
 
@@ -620,7 +620,7 @@ Partial Public Class ForeverIncome
             cell3.Colspan = 2
             cell3.PaddingLeft = 5
             cell3.HorizontalAlignment = 1
-            cell3.BackgroundColor = New Color(192, 192, 192)
+            cell3.BackgroundColor = New BaseColor(192, 192, 192)
 
             table3.AddCell(cell3)
             cell3 = New PdfPCell(New Phrase(New Chunk("Year 1 to " + dsEBI.Tables("PremiumSummary").Rows(0)("PremiumPaymentTerm").ToString(), fontTheadA)))
@@ -644,7 +644,7 @@ Partial Public Class ForeverIncome
             cell3.Colspan = 4
             cell3.PaddingLeft = 5
             cell3.HorizontalAlignment = 1
-            cell3.BackgroundColor = New Color(192, 192, 192)
+            cell3.BackgroundColor = New BaseColor(192, 192, 192)
             table3.AddCell(cell3)
             cell3 = New PdfPCell(New Phrase(New Chunk("Assumed rate of return", fontTheadA)))
             cell3.PaddingLeft = 5

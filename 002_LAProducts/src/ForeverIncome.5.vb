@@ -26,7 +26,7 @@ Partial Public Class ForeverIncome
 
         cmbSalesChannel.Items.Clear()
 
-        If Common.B_ICICI_SaleChannel = False Then
+        If Common.B_OBTERO_SaleChannel = False Then
             cmbSalesChannel.Items.AddRange(New Object() {"Proprietary", "Agency", "CA, Brokers & Others"})
         Else
             cmbSalesChannel.Items.AddRange(New Object() {"ICICI Bank", "Bluechip", "ICICI Securities", "Brokers", "Bajaj Capital", "India Infoline", "IEP Insurance"})
@@ -66,7 +66,7 @@ Partial Public Class ForeverIncome
         intMaxRiderEntryAge = objParameterToRead.getValueForSArray("SnPR_MaxAgeForRiders", 0)
 
         cmbPODPaymentMode.Items.Clear()
-        If Common.B_ICICI_SaleChannel = False Then
+        If Common.B_OBTERO_SaleChannel = False Then
             PopulatePayModeRP(cmbPODPaymentMode, DropDownName.PayModeOnlyYrly, blnShowDeleteButton)
         Else
             PopulatePayModeRP(cmbPODPaymentMode, DropDownName.PayModeBluechip, blnShowDeleteButton)

@@ -509,7 +509,7 @@ Partial Public Class ForeverLife
 		Me.txtLACollectedFirstPremium.Name = "txtLACollectedFirstPremium"
 		Me.txtLACollectedFirstPremium.Size = New System.Drawing.Size(98, 20)
 		Me.txtLACollectedFirstPremium.TabIndex = 63
-		Me.TotalFPD = "<%=txtLACollectedFirstPremium%>"
+		Me.TotalFPD = ""
 		'
 		'lblLACollectedFirstPremium
 		'
@@ -570,7 +570,7 @@ Partial Public Class ForeverLife
 		Me.txtLAMICRCode.Name = "txtLAMICRCode"
 		Me.txtLAMICRCode.Size = New System.Drawing.Size(77, 20)
 		Me.txtLAMICRCode.TabIndex = 59
-		Me.MicrCode = "<%=MicrCode%>"
+		Me.MicrCode = ""
 		'
 		'txtLAPinCode
 		'
@@ -580,7 +580,7 @@ Partial Public Class ForeverLife
 		Me.txtLAPinCode.Name = "txtLAPinCode"
 		Me.txtLAPinCode.Size = New System.Drawing.Size(46, 20)
 		Me.txtLAPinCode.TabIndex = 61
-		Me.PinCode = "<%=PinCode%>"
+		Me.PinCode = ""
 		'
 		'cmbLAIdentityProof
 		'
@@ -612,7 +612,7 @@ Partial Public Class ForeverLife
 		Me.txtLAApplicationNo.Name = "txtLAApplicationNo"
 		Me.txtLAApplicationNo.Size = New System.Drawing.Size(68, 20)
 		Me.txtLAApplicationNo.TabIndex = 51
-		Me.AppNo = "<%=AppNo%>"
+		Me.AppNo = ""
 		'
 		'chkLANomProposerAppointee
 		'

@@ -16,7 +16,7 @@ Partial Public Class ForeverLife
         Dim dsProduct As New DataSet
         Dim dtCommencement As Date
         Dim i As Integer
-        Dim bIsXmlRead As Xml.XmlReadMode
+        Dim bIsXmlRead As System.Data.XmlReadMode
         Dim dNSAPExtra As Double
         Dim dFinalPremPayable As Double
         Dim dTempTotalFPD As Double

@@ -18,15 +18,7 @@ Partial Public Class FutureSecure
     End Property
 #Region " INDIVIDUAL DECLARATIONS"
 
-    Dim dStaffDiscount As Double,
-    iAge As Integer, iTerm As Integer,
-    iMinVestingAge As Integer, iMaxVestingAge As Integer,
-    iMinTerm As Integer, iMaxTerm As Integer, iMinAge As Integer, iMaxAge As Integer,
-    dMaxSA As Double, dMinSA As Double,
-    intMinADBRRiderEntryAge As Int16, intMaxADBRRiderEntryAge As Int16,
-    intMinCIBRRiderEntryAge As Int16, intMaxCIBRRiderEntryAge As Int16,
-    intMinIBRRiderEntryAge As Int16, intMaxIBRRiderEntryAge As Int16,
-    dMinADBRSA As Double, dMaxADBRSA As Double, dMinIBRSA As Double, dMaxIBRSA As Double, dMinCIRSA As Double, dMaxCIRSA As Double
+    Dim dStaffDiscount As Double
 #End Region
 
 #Region "LA SECTION"

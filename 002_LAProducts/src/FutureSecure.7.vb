@@ -10,7 +10,7 @@ Partial Public Class FutureSecure
         Dim dsXML As New DataSet
         Dim dt As Date
         Dim i As Integer
-        Dim re As System.Xml.XmlReadMode
+        Dim re As System.Data.XmlReadMode
         Dim strInsertRuleDecision(), strSummary() As String
         Dim temp, temp1 As String
         Dim nsaparrear, totpremarrears, cumpremarrears As Double

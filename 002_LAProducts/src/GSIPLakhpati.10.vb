@@ -49,8 +49,8 @@ Partial Public Class GSIPLakhpati
         Dim fontDisclaimer As Font = FontFactory.GetFont("Verdana", 12, iTextSharp.text.Font.UNDERLINE)
         Dim font2BU As Font = FontFactory.GetFont("Verdana", 10, iTextSharp.text.Font.BOLD + iTextSharp.text.Font.UNDERLINE)
         Dim font7BU As Font = FontFactory.GetFont("Verdana", 7, iTextSharp.text.Font.BOLD + iTextSharp.text.Font.UNDERLINE)
-        Dim colorFontHeading As Font = FontFactory.GetFont("Verdana", 15, iTextSharp.text.Font.BOLD, New Color(0, 0, 100))
-        Dim font2Italic1 As Font = FontFactory.GetFont("Verdana", 9, iTextSharp.text.Font.NORMAL, New Color(0, 0, 0))
+        Dim colorFontHeading As Font = FontFactory.GetFont("Verdana", 15, iTextSharp.text.Font.BOLD, New BaseColor(0, 0, 100))
+        Dim font2Italic1 As Font = FontFactory.GetFont("Verdana", 9, iTextSharp.text.Font.NORMAL, New BaseColor(0, 0, 0))
         Dim font9B As Font = FontFactory.GetFont("Verdana", 9, iTextSharp.text.Font.BOLD)
         Dim font02 As Font = FontFactory.GetFont("Verdana", 6, iTextSharp.text.Font.NORMAL)
         Dim font03 As Font = FontFactory.GetFont("Verdana", 7, iTextSharp.text.Font.NORMAL)
@@ -58,21 +58,21 @@ Partial Public Class GSIPLakhpati
         Dim font3 As Font = FontFactory.GetFont("Verdana", 6, iTextSharp.text.Font.BOLD)
         Dim font01 As Font = FontFactory.GetFont("Verdana", 11, iTextSharp.text.Font.BOLD)
         Dim font011 As Font = FontFactory.GetFont("Verdana", 11, iTextSharp.text.Font.BOLD)
-        Dim font33 As Font = FontFactory.GetFont("Verdana", 9, iTextSharp.text.Font.BOLD, New Color(95, 148, 245))
+        Dim font33 As Font = FontFactory.GetFont("Verdana", 9, iTextSharp.text.Font.BOLD, New BaseColor(95, 148, 245))
 
-        Dim font007 As Font = FontFactory.GetFont("Verdana", 6.5, iTextSharp.text.Font.BOLD, New Color(0, 0, 255))
+        Dim font007 As Font = FontFactory.GetFont("Verdana", 6.5, iTextSharp.text.Font.BOLD, New BaseColor(0, 0, 255))
 
 
         Dim font3BI As Font = FontFactory.GetFont("Verdana", 10, iTextSharp.text.Font.BOLD)
-        Dim font2CImp As Font = FontFactory.GetFont("Verdana", 9, New Color(200, 0, 0))
+        Dim font2CImp As Font = FontFactory.GetFont("Verdana", 9, New BaseColor(200, 0, 0))
         Dim font04U As Font = FontFactory.GetFont("Verdana", 8, iTextSharp.text.Font.NORMAL)
         Dim font08 As Font = FontFactory.GetFont("Verdana", 6, iTextSharp.text.Font.NORMAL)
         Dim font08U As Font = FontFactory.GetFont("Verdana", 8, iTextSharp.text.Font.BOLD)
 
         Dim font4 As Font = FontFactory.GetFont("Verdana", 6, iTextSharp.text.Font.NORMAL)
         Dim font6 As Font = FontFactory.GetFont("Verdana", 7, iTextSharp.text.Font.ITALIC)
-        Dim font08BW As Font = FontFactory.GetFont("Verdana", 10, iTextSharp.text.Font.BOLD, Color.WHITE)
-        Dim font4BW As Font = FontFactory.GetFont("Verdana", 6, iTextSharp.text.Font.BOLD, Color.WHITE)
+        Dim font08BW As Font = FontFactory.GetFont("Verdana", 10, iTextSharp.text.Font.BOLD, BaseColor.White)
+        Dim font4BW As Font = FontFactory.GetFont("Verdana", 6, iTextSharp.text.Font.BOLD, BaseColor.White)
         f = 0
         g = 0
 
@@ -117,8 +117,8 @@ Partial Public Class GSIPLakhpati
             Dim PageNumber As Integer = writer.PageNumber
             ' Content can only be added after Open, and every Add below depends on it.
             doc1.Open()
-            Dim color3 As New Font(iTextSharp.text.Font.HELVETICA, 9, iTextSharp.text.Font.NORMAL, New Color(163, 21, 21))
-            Dim color4 As New Font(iTextSharp.text.Font.HELVETICA, 9, iTextSharp.text.Font.NORMAL, New Color(43, 145, 175))
+            Dim color3 As New Font(iTextSharp.text.Font.HELVETICA, 9, iTextSharp.text.Font.NORMAL, New BaseColor(163, 21, 21))
+            Dim color4 As New Font(iTextSharp.text.Font.HELVETICA, 9, iTextSharp.text.Font.NORMAL, New BaseColor(43, 145, 175))
             Dim font12 As New Font(iTextSharp.text.Font.HELVETICA, 9)
             Dim FontRotation As Font = FontFactory.GetFont("georgia", 10)
             Dim font5 As Font = FontFactory.GetFont("verdana", 10, iTextSharp.text.Font.UNDERLINE)
@@ -157,7 +157,7 @@ Partial Public Class GSIPLakhpati
                 .Padding = 4
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
                 .VerticalAlignment = PdfPCell.ALIGN_TOP
-                .BackgroundColor = Color.LIGHT_GRAY
+                .BackgroundColor = BaseColor.LightGray
                 .Phrase = phAdd1
             End With
             notab.AddCell(cellNew)
@@ -219,7 +219,7 @@ Partial Public Class GSIPLakhpati
                 .Padding = 4
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
                 .VerticalAlignment = PdfPCell.ALIGN_JUSTIFIED
-                .BackgroundColor = Color.YELLOW.Brighter()
+                .BackgroundColor = BaseColor.Yellow.Brighter()
 
                 .Phrase = New Phrase(" Savings ", font2I)
 
@@ -264,8 +264,8 @@ Partial Public Class GSIPLakhpati
                 .Border = PdfPCell.BOX
                 .Padding = 4
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
-                .BackgroundColor = Color.YELLOW.Brighter()
-                .BorderColor = Color.DARK_GRAY
+                .BackgroundColor = BaseColor.Yellow.Brighter()
+                .BorderColor = BaseColor.DarkGray
                 .Phrase = New Phrase(" Returns ", font2I)
 
             End With
@@ -289,7 +289,7 @@ Partial Public Class GSIPLakhpati
                 .Padding = 4
 
                 .HorizontalAlignment = PdfPCell.ALIGN_JUSTIFIED
-                .BorderColor = Color.DARK_GRAY
+                .BorderColor = BaseColor.DarkGray
                 .Phrase = New Phrase("Enjoy returns through Guaranteed Maturity Benefit, Regular Additions ", font2)
                 ' Smaller and raised 2.5 points, so the condition note reads like a
                 ' superscript after "Regular Additions".
@@ -312,7 +312,7 @@ Partial Public Class GSIPLakhpati
                 .Padding = 4
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
                 .VerticalAlignment = PdfPCell.ALIGN_JUSTIFIED
-                .BackgroundColor = Color.YELLOW.Brighter()
+                .BackgroundColor = BaseColor.Yellow.Brighter()
                 .Phrase = New Phrase(" Protection ", font2I)
 
             End With
@@ -353,7 +353,7 @@ Partial Public Class GSIPLakhpati
                 .Padding = 4
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
                 .VerticalAlignment = PdfPCell.ALIGN_JUSTIFIED
-                .BackgroundColor = Color.YELLOW.Brighter()
+                .BackgroundColor = BaseColor.Yellow.Brighter()
                 .Phrase = New Phrase(" Liquidity ", font2I)
 
             End With
@@ -414,7 +414,7 @@ Partial Public Class GSIPLakhpati
                 .Padding = 4
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
                 .VerticalAlignment = PdfPCell.ALIGN_TOP
-                .BackgroundColor = Color.LIGHT_GRAY
+                .BackgroundColor = BaseColor.LightGray
                 .Phrase = phAdd2_1
             End With
             notab2.AddCell(cell11)
@@ -438,12 +438,12 @@ Partial Public Class GSIPLakhpati
 
             cell11 = New PdfPCell(New Phrase(New Chunk("You may get", font04)))
             cell11.Border = PdfPCell.BOX
-            cell11.BackgroundColor = Color.LIGHT_GRAY
+            cell11.BackgroundColor = BaseColor.LightGray
             cell11.HorizontalAlignment = PdfPCell.ALIGN_CENTER
             table2.AddCell(cell11)
             cell11 = New PdfPCell(New Phrase(New Chunk("What you invest", font04)))
             cell11.Border = PdfPCell.BOX
-            cell11.BackgroundColor = Color.LIGHT_GRAY
+            cell11.BackgroundColor = BaseColor.LightGray
             cell11.HorizontalAlignment = PdfPCell.ALIGN_CENTER
             table2.AddCell(cell11)
 
@@ -634,7 +634,7 @@ Partial Public Class GSIPLakhpati
                 .Padding = 4
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
                 .VerticalAlignment = PdfPCell.ALIGN_TOP
-                .BackgroundColor = Color.LIGHT_GRAY
+                .BackgroundColor = BaseColor.LightGray
                 .Phrase = phAdd21
             End With
             qoutation.AddCell(cell22)
@@ -657,7 +657,7 @@ Partial Public Class GSIPLakhpati
             cell11 = New PdfPCell(New Phrase(New Chunk("Premiums payable", font04)))
             cell11.Border = PdfPCell.BOX
             cell11.Colspan = 3
-            cell11.BackgroundColor = Color.LIGHT_GRAY
+            cell11.BackgroundColor = BaseColor.LightGray
             cell11.HorizontalAlignment = PdfPCell.ALIGN_CENTER
             tableGendt.AddCell(cell11)
 
@@ -688,7 +688,7 @@ Partial Public Class GSIPLakhpati
             cell11 = New PdfPCell(New Phrase(New Chunk("Benefits Receivable", font04)))
             cell11.Border = PdfPCell.BOX
             cell11.Colspan = 2
-            cell11.BackgroundColor = Color.LIGHT_GRAY
+            cell11.BackgroundColor = BaseColor.LightGray
             cell11.HorizontalAlignment = PdfPCell.ALIGN_CENTER
             table3.AddCell(cell11)
 
@@ -767,7 +767,7 @@ Partial Public Class GSIPLakhpati
                 ' is a full box.
                 .Border = 13
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
-                .BackgroundColor = Color.LIGHT_GRAY
+                .BackgroundColor = BaseColor.LightGray
                 ' A rise of -12 lowers the text by 12 points, toward the join of the two
                 ' header rows.
                 .Phrase = New Phrase(New Phrase(New Chunk("Year", font3).SetTextRise(-12)))
@@ -776,7 +776,7 @@ Partial Public Class GSIPLakhpati
             cell11 = New PdfPCell
             With cell11
 
-                .BackgroundColor = Color.LIGHT_GRAY
+                .BackgroundColor = BaseColor.LightGray
                 .Border = 13
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
                 .Phrase = New Phrase(New Phrase(New Chunk("Age", font3).SetTextRise(-12)))
@@ -786,7 +786,7 @@ Partial Public Class GSIPLakhpati
             cell11 = New PdfPCell
             With cell11
                 .Border = 13
-                .BackgroundColor = Color.LIGHT_GRAY
+                .BackgroundColor = BaseColor.LightGray
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
                 .Phrase = New Phrase(New Phrase(New Chunk("Annual Premium", font3).SetTextRise(-12)))
             End With
@@ -795,7 +795,7 @@ Partial Public Class GSIPLakhpati
             cell11 = New PdfPCell
             With cell11
                 .Border = 13
-                .BackgroundColor = Color.LIGHT_GRAY
+                .BackgroundColor = BaseColor.LightGray
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
                 .Phrase = New Phrase(New Phrase(New Chunk("Guaranteed death benefit", font3).SetTextRise(-12)))
             End With
@@ -803,7 +803,7 @@ Partial Public Class GSIPLakhpati
             cell11 = New PdfPCell
             With cell11
                 .Border = 15
-                .BackgroundColor = Color.LIGHT_GRAY
+                .BackgroundColor = BaseColor.LightGray
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
                 .Colspan = 4
                 .Phrase = New Phrase("Assumed rate of return of 6%", font3)
@@ -813,7 +813,7 @@ Partial Public Class GSIPLakhpati
 
             cell11 = New PdfPCell
             With cell11
-                .BackgroundColor = Color.LIGHT_GRAY
+                .BackgroundColor = BaseColor.LightGray
                 .Border = 15
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
                 .Colspan = 4
@@ -826,14 +826,14 @@ Partial Public Class GSIPLakhpati
             cell11 = New PdfPCell
             With cell11
                 .Border = 14
-                .BackgroundColor = Color.LIGHT_GRAY
+                .BackgroundColor = BaseColor.LightGray
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
             End With
             table5.AddCell(cell11)
 
             cell11 = New PdfPCell
             With cell11
-                .BackgroundColor = Color.LIGHT_GRAY
+                .BackgroundColor = BaseColor.LightGray
                 .Border = 14
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
             End With
@@ -843,21 +843,21 @@ Partial Public Class GSIPLakhpati
             cell11 = New PdfPCell
             With cell11
                 .Border = 14
-                .BackgroundColor = Color.LIGHT_GRAY
+                .BackgroundColor = BaseColor.LightGray
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
             End With
             table5.AddCell(cell11)
             cell11 = New PdfPCell
             With cell11
                 .Border = 14
-                .BackgroundColor = Color.LIGHT_GRAY
+                .BackgroundColor = BaseColor.LightGray
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
             End With
             table5.AddCell(cell11)
             cell11 = New PdfPCell
             With cell11
                 .Border = Rectangle.BOX
-                .BackgroundColor = Color.LIGHT_GRAY
+                .BackgroundColor = BaseColor.LightGray
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
 
                 .Phrase = New Phrase("Estimated regular additions", font3)
@@ -867,7 +867,7 @@ Partial Public Class GSIPLakhpati
             cell11 = New PdfPCell
             With cell11
                 .Border = 15
-                .BackgroundColor = Color.LIGHT_GRAY
+                .BackgroundColor = BaseColor.LightGray
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
 
                 .Phrase = New Phrase("Estimated maturity addition", font3)
@@ -876,7 +876,7 @@ Partial Public Class GSIPLakhpati
             cell11 = New PdfPCell
             With cell11
                 .Border = Rectangle.BOX
-                .BackgroundColor = Color.LIGHT_GRAY
+                .BackgroundColor = BaseColor.LightGray
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
 
                 .Phrase = New Phrase("Estimated surrender value", font3)
@@ -885,7 +885,7 @@ Partial Public Class GSIPLakhpati
             cell11 = New PdfPCell
             With cell11
                 .Border = 15
-                .BackgroundColor = Color.LIGHT_GRAY
+                .BackgroundColor = BaseColor.LightGray
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
 
                 .Phrase = New Phrase("Available Loan Amount", font3)
@@ -895,7 +895,7 @@ Partial Public Class GSIPLakhpati
             cell11 = New PdfPCell
             With cell11
                 .Border = 15
-                .BackgroundColor = Color.LIGHT_GRAY
+                .BackgroundColor = BaseColor.LightGray
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
 
                 .Phrase = New Phrase("Estimated regular additions", font3)
@@ -904,7 +904,7 @@ Partial Public Class GSIPLakhpati
             cell11 = New PdfPCell
             With cell11
                 .Border = 15
-                .BackgroundColor = Color.LIGHT_GRAY
+                .BackgroundColor = BaseColor.LightGray
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
 
                 .Phrase = New Phrase("Estimated maturity addition", font3)
@@ -913,7 +913,7 @@ Partial Public Class GSIPLakhpati
             cell11 = New PdfPCell
             With cell11
                 .Border = Rectangle.BOX
-                .BackgroundColor = Color.LIGHT_GRAY
+                .BackgroundColor = BaseColor.LightGray
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
 
                 .Phrase = New Phrase("Estimated surrender value", font3)
@@ -922,7 +922,7 @@ Partial Public Class GSIPLakhpati
             cell11 = New PdfPCell
             With cell11
                 .Border = Rectangle.BOX
-                .BackgroundColor = Color.LIGHT_GRAY
+                .BackgroundColor = BaseColor.LightGray
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
 
                 .Phrase = New Phrase("Available Loan Amount", font3)
@@ -1039,7 +1039,7 @@ Partial Public Class GSIPLakhpati
                 .Padding = 4
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
                 .VerticalAlignment = PdfPCell.ALIGN_TOP
-                .BackgroundColor = Color.LIGHT_GRAY
+                .BackgroundColor = BaseColor.LightGray
                 .Phrase = phAdd11
             End With
             tableAmt.AddCell(cellAmt)
@@ -1069,7 +1069,7 @@ Partial Public Class GSIPLakhpati
                 .Border = Rectangle.BOX
 
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
-                .BackgroundColor = Color.LIGHT_GRAY
+                .BackgroundColor = BaseColor.LightGray
                 .Phrase = New Phrase(New Phrase(New Chunk("Product name", font3)))
             End With
             tableDisC.AddCell(cellDisC)
@@ -1080,7 +1080,7 @@ Partial Public Class GSIPLakhpati
                 .Border = Rectangle.BOX
 
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
-                .BackgroundColor = Color.LIGHT_GRAY
+                .BackgroundColor = BaseColor.LightGray
                 .Phrase = New Phrase(New Phrase(New Chunk("Policy term (Years)", font3)))
             End With
             tableDisC.AddCell(cellDisC)
@@ -1092,7 +1092,7 @@ Partial Public Class GSIPLakhpati
                 .Border = Rectangle.BOX
 
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
-                .BackgroundColor = Color.LIGHT_GRAY
+                .BackgroundColor = BaseColor.LightGray
                 .Phrase = New Phrase(New Phrase(New Chunk("Premium payment term (Years)", font3)))
             End With
             tableDisC.AddCell(cellDisC)
@@ -1103,7 +1103,7 @@ Partial Public Class GSIPLakhpati
                 .Border = Rectangle.BOX
 
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
-                .BackgroundColor = Color.LIGHT_GRAY
+                .BackgroundColor = BaseColor.LightGray
                 .Phrase = New Phrase(New Phrase(New Chunk("Premium payment mode", font3)))
             End With
             tableDisC.AddCell(cellDisC)
@@ -1113,7 +1113,7 @@ Partial Public Class GSIPLakhpati
                 .Border = Rectangle.BOX
 
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
-                .BackgroundColor = Color.LIGHT_GRAY
+                .BackgroundColor = BaseColor.LightGray
                 .Phrase = New Phrase(New Phrase(New Chunk("Modal premium (Rs.)", font3)))
             End With
             tableDisC.AddCell(cellDisC)
@@ -1123,7 +1123,7 @@ Partial Public Class GSIPLakhpati
                 .Border = Rectangle.BOX
 
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
-                .BackgroundColor = Color.LIGHT_GRAY
+                .BackgroundColor = BaseColor.LightGray
                 .Phrase = New Phrase(New Phrase(New Chunk("Annual premium (Rs.)", font3)))
             End With
             tableDisC.AddCell(cellDisC)
@@ -1134,7 +1134,7 @@ Partial Public Class GSIPLakhpati
                 .Border = Rectangle.BOX
 
                 .HorizontalAlignment = PdfPCell.ALIGN_CENTER
-                .BackgroundColor = Color.LIGHT_GRAY
+                .BackgroundColor = BaseColor.LightGray
                 .Phrase = New Phrase(New Phrase(New Chunk("Sum Assured (Rs.)", font3)))
             End With
             tableDisC.AddCell(cellDisC)

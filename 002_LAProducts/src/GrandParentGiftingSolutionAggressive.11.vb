@@ -155,7 +155,7 @@ Partial Public Class GrandParentGiftingSolutionAggressive : Inherits Product
     Public Function create_dataSet(ByVal str As System.Text.StringBuilder) As System.Data.DataSet
         Dim ds As New System.Data.DataSet
         ' Trimming removes leading whitespace, which would make an XML declaration invalid.
-        Dim reader As New Xml.XmlTextReader(New IO.StringReader(str.ToString.Trim))
+        Dim reader As New System.Xml.XmlTextReader(New IO.StringReader(str.ToString.Trim))
         ' With no resolver, no external DTDs or entities are fetched while the XML is read.
         reader.XmlResolver = Nothing
         Try

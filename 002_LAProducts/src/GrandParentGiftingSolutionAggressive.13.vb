@@ -68,7 +68,7 @@ Partial Public Class GrandParentGiftingSolutionAggressive
             pdfcb = writer.DirectContent
             Dim cast1 As New Rectangle(document.PageSize)
             pdfcb.SetLineWidth(3)
-            cast1.BackgroundColor = Color.LIGHT_GRAY
+            cast1.BackgroundColor = BaseColor.LightGray
             ' The border sits 5 points outside the side margins and the top margin, and on the
             ' bottom margin. For example, a 595x842 page with 36-point margins gives left 31,
             ' right 554, top 811 and bottom 36.
@@ -76,7 +76,7 @@ Partial Public Class GrandParentGiftingSolutionAggressive
             cast1.Right -= document.RightMargin + 5
             cast1.Top -= document.TopMargin - 5
             cast1.Bottom += document.BottomMargin
-            pdfcb.SetColorStroke(Color.BLACK)
+            pdfcb.SetColorStroke(BaseColor.Black)
             pdfcb.Rectangle(cast1.Left, cast1.Bottom, cast1.Width, cast1.Height)
             pdfcb.Stroke()
 

@@ -143,12 +143,12 @@ Partial Public Class GrandParentGiftingSolutionConservative
             ' units above the top margin.
             Dim rect As New Rectangle(document.PageSize)
             cb.SetLineWidth(3)
-            rect.BackgroundColor = Color.LIGHT_GRAY
+            rect.BackgroundColor = BaseColor.LightGray
             rect.Left += document.LeftMargin - 5
             rect.Right -= document.RightMargin + 5
             rect.Top -= document.TopMargin - 5
             rect.Bottom += document.BottomMargin
-            cb.SetColorStroke(Color.BLACK)
+            cb.SetColorStroke(BaseColor.Black)
             cb.Rectangle(rect.Left, rect.Bottom, rect.Width, rect.Height)
             cb.Stroke()
         End Sub

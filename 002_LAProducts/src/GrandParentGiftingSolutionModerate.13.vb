@@ -66,7 +66,7 @@ Partial Public Class GrandParentGiftingSolutionModerate
             Dim content As iTextSharp.text.pdf.PdfContentByte = writer.DirectContent
             Dim rect As New iTextSharp.text.Rectangle(document.PageSize)
             content.SetLineWidth(3.0F) 'Tickeness of Border
-            rect.BackgroundColor = iTextSharp.text.Color.LIGHT_GRAY 'Inner Background color
+            rect.BackgroundColor = iTextSharp.text.BaseColor.LightGray 'Inner Background color
 
             ' Left, right and top edges sit 5 points outside the margins, the bottom on it; e.g.
             ' 36-point margins on a 595-point page give left 31, right 554.
@@ -74,7 +74,7 @@ Partial Public Class GrandParentGiftingSolutionModerate
             rect.Right = rect.Right - (document.RightMargin + 5)
             rect.Top = rect.Top - (document.TopMargin - 5)
             rect.Bottom = rect.Bottom + (document.BottomMargin)
-            content.SetColorStroke(iTextSharp.text.Color.BLACK) 'line color
+            content.SetColorStroke(iTextSharp.text.BaseColor.Black) 'line color
 
             content.Rectangle(rect.Left, rect.Bottom, rect.Width, rect.Height) 'drawing Square
 

@@ -71,14 +71,14 @@ Partial Public Class GrandParentSolutionConservative
             Dim rect As Rectangle = New Rectangle(document.PageSize)
 
             cb.SetLineWidth(3)
-            rect.BackgroundColor = Color.LIGHT_GRAY
+            rect.BackgroundColor = BaseColor.LightGray
             ' On a 595-point-wide page with 36-point margins, the frame runs from 31 to 554
             ' across.
             rect.Left += document.LeftMargin - 5
             rect.Right -= (document.RightMargin + 5)
             rect.Top -= (document.TopMargin - 5)
             rect.Bottom += document.BottomMargin
-            cb.SetColorStroke(Color.BLACK)
+            cb.SetColorStroke(BaseColor.Black)
             cb.Rectangle(rect.Left, rect.Bottom, rect.Width, rect.Height)
             cb.Stroke()
         End Sub

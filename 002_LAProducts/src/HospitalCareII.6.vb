@@ -301,8 +301,4 @@ Partial Public Class HospitalCareII
 
     End Sub
 
-    Private Shared Function SqlText(ByVal value As Object) As String
-        Return Replace(Convert.ToString(value), "'", "''")
-    End Function
-
 End Class

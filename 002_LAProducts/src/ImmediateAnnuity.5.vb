@@ -8,16 +8,7 @@ Imports System.Windows.Forms
 
 Partial Public Class ImmediateAnnuity
     Inherits Product
-    Dim periodicityCheck As Boolean
-    Private ReadOnly StrProductName As String
-    Public objFrmProduct As Object
-    Private objParameterToRead As EBIParameters
-    Private dAnnuityAmount As Integer
-    Private dPurchaseAmount As Integer
-    Private LoadComplete As Boolean
-    Public NotifyPropertyChange As Product.UCPropertyChangeDelegate
 
-    Friend WithEvents txtPODPurchasePrice As System.Windows.Forms.TextBox
 
     Private Sub cmbPODSPAge_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPODSPDay.SelectedIndexChanged, cmbPODSPMonth.SelectedIndexChanged, cmbPODSPYear.SelectedIndexChanged
         ' Date changes are ignored until loading is finished, so partly filled combos are not

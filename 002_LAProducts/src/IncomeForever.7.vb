@@ -354,12 +354,12 @@ Partial Public Class IncomeForever
             ' The 3-point width must be set before Stroke, which draws with the width in effect at
             ' that moment.
             cb.SetLineWidth(3)
-            rec.BackgroundColor = iTextSharp.text.Color.LIGHT_GRAY
+            rec.BackgroundColor = iTextSharp.text.BaseColor.LightGray
             rec.Left = rec.Left + (document.LeftMargin - 5)
             rec.Right = rec.Right - (document.RightMargin + 5)
             rec.Top = rec.Top - (document.TopMargin - 5)
             rec.Bottom = rec.Bottom + document.BottomMargin
-            cb.SetColorStroke(iTextSharp.text.Color.BLACK)
+            cb.SetColorStroke(iTextSharp.text.BaseColor.Black)
             cb.Rectangle(rec.Left, rec.Bottom, rec.Width, rec.Height)
 
             cb.Stroke()

@@ -332,13 +332,13 @@ Partial Public Class IncomeForever2
 
             cb.SetLineWidth(3)
 
-            rect.BackgroundColor = iTextSharp.text.Color.LIGHT_GRAY
+            rect.BackgroundColor = iTextSharp.text.BaseColor.LightGray
 
             rect.Left += document.LeftMargin - 5
             rect.Right -= document.RightMargin + 5
             rect.Top -= document.TopMargin - 5
             rect.Bottom += document.BottomMargin
-            cb.SetColorStroke(iTextSharp.text.Color.BLACK)
+            cb.SetColorStroke(iTextSharp.text.BaseColor.Black)
             cb.Rectangle(rect.Left, rect.Bottom, rect.Width, rect.Height)
             cb.Stroke()
         End Sub

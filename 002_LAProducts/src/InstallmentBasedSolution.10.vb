@@ -59,7 +59,7 @@ Partial Public Class InstallmentBasedSolution
             Dim cb As PdfContentByte = writer.DirectContent
             Dim r As New Rectangle(document.PageSize)
             cb.SetLineWidth(3.0F)
-            r.BackgroundColor = Color.LIGHT_GRAY
+            r.BackgroundColor = BaseColor.LightGray
             ' The frame sits 5 points outside the left and top margins and 5 points inside the
             ' right margin. For example, a 595-wide page with 36-point margins gets left 31 and
             ' right 554.
@@ -69,7 +69,7 @@ Partial Public Class InstallmentBasedSolution
 
             r.Bottom = r.Bottom + document.BottomMargin
 
-            cb.SetColorStroke(Color.BLACK)
+            cb.SetColorStroke(BaseColor.Black)
             cb.Rectangle(r.Left, r.Bottom, r.Width, r.Height)
             cb.Stroke()
         End Sub

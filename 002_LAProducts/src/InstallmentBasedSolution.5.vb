@@ -122,4 +122,14 @@ Partial Public Class InstallmentBasedSolution
 
     End Sub
 
+
+    ''' <summary>
+    ''' The solution saved as product row ProdSeq of the QPE or PQS application (the customer row
+    ''' with the first product), in the columns LoadDataonProduct reads back.
+    ''' </summary>
+    Public Overrides Sub InsertApplicantData(ByVal QPEorPQS As String, Optional ByVal ProdSeq As Integer = 1)
+        CalculateComboPremium()
+        generateInput()
+        SaveProductRows.SaveProductRow(Me, ConnectionString, QPEorPQS, ProdSeq, strProductCode, StrProductName, cmbPaymentMode.Text, dblProduct1SumAssured + dblProduct2SumAssured, Val(cmbPolicyTerm.Text), dblProduct1PPT, dblProduct1Premium + dblProduct2Premium, dblProduct1TotalPremium + dblProduct2TotalPremium, cmbPODECSCity.Text, cmbSalesChannel.Text, SaveProductRows.ReadDecisions(QPEorPQS, dsQPE, strFilePath))
+    End Sub
 End Class

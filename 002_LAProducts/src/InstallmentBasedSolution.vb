@@ -232,7 +232,7 @@ Partial Public Class InstallmentBasedSolution
     ''' <summary>
     ''' Dim at class level makes this field Private. It stays Nothing until it is assigned.
     ''' </summary>
-    Dim objDB As DBSQL.DBSQL
+    Dim objDB As DBSQL
     ''' <summary>
     ''' The As String clause covers all three names, so each is a String array. Each one is Nothing
     ''' until ReDim or an assignment allocates it, and indexing it before then throws.

@@ -3,10 +3,6 @@ Imports System.Math
 
 Partial Public Class LifeLinkPensionSP : Inherits Product
 
-    ''' <summary>
-    ''' Age 70 is still allowed, since the check rejects only ages above this.
-    ''' </summary>
-    Private Const intMaxAge As Int32 = 70
 
     ''' <summary>
     ''' Every edit to a life-assured field is pushed out to all products through the parent form.

@@ -4,6 +4,17 @@ Imports iTextSharp.text.html
 
 Partial Public Class LifestageWealthII
     Inherits Product
+    ' Values as the calculation reads them: PortfolioStratery 0 lifecycle, 1 fixed, 2 trigger;
+    ' GenderID 1 male, 2 female (the columns of LSWII_MortalityRate and LSWII_CIBRRate).
+    Private Enum enumPortfolioStratery
+        None = 0
+        Fixed = 1
+        Trigger = 2
+    End Enum
+    Private Enum enumGender
+        Male = 1
+        Female = 2
+    End Enum
 
 
     Private Sub ArrangeFunds()

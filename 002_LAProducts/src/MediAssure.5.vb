@@ -1,4 +1,3 @@
-Imports LAProducts.Product.DropDownName
 Imports LAProducts.Common
 
 Partial Public Class MediAssure
@@ -13,9 +12,9 @@ Partial Public Class MediAssure
         ProductChange()
         Me.PopulatePayModeRP(cmbPODPaymentMode, DropDownName.Health, blnShowDeleteButton)
         Me.PopulatePayModeRP(cmbLAPayModeFPD, DropDownName.PayModeFPD, True)
-        Me.PopulatePayModeRP(cmbPODECSCity, ECS, True)
-        Me.PopulatePayModeRP(cmbLAIncomeProof, IncomeProof, True)
-        Me.PopulatePayModeRP(cmbLAAddressProof, AddressProof, True)
+        Me.PopulatePayModeRP(cmbPODECSCity, DropDownName.ECS, True)
+        Me.PopulatePayModeRP(cmbLAIncomeProof, DropDownName.IncomeProof, True)
+        Me.PopulatePayModeRP(cmbLAAddressProof, DropDownName.AddressProof, True)
         Me.PopulatePayModeRP(cmbLAIdentityProof, DropDownName.IdentityProof, True)
 
         ' Year lists run from the current year down to 100 years back, so index n is the year n

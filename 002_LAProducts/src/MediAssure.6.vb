@@ -269,4 +269,152 @@ Partial Public Class MediAssure
 
         DsXml.Dispose()
     End Sub
+
+    ''' <summary>
+    ''' Proposer and login details for the rules engine, into row 0 of "Application" and
+    ''' "applicant" (both tables must already hold that row).
+    ''' </summary>
+    Public Overrides Sub WriteApplicantData(ByRef dt As DataSet)
+        dt.Tables("Application").Rows(0)("applicationFormNumber") = AppNo
+        dt.Tables("applicant").Rows(0)("ageProofDescription") = AgeProof
+        dt.Tables("applicant").Rows(0)("ageAtEntry") = Age
+        dt.Tables("applicant").Rows(0)("incomeProofDescription") = IncomeProof
+        dt.Tables("applicant").Rows(0)("incomeProofCode") = FindProofCode(IncomeProof).ToString()
+        dt.Tables("applicant").Rows(0)("addressAndPhotoProvided") = IIf(AddressPhotoProof = "Not Submitted", "false", "true")
+        dt.Tables("applicant").Rows(0)("addressProofDescription") = AddressPhotoProof
+        dt.Tables("applicant").Rows(0)("addressProofCode") = FindProofCode(AddressPhotoProof).ToString()
+        dt.Tables("applicant").Rows(0)("identityProofProvided") = IIf(IdentityProof = "Not Submitted", "false", "true")
+        dt.Tables("applicant").Rows(0)("identityProofDescription") = IdentityProof
+        dt.Tables("applicant").Rows(0)("identityProofCode") = FindProofCode(IdentityProof).ToString()
+        dt.Tables("applicant").Rows(0)("EBIProofProvided") = IIf(IsSignedBI, "true", "false")
+        dt.Tables("applicant").Rows(0)("MICRCodeFromECSMandate") = MicrCode
+        dt.Tables("applicant").Rows(0)("pinCode") = PinCode
+        dt.Tables("applicant").Rows(0)("htWtAndMedQuesSubmitted") = IIf(IsHtWtSubmitted, "true", "false")
+        dt.Tables("applicant").Rows(0)("nomineeAppointeeProposerDetailsChecked") = IIf(IsNomPropAppointee, "true", "false")
+        dt.Tables("applicant").Rows(0)("gender") = Gender
+        dt.Tables("applicant").Rows(0)("firstName") = FirstName
+        dt.Tables("applicant").Rows(0)("lastName") = LastName
+        dt.Tables("applicant").Rows(0)("dateOfBirth") = DateOfBirth
+        dt.Tables("applicant").Rows(0)("currentAge") = Age
+        dt.Tables("applicant").Rows(0)("Staff") = Staff.ToString.ToLower
+        dt.Tables("applicant").Rows(0)("MaritalStatus") = MaritalStatus
+        dt.Tables("applicant").Rows(0)("ageProofType") = IIf(AgeProofType(AgeProof), "Non Standard", "Standard")
+        If IsPan Then
+            dt.Tables("applicant").Rows(0)("additionalDocumentRequired") = "PAN"
+        ElseIf IsForm60 Then
+            dt.Tables("applicant").Rows(0)("additionalDocumentRequired") = "FORM60/61"
+        End If
+        dt.Tables("applicant").AcceptChanges()
+    End Sub
+
+    ''' <summary>
+    ''' The plan's row of "products": row 0 for a quotation (ProductID 0), else a new row. The sum
+    ''' assured is the number of units, the sub name the Silver/Gold plan.
+    ''' </summary>
+    Public Overrides Sub WriteProductData(ByRef dt As DataSet, ByVal ProductID As Integer, Optional ByVal ComboSeqNo As Integer = 1)
+        Dim dr As DataRow
+        CalcModalPremium(False)
+        If ProductID = 0 Then
+            dr = dt.Tables("products").Rows(0)
+        Else
+            dr = dt.Tables("products").NewRow()
+            dr("Application_Id") = 0
+            dr("products_Id") = ProductID
+        End If
+        dr("productCode") = strProductCode
+        dr("productName") = StrProductName
+        dr("productSubName") = cboSilverGold.Text
+        dr("basePlanSumAssured") = cmbPODNoOfUnits.Text
+        dr("basePremium") = dBase_PremAmt
+        dr("totalPremiumWOXRT") = dTotalModalPremium
+        dr("totalPremiumXRT") = dTotalModalPremium
+        dr("modeOfPayment") = cmbPODPaymentMode.Text
+        dr("modeOfPaymentFPD") = PayModeFPD
+        dr("totalFirstPremiumWOXRT") = dTotalFirstPremium
+        dr("totalFirstPremiumXRT") = dTotalFirstPremium
+        dr("collectedProductFPD") = TotalFPD
+        dr("comboSeqNo") = ComboSeqNo
+        dr("productTerm") = cmbPODTermofIllustration.Text
+        dr("productMaturityAge") = Age + Val(cmbPODTermofIllustration.Text)
+        dr("productVestingAge") = ""
+        dr("modalPremium") = dFinalPremium
+        dr("productFPD") = dTotalFirstPremium
+        If ProductID <> 0 Then dt.Tables("products").Rows.Add(dr)
+        dt.Tables("products").AcceptChanges()
+    End Sub
+
+    ''' <summary>
+    ''' Puts a saved plan (PQS_LA_PRODUCT_DETAILS row of application number strAppNo, as
+    ''' InsertApplicantData writes it) back on the screen: plan choices, family members and the
+    ''' login details.
+    ''' </summary>
+    Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
+        Dim objOLEConn As New OleDb.OleDbConnection
+        Dim objOLECmd As New OleDb.OleDbCommand
+        Dim objOLEDR As OleDb.OleDbDataReader
+        Dim dtDOCI As Date
+
+        objOLEConn.ConnectionString = ConnectionString
+        objOLEConn.Open()
+        objOLECmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
+        objOLECmd.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, ""))
+        objOLECmd.Connection = objOLEConn
+        objOLEDR = objOLECmd.ExecuteReader()
+        While objOLEDR.Read()
+            AppNo = objOLEDR("APPLICATION_FORM_NO")
+            cmbPODPaymentMode.SelectedIndex = Common.GetComboText(objOLEDR("MODEOFPAYMENT").ToString(), cmbPODPaymentMode)
+            cmbPODNoOfUnits.SelectedIndex = Common.GetComboText(objOLEDR("BASEPLANSUMASSURED").ToString(), cmbPODNoOfUnits)
+            cmbPODTermofIllustration.SelectedIndex = Common.GetComboText(objOLEDR("PRODUCTTERM").ToString(), cmbPODTermofIllustration)
+            cboSilverGold.SelectedIndex = Common.GetComboText(objOLEDR("MA_GOLDSILVER").ToString(), cboSilverGold)
+            chkMAServicing.Checked = (objOLEDR("MA_ZONE").ToString().ToUpper() = "TRUE")
+            If Not IsDBNull(objOLEDR("POLICY_COMMENCE_DATE")) Then
+                dtDOCI = CDate(objOLEDR("POLICY_COMMENCE_DATE"))
+                cmbDOIDay.SelectedIndex = Common.GetComboText(dtDOCI.Day.ToString(), cmbDOIDay)
+                cmbDOIMonth.SelectedIndex = Common.GetComboText(dtDOCI.Month.ToString(), cmbDOIMonth)
+                cmbDOIPCYear.SelectedIndex = Common.GetComboText(dtDOCI.Year.ToString(), cmbDOIPCYear)
+            End If
+            ' The spouse columns hold the older of proposer and spouse; only a spouse saved there
+            ' can come back.
+            If objOLEDR("MA_SPOUSENAME").ToString().Trim() <> (FirstName & " " & LastName).Trim() Then
+                LoadMember(objOLEDR, "MA_SPOUSE", chkSpouse, txtSpouse, cmbSpouseGender, cmbSpouseDay, cmbSpouseMonth, cmbSpouseYear)
+            End If
+            LoadMember(objOLEDR, "MA_CHILD1", chkChild1, txtChild1, cmbChild1Gender, cmbChild1Day, cmbChild1Month, cmbChild1Year)
+            LoadMember(objOLEDR, "MA_CHILD2", chkChild2, txtChild2, cmbChild2Gender, cmbChild2Day, cmbChild2Month, cmbChild2Year)
+            LoadMember(objOLEDR, "MA_CHILD3", chkChild3, txtChild3, cmbChild3Gender, cmbChild3Day, cmbChild3Month, cmbChild3Year)
+            cmbPODECSCity.SelectedIndex = Common.GetComboText(objOLEDR("ECSCITY_UI").ToString(), cmbPODECSCity)
+            cmbLAAddressProof.SelectedIndex = Common.GetComboText(objOLEDR("ADDRESS_PROOF").ToString(), cmbLAAddressProof)
+            cmbLAIdentityProof.SelectedIndex = Common.GetComboText(objOLEDR("IDENTITY_PROOF").ToString(), cmbLAIdentityProof)
+            cmbLAIncomeProof.SelectedIndex = Common.GetComboText(objOLEDR("INCOME_PROOF").ToString(), cmbLAIncomeProof)
+            MicrCode = objOLEDR("MICR_CODE").ToString()
+            PinCode = objOLEDR("PIN_CODE").ToString()
+            TotalFPD = objOLEDR("COLLECTEDPRODUCTFPD").ToString()
+            cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(objOLEDR("MODEOFPAYMENTFPD").ToString(), cmbLAPayModeFPD)
+            IsSignedBI = (objOLEDR("EBI_PROOF").ToString() = "Submitted")
+            IsHtWtSubmitted = (objOLEDR("HT_WT").ToString() = "Submitted")
+            IsNomPropAppointee = (objOLEDR("NOM_AP").ToString() = "Submitted")
+            IsPan = (objOLEDR("PAN").ToString.Trim().ToUpper() = "PAN")
+            IsForm60 = (objOLEDR("PAN").ToString.Trim().ToUpper() = "FORM60/61")
+        End While
+        objOLEDR.Close()
+        objOLECmd.Dispose()
+        objOLEConn.Close()
+        CalcModalPremium(False)
+    End Sub
+
+    ''' <summary>
+    ''' One saved member (columns prefix & "", "NAME", "GENDER", "DOB") back into its check box,
+    ''' name, gender and birth-date lists; the box stays clear when the member was not covered.
+    ''' </summary>
+    Private Sub LoadMember(ByVal dr As OleDb.OleDbDataReader, ByVal prefix As String, ByVal chk As CheckBox, ByVal txtName As TextBox, ByVal cmbGender As ComboBox, ByVal cmbDay As ComboBox, ByVal cmbMonth As ComboBox, ByVal cmbYear As ComboBox)
+        Dim dtDOB As Date
+        chk.Checked = (dr(prefix).ToString().ToUpper() = "TRUE" Or dr(prefix).ToString() = "1" Or dr(prefix).ToString() = "-1")
+        If chk.Checked Then
+            txtName.Text = dr(prefix & "NAME").ToString().Trim()
+            cmbGender.SelectedIndex = Common.GetComboText(dr(prefix & "GENDER").ToString(), cmbGender)
+            dtDOB = CDate(dr(prefix & "DOB"))
+            cmbYear.SelectedIndex = Common.GetComboText(dtDOB.Year.ToString(), cmbYear)
+            cmbMonth.SelectedIndex = Common.GetComboText(dtDOB.Month.ToString(), cmbMonth)
+            cmbDay.SelectedIndex = Common.GetComboText(dtDOB.Day.ToString(), cmbDay)
+        End If
+    End Sub
 End Class

@@ -276,4 +276,13 @@ Partial Public Class MoneyBackSolution
         InsertApplicantData1(QPEorPQS, 15, 7, BaseSA, BaseP, StrProductName, "E05", 2)
 
     End Sub
+
+    ''' <summary>
+    ''' One plan of the combo (strProductCode1) saved as product row ProdSeq of the QPE or PQS
+    ''' application; TOTAL_FIRST_PREMIUM carries the combo's modal premium, which
+    ''' LoadDataonProduct puts back.
+    ''' </summary>
+    Public Sub InsertApplicantData1(ByVal QPEorPQS As String, ByVal term As Integer, ByVal PPterm As Integer, ByVal SA As Double, ByVal Prem As Double, ByVal strProd_name As String, ByVal strProductCode1 As String, Optional ByVal ProdSeq As Integer = 1)
+        SaveProductRows.SaveProductRow(Me, ConnectionString, QPEorPQS, ProdSeq, strProductCode1, strProd_name, cmbPODPaymentMode.Text, SA, term, PPterm, Prem, Val(txtPODModalPremium.Text), cmbPODECSCity.Text, cmbSalesChannel.Text, SaveProductRows.ReadDecisions(QPEorPQS, dsQPE, strFilePath))
+    End Sub
 End Class

@@ -309,7 +309,7 @@ Partial Public Class MoneyBackSolution
             ' from 36 to 811 up.
             Dim rec As New iTextSharp.text.Rectangle(document.PageSize)
             cb.SetLineWidth(3)
-            rec.BackgroundColor = iTextSharp.text.Color.LIGHT_GRAY
+            rec.BackgroundColor = iTextSharp.text.BaseColor.LightGray
             rec.Left += document.LeftMargin - 5
             rec.Right -= (document.RightMargin + 5)
             ' Subtracting (TopMargin - 5) puts the top edge 5 points above the top margin. The
@@ -317,7 +317,7 @@ Partial Public Class MoneyBackSolution
             ' the right margin.
             rec.Top -= document.TopMargin - 5
             rec.Bottom += document.BottomMargin
-            cb.SetColorStroke(iTextSharp.text.Color.BLACK)
+            cb.SetColorStroke(iTextSharp.text.BaseColor.Black)
             cb.Rectangle(rec.Left, rec.Bottom, rec.Width, rec.Height)
             cb.Stroke()
         End Sub

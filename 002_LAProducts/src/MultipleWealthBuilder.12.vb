@@ -303,14 +303,14 @@ Partial Public Class MultipleWealthBuilder
             Dim content As iTextSharp.text.Rectangle = New iTextSharp.text.Rectangle(document.PageSize)
             cb.SetLineWidth(3)
 
-            content.BackgroundColor = iTextSharp.text.Color.LIGHT_GRAY
+            content.BackgroundColor = iTextSharp.text.BaseColor.LightGray
             ' The border sits 5 pt outside the left and top margins, 5 pt inside the right margin,
             ' and on the bottom margin line.
             content.Left += document.LeftMargin - 5
             content.Right -= document.RightMargin + 5
             content.Top -= document.TopMargin - 5
             content.Bottom += document.BottomMargin
-            cb.SetColorStroke(iTextSharp.text.Color.BLACK)
+            cb.SetColorStroke(iTextSharp.text.BaseColor.Black)
             cb.Rectangle(content.Left, content.Bottom, content.Width, content.Height)
             cb.Stroke()
 

@@ -275,4 +275,12 @@ Partial Public Class MultipleWealthBuilder
         Next
 
     End Sub
+
+    ''' <summary>
+    ''' One leg of the plan saved as product row ProdSeq of the QPE or PQS application, paying
+    ''' its premium for the whole leg term; TOTAL_FIRST_PREMIUM carries the entered premium.
+    ''' </summary>
+    Public Sub InsertApplicantData1(ByVal QPEorPQS As String, ByVal term As Integer, ByVal SA As Double, ByVal Prem As Double, ByVal strProd_name As String, Optional ByVal ProdSeq As Integer = 1)
+        SaveProductRows.SaveProductRow(Me, ConnectionString, QPEorPQS, ProdSeq, strProductCode, strProd_name, cmbPODPaymentMode.Text, SA, term, term, Prem, Val(txtPODModalPremium.Text), "", cmbSalesChannel.Text, SaveProductRows.ReadDecisions(QPEorPQS, dsQPE, strFilePath))
+    End Sub
 End Class

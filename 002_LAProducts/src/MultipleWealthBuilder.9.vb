@@ -7,9 +7,6 @@ Imports LARating.BL_EBI
 Imports LAProducts.MultipleWealthBuilder
 Partial Public Class MultipleWealthBuilder
     Inherits Product
-    Dim Fund2 As String
-    Dim Fund3 As String
-    Dim Fund4 As String
 
 
 #Region "Declaration"

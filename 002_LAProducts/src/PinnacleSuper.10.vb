@@ -20,7 +20,7 @@ Partial Public Class PinnacleSuper
 
         objCmd = New OleDbCommand
         'set Connection String property of Connection object.
-        objConn.ConnectionString = Common.ConnectionString
+        objConn.ConnectionString = ConnectionString
         'Open the Connection
         objConn.Open()
 

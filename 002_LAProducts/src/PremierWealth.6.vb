@@ -6,6 +6,12 @@ Imports System.Data.OleDb
 Partial Public Class PremierWealth
     Inherits LAProducts.Product
 
+    ' Index of a fund in the PW_Investmanagementchares array.
+    Private Enum AssetClassID
+        Opportunity = 0
+        MoneyMarket = 6
+    End Enum
+
 #Region "Generate Scenario Routines"
 
     ''' <summary>

@@ -3633,4 +3633,37 @@ Public MustInherit Class Product
         End Try
     End Function
 
+    ''' <summary>
+    ''' Writes the illustration in dsEBI to a PDF under the program's PDFs folder, one table per
+    ''' DataTable with its column names as the header row, and returns the file's path.
+    ''' </summary>
+    Protected Function CreatePDF(ByVal dsEBI As DataSet, Optional ByVal EbiInput As Object = Nothing) As String
+        Dim folder As String = AppDomain.CurrentDomain.BaseDirectory & "PDFs"
+        Directory.CreateDirectory(folder)
+        Dim pdfPath As String = Path.Combine(folder, Me.Name & "_EBI_" & DateTime.Now.ToString("yyyyMMddHHmmss") & ".pdf")
+        Dim doc As New iTextSharp.text.Document(iTextSharp.text.PageSize.A4.Rotate(), 20, 20, 30, 30)
+        Using fs As New FileStream(pdfPath, FileMode.Create)
+            iTextSharp.text.pdf.PdfWriter.GetInstance(doc, fs)
+            doc.Open()
+            Dim cellFont As New iTextSharp.text.Font(iTextSharp.text.Font.HELVETICA, 7)
+            doc.Add(New iTextSharp.text.Paragraph("Benefit Illustration - " & Me.Name))
+            For Each tbl As DataTable In dsEBI.Tables
+                If tbl.Columns.Count = 0 Then Continue For
+                doc.Add(New iTextSharp.text.Paragraph(tbl.TableName))
+                Dim pdfTable As New iTextSharp.text.pdf.PdfPTable(tbl.Columns.Count)
+                pdfTable.WidthPercentage = 100
+                For Each col As DataColumn In tbl.Columns
+                    pdfTable.AddCell(New iTextSharp.text.Phrase(col.ColumnName, cellFont))
+                Next
+                For Each row As DataRow In tbl.Rows
+                    For Each item As Object In row.ItemArray
+                        pdfTable.AddCell(New iTextSharp.text.Phrase(Convert.ToString(item), cellFont))
+                    Next
+                Next
+                doc.Add(pdfTable)
+            Next
+            doc.Close()
+        End Using
+        Return pdfPath
+    End Function
 End Class

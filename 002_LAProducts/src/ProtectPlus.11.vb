@@ -70,7 +70,7 @@ Partial Public Class ProtectPlus
             Dim pagerect As New Rectangle(document.PageSize)
             _PDFContentByte.SetLineWidth(3.0F)
 
-            pagerect.BackgroundColor = iTextSharp.text.Color.LIGHT_GRAY
+            pagerect.BackgroundColor = iTextSharp.text.BaseColor.LightGray
             ''#######################################
             ''Center of the page is as follows.
             pagerect.Left += (document.LeftMargin - 5)
@@ -81,7 +81,7 @@ Partial Public Class ProtectPlus
             pagerect.Bottom += (document.BottomMargin)
             ''#######################################
 
-            _PDFContentByte.SetColorStroke(iTextSharp.text.Color.BLACK)
+            _PDFContentByte.SetColorStroke(iTextSharp.text.BaseColor.Black)
             _PDFContentByte.Rectangle(pagerect.Left, pagerect.Bottom, pagerect.Width, pagerect.Height) ''draw the Line around the Sheet
             _PDFContentByte.Stroke()
         End Sub

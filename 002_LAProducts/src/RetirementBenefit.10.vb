@@ -1561,7 +1561,7 @@ Partial Public Class RetirementBenefit
         dsIllustrationData = New DataSet
         dsIllustrationData.ReadXml(New XmlNodeReader(strReader))
 
-        pdfFilePath = CreatePG_Income_PDF(dsIllustrationData)
+        pdfFilePath = CreatePDF(dsIllustrationData)
         Process.Start(pdfFilePath)
     End Sub
 

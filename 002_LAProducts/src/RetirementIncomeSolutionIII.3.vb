@@ -728,4 +728,22 @@ Partial Public Class RetirementIncomeSolutionIII
 
 
     End Sub
+
+    ''' <summary>
+    ''' The empty illustration tables EBI_Generate clones and fills: one DataTable per name before
+    ''' the colon, with the text columns listed after it.
+    ''' </summary>
+    Public Function create_dataSet() As DataSet
+        Dim dsEBI As New DataSet("EBIResponse")
+        For Each spec As String In New String() { _
+            "EBIResponse:FirstName,LastName,DateOfBirth,ChildAge,PremiumPaymentMode,Gender,PPT2,PolicyTerm,MaritalStatus,Age,Staff,AgeProof,Term_1,ErrorCode,ErrorMessage", _
+            "BenefitDetails:AnnualPremium_1,PremiumPaymentTerm,SumAssured_1,AnnualisedGuaranteedCashBenefit_1,MonthlyGuaranteedCashBenefit_1,GuaranteedMaturityBenefit_1,GuaranteedSurrenderValue_1,Est_acc_reversionary6_1,Est_acc_reversionary10_1,Est_terminal6_1,Est_terminal10_1,Est_death_benefit6_1,Est_death_benefit10_1,Non_Guaranteed_Surrender6_1,Non_Guaranteed_Surrender10_1,TotalGCB_1,Est_acc_rev6_1,Est_acc_rev10_1,Terminal_bonus6_1,Terminal_bonus10_1,ModalPremium_1,ServiceTax_1,ServiceTax2_1,EduCess_1,EduCess2_1,PremiumInstallment_1,PremiumInstallment2_1,EstimatedTotalMaturityBenefit10_1,EstimatedTotalMaturityBenefit6_1,annuityAmount_10,annuityAmount_6"}
+            Dim parts() As String = spec.Split(":"c)
+            Dim tbl As DataTable = dsEBI.Tables.Add(parts(0))
+            For Each col As String In parts(1).Split(","c)
+                tbl.Columns.Add(col)
+            Next
+        Next
+        Return dsEBI
+    End Function
 End Class

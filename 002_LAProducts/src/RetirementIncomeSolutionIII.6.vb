@@ -314,7 +314,7 @@ Partial Public Class RetirementIncomeSolutionIII
             ' Border line is 3 points wide.
             cb.SetLineWidth(3)
             ' Add a BackgroundColor to rectangle
-            rect.BackgroundColor = iTextSharp.text.Color.LIGHT_GRAY
+            rect.BackgroundColor = iTextSharp.text.BaseColor.LightGray
 
             ' Left and top edges sit 5 points outside the margin. The right edge sits 5 points
             ' inside it, and the bottom lies on the margin. On a page 595 wide with 36
@@ -326,7 +326,7 @@ Partial Public Class RetirementIncomeSolutionIII
 
             'add rectangle border color 
 
-            cb.SetColorStroke(iTextSharp.text.Color.BLACK)
+            cb.SetColorStroke(iTextSharp.text.BaseColor.Black)
 
             ' Draw the rectangle      
             cb.Rectangle(rect.Left, rect.Bottom, rect.Width, rect.Height)

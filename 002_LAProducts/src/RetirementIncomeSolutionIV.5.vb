@@ -139,7 +139,7 @@ Partial Public Class RetirementIncomeSolutionIV
         RIS4row = New pdfInputDetails
         ' There are 16 slots, indexes 0 to 15, all Nothing when handed to the PDF builder.
         ReDim pdfRow(15)
-        pdfFileName = CreateRISIVPDF(dsEBI, RIS4, RIS4row, pdfRow, RISEbi4row, RISEbi4Rows)
+        pdfFileName = CreatePDF(dsEBI)
         Return pdfFileName
 
 

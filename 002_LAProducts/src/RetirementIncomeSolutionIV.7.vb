@@ -404,12 +404,12 @@ Partial Public Class RetirementIncomeSolutionIV
 
                 ' Only the stroke is drawn, 3 points wide, in black.
                 cb1.SetLineWidth(3)
-                copyRectangle.BackgroundColor = iTextSharp.text.Color.LIGHT_GRAY
+                copyRectangle.BackgroundColor = iTextSharp.text.BaseColor.LightGray
                 copyRectangle.Left += (document.LeftMargin - 5)
                 copyRectangle.Right -= (document.RightMargin + 5)
                 copyRectangle.Top -= (document.TopMargin - 5)
                 copyRectangle.Bottom += document.BottomMargin
-                cb1.SetColorStroke(iTextSharp.text.Color.BLACK)
+                cb1.SetColorStroke(iTextSharp.text.BaseColor.Black)
                 cb1.Rectangle(copyRectangle.Left, copyRectangle.Bottom, copyRectangle.Width, copyRectangle.Height)
                 cb1.Stroke()
             End If

@@ -469,7 +469,7 @@ Partial Public Class RetirmentSolutionII
 
         End With
         ' The PDF is opened only if a file exists at the returned path.
-        Dim path As String = CreateSNP_PDF(_ds)
+        Dim path As String = CreateSNPPDF(_ds)
         If System.IO.File.Exists(path) Then
             Process.Start(path)
         End If

@@ -46,7 +46,7 @@ Partial Public Class RetirmentSolutionII
         Dim FContent_Inner As iTextSharp.text.Font = iTextSharp.text.FontFactory.GetFont("Verdana", 7, iTextSharp.text.Font.ITALIC)
         Dim fCaption As iTextSharp.text.Font = iTextSharp.text.FontFactory.GetFont("Verdana", 10, iTextSharp.text.Font.BOLD)
         Dim FHeading8 As iTextSharp.text.Font = iTextSharp.text.FontFactory.GetFont("Verdana", 8, iTextSharp.text.Font.BOLD Or iTextSharp.text.Font.UNDERLINE)
-        Dim FCaption13 As iTextSharp.text.Font = iTextSharp.text.FontFactory.GetFont("Verdana", 13, iTextSharp.text.Font.BOLD, iTextSharp.text.Color.BLACK)
+        Dim FCaption13 As iTextSharp.text.Font = iTextSharp.text.FontFactory.GetFont("Verdana", 13, iTextSharp.text.Font.BOLD, iTextSharp.text.BaseColor.Black)
         Dim FContent_Inner8 As iTextSharp.text.Font = iTextSharp.text.FontFactory.GetFont("Verdana", 8, iTextSharp.text.Font.NORMAL)
         Dim FColumn7 As iTextSharp.text.Font = iTextSharp.text.FontFactory.GetFont("Verdana", 7, iTextSharp.text.Font.NORMAL)
         Dim FContent13 As iTextSharp.text.Font = iTextSharp.text.FontFactory.GetFont("Verdana", 13, iTextSharp.text.Font.BOLD Or iTextSharp.text.Font.UNDERLINE)
@@ -114,7 +114,7 @@ Partial Public Class RetirmentSolutionII
                 .Padding = 4
                 .HorizontalAlignment = Element.ALIGN_CENTER
                 .VerticalAlignment = Element.ALIGN_TOP
-                .BackgroundColor = iTextSharp.text.Color.LIGHT_GRAY
+                .BackgroundColor = iTextSharp.text.BaseColor.LightGray
                 .Phrase = phNameBox
             End With
 
@@ -191,7 +191,7 @@ Partial Public Class RetirmentSolutionII
             Cell.HorizontalAlignment = Element.ALIGN_CENTER
             ' BorderWidth 0 removes all four borders, leaving only the grey background.
             Cell.BorderWidth = 0
-            Cell.BackgroundColor = iTextSharp.text.Color.LIGHT_GRAY
+            Cell.BackgroundColor = iTextSharp.text.BaseColor.LightGray
             rptTable.AddCell(Cell)
 
             ' Spacing must be set before doc.Add, because it is read when the table is laid out.
@@ -577,7 +577,7 @@ Partial Public Class RetirmentSolutionII
             Cell = New PdfPCell(phName)
             Cell.PaddingLeft = 5
             Cell.HorizontalAlignment = Element.ALIGN_CENTER
-            Cell.BackgroundColor = iTextSharp.text.Color.LIGHT_GRAY
+            Cell.BackgroundColor = iTextSharp.text.BaseColor.LightGray
             rptTable.AddCell(Cell)
 
 
@@ -593,37 +593,37 @@ Partial Public Class RetirmentSolutionII
             Cell = New PdfPCell(New Phrase(New Chunk("Product name", FContent)))
             Cell.PaddingLeft = 5
             Cell.HorizontalAlignment = Element.ALIGN_CENTER
-            Cell.BackgroundColor = iTextSharp.text.Color.LIGHT_GRAY
+            Cell.BackgroundColor = iTextSharp.text.BaseColor.LightGray
             rptTable.AddCell(Cell)
             Cell = New PdfPCell(New Phrase(New Chunk("Policy term", FContent)))
             Cell.PaddingLeft = 5
             Cell.HorizontalAlignment = Element.ALIGN_CENTER
-            Cell.BackgroundColor = iTextSharp.text.Color.LIGHT_GRAY
+            Cell.BackgroundColor = iTextSharp.text.BaseColor.LightGray
             rptTable.AddCell(Cell)
             Cell = New PdfPCell(New Phrase(New Chunk("Premium payment term", FContent)))
             Cell.PaddingLeft = 5
             Cell.HorizontalAlignment = Element.ALIGN_CENTER
-            Cell.BackgroundColor = iTextSharp.text.Color.LIGHT_GRAY
+            Cell.BackgroundColor = iTextSharp.text.BaseColor.LightGray
             rptTable.AddCell(Cell)
             Cell = New PdfPCell(New Phrase(New Chunk("Premium payment mode", FContent)))
             Cell.PaddingLeft = 5
             Cell.HorizontalAlignment = Element.ALIGN_CENTER
-            Cell.BackgroundColor = iTextSharp.text.Color.LIGHT_GRAY
+            Cell.BackgroundColor = iTextSharp.text.BaseColor.LightGray
             rptTable.AddCell(Cell)
             Cell = New PdfPCell(New Phrase(New Chunk("Modal premium", FContent)))
             Cell.PaddingLeft = 5
             Cell.HorizontalAlignment = Element.ALIGN_CENTER
-            Cell.BackgroundColor = iTextSharp.text.Color.LIGHT_GRAY
+            Cell.BackgroundColor = iTextSharp.text.BaseColor.LightGray
             rptTable.AddCell(Cell)
             Cell = New PdfPCell(New Phrase(New Chunk("Annual premium", FContent)))
             Cell.PaddingLeft = 5
             Cell.HorizontalAlignment = Element.ALIGN_CENTER
-            Cell.BackgroundColor = iTextSharp.text.Color.LIGHT_GRAY
+            Cell.BackgroundColor = iTextSharp.text.BaseColor.LightGray
             rptTable.AddCell(Cell)
             Cell = New PdfPCell(New Phrase(New Chunk("Sum Assured", FContent)))
             Cell.PaddingLeft = 5
             Cell.HorizontalAlignment = Element.ALIGN_CENTER
-            Cell.BackgroundColor = iTextSharp.text.Color.LIGHT_GRAY
+            Cell.BackgroundColor = iTextSharp.text.BaseColor.LightGray
             rptTable.AddCell(Cell)
 
             Cell = New PdfPCell(New Phrase(New Chunk("OBTERO Evergreen Save n Protect", FContent)))

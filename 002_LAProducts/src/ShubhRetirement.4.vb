@@ -366,7 +366,7 @@ Partial Public Class ShubhRetirement
                     ' The lookup row follows the same rule as the surrender column: Term / 5 - 1
                     ' for a 5-year premium term, otherwise Term / 5 + 2, rounded to Integer. For
                     ' example, Term 20 gives 3 or 6.
-                    If ShubhRetirement.EbiInput.PremiumPaymentTerm = 5 Then
+                    If EbiInput.PremiumPaymentTerm = 5 Then
                         InvestmentGrowthRate = ((EbiInput.Term / 5 - 1))
                     Else
                         InvestmentGrowthRate = ((EbiInput.Term / 5 + 2))
@@ -515,7 +515,7 @@ Partial Public Class ShubhRetirement
                 If Year = EbiInput.Term Then
                     Dim objEBIParameters3 As New EBIParameters
 
-                    If (ShubhRetirement.EbiInput.PremiumPaymentTerm = 5) Then
+                    If (EbiInput.PremiumPaymentTerm = 5) Then
                         ' The factor column is the selected investment option index plus 1 for a
                         ' 5-year premium term, or plus 4 otherwise. For example, the first option
                         ' with a 10-year term uses column 4.

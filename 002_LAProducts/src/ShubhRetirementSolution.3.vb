@@ -7,9 +7,6 @@ Partial Public Class ShubhRetirementSolution
 
 
 
-    Dim dADBRPre_GSIP As Double
-    Dim dCIRPre_GSIP As Double
-    Dim dABRPre_GSIP As Double
 
     Private Sub GincomePlan_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' While this flag is False, AgeorPCDChange ignores age changes raised during setup.
@@ -401,4 +398,26 @@ Partial Public Class ShubhRetirementSolution
     End Sub
 
 
+
+    ''' <summary>
+    ''' The empty illustration tables EBI_Generate clones and fills: one DataTable per name before
+    ''' the colon, with the text columns listed after it.
+    ''' </summary>
+    Public Function create_dataSet() As DataSet
+        Dim dsEBI As New DataSet("EBIResponse")
+        For Each spec As String In New String() { _
+            "EBIResponse:FirstName,LastName,DateOfBirth,Gender,MaritalStatus,Age,Staff,AgeProof,ErrorCode,ErrorMessage", _
+            "InvestmentReturn1:PolicyYear,Age,AnnualPremium,EstimatedRegularAdditions6,EstimatedRegularAdditions10,EstimatedMaturityAddition6,EstimatedMaturityAddition10,GuarantedDeathBenefit6,GuarantedDeathBenefit10,EstimatedSurrendervalue6,EstimatedSurrendervalue10,EstimatedLoanAvailable6,EstimatedLoanAvailable10", _
+            "PremiumSummary1:ProductType,ProductName,StoryCode,StoryName,ProductCode,ModeOfPayment,AnnualPremium,BasePremium,ServiceTax,EduCess,SalesChannel,Term,DeathBenefit,MaturityAmount,PremiumInstallmentWithTax,AnnualPremiumWithTax,TotalFirstPremium,Age,PremiumPaymentTerm,EstimatedRegularAdditions6,EstimatedRegularAdditions10,EstimatedMaturityAddition6,EstimatedMaturityAddition10,EstimatedMaturityBenefit6,EstimatedMaturityBenefit10,EstimatedBenefitAtMaturity6,EstimatedBenefitAtMaturity10", _
+            "InvestmentReturn2:Year,Age,AnnualPremium,CumulativeAnnualPremium,PremiumAllocationCharge,AmountForInvestment,PolicyAdminCharge,ServiceTax6,ServiceTax10,OtherCharge6,OtherCharge10,FundBeforeFMC6,FundBeforeFMC10,FMC6,FMC10,GuaranteeCharge6,GuaranteeCharge10,ATF6,ATF10,FundValue6,FundValue10,TotalAmountAtVestingScen6,TotalAmountAtVestingScen10,Guaranteed_SV6,Guaranteed_SV10,SurrenderValue6,SurrenderValue10,Guaranteed_Death_Benefit6,Guaranteed_Death_Benefit10,DeathBenefit6,DeathBenefit10,Commission", _
+            "PremiumSummary2:ProductType,ProductName,ProductCode,ModeOfPayment,AnnualPremium,Term,DeathBenefit,PremiumPaymentTerm,SalesChannel,PortfolioStrategy,RGF,AnnuityOption,PensionFrequency,AnnuityYears,SpouseAge,ChildAge,Yield6,Yield10,AssuredBenefitfactor,AssuredBenefit,AnnuityScene8_8,AnnuityScene8_4,AnnuityScene4_8,AnnuityScene4_4", _
+            "ComboSummary:LumSumAmt_Option1_Per8,LumSumAmt_Option1_Per4,IAPurchaseAmt_Option1_Per8,IAPurchaseAmt_Option1_Per4,Annuity_Prev_Option1_Per8,Annuity_Prev_Option1_Per4,Annuity8_Option1_Per8,Annuity8_Option1_Per4,Annuity4_Option1_Per8,Annuity4_Option1_Per4,AF80_Annuity_Prev_Option1_Per8,AF80_Annuity_Prev_Option1_Per4,AF80_Annuity8_Option1_Per8,AF80_Annuity8_Option1_Per4,AF80_Annuity4_Option1_Per8,AF80_Annuity4_Option1_Per4,Annuity_AfterDeath_Option1_Per8,Annuity_AfterDeath_Option1_Per4,Total_Benefits_Recievable_Option1,LumSumAmt_Option2_Per8,LumSumAmt_Option2_Per4,IAPurchaseAmt_Option2_Per8,IAPurchaseAmt_Option2_Per4,Annuity_Prev_Option2_Per8,Annuity_Prev_Option2_Per4,Annuity8_Option2_Per8,Annuity8_Option2_Per4,Annuity4_Option2_Per8,Annuity4_Option2_Per4,AF80_Annuity_Prev_Option2_Per8,AF80_Annuity_Prev_Option2_Per4,AF80_Annuity8_Option2_Per8,AF80_Annuity8_Option2_Per4,AF80_Annuity4_Option2_Per8,AF80_Annuity4_Option2_Per4,Annuity_AfterDeath_Option2_Per8,Annuity_AfterDeath_Option2_Per4,Total_Benefits_Recievable_Option2,SumOfAllPremium,TotalMaturityBenefit10,TotalMaturityBenefit6,SumofAssuredBenefits"}
+            Dim parts() As String = spec.Split(":"c)
+            Dim tbl As DataTable = dsEBI.Tables.Add(parts(0))
+            For Each col As String In parts(1).Split(","c)
+                tbl.Columns.Add(col)
+            Next
+        Next
+        Return dsEBI
+    End Function
 End Class

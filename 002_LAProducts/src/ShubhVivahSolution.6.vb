@@ -417,11 +417,11 @@ Partial Public Class ShubhVivahSolution
         Me.Cursor = Cursors.WaitCursor
 
         If iTerm = 10 Then
-            pdfFilePath = Create_PINSUP_Marriage_PDF(ds)
+            pdfFilePath = CreatePDF(ds)
             ' Process.Start opens the PDF with the viewer associated with the file type.
             Process.Start(pdfFilePath)
         Else
-            pdfFilePath = Create_GSIP_Marriage_PDF(ds)
+            pdfFilePath = CreatePDF(ds)
             Process.Start(pdfFilePath)
         End If
 

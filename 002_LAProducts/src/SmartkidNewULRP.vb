@@ -35,10 +35,6 @@ Partial Public Class SmartkidNewULRP
     Private iIterations_SKUL, iAge_SKUL, iTerm_SKUL, iPPT_SKUL, iTermStart_SKUL, iTermEnd_SKUL As Short
     Private iGender_SKUL As Short
     Private dBonus_SKUL, dDeathBenefit_SKUL, dInitialDeathBenefit_SKUL, dPremiumAmount_SKUL, dInitialPremiumAmount_SKUL As Double
-    Private dBalPercent_SKUL As Double
-    Private dProPercent_SKUL As Double
-    Private dPrePercent_SKUL As Double
-    Private dMultPercent_LFTS, dRichPercent_LFTS, dFBalPercent_LFTS As Double
     Private bSKULifeTime_SKUL, bADBR_SKUL, bMSAR_SKUL, bCIR_SKUL, bIBR_SKUL, bWOP_SKUL As Boolean
     Private dADBRSA_SKUL, dMSARSA_SKUL, dCIRSA_SKUL, dWOPSA_SKUL, dPP_SKUL, dIBR_SKUL, dWOPRTerm_SKUL As Double
     Private dEBIof10_SKUL(,), dTempEBI_SKUL(,) As Double, dIRR() As Double, oParamForEBI_SKUL, oLFT As Object, bComplete As Boolean

@@ -4,7 +4,6 @@ Imports System.Data.OleDb
 Partial Public Class TaxFreeIncomeSolution
     Inherits Product
 
-    Private Const iRowsPerPage_GSIP As Int32 = 30
 
 
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)

@@ -367,7 +367,8 @@ Public Class ULIPCalculation
             ibrTerm = 0
         End If
 
-        Dim IBRiderRateMonthly As Double = getRiderChargeMonthly(productId, "IBR", ibrTerm, age)
+        ' With no IBR rider (term 0) the table lookup would read column -9, outside the table.
+        Dim IBRiderRateMonthly As Double = If(ibrTerm > 0, getRiderChargeMonthly(productId, "IBR", ibrTerm, age), 0)
         Dim ADBRiderRateMonthly As Double = getRiderChargeMonthly(productId, "ADBR", adbrTerm, age)
 
         currentAge = age - 1

@@ -1,6 +1,6 @@
 Option Explicit On 
 
-Imports Outlook
+Imports Microsoft.Office.Interop
 Imports System.Text.RegularExpressions
 
 Public Class frmMail

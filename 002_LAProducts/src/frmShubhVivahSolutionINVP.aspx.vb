@@ -250,13 +250,13 @@ Partial Public Class ShubhVivahSolution
             ' background is not painted.
             Dim cellRect As New iTextSharp.text.Rectangle(document.PageSize)
             cb1.SetLineWidth(3)
-            cellRect.BackgroundColor = iTextSharp.text.Color.LIGHT_GRAY
+            cellRect.BackgroundColor = iTextSharp.text.BaseColor.LightGray
             cellRect.Left += document.LeftMargin - 5
             cellRect.Right -= document.RightMargin + 5
 
             cellRect.Top -= document.TopMargin - 5
             cellRect.Bottom += document.BottomMargin
-            cb1.SetColorStroke(iTextSharp.text.Color.BLACK)
+            cb1.SetColorStroke(iTextSharp.text.BaseColor.Black)
             cb1.Rectangle(cellRect.Left, cellRect.Bottom, cellRect.Width, cellRect.Height)
             cb1.Stroke()
 

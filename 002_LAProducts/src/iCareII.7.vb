@@ -610,17 +610,14 @@ Partial Public Class iCareII
     '' Notifies ProductContainer control in case of change in sales channel
     Public Sub cmbSalesChannel_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbSalesChannel.SelectedIndexChanged
         If LoadComplete Then
-            ' NotifyPropertyChange must be assigned before LoadComplete becomes True, because
-            ' invoking a Nothing delegate throws NullReferenceException.
-            NotifyPropertyChange(cmbSalesChannel.SelectedIndex, "saleschannel", txtTotFirstPrem.Text)
+            ' Raised to whatever handler is attached; with none attached nothing happens.
+            RaiseEvent NotifyPropertyChange(cmbSalesChannel.SelectedIndex, "saleschannel", txtTotFirstPrem.Text)
         End If
     End Sub
     '' Notifies productContainer control in case of change in frequency of payment
     Private Sub cmbPODPaymentMode1_selectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbPremFreq.SelectedIndexChanged
         If LoadComplete Then
-            ' Same precondition as the sales channel notification: the delegate must be assigned
-            ' once LoadComplete is True.
-            NotifyPropertyChange(cmbPremFreq.SelectedIndex, "ppMode", txtTotFirstPrem.Text)
+            RaiseEvent NotifyPropertyChange(cmbPremFreq.SelectedIndex, "ppMode", txtTotFirstPrem.Text)
         End If
     End Sub
 End Class

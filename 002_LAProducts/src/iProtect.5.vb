@@ -12,6 +12,11 @@ Imports LAProducts.Output
 
 Partial Public Class iProtect
     Inherits Product
+    ' GenderID as the GENDER column of the premium-rate table holds it.
+    Private Enum EnumGender
+        Male = 1
+        Female = 2
+    End Enum
 
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim objConnection As New OleDbConnection

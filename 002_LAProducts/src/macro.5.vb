@@ -57,7 +57,7 @@ Partial Public Class macro
         Set_GMB = 0
 
         VALN_RESET_FREQ = 1
-        PRU_COC = 1
+        TALNERIX_COC = 1
         IRDA_FIN = 0
         Lapse_Switch = 0
         PUP_SWITCH = 0

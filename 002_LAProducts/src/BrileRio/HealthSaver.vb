@@ -1,22 +1,6 @@
 Imports LAProducts
 Partial Public Class HealthSaver
     Inherits Product
-    Dim intSpouseAge, intChild1Age, intChild2Age, intChild3Age As Integer
-    Private Const intMinApplicantAge As Integer = 25
-    Private intSustainableYears6 As Integer
-    Friend WithEvents cmbPODPaymentMode As System.Windows.Forms.ComboBox
-    Friend WithEvents chkSpouse As System.Windows.Forms.CheckBox
-    Friend WithEvents chkChild1 As System.Windows.Forms.CheckBox
-    Friend WithEvents chkChild2 As System.Windows.Forms.CheckBox
-    Friend WithEvents chkChild3 As System.Windows.Forms.CheckBox
-    Friend WithEvents cmbPODAnnualLimit As System.Windows.Forms.ComboBox
-    Friend WithEvents txtFRDPreserver As System.Windows.Forms.TextBox
-    Friend WithEvents txtFRDProtecter As System.Windows.Forms.TextBox
-    Friend WithEvents txtFRDBalance As System.Windows.Forms.TextBox
-    Friend WithEvents txtFRDGrowth As System.Windows.Forms.TextBox
-    Friend WithEvents cmbPODPortfolioStratergy As System.Windows.Forms.ComboBox
-    Friend WithEvents txtPODAnnualPremium As System.Windows.Forms.TextBox
-    Friend WithEvents chkRGF As System.Windows.Forms.CheckBox
     ''' <summary>
     ''' Projects the policy year by year from the applicant's age to 100 and stores in
     ''' intSustainableYears6 the first age at which the fund value can no longer carry the premium.

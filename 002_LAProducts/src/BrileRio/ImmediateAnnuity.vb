@@ -3,11 +3,6 @@ Imports iTextSharp
 
 Partial Public Class ImmediateAnnuity
     Inherits Product
-    Private ReadOnly strProductCode As String
-    Private ReadOnly StrProductName As String
-    Private dAnnuityAmount As Int32
-    Friend WithEvents txtPODPurchasePrice As System.Windows.Forms.TextBox
-    Friend WithEvents cmbPODPeriodicity As System.Windows.Forms.ComboBox
 
     ''' <summary>
     ''' Calculation runs before any field is copied, so the values it refreshes are the ones

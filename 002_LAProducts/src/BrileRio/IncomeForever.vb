@@ -9,7 +9,6 @@ Imports iTextSharp.text.pdf
 
 Partial Public Class IncomeForever
     Inherits Product
-    Private EbiInput As EBIInputParameters
 
     ''' <summary>
     ''' Scenario 8 reads table SR_Tied_8 and scenario 4 reads SR_Tied_4; any other scenario returns

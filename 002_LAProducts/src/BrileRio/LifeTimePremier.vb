@@ -9,18 +9,6 @@ Imports System.Windows.Forms.TabPage
 Partial Public Class LifeTimePremier
     Inherits Product
 
-    Private strProductCode As String
-    Private StrProductName As String
-    Private strPrductsubname As String
-    Private Fund1 As String
-    Private Fund2 As String
-    Private Fund3 As String
-    Private Fund4 As String
-    Private Fund5 As String
-    Private Fund6 As String
-    Private Fund7 As String
-    Private frmtopup_PW As frmTopUpNew
-    Private EbiInput As EBIInputParameters
 
     ''' <summary>
     ''' Packs each fund with a positive share into Fund1..Fund7 in a fixed order, left to right with
@@ -332,11 +320,4 @@ Partial Public Class LifeTimePremier
         dt.Tables("products").AcceptChanges()
     End Sub
 
-    Friend WithEvents txtPODTotalFirstPremium As System.Windows.Forms.TextBox
-    Friend WithEvents txtPODSumAssured As System.Windows.Forms.TextBox
-    Friend WithEvents cmbPODTermofIllustration As System.Windows.Forms.ComboBox
-    Friend WithEvents cmbPODPaymentMode As System.Windows.Forms.ComboBox
-    Friend WithEvents txtPODModalPremium As System.Windows.Forms.TextBox
-    Friend WithEvents txtFRDRiderTerm3 As System.Windows.Forms.TextBox
-    Friend WithEvents chkFRDRider3 As System.Windows.Forms.CheckBox
 End Class

@@ -17,13 +17,13 @@ Public Class itsEvents
         Dim rectangle = New Rectangle(document.PageSize)
         rectangle.BorderWidth = 8
         canvas.SetLineWidth(2)
-        rectangle.BackgroundColor = Color.BLACK
+        rectangle.BackgroundColor = BaseColor.Black
         ' With a 36-point left margin, the frame's left edge sits at x = 31.
         rectangle.Left = document.LeftMargin - 5
         rectangle.Bottom = document.BottomMargin + 5
         rectangle.Right = document.Right - (document.LeftMargin + 5)
         rectangle.Top = document.Top - (document.TopMargin + 5)
-        canvas.SetColorStroke(Color.BLACK)
+        canvas.SetColorStroke(BaseColor.Black)
         ' The last two arguments are width and height, not corner coordinates.
         canvas.Rectangle(rectangle.Left, rectangle.Bottom, rectangle.Right + 15, rectangle.Top + 20)
         canvas.Stroke()
