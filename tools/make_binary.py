@@ -42,7 +42,7 @@ def encode_string(text):
 
 def parse_file(path):
     """Yields (name, type, rows, cols, values, where) for each block of one file."""
-    with open(path, encoding="utf-8") as f:
+    with open(path, encoding="utf-8-sig") as f:
         lines = [(n, l.rstrip("\n")) for n, l in enumerate(f, 1)]
     lines = [(n, l) for n, l in lines if l.strip() and not l.strip().startswith("#")]
     pos = 0

@@ -38,14 +38,23 @@ Partial Public Class frmProduct
                     objFirstProduct.Combo = False
                 End If
 
-                objProduct = CType(Me.assignObjectFromControl(""), LAProducts.Product)
+                ' Every loaded product, in sequence order, is checked and computed (which adds it to
+                ' Combo); their names make the list the combined report shows.
+                cmdClearCombo.CommandText = "Select * from Product where ProductAlreadyLoaded = True ORDER BY ProductSequence"
+                cmdClearCombo.Connection = cn
+                drProduct = cmdClearCombo.ExecuteReader
+                While drProduct.Read
+                    objProduct = CType(getObject(drProduct(1), "", ""), LAProducts.Product)
 
-                If objProduct.ValidateInputData = False Then
-                    If drProduct IsNot Nothing Then drProduct.Close()
-                    Return
-                End If
+                    If objProduct.ValidateInputData = False Then
+                        If drProduct IsNot Nothing Then drProduct.Close()
+                        Return
+                    End If
 
-                objProduct.EBI_Generate()
+                    objProduct.EBI_Generate()
+                    strProductCode = strProductCode & "," & drProduct(1)
+                End While
+                drProduct.Close()
 
                 'Combined premium should not be less than 6000 annually
                 If shtTotalProductLoaded >= 2 And SumOfProducts() < 6000 And objFirstProduct.BaseProdPaymentMode.ToUpper <> "YEARLY" Then
@@ -693,7 +702,8 @@ Partial Public Class frmProduct
             cmd.CommandText = "Select ProductName from Product where ProductSequence = " & CStr(intSequenceNumber)
             strProductNameThis = CStr(cmd.ExecuteScalar)
 
-            ctrlNextCtrl = CType(getObject(strProductNameThis, "", strProductsNameNext), LAProducts.Product)
+            ' The deleted product's name stays in strProductsNameNext for the updates after the loop.
+            ctrlNextCtrl = CType(getObject(strProductNameThis, "", ""), LAProducts.Product)
 
             If ctrlNextCtrl Is Nothing Then
                 amount += 1

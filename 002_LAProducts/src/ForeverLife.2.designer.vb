@@ -728,7 +728,7 @@ Partial Public Class ForeverLife
 		'cmbPODPCMonth
 		'
 		Me.cmbPODPCMonth.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-		Me.cmbPODPCMonth.Items.AddRange(New Object(){"1", "2", "3", "4", "5", "6"})
+		Me.cmbPODPCMonth.Items.AddRange(New Object(){"1", "2", "3", "4", "5", "6", "7", "8", "9", "10", "11", "12"})
 		Me.cmbPODPCMonth.Location = New System.Drawing.Point(204, 116)
 		Me.cmbPODPCMonth.Name = "cmbPODPCMonth"
 		Me.cmbPODPCMonth.Size = New System.Drawing.Size(44, 21)

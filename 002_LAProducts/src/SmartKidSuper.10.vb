@@ -50,15 +50,8 @@ Partial Public Class SmartKidSuper
             IsHtWtSubmitted = IIf(drJade.Item("HT_WT") = "Submitted", True, False)
             IsNomPropAppointee = IIf(drJade.Item("NOM_AP") = "Submitted", True, False)
 
-            ' Regular pay is checked first, so its payment term is ignored. For other options, a
-            ' 5-year payment term selects index 1 and any other term selects index 2.
-            If drJade("Premium_Option") = "Regular pay" Then
-                CmbPPo.SelectedIndex = 0
-            ElseIf CDbl(drJade("PAYMENTTERM")) = 5 Then
-                CmbPPo.SelectedIndex = 1
-            Else
-                CmbPPo.SelectedIndex = 2
-            End If
+            ' The premium option is saved as the list's own text (One Pay or Regular Pay).
+            CmbPPo.SelectedIndex = GetComboText(drJade("Premium_Option").ToString, CmbPPo)
             cmbTerm.SelectedIndex = GetComboText(CStr(drJade("PRODUCTTERM")), cmbTerm)
             txtPODAnnualPremium.Text = drJade("ANNUALPREMIUM")
             cmbSalesChannel.SelectedIndex = GetComboText(CStr(drJade("SalesChannel")), cmbSalesChannel)
@@ -100,6 +93,75 @@ Partial Public Class SmartKidSuper
         drJade.Close()
         objcmd.Dispose()
         objconn.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Saves the applicant and this product to the QPE (quotation) or PQS (application) tables, with
+    ''' the columns LoadDataonProduct reads back, and the rules-engine decisions (dsQPE for QPE,
+    ''' strFilePath for PQS).
+    ''' </summary>
+    Public Overrides Sub InsertApplicantData(ByVal QPEorPQS As String, Optional ByVal ProdSeq As Integer = 1)
+        Dim strFormNo As String = IIf(QPEorPQS = "PQS", AppNo, "1")
+        Dim strECSCity As String = IIf(cmbPODPaymentMode.Text = "Monthly-ECS", cmbPODECSCity.Text, "")
+        If QPEorPQS = "PQS" And ProdSeq = 1 Then
+            ExecuteParamSql("Delete from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO=?", AppNo)
+            ExecuteParamSql("Delete from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO=?", AppNo)
+            ExecuteParamSql("Delete from PQS_BRE_DETAILS where Right([APPLICATION_NO]," & AppNo.Length & ")=?", AppNo)
+        End If
+        If QPEorPQS = "QPE" Or ProdSeq = 1 Then
+            ExecuteParamSql("insert into " & QPEorPQS & "_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values(?,?,?,?,?,?,?,?,?,?,?,?)", _
+                            strFormNo, Date.Today, FirstName, LastName, DateOfBirth, Gender, Age, AgeProof, MaritalStatus, IIf(Staff, "Yes", "No"), IIf(NoServiceTax, "Yes", "No"), IIf(Convert.ToBoolean(DistanceMarket), "Yes", "No"))
+        End If
+        ExecuteParamSql("insert into " & QPEorPQS & "_LA_PRODUCT_DETAILS (APPLICATION_FORM_NO,PROD_SEQUENCE,APPLICATION_NUMBER,PRODUCT_CODE,PROD_NAME,PRODUCTTERM,MODALPREMIUM,ANNUALPREMIUM,MODEOFPAYMENT,BASEPLANSUMASSURED,LSRP_PORTFOLIO,TOTAL_FIRST_PREMIUM,MAXIMISER,BALANCER,PROTECTOR,PRESERVER,MULTIPLIER,RICH,ECSCITY_UI,PAYMENTTERM,Premium_Option,WOPR_SA,WOPR_TERM,T_CIR_PREMIUM,SalesChannel) values(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)", _
+                        strFormNo, ProdSeq, IIf(QPEorPQS = "PQS", AppNo, "APP1"), strProductCode, StrProductName, Val(cmbTerm.Text), Val(txtPODModalPremium.Text), Val(txtPODAnnualPremium.Text), cmbPODPaymentMode.Text, Val(txtPODSumAssured.Text), cmbPortfolio.Text, Val(txtPODTotalFirstpremium.Text), _
+                        Val(txtFRDGrowth.Text), Val(txtFRDBalance.Text), Val(txtFRDProtecter.Text), Val(txtFRDPreserver.Text), Val(txtFRDMultiplier.Text), Val(txtFRDRICH.Text), strECSCity, Val(txtPODPPT.Text), CmbPPo.Text, _
+                        Val(txtFRDRiderSA3.Text), Val(txtFRDRiderTerm3.Text), Val(txtFRDRiderTotalPremium.Text), cmbSalesChannel.Text)
+
+        Dim dsDecision As New DataSet
+        If QPEorPQS = "QPE" Then
+            dsDecision = dsQPE
+        Else
+            dsDecision.ReadXml(strFilePath)
+            Dim strPAN As String = ""
+            If IsPan Then
+                strPAN = ChkPan.Text
+            ElseIf IsForm60 Then
+                strPAN = chkFrm60.Text
+            ElseIf IsPanDeclarationNRI Then
+                strPAN = ChkNRI.Text
+            End If
+            Dim drApp As DataRow = dsDecision.Tables("finalApplicationDecision").Rows(0)
+            Dim drProd As DataRow = dsDecision.Tables("finalProductDecision").Rows(ProdSeq - 1)
+            Dim strApplicationNumber As String = dsDecision.Tables("products").Rows(ProdSeq - 1)("applicationNumber")
+            ExecuteParamSql("Update PQS_LA_PRODUCT_DETAILS set state=1,ADDRESS_PROOF=?,IDENTITY_PROOF=?,PIN_CODE=?,MICR_CODE=?,HT_WT=?,INCOME_PROOF=?,EBI_PROOF=?,NOM_AP=?,COLLECTEDPRODUCTFPD=?,MODEOFPAYMENTFPD=?,Pan=?,RuleName=?,Decision=?,Comment=?,Requirement=?,APPLICATION_NUMBER=? where APPLICATION_FORM_NO=? and PROD_SEQUENCE=?", _
+                            AddressPhotoProof, IdentityProof, PinCode, MicrCode, IIf(IsHtWtSubmitted, "Submitted", "Not Submitted"), IncomeProof, IIf(IsSignedBI, "Submitted", "Not Submitted"), IIf(IsNomPropAppointee, "Submitted", "Not Submitted"), Val(TotalFPD), PayModeFPD, _
+                            strPAN, drProd("ruleName"), drProd("decision"), drProd("comment"), drProd("requirement"), strApplicationNumber, AppNo, ProdSeq)
+            ExecuteParamSql("Update PQS_LA_CUSTOMER_DETAILS set RuleName=?,Decision=?,Comment=?,Requirement=? where APPLICATION_FORM_NO=?", _
+                            drApp("ruleName"), drApp("decision"), drApp("comment"), drApp("requirement"), AppNo)
+            For Each drRule As DataRow In dsDecision.Tables("ruleDecisions").Rows
+                If drRule("products_Id") = ProdSeq - 1 Then
+                    ExecuteParamSql("Insert into PQS_BRE_DETAILS Values (?,?,?,?,?)", strApplicationNumber, drRule("ruleName"), drRule("decision"), drRule("comment"), drRule("requirement"))
+                End If
+            Next
+            ExecuteParamSql("Insert into PQS_BRE_DETAILS Values (?,'','ACCEPTED','Total First Premium',?)", strApplicationNumber, dsDecision.Tables("products").Rows(ProdSeq - 1)("productFPD"))
+        End If
+        SetSummaryFPD(dsDecision.Tables("products").Rows(ProdSeq - 1)("productFPD"), AppNo)
+        dsDecision.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' Runs one statement whose ? marks take the given values in order (an unset text as "").
+    ''' </summary>
+    Private Sub ExecuteParamSql(ByVal strSql As String, ByVal ParamArray values() As Object)
+        Using nCon As New OleDbConnection(ConnectionString)
+            nCon.Open()
+            Using nCmd As New OleDbCommand(strSql, nCon)
+                For i As Integer = 0 To values.Length - 1
+                    nCmd.Parameters.AddWithValue("@p" & i, If(values(i), ""))
+                Next
+                nCmd.ExecuteNonQuery()
+            End Using
+        End Using
     End Sub
     ''' <summary>
     ''' blnSetData is cleared and local details are set before the push, so other products receive
@@ -392,7 +454,7 @@ Partial Public Class SmartKidSuper
     ''' Otherwise all three are disabled and cleared. An empty TotalFPD leaves them unchanged.
     ''' </summary>
     Sub Enable_PAn()
-        If TotalFPD <> "" Then
+        If CStr(TotalFPD) <> "" Then
             If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(CStr(TotalFPD)) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True

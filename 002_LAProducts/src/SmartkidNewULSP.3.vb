@@ -691,7 +691,7 @@ Partial Public Class SmartkidNewULSP
         Me.btnSKNULSPGenerateEBI.BackColor = System.Drawing.Color.Gray
         Me.btnSKNULSPGenerateEBI.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnSKNULSPGenerateEBI.Location = New System.Drawing.Point(382, 353)
-        Me.btnSKNULSPGenerateEBI.Name = "btnSKNULSPGenerateEBI"
+        Me.btnSKNULSPGenerateEBI.Name = "btnGenerateEBI"
         Me.btnSKNULSPGenerateEBI.Size = New System.Drawing.Size(142, 23)
         Me.btnSKNULSPGenerateEBI.TabIndex = 42
         Me.btnSKNULSPGenerateEBI.Text = "Generate EBI"
@@ -701,7 +701,7 @@ Partial Public Class SmartkidNewULSP
         Me.btnSKNULSPGenerateQPE.BackColor = System.Drawing.Color.Gray
         Me.btnSKNULSPGenerateQPE.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnSKNULSPGenerateQPE.Location = New System.Drawing.Point(383, 298)
-        Me.btnSKNULSPGenerateQPE.Name = "btnSKNULSPGenerateQPE"
+        Me.btnSKNULSPGenerateQPE.Name = "btnGenerateQPE"
         Me.btnSKNULSPGenerateQPE.Size = New System.Drawing.Size(142, 23)
         Me.btnSKNULSPGenerateQPE.TabIndex = 41
         Me.btnSKNULSPGenerateQPE.Text = "Generate InstaQuote"

@@ -290,14 +290,14 @@ Partial Public Class TaxFreeIncomeSolution
             ' Border All Pages Start
             Dim rect As New iTextSharp.text.Rectangle(document.PageSize)
             pdcb.SetLineWidth(3.0F)
-            rect.BackgroundColor = iTextSharp.text.Color.LIGHT_GRAY
+            rect.BackgroundColor = iTextSharp.text.BaseColor.LightGray
             ' The frame extends 5 points beyond the left and right margins and 5 points above the
             ' top margin. It sits exactly on the bottom margin.
             rect.Left += (document.LeftMargin - 5)
             rect.Right -= (document.RightMargin + 5)
             rect.Top -= (document.TopMargin - 5)
             rect.Bottom += document.BottomMargin
-            pdcb.SetColorStroke(iTextSharp.text.Color.BLACK)
+            pdcb.SetColorStroke(iTextSharp.text.BaseColor.Black)
             pdcb.Rectangle(rect.Left, rect.Bottom, rect.Width, rect.Height)
             pdcb.Stroke()
             ' Border All Pages End

@@ -224,7 +224,7 @@ Partial Public Class YoungGenius
         cmd.Connection = conn
         rs = cmd.ExecuteReader
         Do While rs.Read
-            cmbPODPaymentMode.SelectedIndex = CInt("")
+            cmbPODPaymentMode.SelectedIndex = Common.GetComboText(rs.Item("MODEOFPAYMENT").ToString, cmbPODPaymentMode)
 
             txtPODModalPremium.Text = rs.Item("TOTAL_FIRST_PREMIUM")
             AppNo = rs.Item("APPLICATION_FORM_NO")
@@ -265,5 +265,13 @@ Partial Public Class YoungGenius
         InsertApplicantData1(QPEorPQS, 15, 5, 0, Prem, StrProductName, "U94", 1)
         InsertApplicantData1(QPEorPQS, 15, 7, sumAssured, Prem, StrProductName, "E05", 2)
 
+    End Sub
+
+    ''' <summary>
+    ''' Saves one of the two combo products (code, terms, sum assured and premium as given) to the
+    ''' QPE or PQS tables, with the rules-engine decisions.
+    ''' </summary>
+    Public Sub InsertApplicantData1(ByVal QPEorPQS As String, ByVal term As Integer, ByVal PPterm As Integer, ByVal SA As Double, ByVal Prem As Double, ByVal strProd_name As String, ByVal strProductCode1 As String, Optional ByVal ProdSeq As Integer = 1)
+        SaveProductRows.SaveProductRow(Me, ConnectionString, QPEorPQS, ProdSeq, strProductCode1, strProd_name, cmbPODPaymentMode.Text, SA, term, PPterm, Prem, Val(txtPODModalPremium.Text), cmbPODECSCity.Text, cmbSalesChannel.Text, SaveProductRows.ReadDecisions(QPEorPQS, dsQPE, strFilePath))
     End Sub
 End Class

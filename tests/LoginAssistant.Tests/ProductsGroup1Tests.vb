@@ -6,7 +6,7 @@ Public Class ProductsGroup1Tests
 
     ' Stands in for frmProduct where a product calls back into it (late bound).
     Public Class HostStub
-        Public Tag As Object
+        Public Tag As Object = "New"
         Public Function ValidateBasicInput() As Boolean
             Return False
         End Function
@@ -44,6 +44,31 @@ Public Class ProductsGroup1Tests
         End Sub
     End Class
 
+    ' Runs an action once on the first open form of type T (a dialog shown modally by the code).
+    Private Class WhenShown(Of T As Form)
+        Implements IDisposable
+        Private ReadOnly tmr As New Timer With {.Interval = 50}
+        Private ReadOnly act As Action(Of T)
+        Public Sub New(action As Action(Of T))
+            act = action
+            AddHandler tmr.Tick, AddressOf Tick
+            tmr.Start()
+        End Sub
+        Private Sub Tick(sender As Object, e As EventArgs)
+            For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
+                If TypeOf frm Is T AndAlso frm.Visible Then
+                    tmr.Stop()
+                    act(CType(frm, T))
+                    Exit For
+                End If
+            Next
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            tmr.Stop()
+            tmr.Dispose()
+        End Sub
+    End Class
+
     Private Shared Function Host(p As Product, age As Integer, gender As String) As Form
         Dim f As New Form
         p.Age = age
@@ -55,8 +80,16 @@ Public Class ProductsGroup1Tests
         f.Controls.Add(p)
         f.Show()
         Application.DoEvents()
+        ' frmProduct sets LoadEXE on every loaded product once the screen is up.
+        p.LoadEXE = True
         Return f
     End Function
+
+    ' The proposer's age changes as frmProduct changes it: birth date first, then age.
+    Private Shared Sub SetAge(p As Product, age As Integer)
+        p.DateOfBirth = Date.Today.AddYears(-age)
+        p.Age = age
+    End Sub
 
     Private Shared Function Ctl(p As Control, name As String) As Control
         Return p.Controls.Find(name, True)(0)
@@ -104,9 +137,368 @@ Public Class ProductsGroup1Tests
         Dim f = Host(p, 30, "Male")
         Try
             Using mc As New MessageCatcher
-                p.Age = 61
+                SetAge(p, 61)
                 Assert.False(p.ValidateInputData())
                 Assert.Contains(mc.Seen, Function(m) m.EndsWith("|Maximum age should be 60"))
+            End Using
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Ace_LoadsValidatesAndWritesIllustration()
+        Dim p As New Ace
+        Dim f = Host(p, 30, "Male")
+        Try
+            ' Terms 10 to 30; the minimum premium 20000 and five times it as sum assured.
+            Dim term = CType(Ctl(p, "cmbPODTermofIllustration"), ComboBox)
+            Assert.Equal(21, term.Items.Count)
+            Assert.Equal("20000", Ctl(p, "txtPODModalPremium").Text)
+            Assert.Equal("100000", Ctl(p, "txtPODSumAssured").Text)
+            Using mc As New MessageCatcher
+                Assert.True(p.ValidateInputData())
+                Assert.Empty(mc.Seen)
+            End Using
+            p.EBI_Generate()
+            ' Two rows a year: scenario 2 (6%) and scenario 1 (10%).
+            Assert.Equal(2 * CInt(term.Text), CInt(DbScalar("select count(*) from AC")))
+            Dim fv6 = CDbl(DbScalar("select FundValue from AC where Scenario = '2' order by rowid desc limit 1"))
+            Dim fv10 = CDbl(DbScalar("select FundValue from AC where Scenario = '1' order by rowid desc limit 1"))
+            Assert.True(fv10 > fv6 AndAlso fv6 > 0)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Ace_RefusesSumAssuredAboveTheAgeMultiple()
+        Dim p As New Ace
+        Dim f = Host(p, 40, "Male")
+        Try
+            ' At 40 the sum assured may be at most 15 times the annual premium of 20000.
+            Ctl(p, "txtPODSumAssured").Text = "400000"
+            Using mc As New MessageCatcher
+                Assert.False(p.ValidateInputData())
+                Assert.Contains(mc.Seen, Function(m) m.EndsWith("|The maximum Sum Assured allowed is Rs.300000"))
+            End Using
+            Assert.Equal("300000", Ctl(p, "txtPODSumAssured").Text)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AnmolBachat_SinglePayIllustration()
+        Dim p As New AnmolBachat
+        Dim f = Host(p, 30, "Male")
+        Try
+            ' Single pay: premium 2500 at least, sum assured twice the premium, terms 5 and 10.
+            Assert.Equal("2500", Ctl(p, "txtPODModalPremium").Text)
+            Assert.Equal("5000", Ctl(p, "txtPODSumAssured").Text)
+            Assert.Equal(2, CType(Ctl(p, "cmbTerm"), ComboBox).Items.Count)
+            Using mc As New MessageCatcher
+                Assert.True(p.ValidateInputData())
+                p.EBI_Generate()
+                Assert.Empty(mc.Seen)
+            End Using
+            Assert.Equal(5, CInt(DbScalar("select count(*) from AB")))
+            ' The guaranteed maturity benefit is the ab_gmbValues rate (120500 per 100000 of
+            ' premium at age 30, term 5) applied to the premium: 2500 * 1.205.
+            Assert.Equal(3012.5, CDbl(DbScalar("select GuaranteedMaturityBenefit from AB where policyYear = '5'")), 6)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AnmolBachat_RefusesPremiumAboveTheMaximum()
+        Dim p As New AnmolBachat
+        Dim f = Host(p, 30, "Male")
+        Try
+            Ctl(p, "txtPODModalPremium").Text = "20000"
+            Using mc As New MessageCatcher
+                Assert.False(p.ValidateInputData())
+                Assert.Contains(mc.Seen, Function(m) m.EndsWith("|Modal Premium cannot be more than 15000"))
+            End Using
+            Assert.Equal("15000", Ctl(p, "txtPODModalPremium").Text)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AssuredSavingInsurancePlan_Illustration()
+        Dim p As New AssuredSavingInsurancePlan
+        Dim f = Host(p, 30, "Male")
+        Try
+            ' Regular pay, 7 years, term 10: premium 18000 and ten times it as sum assured.
+            Assert.Equal("18000", Ctl(p, "txtPODModalPremium").Text)
+            Assert.Equal("180000", Ctl(p, "txtPODSumAssured").Text)
+            Using mc As New MessageCatcher
+                Assert.True(p.ValidateInputData())
+                p.EBI_Generate()
+                Assert.Empty(mc.Seen)
+            End Using
+            Assert.Equal(10, CInt(DbScalar("select count(*) from AB")))
+            ' GMB = ceiling(1e8 / factor) units of 1/100000 of the yearly premium, no mode discount.
+            Dim factor = CDbl(DbScalar("select [7_10] from GMB_ASIP where age = 30"))
+            Dim gmb = Math.Ceiling(100000000 / factor) * 18000 / 100000
+            Assert.Equal(gmb, CDbl(DbScalar("select GuaranteedMaturityBenefit from AB where policyYear = '10'")), 2)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AssuredSavingInsurancePlan_RefusesAgeAboveSixty()
+        Dim p As New AssuredSavingInsurancePlan
+        Dim f = Host(p, 30, "Male")
+        Try
+            Using mc As New MessageCatcher
+                SetAge(p, 61)
+                Assert.False(p.ValidateInputData())
+                Assert.Contains(mc.Seen, Function(m) m.Contains("|Max allowed age is 60 yrs for "))
+            End Using
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+    <Fact>
+    Public Sub CashBak_PremiumAndIllustration()
+        Dim p As New CashBak
+        Dim f = Host(p, 30, "Male")
+        Try
+            Using mc As New MessageCatcher
+                Assert.True(p.ValidateInputData())
+                ' Term 15 at 30: 92 per 1000 sum assured, less the 2% yearly discount, on 100000.
+                Assert.Equal("9016", Ctl(p, "txtCashBakPremInst").Text)
+                p.EBI_Generate()
+                Assert.Empty(mc.Seen)
+            End Using
+            Assert.Equal(15, CInt(DbScalar("select count(*) from CB")))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CashBak_HalfYearlyModeUsesItsDiscountAndFactor()
+        Dim p As New CashBak
+        Dim f = Host(p, 30, "Male")
+        Try
+            Using mc As New MessageCatcher
+                CType(Ctl(p, "cmbPODPaymentMode"), ComboBox).Text = "Half-Yearly"
+                Assert.True(p.ValidateInputData())
+            End Using
+            ' 92 less 1%, times the half-yearly factor 0.51, on 100 thousands: 4645.08, rounded.
+            Assert.Equal("4645", Ctl(p, "txtCashBakPremInst").Text)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CashBak_RefusesAgeOutsideTheTermLimits()
+        Dim p As New CashBak
+        Dim f = Host(p, 30, "Male")
+        Try
+            Using mc As New MessageCatcher
+                SetAge(p, 56)
+                Assert.False(p.ValidateInputData())
+                Assert.Contains(mc.Seen, Function(m) m.EndsWith("|Invalid Age"))
+            End Using
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+    <Fact>
+    Public Sub CrisisCover_PremiumAndIllustration()
+        Dim p As New CrisisCover
+        Dim f = Host(p, 30, "Male")
+        Try
+            Using mc As New MessageCatcher
+                CType(Ctl(p, "cmbPODTermofIllustration"), ComboBox).Text = "10"
+                Assert.True(p.ValidateInputData())
+                ' 500000 falls in the band that takes 0.1 off the mortality rate (1.9) and 0.2 off
+                ' the morbidity rate (4.0) per 1000: 900 + 1900 a year.
+                Assert.Equal("900", Ctl(p, "txtPremium1").Text)
+                Assert.Equal("1900", Ctl(p, "txtPremium2").Text)
+                Assert.Equal("2800", Ctl(p, "txtPremium3").Text)
+                p.EBI_Generate()
+                Assert.Empty(mc.Seen)
+            End Using
+            Assert.Equal(2800, CInt(DbScalar("select dFinalPremium from CRIS")))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CrisisCover_RefusesSumAssuredAboveTheMaximum()
+        Dim p As New CrisisCover
+        Dim f = Host(p, 30, "Male")
+        Try
+            Using mc As New MessageCatcher
+                CType(Ctl(p, "cmbPODTermofIllustration"), ComboBox).Text = "10"
+                Ctl(p, "txtPODSumAssured").Text = "2500000"
+                Assert.False(p.ValidateInputData())
+                Assert.Contains(mc.Seen, Function(m) m.EndsWith("|Sum Assured cannot be greater than 2000000"))
+            End Using
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+    <Fact>
+    Public Sub DiabetesCare_Illustration()
+        Dim p As New DiabetesCare
+        Dim f = Host(p, 30, "Male")
+        Try
+            Using mc As New MessageCatcher
+                Assert.True(p.ValidateInputData())
+                p.EBI_Generate()
+                Assert.Empty(mc.Seen)
+            End Using
+            ' Sum assured 300000 (the smallest), yearly: the male rate at 30 with no modal loading.
+            Assert.Equal(4050.0, CDbl(DbScalar("select dBasePremium1 from DC")), 6)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DiabetesCare_RefusesAgeOutsideLimits()
+        Dim p As New DiabetesCare
+        Dim f = Host(p, 30, "Male")
+        Try
+            Using mc As New MessageCatcher
+                SetAge(p, 61)
+                Assert.False(p.ValidateInputData())
+                Assert.Contains(mc.Seen, Function(m) m.EndsWith("|Age should be between 25 to 60"))
+            End Using
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DiabetesActive_Illustration()
+        Dim p As New DiabetesActive
+        Dim f = Host(p, 30, "Male")
+        Try
+            Using mc As New MessageCatcher
+                Assert.True(p.ValidateInputData())
+                p.EBI_Generate()
+                Assert.Empty(mc.Seen)
+            End Using
+            ' Yearly: the table rate (4155 for 300000 over 15 years at 30) less 2%, and 14% tax on
+            ' the rounded premium.
+            Assert.Equal(4071.9, CDbl(DbScalar("select dBasePremium1 from DCActive")), 6)
+            Assert.Equal(4642.0, CDbl(DbScalar("select dEBITotalFirstPrem from DCActive")), 6)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DiabetesActive_RefusesSmallHalfYearlyPremium()
+        Dim p As New DiabetesActive
+        Dim f = Host(p, 30, "Male")
+        Try
+            Using mc As New MessageCatcher
+                CType(Ctl(p, "cmbPODPaymentMode"), ComboBox).Text = "Half-Yearly"
+                Assert.False(p.ValidateInputData())
+                Assert.Contains(mc.Seen, Function(m) m.EndsWith("|Premium should be greater than 3000 for  Half-Yearly "))
+            End Using
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DiabetesAssure_Illustration()
+        Dim p As New DiabetesAssure
+        Dim f = Host(p, 30, "Male")
+        Try
+            ' Terms run from DCA_MinTerm to DCA_MaxTerm.
+            Assert.Equal(11, CType(Ctl(p, "cmbPODTermofIllustration"), ComboBox).Items.Count)
+            Using mc As New MessageCatcher
+                Assert.True(p.ValidateInputData())
+                p.EBI_Generate()
+                Assert.Empty(mc.Seen)
+            End Using
+            ' 200000 at 30: table rate 2540, less 2% for yearly payers (2489), plus 14% tax (348).
+            Assert.Equal(2489.0, CDbl(DbScalar("select dBase_PremAmt from DCAssure")), 6)
+            Assert.Equal(2837.0, CDbl(DbScalar("select dEBITotalFirstPrem from DCAssure")), 6)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DiabetesAssure_RefusesAgeBelowTwentyFive()
+        Dim p As New DiabetesAssure
+        Dim f = Host(p, 30, "Male")
+        Try
+            Using mc As New MessageCatcher
+                SetAge(p, 24)
+                Assert.False(p.ValidateInputData())
+                Assert.Contains(mc.Seen, Function(m) m.EndsWith("|Age should be between 25 to 60"))
+            End Using
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+    ' ACR: the advisor's confidential report a product opens for an application (Product.ShowACR).
+    <Fact>
+    Public Sub ACR_SavesTheReportAndLoadsItBack()
+        Dim p As New CashAdvantage
+        Dim f = Host(p, 30, "Male")
+        Try
+            Dim appNo = "87654321"
+            Dim fill = Sub(acr As ACR)
+                           Ctl(acr, "purposeofinsuranceTextBox").Text = "Savings"
+                           Ctl(acr, "natureofworkTextBox").Text = "Engineer"
+                           Ctl(acr, "livestobeinsuredTextBox").Text = "Friend"
+                           Ctl(acr, "incomedetailsSalariedTextBox").Text = "500000"
+                           Ctl(acr, "incomedetailsbusinessTextBox").Text = "0"
+                           Ctl(acr, "incomedetailsagricultureTextBox").Text = "0"
+                           Ctl(acr, "incomedetailsothersTextBox").Text = "0"
+                           Ctl(acr, "incomedetailstotalTextBox").Text = "500000"
+                           Ctl(acr, "anyotherriskTextBox").Text = "None"
+                           Ctl(acr, "otherremarksTextBox").Text = "None"
+                           CType(Ctl(acr, "submitButton"), Button).PerformClick()
+                       End Sub
+            Using mc As New MessageCatcher, w As New WhenShown(Of ACR)(fill)
+                Assert.True(p.ShowACR(appNo))
+                Assert.Empty(mc.Seen)
+            End Using
+            Assert.Equal("Engineer", CStr(DbScalar("select Natureofwork from PQS_MA where APPLICATION_FORM_NO = '" & appNo & "'")))
+            ' Opened again for the same application, the form shows what was saved; cancel keeps it.
+            Dim shownWork As String = Nothing
+            Using w As New WhenShown(Of ACR)(Sub(acr)
+                                                 shownWork = Ctl(acr, "natureofworkTextBox").Text
+                                                 CType(Ctl(acr, "cancelBtn"), Button).PerformClick()
+                                             End Sub)
+                Assert.False(p.ShowACR(appNo))
+            End Using
+            Assert.Equal("Engineer", shownWork)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ACR_RefusesAnEmptyPurpose()
+        Dim p As New CashAdvantage
+        Dim f = Host(p, 30, "Male")
+        Try
+            Using mc As New MessageCatcher, w As New WhenShown(Of ACR)(Sub(acr)
+                                                                            CType(Ctl(acr, "submitButton"), Button).PerformClick()
+                                                                            CType(Ctl(acr, "cancelBtn"), Button).PerformClick()
+                                                                        End Sub)
+                Assert.False(p.ShowACR("11223344"))
+                Assert.Contains("Login Assistant|Please Enter Purpose of Insurance", mc.Seen)
             End Using
         Finally
             f.Dispose()

@@ -8,11 +8,14 @@ Imports LoginAssistant
 ' Controls are reached through the forms' Controls, as the product screens reach them.
 <Collection("Program")>
 Public Class ProgramTests
+    Implements IDisposable
 
     ' Closes the message boxes the code raises (they block under Xvfb) and keeps their texts.
     Private Class MessageBoxes
         Implements IDisposable
         Public ReadOnly Texts As New List(Of String)
+        ' The button the box is answered with (closing it otherwise answers Cancel).
+        Public Answer As DialogResult = DialogResult.None
         Private ReadOnly tmr As New Timer With {.Interval = 50}
 
         Public Sub New()
@@ -25,6 +28,7 @@ Public Class ProgramTests
                 If f.GetType().Name = "MessageBoxForm" Then
                     Dim fi = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                     Texts.Add(CStr(fi.GetValue(f)))
+                    If Answer <> DialogResult.None Then f.DialogResult = Answer
                     f.Close()
                     Exit For
                 End If
@@ -36,6 +40,19 @@ Public Class ProgramTests
             tmr.Dispose()
         End Sub
     End Class
+
+    ' Every test runs with the closer on; Boxes.Texts holds what the program said.
+    Private ReadOnly Boxes As New MessageBoxes()
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Boxes.Dispose()
+    End Sub
+
+    ' Errors inside event handlers would open Mono's error dialog; they are kept for the asserts.
+    Private Shared ReadOnly Errors As New List(Of Exception)
+    Shared Sub New()
+        AddHandler Application.ThreadException, Sub(sender, e) Errors.Add(e.Exception)
+    End Sub
 
     Private Shared Function Ctl(Of T As Control)(owner As Control, name As String) As T
         Return CType(owner.Controls.Find(name, True)(0), T)
@@ -92,17 +109,199 @@ Public Class ProgramTests
     <Fact>
     Public Sub ProductPick_OpensFrmProductWithThatProductAndDefaults()
         Dim main = OpenMain()
-        Dim frm = OpenProduct(main, "Cash Bak")
+        Dim frm = OpenProduct(main, "Cash Advantage")
         Try
-            Dim cb = frm.getObject("Cash Bak", "", "")
-            Assert.IsType(Of LAProducts.CashBak)(cb)
-            Assert.Same(frm, cb.Parent)
+            Dim ca = frm.getObject("Cash Advantage", "", "")
+            Assert.IsType(Of LAProducts.CashAdvantage)(ca)
+            Assert.Same(frm, ca.Parent)
             Assert.Equal("SAMPLE", Ctl(Of TextBox)(frm, "txtPDFirstName").Text)
-            Assert.Equal("SAMPLE", cb.FirstName)
-            Assert.Equal(1, CInt(Scalar("select ProductSequence from Product where ProductName = 'Cash Bak' and ProductAlreadyLoaded = True")))
+            Assert.Equal("SAMPLE", ca.FirstName)
+            Assert.Equal(1, CInt(Scalar("select ProductSequence from Product where ProductName = 'Cash Advantage' and ProductAlreadyLoaded = True")))
+            Assert.Empty(Errors)
         Finally
             frm.Close()
             main.Close()
+        End Try
+    End Sub
+
+
+    <Fact>
+    Public Sub Start_OpensFrmMainAfterTheOneInstanceAndStructureChecks()
+        Dim title As String = Nothing
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   If TypeOf f Is FrmMain Then
+                                       title = f.Text
+                                       f.Close()
+                                       Exit For
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Dim others = Process.GetProcessesByName(Process.GetCurrentProcess.ProcessName).Length > 1
+        ' The program's entry point, submod.Main.
+        GetType(FrmMain).Assembly.EntryPoint.Invoke(Nothing, Nothing)
+        t.Stop()
+        If others Then
+            ' Another copy of the runner is open: the start stops at the one-instance message.
+            Assert.Contains("Another Instance of this Application is already running", Boxes.Texts)
+            Assert.Null(title)
+        Else
+            ' Structure.mdb's flag is clear, so no verifier runs and FrmMain opens.
+            Assert.StartsWith("Login Assistant (Version will expire on", title)
+            Assert.Empty(Boxes.Texts)
+        End If
+        Assert.Empty(Errors)
+    End Sub
+
+    <Fact>
+    Public Sub ComboPick_OpensTheSolutionWithoutAddingControls()
+        Dim main = OpenMain()
+        Dim frm = OpenProduct(main, "Retirement Income Solution", "combo")
+        Try
+            Assert.IsType(Of LAProducts.ForeverIncome)(frm.getObject("Retirement Income Solution", "", ""))
+            Assert.False(Ctl(Of Button)(frm, "btnAddProduct").Visible)
+            Assert.False(Ctl(Of Button)(frm, "btnCombo").Visible)
+            Assert.False(Ctl(Of GroupBox)(frm, "gbIsIcareII").Visible)
+            Assert.Equal(1, CInt(Scalar("select ProductSequence from Product where ProductName = 'Retirement Income Solution' and ProductAlreadyLoaded = True")))
+            Assert.Empty(Errors)
+        Finally
+            frm.Close()
+            main.Close()
+        End Try
+    End Sub
+
+    ' Adds a product the way the Add button does.
+    Private Shared Sub AddProduct(frm As frmProduct, productName As String)
+        Dim list = Ctl(Of ComboBox)(frm, "cmbProduct")
+        list.SelectedIndex = list.Items.IndexOf(productName)
+        Ctl(Of Button)(frm, "btnAddProduct").PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub AddProduct_PlacesItUnderTheFirstAndKeepsTheProductList()
+        Dim main = OpenMain()
+        Dim frm = OpenProduct(main, "Cash Advantage")
+        Try
+            Dim list = Ctl(Of ComboBox)(frm, "cmbProduct")
+            Assert.DoesNotContain("Cash Advantage", list.Items.Cast(Of Object).Select(Function(o) CStr(o)))
+            AddProduct(frm, "Future Secure")
+            Dim ca As Control = frm.getObject("Cash Advantage", "", "")
+            Dim fs As Control = frm.getObject("Future Secure", "", "")
+            Assert.Same(frm, fs.Parent)
+            Assert.Equal(ca.Top + ca.Height + Ctl(Of GroupBox)(frm, "gbIsIcareII").Height, fs.Top)
+            Assert.Equal(fs.Top + fs.Height, Ctl(Of GroupBox)(frm, "GPBelow").Top)
+            Assert.Equal(2, CInt(Scalar("select ProductSequence from Product where ProductName = 'Future Secure' and ProductAlreadyLoaded = True")))
+            Assert.DoesNotContain("Future Secure", list.Items.Cast(Of Object).Select(Function(o) CStr(o)))
+            ' The added product has its Delete button; the first one has none.
+            Assert.True(fs.Controls.Find("btnDelete", True)(0).Visible)
+            Assert.False(ca.Controls.Find("btnDelete", True)(0).Visible)
+            Assert.Empty(Errors)
+        Finally
+            frm.Close()
+            main.Close()
+        End Try
+        ' Closing the window releases every product again.
+        Assert.Equal(0, CInt(Scalar("select count(*) from Product where ProductAlreadyLoaded = True")))
+    End Sub
+
+    <Fact>
+    Public Sub ProposerDetails_ReachEveryLoadedProduct()
+        Dim main = OpenMain()
+        Dim frm = OpenProduct(main, "Cash Advantage")
+        Try
+            AddProduct(frm, "Future Secure")
+            Dim products = {frm.getObject("Cash Advantage", "", ""), frm.getObject("Future Secure", "", "")}
+            Ctl(Of TextBox)(frm, "txtPDFirstName").Text = "RAVI"
+            Ctl(Of TextBox)(frm, "txtPDLastName").Text = "KUMAR"
+            Ctl(Of ComboBox)(frm, "cmbPDGender").SelectedIndex = 1
+            Ctl(Of ComboBox)(frm, "cmbPDMaritalStatus").SelectedIndex = 1
+            Ctl(Of CheckBox)(frm, "chkPDStaff").Checked = True
+            ' Born on this day 40 years ago: 40 by either age rule.
+            Ctl(Of ComboBox)(frm, "cmbPDDay").SelectedIndex = Date.Today.Day - 1
+            Ctl(Of ComboBox)(frm, "cmbPDMonth").SelectedIndex = Date.Today.Month - 1
+            Dim year = Ctl(Of ComboBox)(frm, "cmbPDYear")
+            year.SelectedIndex = year.Items.IndexOf(Date.Today.Year - 40)
+            Application.DoEvents()
+            Dim age = CInt(Ctl(Of TextBox)(frm, "txtPDCurrentAge").Text)
+            Assert.Equal(40, age)
+            For Each p In products
+                Assert.Equal("RAVI", p.FirstName)
+                Assert.Equal("KUMAR", p.LastName)
+                Assert.Equal("Female", p.Gender)
+                Assert.Equal("Married", p.MaritalStatus)
+                Assert.True(CBool(p.Staff))
+                Assert.Equal(age, CInt(p.Age))
+                Assert.Equal(Date.Today.Year - 40, CDate(p.DateOfBirth).Year)
+            Next
+            Assert.Empty(Errors)
+        Finally
+            frm.Close()
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DeleteProduct_MovesTheRestUpAndFreesItsRow()
+        Dim main = OpenMain()
+        Dim frm = OpenProduct(main, "Cash Advantage")
+        Try
+            AddProduct(frm, "Future Secure")
+            AddProduct(frm, "Guaranteed Savings Insurance Plan")
+            Dim fs As Control = frm.getObject("Future Secure", "", "")
+            Dim gsip As Control = frm.getObject("Guaranteed Savings Insurance Plan", "", "")
+            Dim top = fs.Top
+            Boxes.Answer = DialogResult.OK
+            frm.SetControlsAfterDeleteButton("Future Secure")
+            Assert.Contains("Are You Sure You Want To Delete This Product", Boxes.Texts)
+            Assert.True(fs.IsDisposed)
+            Assert.False(gsip.IsDisposed)
+            Assert.Equal(top, gsip.Top)
+            Assert.Equal(0, CInt(Scalar("select count(*) from Product where ProductName = 'Future Secure' and (ProductAlreadyLoaded = True or ProductSequence <> 0)")))
+            Assert.Equal(2, CInt(Scalar("select ProductSequence from Product where ProductName = 'Guaranteed Savings Insurance Plan'")))
+            Assert.Contains("Future Secure", Ctl(Of ComboBox)(frm, "cmbProduct").Items.Cast(Of Object).Select(Function(o) CStr(o)))
+            ' Added again, it gets a fresh screen in the freed slot.
+            AddProduct(frm, "Future Secure")
+            Dim fs2 As Control = frm.getObject("Future Secure", "", "")
+            Assert.NotSame(fs, fs2)
+            Assert.Equal(3, CInt(Scalar("select ProductSequence from Product where ProductName = 'Future Secure' and ProductAlreadyLoaded = True")))
+            Assert.Empty(Errors)
+        Finally
+            frm.Close()
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GetObject_HandsOutAProductForEveryNameOfTheProductTable()
+        Dim frm As New frmProduct()
+        Try
+            Dim ds = CType(New LAProducts.DBSQL().ExecuteSQLQuery("select ProductName, Type from Product", LAProducts.DBSQL.ReturnType.DataSet), DataSet)
+            For Each r As DataRow In ds.Tables(0).Rows
+                Dim name = CStr(r(0))
+                Dim tableName As String = Nothing
+                Dim product = frm.getObject(name, "", tableName)
+                If CStr(r(1)) = "HEADER" Then
+                    Assert.Null(product)
+                Else
+                    Assert.True(TypeOf product Is Product, name)
+                    Assert.Equal(name, tableName)
+                    ' The same screen again, also by the name it carries once placed.
+                    Assert.Same(product, frm.getObject(name, "", ""))
+                End If
+            Next
+            ' The names the saved rows and lists use for some products.
+            Dim pinnacle As String = Nothing
+            Assert.Same(frm.getObject("PinnacleII", "", ""), frm.getObject("Pinnacle II", "", pinnacle))
+            Assert.Equal("PinnacleII", pinnacle)
+            Dim report As String = Nothing
+            frm.getObject("Savings Suraksha", report, "")
+            Assert.Equal("SS", report)
+            Assert.Null(frm.getObject("cmbProduct", "", ""))
+        Finally
+            frm.Dispose()
         End Try
     End Sub
 

@@ -1,0 +1,2 @@
+-- CRIS: the Crisis Cover illustration row written by CrisisCover (EBI) by position.
+CREATE TABLE IF NOT EXISTS CRIS (Name TEXT, DateOfBirth TEXT, iAge TEXT, Gender TEXT, cmbPODPaymentMode TEXT, iTerm TEXT, txtPODSumAssured TEXT, dMortPrem TEXT, dMortST TEXT, dMortEC TEXT, dMortTot TEXT, dMorbPrem TEXT, dMorbST TEXT, dMorbEC TEXT, dMorbTot TEXT, dFinalPremium TEXT, dServiceTax TEXT, dEduCess TEXT, dTotalFirstPremium TEXT, StrProductName TEXT, strProductCode TEXT, dNSAPChargesMor TEXT);

@@ -1,0 +1,2 @@
+-- DC: the Diabetes Care illustration written by DiabetesCare (EBI) by position.
+CREATE TABLE IF NOT EXISTS DC (Name TEXT, DateOfBirth TEXT, iAge TEXT, Gender TEXT, cmbPODPaymentMode TEXT, iTerm TEXT, cmbPODSumAssured TEXT, Checked TEXT, cmbPODSumAssured2 TEXT, dBasePremium1 TEXT, dBasePremium2 TEXT, dServiceTax TEXT, dEBINSAPCharges TEXT, dEBITotalFirstPrem TEXT, Value TEXT, dReducedPrem1 TEXT, dReducedPrem2 TEXT, dReducedPrem3 TEXT, dHigherPrem TEXT, strProductCode TEXT, strProductName TEXT, strHeader TEXT, iFPDFactor TEXT);

@@ -1,0 +1,283 @@
+Imports LAProducts
+Imports LoginAssistant
+
+' Product screens of group 5 (SmartKid to Z), opened in frmProduct as FrmMain's product and
+' iSolutions picks open them (LoadProduct, SetDefault, Show), with the proposer's date of birth
+' chosen on frmProduct. Message boxes are closed by a timer and their texts kept.
+<Collection("Program")>
+Public Class ProductsGroup5Tests
+
+    Private Class MessageBoxes
+        Implements IDisposable
+        Public ReadOnly Texts As New List(Of String)
+        Private ReadOnly tmr As New Timer With {.Interval = 50}
+
+        Public Sub New()
+            AddHandler tmr.Tick, AddressOf CloseBoxes
+            tmr.Start()
+        End Sub
+
+        Private Sub CloseBoxes(sender As Object, e As EventArgs)
+            For Each f As Form In Application.OpenForms
+                If f.GetType().Name = "MessageBoxForm" Then
+                    Dim fi = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                    Texts.Add(CStr(fi.GetValue(f)))
+                    f.Close()
+                    Exit For
+                End If
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            tmr.Stop()
+            tmr.Dispose()
+        End Sub
+    End Class
+
+    Private Shared Function Ctl(Of T As Control)(owner As Control, name As String) As T
+        Return CType(owner.Controls.Find(name, True)(0), T)
+    End Function
+
+    Private Shared Function Scalar(sql As String) As Object
+        Return New LAProducts.DBSQL().ExecuteSQLQuery(sql, LAProducts.DBSQL.ReturnType.Scaler)
+    End Function
+
+    ' frmProduct as FrmMain opens it for a product (prodType "products") or an iSolutions combo
+    ' ("combo"); the proposer is then born on 1 January, yearsBack years ago.
+    Private Shared Function Open(main As FrmMain, productName As String, prodType As String, yearsBack As Integer) As frmProduct
+        Dim frm As New frmProduct()
+        frm.Tag = "New"
+        frm.ProdType = prodType
+        frm.LoadProduct(productName, 1, True, "")
+        frm.objfMain = main
+        frm.SetDefault()
+        frm.Show()
+        Application.DoEvents()
+        Ctl(Of ComboBox)(frm, "cmbPDYear").SelectedIndex = yearsBack
+        Ctl(Of ComboBox)(frm, "cmbPDDay").SelectedIndex = 0
+        Ctl(Of ComboBox)(frm, "cmbPDMonth").SelectedIndex = 0
+        Application.DoEvents()
+        Return frm
+    End Function
+
+    ' Runs job with frmProduct open on the product, closing message boxes; returns the product.
+    Private Shared Sub WithProduct(productName As String, prodType As String, yearsBack As Integer, job As Action(Of frmProduct, Product, MessageBoxes))
+        Using boxes As New MessageBoxes
+            Dim main As New FrmMain()
+            main.Show()
+            Application.DoEvents()
+            Dim frm As frmProduct = Open(main, productName, prodType, yearsBack)
+            Try
+                Dim p As Product = CType(frm.getObject(productName, "", ""), Product)
+                boxes.Texts.Clear()
+                job(frm, p, boxes)
+            Finally
+                frm.Dispose()
+                main.Dispose()
+            End Try
+        End Using
+    End Sub
+
+    Private Shared Sub SetText(p As Product, name As String, value As String)
+        Ctl(Of Control)(p, name).Text = value
+        Application.DoEvents()
+    End Sub
+
+    ' The unit-linked and traditional screens write their illustration rows to the report table.
+    <Theory>
+    <InlineData("SmartKid Premier", "SmartKidPremier", "", "SKP", 40)>
+    <InlineData("SmartKid New ULRP", "SmartkidNewULRP", "txtFRDGrowth", "SKULRP", 20)>
+    <InlineData("SmartKid New ULSP", "SmartkidNewULSP", "txtFRDGrowth", "SKULSP", 20)>
+    <InlineData("Smart Life", "SmartKidSuper", "txtFRDGrowth", "WBII", 20)>
+    <InlineData("Wealth Builder II", "WealthBuilderII", "txtFRDGrowth", "WBII", 20)>
+    <InlineData("SmartKid Regular Premium", "SmartKidRegularPremium", "", "SKRP", 22)>
+    <InlineData("Whole Life", "WholeLife", "", "WL", 70)>
+    Public Sub Product_ValidInputWritesIllustrationRows(productName As String, className As String, fundBox As String, reportTable As String, rows As Integer)
+        WithProduct(productName, "products", 30,
+            Sub(frm, p, boxes)
+                Assert.Equal(className, p.GetType().Name)
+                If fundBox <> "" Then SetText(p, fundBox, "100")
+                Assert.True(p.ValidateInputData(), String.Join(" / ", boxes.Texts))
+                p.EBI_Generate()
+                Application.DoEvents()
+                Assert.Empty(boxes.Texts)
+                Assert.Equal(rows, CInt(Scalar("select count(*) from " & reportTable)))
+            End Sub)
+    End Sub
+
+    ' The solutions write their illustration as a PDF (then hand it to the system's viewer, which
+    ' this machine lacks: that last step fails with Access denied).
+    <Theory>
+    <InlineData("Systematic Retirement Solution", 30, "")>
+    <InlineData("Systematic Retirement Solution II", 30, "")>
+    <InlineData("Tax Free Income Solution", 30, "")>
+    <InlineData("Young Genius", 40, "50000")>
+    Public Sub Solution_ValidInputWritesIllustrationPdf(productName As String, yearsBack As Integer, premium As String)
+        WithProduct(productName, "combo", yearsBack,
+            Sub(frm, p, boxes)
+                If premium <> "" Then SetText(p, "txtPODModalPremium", premium)
+                Assert.True(p.ValidateInputData(), String.Join(" / ", boxes.Texts))
+                Dim folder = AppDomain.CurrentDomain.BaseDirectory & "PDFs"
+                Dim before = If(IO.Directory.Exists(folder), IO.Directory.GetFiles(folder, productName & "_EBI_*.pdf").Length, 0)
+                Try
+                    p.EBI_Generate()
+                Catch ex As System.ComponentModel.Win32Exception
+                End Try
+                Application.DoEvents()
+                Dim pdfs = IO.Directory.GetFiles(folder, productName & "_EBI_*.pdf").OrderBy(Function(f) IO.File.GetLastWriteTime(f)).ToList()
+                Assert.True(pdfs.Count > before OrElse IO.File.GetLastWriteTime(pdfs.Last()) > Date.Now.AddSeconds(-30))
+                Assert.StartsWith("%PDF", IO.File.ReadAllText(pdfs.Last()).Substring(0, 4))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SmartKidPremier_RefusesProposerAboveSingleLifeMaximumAge()
+        WithProduct("SmartKid Premier", "products", 61,
+            Sub(frm, p, boxes)
+                Assert.False(p.ValidateInputData())
+                Assert.Contains("Invalid Age, valid range 18-60", boxes.Texts)
+            End Sub)
+    End Sub
+
+    ' Sum assured above the annual premium times the age's multiple (20000 x 39 at age 31).
+    <Fact>
+    Public Sub SmartkidNewULRP_RefusesSumAssuredBeyondSustainability()
+        WithProduct("SmartKid New ULRP", "products", 30,
+            Sub(frm, p, boxes)
+                SetText(p, "txtFRDGrowth", "100")
+                SetText(p, "txtPODSumAssured", "800000")
+                Assert.False(p.ValidateInputData())
+                Assert.Contains("Sum Assured is not sustainable", boxes.Texts)
+            End Sub)
+    End Sub
+
+    ' Child entry age 12 makes the term 10: the premium for 200000 then exceeds a tenth of the
+    ' sum assured, which the product refuses for the tax benefit.
+    <Fact>
+    Public Sub SmartKidRegularPremium_ShortTermPremiumAboveTenthOfSumAssuredRefused()
+        WithProduct("SmartKid Regular Premium", "products", 30,
+            Sub(frm, p, boxes)
+                Ctl(Of ComboBox)(p, "cmbPODAgeofChildAtEntry").SelectedIndex = 12
+                Application.DoEvents()
+                Assert.Equal("10", Ctl(Of TextBox)(p, "txtPODTermofIllustration").Text)
+                Assert.Contains("Please choose a higher policy term to be eligible for tax benefits", boxes.Texts)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub WealthBuilderII_FundAllocationMustAddUpToHundred()
+        WithProduct("Wealth Builder II", "products", 30,
+            Sub(frm, p, boxes)
+                SetText(p, "txtFRDGrowth", "60")
+                Assert.False(p.ValidateInputData())
+                Assert.Contains("Your fund allocation is adding up to 60% instead of 100%. Please re-enter values", boxes.Texts)
+            End Sub)
+    End Sub
+
+    ' Premium 50000 over 10 years: the sum assured must lie between 10 x premium and the age's
+    ' multiple; a lower one is refused and raised to that minimum.
+    <Fact>
+    Public Sub SystematicRetirementSolution_SumAssuredBelowMinimumRaised()
+        WithProduct("Systematic Retirement Solution", "combo", 30,
+            Sub(frm, p, boxes)
+                SetText(p, "txtPODSumAssured", "400000")
+                Assert.False(p.ValidateInputData())
+                Assert.Contains("Sum Assured is Not Sustainable. Min Sustainable Sum Assured is Rs.500000", boxes.Texts)
+                Assert.Equal("500000", Ctl(Of TextBox)(p, "txtPODSumAssured").Text)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TaxFreeIncomeSolution_PremiumAboveMaximumRefused()
+        WithProduct("Tax Free Income Solution", "combo", 30,
+            Sub(frm, p, boxes)
+                SetText(p, "txtPODModalPremium", "6000000")
+                Assert.False(p.ValidateInputData())
+                Assert.Contains("Maximum Annual Premium amount allowed is Rs 5000000", boxes.Texts)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub YoungGenius_RefusesProposerUnderThirtyFive()
+        WithProduct("Young Genius", "combo", 30,
+            Sub(frm, p, boxes)
+                Assert.False(p.ValidateInputData())
+                Assert.Contains("Minimum Age is 35", boxes.Texts)
+            End Sub)
+    End Sub
+
+    ' The rules engine's answer for one product, as the PQS save reads it.
+    Private Shared Sub WriteRulesResponse(appNo As String)
+        Dim ds As New DataSet("root")
+        For Each t In {"finalApplicationDecision", "finalProductDecision", "ruleDecisions"}
+            Dim dt = ds.Tables.Add(t)
+            For Each c In {"products_Id", "ruleName", "decision", "comment", "requirement"}
+                dt.Columns.Add(c)
+            Next
+            dt.Rows.Add("0", "R1", "ACCEPTED", "ok", "none")
+        Next
+        Dim prods = ds.Tables.Add("products")
+        prods.Columns.Add("applicationNumber")
+        prods.Columns.Add("productFPD")
+        prods.Rows.Add(appNo, "100000")
+        prods.Rows.Add(appNo, "100000")
+        IO.Directory.CreateDirectory("C:\Blaze\Advisor61")
+        ds.WriteXml("C:\Blaze\Advisor61\SampleGenerateQPEResponse.xml")
+    End Sub
+
+    ' Smart Life saves its inputs to the PQS tables and a new screen reads them back.
+    <Fact>
+    Public Sub SmartLife_SaveAndLoadRoundTrip()
+        Const appNo As String = "55500011"
+        WriteRulesResponse(appNo)
+        WithProduct("Smart Life", "products", 30,
+            Sub(frm, p, boxes)
+                SetText(p, "txtFRDGrowth", "100")
+                Ctl(Of ComboBox)(p, "CmbPPo").SelectedIndex = 0
+                Application.DoEvents()
+                Dim premium = Ctl(Of TextBox)(p, "txtPODModalPremium").Text
+                p.AppNo = appNo
+                p.InsertApplicantData("PQS", 1)
+                Assert.Equal("One Pay", CStr(Scalar("select Premium_Option from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & appNo & "'")))
+                Assert.Equal("ACCEPTED", CStr(Scalar("select Decision from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & appNo & "'")))
+
+                Dim fresh As New SmartKidSuper
+                Dim host As New Form
+                Try
+                    CallByName(fresh, "objFrmProduct", CallType.Let, frm)
+                    host.Controls.Add(fresh)
+                    host.Show()
+                    Application.DoEvents()
+                    Ctl(Of ComboBox)(fresh, "CmbPPo").SelectedIndex = 1
+                    fresh.LoadDataonProduct(appNo)
+                    Assert.Equal("One Pay", Ctl(Of ComboBox)(fresh, "CmbPPo").Text)
+                    Assert.Equal("100", Ctl(Of TextBox)(fresh, "txtFRDGrowth").Text)
+                    Assert.Equal(premium, Ctl(Of TextBox)(fresh, "txtPODModalPremium").Text)
+                Finally
+                    host.Dispose()
+                End Try
+            End Sub)
+    End Sub
+
+    ' Young Genius saves its two component products (U94 and E05, half the premium each, the
+    ' second with seven times that as sum assured) and reads the premium back.
+    <Fact>
+    Public Sub YoungGenius_SavesBothComponentProductsAndLoadsPremium()
+        Const appNo As String = "55500012"
+        WriteRulesResponse(appNo)
+        WithProduct("Young Genius", "combo", 40,
+            Sub(frm, p, boxes)
+                SetText(p, "txtPODModalPremium", "50000")
+                p.AppNo = appNo
+                p.InsertApplicantData("PQS", 1)
+                Assert.Equal(2, CInt(Scalar("select count(*) from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & appNo & "'")))
+                Assert.Equal(175000.0, CDbl(Scalar("select BASEPLANSUMASSURED from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & appNo & "' and PRODUCT_CODE='E05'")))
+                Assert.Equal(25000.0, CDbl(Scalar("select MODALPREMIUM from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & appNo & "' and PRODUCT_CODE='U94'")))
+
+                SetText(p, "txtPODModalPremium", "30000")
+                p.LoadDataonProduct(appNo)
+                Assert.Equal("50000", Ctl(Of TextBox)(p, "txtPODModalPremium").Text)
+                Assert.Equal(Ctl(Of ComboBox)(p, "cmbPODPaymentMode").Items(0).ToString(), Ctl(Of ComboBox)(p, "cmbPODPaymentMode").Text)
+            End Sub)
+    End Sub
+End Class
