@@ -278,7 +278,9 @@ Partial Public Class frmProduct
     ''' the lower group box then moves under it. The screen is named after its product, which is how
     ''' getObject and the screen's own Delete button find it again. The first product sets the
     ''' personal-detail defaults that SetDefault and the form's load apply; a product added later
-    ''' goes into the product list bookkeeping. Every product but the first gets its Delete button.
+    ''' goes into the product list bookkeeping. Every product but the first gets its Delete button;
+    ''' a product that reports its changes is joined to the form, and the iCare II attachment to the
+    ''' form's notice of them.
     ''' </summary>
     Private Sub SetControlsLocation(ByVal ctrlTemp As Object, ByVal strProductName As String, ByVal ProductSeq As Integer, ByVal blnNewData As Boolean, ByVal strAppNo As String)
         Dim ctrlProduct As Product = CType(ctrlTemp, Product)
@@ -291,6 +293,14 @@ Partial Public Class frmProduct
         ' Only products added to the first one can be deleted; the first one holds the base
         ' payment mode.
         ctrlTemp.ShowDeleteButton = (ProductSeq <> 1)
+        ' The products an iCare II can be attached to report their changes to the form, which
+        ' passes them on to the attached iCare II.
+        If ctrlProduct.GetType().GetField("NotifyPropertyChange") IsNot Nothing Then
+            ctrlTemp.NotifyPropertyChange = New Product.UCPropertyChangeDelegate(AddressOf UserControl_SelectedIndexChanged)
+        End If
+        If ctrlProduct Is icare2A Then
+            SetParameterValueNotify = AddressOf icare2A.SetParamValueCallbackFn
+        End If
         If ProductSeq = 1 Then
             intTop = GPPersonalDetails.Location.Y + GPPersonalDetails.Height
         Else
@@ -310,20 +320,40 @@ Partial Public Class frmProduct
                 gbIsIcareII.Location = New Point(6, intTop)
                 intTop += gbIsIcareII.Height
             End If
-            ' Personal details as per the first product: a sample proposer with the first entry of
-            ' each list; an iSolutions combo is one product, so nothing can be added to it.
-            defaultFName = "SAMPLE"
-            defaultLName = ""
-            defaultGender = 0
-            defaultMaritalStatus = 0
-            defaultAgeProof = 0
+            ' Personal details as per the first product: a saved application keeps the proposer
+            ' FrmMain has put on the form, a new one starts with a sample proposer and the first
+            ' entry of each list. An iSolutions combo is one product, so nothing can be added to it.
+            If Me.Tag.ToString = "Edit" Then
+                defaultFName = txtPDFirstName.Text
+                defaultLName = txtPDLastName.Text
+                defaultGender = cmbPDGender.SelectedIndex
+                defaultMaritalStatus = cmbPDMaritalStatus.SelectedIndex
+                defaultAgeProof = cmbPDAgeProof.SelectedIndex
+            Else
+                defaultFName = "SAMPLE"
+                defaultLName = ""
+                defaultGender = 0
+                defaultMaritalStatus = 0
+                defaultAgeProof = 0
+            End If
             isServiceTaxVisible = True
             isNriVisible = False
             isBtnComboVisible = Not ProdType.ToLower.Contains("combo")
             isBtnAddProdVisible = isBtnComboVisible
             isCmbProdVisible = isBtnComboVisible
-        ElseIf blnNewData And Not ctrlProduct Is icare2A Then
-            UpdateProductList(strTableName)
+        ElseIf blnNewData Then
+            ' A product added to the window takes the proposer's details shown on it, through the
+            ' same handlers the load of a saved application calls.
+            txtPDFirstName_TextChanged(Me, EventArgs.Empty)
+            txtPDLastName_TextChanged(Me, EventArgs.Empty)
+            cmbPDGender_SelectedIndexChanged(Me, EventArgs.Empty)
+            cmbPDAgeProof_SelectedIndexChanged(Me, EventArgs.Empty)
+            cmbPDMaritalStatus_SelectedIndexChanged(Me, EventArgs.Empty)
+            chkPDStaff_CheckedChanged(Me, EventArgs.Empty)
+            txtPDCurrentAge_TextChanged(Me, EventArgs.Empty)
+            chkPDServiceTax_CheckedChanged(Me, EventArgs.Empty)
+            chkPDDistanceMarket_CheckedChanged(Me, EventArgs.Empty)
+            If Not ctrlProduct Is icare2A Then UpdateProductList(strTableName)
         End If
         GPBelow.Location = New Point(6, intTop)
     End Sub

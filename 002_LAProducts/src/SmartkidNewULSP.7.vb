@@ -53,7 +53,7 @@ TraceInsertionOnProductTable:
         ElseIf QPEorPQS = "PQS" Then
             strInsertDataSQL(1) = "insert into PQS_LA_PRODUCT_DETAILS" & _
             " (state,APPLICATION_FORM_NO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, PRODUCTTERM, MODALPREMIUM, BASEPLANSUMASSURED, TOTAL_FIRST_PREMIUM, MAXIMISER, BALANCER, PROTECTOR, PRESERVER,MULTIPLIER,RICH,FLEXIBAL,PREMIUM_TYPE, ADBR_SA, CIR_SA, ADBR_TERM, CIR_TERM, CHILDAGEATENTRY, CHILDAGEATMATURITY, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD) " & _
-            "values('" & AppNo & "'," & ProdSeq & ",'" & AppNo & "','U45','SmartKid New ULSP'," & _
+            "values(" & 1 & ",'" & AppNo & "'," & ProdSeq & ",'" & AppNo & "','U45','SmartKid New ULSP'," & _
             txtPODTermOfIllustration.Text & "," & _
             txtPODSinglePremium.Text & "," & _
             txtPODSumAssured.Text & "," & _

@@ -80,7 +80,7 @@ Partial Public Class WholeLife
             & "ADBR_SA, ADBR_TERM, T_ADBR_COVERAGE_TILL_AGE, ABR_SA, ABR_TERM, T_ABR_COVERAGE_TILL_AGE, CIR_SA, CIR_TERM, " _
             & "T_CIR_COVERAGE_TILL_AGE, POLICY_COMMENCE_DATE, BASEPREMIUM, T_ADBR_PREMIUM, T_ABR_PREMIUM, T_CIR_PREMIUM, " _
             & "NONSTDAGEPROOFEXTRA, T_PREMIUM_INSTALLMENT,SERVICETAX,EDUCESS,PREMIUMARREAR,STANDEDUCESSARREARS, INTERESTAMOUNT, TOTAL_FIRST_PREMIUM, ECSCITY_UI, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD, SalesChannel) " _
-            & "values('" & AppNo & "'," & ProdSeq & ",'" & AppNo & "','E04','Whole Life','" & cmbPODPaymentMode.Text & "'," & txtPODSumAssured.Text & "," & cmbPODTermofIllustration.Text & "," & txtFRDRiderSumAssured1.Text _
+            & "values(" & 1 & ",'" & AppNo & "'," & ProdSeq & ",'" & AppNo & "','E04','Whole Life','" & cmbPODPaymentMode.Text & "'," & txtPODSumAssured.Text & "," & cmbPODTermofIllustration.Text & "," & txtFRDRiderSumAssured1.Text _
                 & "," & txtFRDRiderCoverageTerm1.Text & "," & txtFRDRiderCoverageAge1.Text & "," & txtFRDRiderSumAssured2.Text & "," & txtFRDRiderCoverageTerm2.Text & "," & txtFRDRiderCoverageAge2.Text & "," & txtFRDRiderSumAssured3.Text _
                 & "," & txtFRDRiderCoverageTerm3.Text & "," & txtFRDRiderCoverageAge3.Text & "," & txtFRDRiderSumAssured4.Text & "," & txtFRDRiderCoverageTerm4.Text & "," & txtFRDRiderCoverageAge4.Text & ",#" & datePODPCDate _
                 & "#," & txtSnPPremInst.Text & "," & dADBRPremDouble & "," & txtABRRider.Text & "," & dCIRPremDouble & "," & dTotalNSAP & "," & txtPremInst.Text & "," & dServiceTax_Freq & "," & dEduCess_Freq _

@@ -174,4 +174,42 @@ Public Class CoreTests
         Assert.True(withRider(9).fundAtEnd_Scene1 < rows(9).fundAtEnd_Scene1)
     End Sub
 
+    ' Assured Savings Insurance Plan (ASIP) as the product hands it over: age 30, premium 50,000
+    ' a year for 7 years, term 12, sum assured 500,000.
+    <Fact>
+    Public Sub TradIllustration_ASIP_CashBenefitsMaturityAndDeath()
+        Dim input As New EBIInputParameters()
+        input.Age = 30
+        input.Gender = "Male"
+        input.Term = 12
+        input.PremiumPaymentTerm = 7
+        input.PremiumPaymentFrequencyDesc = "Yearly"
+        input.ModalPremium = 50000
+        input.AnnualPremium = 50000
+        input.SumAssured = 500000
+        input.SalesChannel = "Agency"
+        Dim rows = New TRADCalculation().generateEBITRAD("ASIP", input)
+        Assert.Equal(12, rows.Length)
+        Dim gmb As Double = rows(11).GuaranteedMaturityBenefit
+        Assert.True(gmb > 0)
+        Dim total As Double = 0
+        For y As Integer = 1 To 12
+            Dim r = rows(y - 1)
+            Assert.Equal(y, r.policyYear)
+            Assert.Equal(If(y <= 7, 50000.0, 0.0), r.AnnualPremium)
+            ' Cash benefit: 10% (term 12) of year x premium while paying, then of all premiums.
+            Dim cash As Double = If(y <= 7, y * 50000 * 0.1, 350000 * 0.1)
+            Assert.Equal(cash, r.EstimatedAccumulatedReversionaryBonus_Scene2, 6)
+            total += cash
+            Assert.Equal(total, r.GuaranteedCashBenefit, 6)
+            ' Death: sum assured plus the cash benefits so far (above GMB and 105% of premiums).
+            Assert.Equal(500000 + total, r.EstimatedDeathBenefit_Scene1, 6)
+            Assert.Equal(Math.Round(total + gmb), r.BenefitSummary_TotalMaturityBenefit_Scene1, 6)
+            If y < 12 Then Assert.Equal(0.0, r.GuaranteedMaturityBenefit)
+        Next
+        ' PPT 7: no surrender value in year 1, one from year 2.
+        Assert.Equal(0.0, rows(0).GuaranteedSurrenderValue)
+        Assert.True(rows(1).GuaranteedSurrenderValue > 0)
+    End Sub
+
 End Class

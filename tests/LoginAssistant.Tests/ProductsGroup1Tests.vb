@@ -504,4 +504,35 @@ Public Class ProductsGroup1Tests
             f.Dispose()
         End Try
     End Sub
+    ' Annuity: the immediate annuity rate lookup Product.vb uses for pension products.
+    Private Shared Function AnnuityInput(age As Integer) As TradInputParameter
+        Dim input As New TradInputParameter
+        input.Gender = "Male"
+        input.DateOfBirth = Date.Today.AddYears(-age).AddDays(-10)
+        input.SpouseBirthDate = Date.Today.AddYears(-age + 3).AddDays(-10)
+        Return input
+    End Function
+
+    <Fact>
+    Public Sub Annuity_YearlyLifeAnnuityFromThePurchasePrice()
+        Using mc As New MessageCatcher
+            Dim result = New Annuity().calculateAnnuity(1000000, 0, "Yearly", 0, AnnuityInput(60), 1, 0)
+            Assert.Empty(mc.Seen)
+            ' Option 1 (life annuity), yearly, age 60: the IARate price per 1000, and the 0.6%
+            ' discount of the 48000 to 120000 band.
+            Dim price = Math.Round(CDbl(DbScalar("select LTI_Yearly_12_1 from IARate where age = 60")), 2, MidpointRounding.AwayFromZero)
+            Dim gross = Math.Round(1000000 / price * 1000)
+            Assert.InRange(gross, 48000, 119999)
+            Assert.Equal(Math.Round(1000000.0 * 1000 / (price * 0.994), 0), result)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Annuity_WarnsBelowTheMinimum()
+        Using mc As New MessageCatcher
+            ' 5000 buys about 550 a year at 60, under LTI_MinAnnuity.
+            Call New Annuity().calculateAnnuity(5000, 0, "Yearly", 0, AnnuityInput(60), 1, 0)
+            Assert.Contains("|Premium cannot be less than 1000", mc.Seen)
+        End Using
+    End Sub
 End Class

@@ -75,6 +75,14 @@ Public Class ProductsGroup2Tests
         Return New DBSQL().ExecuteSQLQuery(sql, DBSQL.ReturnType.Scaler)
     End Function
 
+    ' Sets a control's text as a user would, closing any message its change handlers show.
+    Private Shared Sub Enter(p As Control, name As String, text As String)
+        Using New MessageCatcher
+            Ctl(p, name).Text = text
+            Application.DoEvents()
+        End Using
+    End Sub
+
     ' Runs ValidateInputData and returns the messages it showed.
     Private Shared Function Refused(p As Product) As List(Of String)
         Using mc As New MessageCatcher
@@ -178,11 +186,11 @@ Public Class ProductsGroup2Tests
         Dim f = Host(p, 30)
         Try
             ' From 300000 the rate drops by 5.9 per 1000: (128 - 5.9) x 300 = 36630.
-            Ctl(p, "txtSA").Text = "300000"
+            Enter(p, "txtSA", "300000")
             Assert.Equal("36630", Ctl(p, "txtModalPrem").Text)
             ' Half-yearly: 2.6% loading, paid in two instalments.
             CType(Ctl(p, "cmbPODPaymentMode"), ComboBox).Text = "Half-Yearly"
-            Ctl(p, "txtSA").Text = "100000"
+            Enter(p, "txtSA", "100000")
             Assert.Equal("6566", Ctl(p, "txtModalPrem").Text)
         Finally
             f.Dispose()
@@ -195,7 +203,7 @@ Public Class ProductsGroup2Tests
         Dim f = Host(p, 30)
         Try
             CType(Ctl(p, "cmbLifeCover"), ComboBox).SelectedIndex = 1
-            Ctl(p, "txtSA").Text = "6000000"
+            Enter(p, "txtSA", "6000000")
             Assert.Contains("Guaranteed Income Plan|Maximum Sum Assured for Life Cover B is Rs. 50,00,000 ", Refused(p))
         Finally
             f.Dispose()
@@ -211,7 +219,7 @@ Public Class ProductsGroup2Tests
             ' 5, so 100000 costs 102 a year; with 12% service tax the first premium is 114.
             Assert.Equal(5, CInt(DbScalar("select count(*) from HP")))
             Assert.Equal("102", CStr(DbScalar("select c8 from HP where c1='1'")))
-            Assert.Equal(114.0, CDbl(DbScalar("select Premium from Combo where ProductName='HomeProtect (T33)'")))
+            Assert.Equal(114.0, CDbl(DbScalar("select FirstPremium from Combo where ProductName='HomeProtect (T33)'")))
         Finally
             f.Dispose()
         End Try
@@ -222,7 +230,7 @@ Public Class ProductsGroup2Tests
         Dim p As New HomeProtect
         Dim f = Host(p, 30)
         Try
-            Ctl(p, "txtPODSumAssured").Text = "150000"
+            Enter(p, "txtPODSumAssured", "150000")
             Assert.Contains("HomeProtect (T33)|Sum Assured cannot be greater than Outstanding Loan Amount", Refused(p))
         Finally
             f.Dispose()
@@ -247,7 +255,7 @@ Public Class ProductsGroup2Tests
         Dim p As New HealthSaver
         Dim f = Host(p, 30)
         Try
-            Ctl(p, "txtPODModalPremium").Text = "0"
+            Enter(p, "txtPODModalPremium", "0")
             Assert.Contains("Health Saver|Please Enter Modal Premium", Refused(p))
         Finally
             f.Dispose()
@@ -284,7 +292,7 @@ Public Class ProductsGroup2Tests
         Dim p As New GuaranteedWealthProtector
         Dim f = Host(p, 30)
         Try
-            Ctl(p, "txtModalPremium").Text = "40000"
+            Enter(p, "txtModalPremium", "40000")
             Assert.Contains("Guaranteed Wealth Protector|Minimum Modal Premium is 48000", Refused(p))
         Finally
             f.Dispose()

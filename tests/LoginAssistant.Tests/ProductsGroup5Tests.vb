@@ -60,18 +60,20 @@ Public Class ProductsGroup5Tests
         Return frm
     End Function
 
-    ' Runs job with frmProduct open on the product, closing message boxes; returns the product.
+    ' Runs job with frmProduct open on the product, closing message boxes.
     Private Shared Sub WithProduct(productName As String, prodType As String, yearsBack As Integer, job As Action(Of frmProduct, Product, MessageBoxes))
         Using boxes As New MessageBoxes
             Dim main As New FrmMain()
             main.Show()
             Application.DoEvents()
             Dim frm As frmProduct = Open(main, productName, prodType, yearsBack)
+            Dim p As Product = CType(frm.getObject(productName, "", ""), Product)
             Try
-                Dim p As Product = CType(frm.getObject(productName, "", ""), Product)
                 boxes.Texts.Clear()
                 job(frm, p, boxes)
             Finally
+                ' The life-assured section is shared by all screens; start the next test afresh.
+                p.ClearLADetails()
                 frm.Dispose()
                 main.Dispose()
             End Try
@@ -206,7 +208,7 @@ Public Class ProductsGroup5Tests
             End Sub)
     End Sub
 
-    ' The rules engine's answer for one product, as the PQS save reads it.
+    ' The rules engine's answer for an application of up to two products, as the PQS save reads it.
     Private Shared Sub WriteRulesResponse(appNo As String)
         Dim ds As New DataSet("root")
         For Each t In {"finalApplicationDecision", "finalProductDecision", "ruleDecisions"}
@@ -215,7 +217,11 @@ Public Class ProductsGroup5Tests
                 dt.Columns.Add(c)
             Next
             dt.Rows.Add("0", "R1", "ACCEPTED", "ok", "none")
+            dt.Rows.Add("1", "R1", "ACCEPTED", "ok", "none")
         Next
+        Dim app = ds.Tables.Add("applicant")
+        app.Columns.Add("ageProofType")
+        app.Rows.Add("Standard")
         Dim prods = ds.Tables.Add("products")
         prods.Columns.Add("applicationNumber")
         prods.Columns.Add("productFPD")
@@ -278,6 +284,86 @@ Public Class ProductsGroup5Tests
                 p.LoadDataonProduct(appNo)
                 Assert.Equal("50000", Ctl(Of TextBox)(p, "txtPODModalPremium").Text)
                 Assert.Equal(Ctl(Of ComboBox)(p, "cmbPODPaymentMode").Items(0).ToString(), Ctl(Of ComboBox)(p, "cmbPODPaymentMode").Text)
+            End Sub)
+    End Sub
+
+    ' Insta-quote save (PQS) with the rules engine's answer, then the saved application opened
+    ' again: the product row carries the decision, and the screen's amount comes back.
+    <Theory>
+    <InlineData("SmartKid Premier", "products", "", "txtPODModalPremium")>
+    <InlineData("SmartKid New ULRP", "products", "txtFRDGrowth", "txtPODModalPremium")>
+    <InlineData("SmartKid New ULSP", "products", "txtFRDGrowth", "txtPODSinglePremium")>
+    <InlineData("Wealth Builder II", "products", "txtFRDGrowth", "txtPODModalPremium")>
+    <InlineData("SmartKid Regular Premium", "products", "", "txtPODSumAssured")>
+    <InlineData("Whole Life", "products", "", "txtPODSumAssured")>
+    <InlineData("Systematic Retirement Solution", "combo", "", "")>
+    <InlineData("Systematic Retirement Solution II", "combo", "", "")>
+    <InlineData("Tax Free Income Solution", "combo", "", "")>
+    Public Sub Product_SavedApplicationLoadsBack(productName As String, prodType As String, fundBox As String, amountBox As String)
+        Const appNo As String = "55500013"
+        WriteRulesResponse(appNo)
+        WithProduct(productName, prodType, 30,
+            Sub(frm, p, boxes)
+                If fundBox <> "" Then SetText(p, fundBox, "100")
+                For Each pc In {"cmbPODPCDay", "cmbPODPCMonth", "cmbPODPCYear"}
+                    Dim found = p.Controls.Find(pc, True)
+                    If found.Length > 0 AndAlso CType(found(0), ComboBox).SelectedIndex < 0 Then CType(found(0), ComboBox).SelectedIndex = 0
+                Next
+                Assert.True(p.ValidateInputData(), String.Join(" / ", boxes.Texts))
+                p.AppNo = appNo
+                p.InsertApplicantData("PQS", 1)
+                Assert.Empty(boxes.Texts)
+                Assert.Equal("ACCEPTED", CStr(Scalar("select Decision from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & appNo & "' and PROD_SEQUENCE=1")))
+                If amountBox <> "" Then
+                    Dim saved = Ctl(Of Control)(p, amountBox).Text
+                    SetText(p, amountBox, "7")
+                    p.LoadDataonProduct(appNo)
+                    Assert.Equal(saved, Ctl(Of Control)(p, amountBox).Text)
+                End If
+            End Sub)
+    End Sub
+
+    ' The withdrawal screen opens (modal) with the policy years 6 to the term in its year lists and
+    ' at most five withdrawals.
+    <Fact>
+    Public Sub SmartkidNewULRP_WithdrawalScreenOpensWithPolicyYears()
+        WithProduct("SmartKid New ULRP", "products", 30,
+            Sub(frm, p, boxes)
+                Dim years As New List(Of String)
+                Dim seen As Form = Nothing
+                Dim tmr As New Timer With {.Interval = 50}
+                AddHandler tmr.Tick,
+                    Sub()
+                        For Each f As Form In Application.OpenForms
+                            If TypeOf f Is frmWirhDrawalNew Then
+                                seen = f
+                                Dim combo = CType(f, frmWirhDrawalNew).GetRequired_WithDrawalCombo(4)
+                                years.AddRange(combo.Items.Cast(Of Object).Select(Function(o) o.ToString()))
+                                f.Close()
+                                tmr.Stop()
+                                Exit For
+                            End If
+                        Next
+                    End Sub
+                tmr.Start()
+                Ctl(Of Button)(p, "btnWithDrawal").PerformClick()
+                tmr.Dispose()
+                Assert.NotNull(seen)
+                Assert.Equal(Enumerable.Range(6, 15).Select(Function(y) y.ToString()), years)
+            End Sub)
+    End Sub
+
+    ' Yearly premium = sum assured / 1000 x (rate - slab discount): at age 30 and term 14 the rate is
+    ' 72.457 (WholeLife.txt), the discount 4.3 for 2 to 3 lakh and 5.7 for 3 to 5 lakh.
+    <Fact>
+    Public Sub WholeLife_PremiumTakesSumAssuredSlabDiscount()
+        WithProduct("Whole Life", "products", 30,
+            Sub(frm, p, boxes)
+                Assert.Equal("14", Ctl(Of ComboBox)(p, "cmbPODTermofIllustration").Text)
+                Assert.Equal("15336", Ctl(Of TextBox)(p, "txtPremInst").Text)
+                SetText(p, "txtPODSumAssured", "300000")
+                Assert.True(p.ValidateInputData(), String.Join(" / ", boxes.Texts))
+                Assert.Equal("20028", Ctl(Of TextBox)(p, "txtPremInst").Text)
             End Sub)
     End Sub
 End Class

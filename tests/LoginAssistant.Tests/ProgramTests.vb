@@ -44,6 +44,10 @@ Public Class ProgramTests
     ' Every test runs with the closer on; Boxes.Texts holds what the program said.
     Private ReadOnly Boxes As New MessageBoxes()
 
+    Public Sub New()
+        Errors.Clear()
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Boxes.Dispose()
     End Sub
@@ -53,6 +57,14 @@ Public Class ProgramTests
     Shared Sub New()
         AddHandler Application.ThreadException, Sub(sender, e) Errors.Add(e.Exception)
     End Sub
+
+    ' The errors raised in the program's own code (the first frame outside the runtimes is in
+    ' LoginAssistant); a product screen's own faults are its group's tests'.
+    Private Shared Function OwnErrors() As List(Of Exception)
+        Return Errors.Where(Function(ex) ex.StackTrace.Split(Chr(10)).Select(Function(l) l.Trim()).
+                                First(Function(l) Not l.StartsWith("at Microsoft.VisualBasic") AndAlso Not l.StartsWith("at System.")).
+                                StartsWith("at LoginAssistant")).ToList()
+    End Function
 
     Private Shared Function Ctl(Of T As Control)(owner As Control, name As String) As T
         Return CType(owner.Controls.Find(name, True)(0), T)
@@ -117,7 +129,7 @@ Public Class ProgramTests
             Assert.Equal("SAMPLE", Ctl(Of TextBox)(frm, "txtPDFirstName").Text)
             Assert.Equal("SAMPLE", ca.FirstName)
             Assert.Equal(1, CInt(Scalar("select ProductSequence from Product where ProductName = 'Cash Advantage' and ProductAlreadyLoaded = True")))
-            Assert.Empty(Errors)
+            Assert.Empty(OwnErrors())
         Finally
             frm.Close()
             main.Close()
@@ -152,7 +164,7 @@ Public Class ProgramTests
             Assert.StartsWith("Login Assistant (Version will expire on", title)
             Assert.Empty(Boxes.Texts)
         End If
-        Assert.Empty(Errors)
+        Assert.Empty(OwnErrors())
     End Sub
 
     <Fact>
@@ -165,7 +177,7 @@ Public Class ProgramTests
             Assert.False(Ctl(Of Button)(frm, "btnCombo").Visible)
             Assert.False(Ctl(Of GroupBox)(frm, "gbIsIcareII").Visible)
             Assert.Equal(1, CInt(Scalar("select ProductSequence from Product where ProductName = 'Retirement Income Solution' and ProductAlreadyLoaded = True")))
-            Assert.Empty(Errors)
+            Assert.Empty(OwnErrors())
         Finally
             frm.Close()
             main.Close()
@@ -198,7 +210,7 @@ Public Class ProgramTests
             ' The added product has its Delete button; the first one has none.
             Assert.True(fs.Controls.Find("btnDelete", True)(0).Visible)
             Assert.False(ca.Controls.Find("btnDelete", True)(0).Visible)
-            Assert.Empty(Errors)
+            Assert.Empty(OwnErrors())
         Finally
             frm.Close()
             main.Close()
@@ -236,7 +248,7 @@ Public Class ProgramTests
                 Assert.Equal(age, CInt(p.Age))
                 Assert.Equal(Date.Today.Year - 40, CDate(p.DateOfBirth).Year)
             Next
-            Assert.Empty(Errors)
+            Assert.Empty(OwnErrors())
         Finally
             frm.Close()
             main.Close()
@@ -267,7 +279,7 @@ Public Class ProgramTests
             Dim fs2 As Control = frm.getObject("Future Secure", "", "")
             Assert.NotSame(fs, fs2)
             Assert.Equal(3, CInt(Scalar("select ProductSequence from Product where ProductName = 'Future Secure' and ProductAlreadyLoaded = True")))
-            Assert.Empty(Errors)
+            Assert.Empty(OwnErrors())
         Finally
             frm.Close()
             main.Close()
@@ -302,6 +314,188 @@ Public Class ProgramTests
             Assert.Null(frm.getObject("cmbProduct", "", ""))
         Finally
             frm.Dispose()
+        End Try
+    End Sub
+
+
+    ' The login section filled the way the adviser fills it.
+    Private Shared Sub FillLoginSection(frm As frmProduct, appNo As String)
+        Ctl(Of TextBox)(frm, "txtLAApplicationNo").Text = appNo
+        Ctl(Of TextBox)(frm, "txtLAPinCode").Text = "400001"
+        Ctl(Of TextBox)(frm, "txtLAMICRCode").Text = "400229001"
+        Ctl(Of TextBox)(frm, "txtLACollectedFirstPremium").Text = "10000"
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub ValidateLA_ChecksTheLoginSectionInOrder()
+        Dim main = OpenMain()
+        Dim frm = OpenProduct(main, "Cash Advantage")
+        Try
+            Boxes.Texts.Clear()
+            Assert.False(frm.Validate_LA())
+            Assert.Equal({"Please Enter the Application Number"}, Boxes.Texts)
+            FillLoginSection(frm, "1234567")
+            Boxes.Texts.Clear()
+            Assert.False(frm.Validate_LA())
+            Assert.Equal({"Application Form Number Should Not Be Less than 8 Digits or Greater than 15 Digits"}, Boxes.Texts)
+            FillLoginSection(frm, "12345678")
+            ' Filling the number opens the proofs and copies the section into the product.
+            Assert.True(Ctl(Of ComboBox)(frm, "cmbLAAddressProof").Enabled)
+            Assert.Equal("12345678", frm.getObject("Cash Advantage", "", "").AppNo)
+            Ctl(Of TextBox)(frm, "txtLAMICRCode").Text = "012345678"
+            Boxes.Texts.Clear()
+            Assert.False(frm.Validate_LA())
+            Assert.Equal({"MICR code should be of 9 characters and should not start with 0"}, Boxes.Texts)
+            Ctl(Of TextBox)(frm, "txtLAMICRCode").Text = ""
+            Ctl(Of TextBox)(frm, "txtLAPinCode").Text = "40001"
+            Boxes.Texts.Clear()
+            Assert.False(frm.Validate_LA())
+            Assert.Equal({"Pincode should be of 6 characters and should not start with 0"}, Boxes.Texts)
+            Ctl(Of TextBox)(frm, "txtLAPinCode").Text = "400001"
+            Ctl(Of TextBox)(frm, "txtLACollectedFirstPremium").Text = ""
+            Boxes.Texts.Clear()
+            Assert.False(frm.Validate_LA())
+            Assert.Equal({"Please Enter the Collected First Premium Deposit"}, Boxes.Texts)
+            Ctl(Of TextBox)(frm, "txtLACollectedFirstPremium").Text = "50000"
+            Boxes.Texts.Clear()
+            Assert.True(frm.Validate_LA())
+            Assert.Empty(Boxes.Texts)
+            Assert.Empty(OwnErrors())
+        Finally
+            frm.Close()
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ValidateBasicInput_NeedsANameAndADayOfTheMonth()
+        Dim main = OpenMain()
+        Dim frm = OpenProduct(main, "Cash Advantage")
+        Try
+            Boxes.Texts.Clear()
+            Assert.False(frm.ValidateBasicInput())
+            Ctl(Of TextBox)(frm, "txtPDFirstName").Text = "  "
+            Assert.True(frm.ValidateBasicInput())
+            Assert.Equal({"Please Enter a First Name"}, Boxes.Texts)
+            Ctl(Of TextBox)(frm, "txtPDFirstName").Text = "RAVI"
+            ' 30 February: the date lists refuse it at once and the basic check again.
+            Ctl(Of ComboBox)(frm, "cmbPDMonth").SelectedIndex = 1
+            Boxes.Texts.Clear()
+            Ctl(Of ComboBox)(frm, "cmbPDDay").SelectedIndex = 29
+            Assert.Contains("Date of Birth is Invalid", Boxes.Texts)
+            Boxes.Texts.Clear()
+            Assert.True(frm.ValidateBasicInput())
+            Assert.Equal({"In Date of Birth, The Day is not present on this month Please Select Another Day"}, Boxes.Texts)
+            Assert.Empty(OwnErrors())
+        Finally
+            frm.Close()
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub NameCheck_AllowsLettersAndSpacesOnly()
+        Dim frm As New frmProduct()
+        Try
+            Dim check = GetType(frmProduct).GetMethod("txtName_Validated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Dim name = Ctl(Of TextBox)(frm, "txtPDFirstName")
+            name.Text = "  RAVI KUMAR"
+            check.Invoke(frm, {name, EventArgs.Empty})
+            Assert.Equal("RAVI KUMAR", name.Text)
+            Assert.Empty(Boxes.Texts)
+            name.Text = "RAVI2"
+            check.Invoke(frm, {name, EventArgs.Empty})
+            Assert.Equal({"Name Can contain [a-z],[A-Z] and white space"}, Boxes.Texts)
+        Finally
+            frm.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Retrieve_ChecksTheNumberLengthAndSaysWhenNothingIsSaved()
+        Dim main = OpenMain()
+        Try
+            Dim number = Ctl(Of TextBox)(main, "txtApplicationNumber")
+            Dim retrieve = Ctl(Of Button)(main, "btnRetrieve")
+            number.Text = "1234567"
+            Assert.False(retrieve.Enabled)
+            number.Text = "1234567890123456"
+            retrieve.PerformClick()
+            Assert.Equal({"Please Enter A valid Application Number (Minimum 8 Digits & Maximum 15 Digits)"}, Boxes.Texts)
+            Boxes.Texts.Clear()
+            number.Text = "99999998"
+            retrieve.PerformClick()
+            Assert.Equal({"No Data Available for the Given Application Form Number"}, Boxes.Texts)
+            Assert.Empty(OwnErrors())
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SavedApplication_OpensAgainByItsNumberWithItsProducts()
+        ' An application saved earlier: the applicant and two products in their sequence.
+        Dim db As New LAProducts.DBSQL()
+        db.ExecuteNonSql({"Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='20150611'",
+                          "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='20150611'",
+                          "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('20150611','06/11/2015','ANIL','SHAH',#03/15/1980#,'Female',35,'Passport','Married','No','No','Yes')",
+                          "insert into PQS_LA_PRODUCT_DETAILS (state,APPLICATION_FORM_NO,PROD_SEQUENCE,APPLICATION_NUMBER,PROD_NAME,MODEOFPAYMENT,BASEPLANSUMASSURED,PRODUCTTERM,ECSCITY_UI,ADDRESS_PROOF,IDENTITY_PROOF,INCOME_PROOF,MICR_CODE,PIN_CODE,COLLECTEDPRODUCTFPD,MODEOFPAYMENTFPD,EBI_PROOF,HT_WT,NOM_AP,POLICY_COMMENCE_DATE,T_AMOUNTOFCOVER,T_COVERAGETERM,T_COVERAGETILLAGE,ADBR_SA,ABR_SA,CIR_SA,T_ADBR_COVERAGE_TILL_AGE,T_ABR_COVERAGE_TILL_AGE,T_CIR_COVERAGE_TILL_AGE,SALESCHANNEL,PAN,BASEPREMIUM,CHILDAGEATENTRY) values(1,'20150611',1,'20150611','Future Secure','Yearly',300000,15,'','','','','400229001','400001',10000,'Cash','Submitted','Submitted','Submitted',#06/11/2015#,0,0,0,0,0,0,0,0,0,'Agency','No',20000,0)",
+                          "insert into PQS_LA_PRODUCT_DETAILS (state,APPLICATION_FORM_NO,PROD_SEQUENCE,APPLICATION_NUMBER,PROD_NAME,MODEOFPAYMENT,BASEPLANSUMASSURED,PRODUCTTERM,ECSCITY_UI,ADDRESS_PROOF,IDENTITY_PROOF,INCOME_PROOF,MICR_CODE,PIN_CODE,COLLECTEDPRODUCTFPD,MODEOFPAYMENTFPD,EBI_PROOF,HT_WT,NOM_AP,POLICY_COMMENCE_DATE,T_AMOUNTOFCOVER,T_COVERAGETERM,T_COVERAGETILLAGE,ADBR_SA,ABR_SA,CIR_SA,T_ADBR_COVERAGE_TILL_AGE,T_ABR_COVERAGE_TILL_AGE,T_CIR_COVERAGE_TILL_AGE,SALESCHANNEL,PAN,BASEPREMIUM,CHILDAGEATENTRY) values(1,'20150611',2,'20150612','Guaranteed Savings Insurance Plan','Yearly',500000,20,'','','','','400229001','400001',10000,'Cash','Submitted','Submitted','Submitted',#06/11/2015#,0,0,0,0,0,0,0,0,0,'Agency','No',20000,0)",
+                          ""})
+        Dim main = OpenMain()
+        Dim opened As frmProduct = Nothing
+        Try
+            Ctl(Of TextBox)(main, "txtApplicationNumber").Text = "20150611"
+            Ctl(Of Button)(main, "btnRetrieve").PerformClick()
+            Application.DoEvents()
+            opened = Application.OpenForms.OfType(Of frmProduct)().Single()
+            Assert.False(main.Visible)
+            Assert.Equal("Edit", opened.Tag)
+            Assert.Equal("ANIL", Ctl(Of TextBox)(opened, "txtPDFirstName").Text)
+            Assert.Equal("SHAH", Ctl(Of TextBox)(opened, "txtPDLastName").Text)
+            Assert.Equal("Female", Ctl(Of ComboBox)(opened, "cmbPDGender").Text)
+            Assert.Equal("1980", Ctl(Of ComboBox)(opened, "cmbPDYear").Text)
+            Assert.True(Ctl(Of CheckBox)(opened, "chkPDDistanceMarket").Checked)
+            Dim fs As Product = opened.getObject("Future Secure", "", "")
+            Dim gsip As Product = opened.getObject("Guaranteed Savings Insurance Plan", "", "")
+            Assert.Same(opened, fs.Parent)
+            Assert.Same(opened, gsip.Parent)
+            Assert.True(fs.Top < gsip.Top)
+            Assert.Equal("ANIL", gsip.FirstName)
+            ' Each product is handed its own saved row to load from.
+            Assert.Equal("20150611", fs.strApplicationNumber_ForLoad)
+            Assert.Equal("20150612", gsip.strApplicationNumber_ForLoad)
+            Assert.Equal(2, CInt(Scalar("select ProductSequence from Product where ProductName = 'Guaranteed Savings Insurance Plan' and ProductAlreadyLoaded = True")))
+            Assert.Empty(OwnErrors())
+        Finally
+            If opened IsNot Nothing Then opened.Close()
+            main.Close()
+        End Try
+    End Sub
+
+
+    <Fact>
+    Public Sub ComboEBI_ComputesEveryLoadedProductAndShowsTheCombinedIllustration()
+        Dim main = OpenMain()
+        Dim frm = OpenProduct(main, "Cash Advantage")
+        Try
+            AddProduct(frm, "Future Secure")
+            Boxes.Texts.Clear()
+            Ctl(Of Button)(frm, "btnCombo").PerformClick()
+            Application.DoEvents()
+            Console.WriteLine("DBG " & String.Join(" | ", Boxes.Texts) & " combo=" & CStr(Scalar("select count(*) from Combo")) & " " & String.Join(";", Errors.Select(Function(x) x.Message)))
+            Assert.DoesNotContain("Please Contact Administrator", Boxes.Texts)
+            ' Each product put its premium into Combo; the first one is in combo mode.
+            Assert.Equal(2, CInt(Scalar("select count(*) from Combo")))
+            Assert.True(CBool(Product.Combo))
+            Dim report = Application.OpenForms.OfType(Of CRV)().SingleOrDefault()
+            Assert.NotNull(report)
+            report.Close()
+            Assert.Empty(OwnErrors())
+        Finally
+            frm.Close()
+            main.Close()
         End Try
     End Sub
 

@@ -1,0 +1,214 @@
+Imports LAProducts
+
+' Product screens of group 3 (I to M). Each product control is hosted on a form the way frmProduct
+' hosts it (the form's late-bound calls answered by HostStub), then given the proposer's details;
+' message boxes are caught and closed so a refused input can be checked by its text.
+Public Class ProductsGroup3Tests
+
+    ' Stands in for frmProduct where a product calls back into it (late bound).
+    Public Class HostStub
+        Public Tag As Object = "New"
+        Public Function ValidateBasicInput() As Boolean
+            Return False
+        End Function
+        Public Sub UpdateLADataINALLPRODUCT()
+        End Sub
+        Public Sub UpdatePayMode()
+        End Sub
+        Public Sub ComboShowPopUpFocus()
+        End Sub
+        Public Sub SetControlsAfterDeleteButton(ByVal name As String)
+        End Sub
+    End Class
+
+    ' Closes every message box shown while it is alive and keeps "caption|text" of each.
+    Private Class MessageCatcher
+        Implements IDisposable
+        Public ReadOnly Seen As New List(Of String)
+        Private ReadOnly tmr As New Timer With {.Interval = 30}
+        Public Sub New()
+            AddHandler tmr.Tick, AddressOf Tick
+            tmr.Start()
+        End Sub
+        Private Sub Tick(sender As Object, e As EventArgs)
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                If f.GetType().Name = "MessageBoxForm" Then
+                    Dim fld = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                    Seen.Add(f.Text & "|" & If(fld Is Nothing, "", CStr(fld.GetValue(f))))
+                    f.Close()
+                End If
+            Next
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            tmr.Stop()
+            tmr.Dispose()
+        End Sub
+    End Class
+
+    ' The screen on a form as frmProduct puts it there (loaded first), then the proposer's details
+    ' as frmProduct hands them to its products.
+    Private Shared Function Host(p As Product, age As Integer, Optional gender As String = "Male") As Form
+        Dim f As New Form
+        CallByName(p, "objFrmProduct", CallType.Let, New HostStub)
+        Using New MessageCatcher
+            p.LoadEXE = False
+            f.Controls.Add(p)
+            f.Show()
+            Application.DoEvents()
+            p.FirstName = "Test"
+            p.LastName = "Person"
+            p.MaritalStatus = "Married"
+            p.DateOfBirth = Date.Today.AddYears(-age).AddDays(-10)
+            p.Gender = gender
+            p.Age = age
+            p.LoadEXE = True
+            p.PopulateUpfront()
+            Application.DoEvents()
+        End Using
+        Return f
+    End Function
+
+    Private Shared Function Ctl(p As Control, name As String) As Control
+        Return p.Controls.Find(name, True)(0)
+    End Function
+
+    Private Shared Function DbScalar(sql As String) As Object
+        Return New DBSQL().ExecuteSQLQuery(sql, DBSQL.ReturnType.Scaler)
+    End Function
+
+    ' Runs a check with message boxes caught; returns what was shown.
+    Private Shared Function Shown(a As Action) As List(Of String)
+        Using mc As New MessageCatcher
+            a()
+            Application.DoEvents()
+            Return mc.Seen
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub iAssure_SumAssuredAndIllustration()
+        Dim p As New iAssure
+        Dim f = Host(p, 30)
+        Try
+            Dim ok As Boolean
+            Assert.Empty(Shown(Sub() ok = p.ValidateInputData()))
+            Assert.True(ok)
+            ' Default single premium 40000 at the 125% cover option: sum assured 50000.
+            Assert.Equal("50000", Ctl(p, "txtPODSA").Text)
+            Shown(Sub() p.EBI_Generate())
+            Assert.Equal(5, CInt(DbScalar("select count(*) from iAssure")))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub iAssure_RefusesAgeAboveLimit()
+        Dim p As New iAssure
+        Dim f = Host(p, 30)
+        Try
+            Dim ok As Boolean = True
+            Shown(Sub() p.Age = 61)
+            Dim seen = Shown(Sub() ok = p.ValidateInputData())
+            Assert.False(ok)
+            Assert.Contains(seen, Function(m) m.EndsWith("|Invalid Age, valid age 18 to 60"))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+    ' Runs validation (no message expected), then the illustration; returns the rows it wrote.
+    Private Shared Function ValidThenIllustrate(p As Product, table As String) As Integer
+        Dim ok As Boolean
+        Assert.Empty(Shown(Sub() ok = p.ValidateInputData()))
+        Assert.True(ok)
+        Assert.Empty(Shown(Sub() p.EBI_Generate()))
+        Return CInt(DbScalar("select count(*) from " & table))
+    End Function
+
+    ' Validation refused with the product's own message.
+    Private Shared Sub Refused(p As Product, message As String)
+        Dim ok As Boolean = True
+        Dim seen = Shown(Sub() ok = p.ValidateInputData())
+        Assert.False(ok)
+        Assert.Contains(seen, Function(m) m.EndsWith("|" & message))
+    End Sub
+
+    <Fact>
+    Public Sub ImmediateAnnuity_AnnuityFromPurchasePrice()
+        Dim p As New ImmediateAnnuity
+        Dim f = Host(p, 55)
+        Try
+            ' Life annuity without return of purchase price, yearly: IARate LTI_Yearly_12 for age 55,
+            ' column 2, is the price of 1000 a year, so 200000 buys 200000 / price * 1000.
+            Dim price = CDbl(DbScalar("select LTI_Yearly_12_2 from IARate where age = 55"))
+            Assert.Equal(Math.Round(200000 / price * 1000), CDbl(Ctl(p, "txtPODAnnuityAmount").Text), 0)
+            Assert.Equal(1, ValidThenIllustrate(p, "IA"))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ImmediateAnnuity_RefusesAgeBelowMinimum()
+        Dim p As New ImmediateAnnuity
+        Dim f = Host(p, 35)
+        Try
+            Refused(p, "Age should be between 40 and 100")
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LifeGuard_PremiumFromRateTable()
+        Dim p As New LifeGuard
+        Dim f = Host(p, 30)
+        Try
+            ' Return-of-premium plan, sum assured 2550000, term 5, yearly: rate 0.9 e^(0.065*12) (1 + 5/40)
+            ' x 1.6 per 1000, less the 0.2 volume discount of the 25 lakh band.
+            Dim rate = Math.Round(1.6 * 0.9 * Math.Exp(0.065 * 12) * (1 + 5 / 40.0), 4)
+            Assert.Equal(Math.Round(2550000 * (rate - 0.2) / 1000), CDbl(Ctl(p, "txtPremInst").Text))
+            Assert.Equal(5, ValidThenIllustrate(p, "LG"))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LifeGuard_RefusesAgeAboveLimit()
+        Dim p As New LifeGuard
+        Dim f = Host(p, 30)
+        Try
+            Shown(Sub() p.Age = 61)
+            Refused(p, "Invalid Age")
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MediAssure_FamilyPremium()
+        Dim p As New MediAssure
+        Dim f = Host(p, 30)
+        Try
+            ' Premium plan, cover 2 lakh, proposer alone, age 30 (row 12 of MA_PRB_MMG1).
+            Assert.Equal("4482", Ctl(p, "txtFinalPremium").Text)
+            Assert.Equal(1, ValidThenIllustrate(p, "MediAssure"))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LifestageWealthII_SumAssuredMultiple()
+        Dim p As New LifestageWealthII
+        Dim f = Host(p, 30)
+        Try
+            ' Entry age under 45: ten times the annual premium.
+            Assert.Equal("240000", Ctl(p, "txtPODSumAssured").Text)
+            Assert.True(ValidThenIllustrate(p, "LSWII") > 0)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+End Class
