@@ -252,7 +252,7 @@ Partial Public Class MoneyBackSolution
             IsSignedBI = IIf(oleRdr("EBI_PROOF") = "Submitted", True, False)
             IsHtWtSubmitted = IIf(oleRdr("HT_WT") = "Submitted", True, False)
             IsNomPropAppointee = IIf(oleRdr("NOM_AP") = "Submitted", True, False)
-            cmbPODPaymentMode.SelectedIndex = ""
+            cmbPODPaymentMode.SelectedIndex = Common.GetComboText(oleRdr("MODEOFPAYMENT").ToString, cmbPODPaymentMode)
 
 
         Loop

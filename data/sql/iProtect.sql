@@ -1,5 +1,3 @@
--- iProtect: the illustration table(s) its EBI_Generate fills with positional inserts (values in the
--- order the code writes them; the report reads them by position). Column names are descriptive only.
 -- iProtect (class iProtect, product T26): yearly premium per 1000 of sum assured by sum-assured band (in
 -- thousands: SAMIN-SAMAX, the first band whose SAMAX covers the sum assured; SAMIN 100000 from 10 crore),
 -- gender (1 male, 2 female), age, term and tobacco use (1 yes). Illustrative values.

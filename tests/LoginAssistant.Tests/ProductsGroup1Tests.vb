@@ -18,6 +18,9 @@ Public Class ProductsGroup1Tests
         End Sub
         Public Sub SetControlsAfterDeleteButton(ByVal name As String)
         End Sub
+        ' frmProduct passes these changes on to an attached iCare II; none is attached here.
+        Public Sub UserControl_SelectedIndexChanged(ByVal item As String, ByVal strType As String, ByVal totalPrem As Integer)
+        End Sub
     End Class
 
     ' Closes every message box shown while it is alive and keeps "caption|text" of each.
@@ -69,19 +72,26 @@ Public Class ProductsGroup1Tests
         End Sub
     End Class
 
+    ' Hosts the product as frmProduct does: the control is added and shown (its Load runs), then the
+    ' proposer's details are pushed to it, then LoadEXE is set.
     Private Shared Function Host(p As Product, age As Integer, gender As String) As Form
         Dim f As New Form
-        p.Age = age
-        p.Gender = gender
-        p.DateOfBirth = Date.Today.AddYears(-age)
-        p.FirstName = "Test"
-        p.LastName = "Person"
-        CallByName(p, "objFrmProduct", CallType.Let, New HostStub)
+        Dim hostForm As New HostStub
+        CallByName(p, "objFrmProduct", CallType.Let, hostForm)
+        Dim notify = p.GetType().GetField("NotifyPropertyChange")
+        If notify IsNot Nothing Then notify.SetValue(p, New Product.UCPropertyChangeDelegate(AddressOf hostForm.UserControl_SelectedIndexChanged))
         f.Controls.Add(p)
-        f.Show()
-        Application.DoEvents()
-        ' frmProduct sets LoadEXE on every loaded product once the screen is up.
-        p.LoadEXE = True
+        Using mc As New MessageCatcher
+            p.LoadEXE = False
+            f.Show()
+            Application.DoEvents()
+            p.FirstName = "Test"
+            p.LastName = "Person"
+            p.Gender = gender
+            SetAge(p, age)
+            p.LoadEXE = True
+            If mc.Seen.Count > 0 Then Console.WriteLine("HOST " & p.GetType().Name & ": " & String.Join(";", mc.Seen))
+        End Using
         Return f
     End Function
 
@@ -120,10 +130,11 @@ Public Class ProductsGroup1Tests
                 Assert.True(p.ValidateInputData())
                 Assert.Empty(mc.Seen)
             End Using
-            ' 5 pay, SA multiple 7: ages under 45 read the age-45 row of CADV_GMB6 (522500 per
-            ' 100000 of annual premium), so 30000 a year gives 156750; the monthly cash benefit is 1%.
-            Assert.Equal("156750", Ctl(p, "txtMaturityBenefit").Text)
-            Assert.Equal("1568", Ctl(p, "txtCashBenefit").Text)
+            ' 5 pay, SA multiple 10 at age 30: CADV_GMB10 gives 555000 per 100000 of annual premium,
+            ' so 30000 a year gives 166500; the monthly cash benefit is 1% of it.
+            Assert.Equal("10", Ctl(p, "cmbSAMult").Text)
+            Assert.Equal("166500", Ctl(p, "txtMaturityBenefit").Text)
+            Assert.Equal("1665", Ctl(p, "txtCashBenefit").Text)
             p.EBI_Generate()
             Assert.Equal(15, CInt(DbScalar("select count(*) from CA")))
         Finally
@@ -534,5 +545,31 @@ Public Class ProductsGroup1Tests
             Call New Annuity().calculateAnnuity(5000, 0, "Yearly", 0, AnnuityInput(60), 1, 0)
             Assert.Contains("|Premium cannot be less than 1000", mc.Seen)
         End Using
+    End Sub
+    <Fact>
+    Public Sub Probe_All()
+        For Each pt In New Type() {GetType(CrorepatiSolution)}
+            Dim stage = "new"
+            Dim f As Form = Nothing
+            Using mc As New MessageCatcher
+                Try
+                    Dim p = CType(Activator.CreateInstance(pt), Product)
+                    stage = "load"
+                    f = Host(p, 40, "Male")
+                    If p.Controls.Find("cmbPODTermofIllustration", True).Length > 0 AndAlso CType(Ctl(p, "cmbPODTermofIllustration"), ComboBox).Items.Count > 0 AndAlso CType(Ctl(p, "cmbPODTermofIllustration"), ComboBox).SelectedIndex < 0 Then CType(Ctl(p, "cmbPODTermofIllustration"), ComboBox).SelectedIndex = 3
+                    stage = "validate"
+                    Dim ok = p.ValidateInputData()
+                    Console.WriteLine("PROBE " & pt.Name & " valid=" & ok & " msgs=" & String.Join(";", mc.Seen))
+                    mc.Seen.Clear()
+                    stage = "ebi"
+                    p.EBI_Generate()
+                    Console.WriteLine("PROBE " & pt.Name & " ebi ok msgs=" & String.Join(";", mc.Seen))
+                Catch ex As Exception
+                    Console.WriteLine("PROBE " & pt.Name & " FAILED at " & stage & ": " & ex.GetType().Name & ": " & ex.Message.Replace(vbLf, " ") & " @ " & ex.StackTrace.Split(CChar(vbLf)).FirstOrDefault(Function(l) l.Contains("LAProducts")) & " msgs=" & String.Join(";", mc.Seen))
+                Finally
+                    If f IsNot Nothing Then f.Dispose()
+                End Try
+            End Using
+        Next
     End Sub
 End Class

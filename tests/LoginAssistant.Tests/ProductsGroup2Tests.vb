@@ -59,6 +59,8 @@ Public Class ProductsGroup2Tests
             p.FirstName = "Test"
             p.LastName = "Person"
             p.Gender = "Male"
+            p.MaritalStatus = "Single"
+            p.AgeProof = "Aadhaar Authentication"
             p.DateOfBirth = Date.Today.AddYears(-age).AddDays(-10)
             p.Age = age
             Application.DoEvents()

@@ -211,4 +211,101 @@ Public Class ProductsGroup3Tests
             f.Dispose()
         End Try
     End Sub
+    <Fact>
+    Public Sub iCareII_PremiumFromRateTable()
+        Dim p As New iCareII
+        Dim f = Host(p, 30)
+        Try
+            ' One pay, term 5, sum assured 300000 (band "1"): IcarePremiumrates S/30/5 is 8.568 per
+            ' 1000, so 2570.4, which the product's rounding makes 2571.
+            Assert.Equal(8.568, CDbl(DbScalar("select [1] from IcarePremiumrates where Type = 'S' and Age = 30 and Term = 5")), 2)
+            Assert.Equal("2571", Ctl(p, "txtModalPremium").Text)
+            Assert.Equal(1, ValidThenIllustrate(p, "ICII"))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub iCareIIAttachment_RefusesPremiumBelowMinimum()
+        Dim p As New iCareIIAttachment
+        Dim f = Host(p, 30)
+        Try
+            ' Regular pay, yearly, sum assured 300000: 2376 a year, under the 2400 floor.
+            Refused(p, "Your Annual Premium cannot be less than Rs. 2400")
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub iProtect_PremiumFromRateTable()
+        Dim p As New iProtect
+        Dim f = Host(p, 30)
+        Try
+            ' Male, tobacco user, term 10, sum assured 10 lakh: 2.5 per 1000.
+            Assert.Equal(2.5, CDbl(DbScalar("select PREMIUM from iProtectPremiumRates where SAMAX >= 1000 and GENDER = 1 and AGE = 30 and TERM = 10 and TOBACCO = 1 order by SAMAX")), 3)
+            Assert.Equal("2500", Ctl(p, "txtModalPremium").Text)
+            Assert.Equal(1, ValidThenIllustrate(p, "ICII"))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LoanProtect_PremiumFromRateTable()
+        Dim p As New LoanProtect
+        Dim f = Host(p, 30)
+        Try
+            ' Mortgage loan, one pay, term 5, male, fixed cover, 5 lakh (band 1): key L05MF1, age 30.
+            Dim rate = CDbl(DbScalar("select [30] from lpPremRate where key = 'L05MF1'"))
+            Assert.Equal(Math.Round(rate * 500), CDbl(Ctl(p, "txtPremInst").Text))
+            Assert.True(ValidThenIllustrate(p, "LP") > 0)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LifeTimePremier_SumAssuredAndIllustration()
+        Dim p As New LifeTimePremier
+        Dim f = Host(p, 30)
+        Try
+            Assert.Equal("200000", Ctl(p, "txtPODSumAssured").Text)
+            ' Two rows a year (one per scenario) over the 10-year term.
+            Assert.Equal(20, ValidThenIllustrate(p, "LTPR"))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LifeLinkPensionSP_RefusesAgeBelowMinimum()
+        Dim p As New LifeLinkPensionSP
+        Dim f = Host(p, 30)
+        Try
+            Refused(p, "Invalid Age, valid range is 35 - 70")
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MoneyBackSolution_SavedAndLoadedBack()
+        Dim p As New MoneyBackSolution
+        Dim f = Host(p, 30)
+        Try
+            p.AppNo = "90000001"
+            p.InsertApplicantData("PQS")
+            ' Two plans of the combo: the unit-linked one and the traditional one.
+            Assert.Equal(2, CInt(DbScalar("select count(*) from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO = '90000001'")))
+            Assert.Equal(1, CInt(DbScalar("select count(*) from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO = '90000001'")))
+            Ctl(p, "txtPODModalPremium").Text = "1"
+            p.LoadDataonProduct("90000001")
+            Assert.Equal("90000", Ctl(p, "txtPODModalPremium").Text)
+            Assert.Equal("Yearly", Ctl(p, "cmbPODPaymentMode").Text)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
 End Class

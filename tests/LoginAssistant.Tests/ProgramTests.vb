@@ -484,7 +484,6 @@ Public Class ProgramTests
             Boxes.Texts.Clear()
             Ctl(Of Button)(frm, "btnCombo").PerformClick()
             Application.DoEvents()
-            Console.WriteLine("DBG " & String.Join(" | ", Boxes.Texts) & " combo=" & CStr(Scalar("select count(*) from Combo")) & " " & String.Join(";", Errors.Select(Function(x) x.Message)))
             Assert.DoesNotContain("Please Contact Administrator", Boxes.Texts)
             ' Each product put its premium into Combo; the first one is in combo mode.
             Assert.Equal(2, CInt(Scalar("select count(*) from Combo")))
@@ -492,6 +491,34 @@ Public Class ProgramTests
             Dim report = Application.OpenForms.OfType(Of CRV)().SingleOrDefault()
             Assert.NotNull(report)
             report.Close()
+            Assert.Empty(OwnErrors())
+        Finally
+            frm.Close()
+            main.Close()
+        End Try
+    End Sub
+
+
+    <Fact>
+    Public Sub ICareIIAttachment_JoinsTheBaseProductAndLeavesAgain()
+        Dim main = OpenMain()
+        Dim frm = OpenProduct(main, "Cash Advantage")
+        Try
+            Dim ca As Product = frm.getObject("Cash Advantage", "", "")
+            Ctl(Of ComboBox)(frm, "cmbIsIcareii").SelectedIndex = 1
+            Application.DoEvents()
+            Dim attachment As Product = frm.getObject("iCare II-attachment", "", "")
+            Assert.Same(frm, attachment.Parent)
+            Assert.True(CBool(ca.IsIcareII))
+            Assert.Equal(Ctl(Of GroupBox)(frm, "gbIsIcareII").Bottom, attachment.Top)
+            Assert.Equal(CInt(ca.Age), CInt(attachment.Age))
+            ' The window's own buttons take over from the base product's.
+            Assert.True(Ctl(Of Button)(frm, "btnGenerateEBI").Visible)
+            Assert.False(ca.Controls.Find("btnGenerateEBI", True)(0).Visible)
+            ' Answering No takes the attachment away again.
+            Ctl(Of ComboBox)(frm, "cmbIsIcareii").SelectedIndex = 0
+            Assert.True(attachment.IsDisposed)
+            Assert.False(CBool(ca.IsIcareII))
             Assert.Empty(OwnErrors())
         Finally
             frm.Close()
