@@ -102,14 +102,19 @@ def source_files(folder):
 def build(folder):
     arrays = []
     seen = {}
+    index_of = {}
     for path in source_files(folder):
         for name, kind, rows, cols, values, where in parse_file(path):
             key = name.strip().upper()
             if key in seen:
-                print("make_binary: duplicate %s at %s, keeping %s" % (name, where, seen[key]),
+                first = arrays[index_of[key]]
+                same = first[1:] == [kind, rows, cols, values]
+                print("make_binary: duplicate %s at %s, keeping %s (%s)"
+                      % (name, where, seen[key], "same values" if same else "values differ"),
                       file=sys.stderr)
                 continue
             seen[key] = where
+            index_of[key] = len(arrays)
             arrays.append([name, kind, rows, cols, values])
 
     index = {a[0].strip().upper(): i for i, a in enumerate(arrays)}

@@ -323,7 +323,7 @@ Partial Public Class frmProduct
             ' Personal details as per the first product: a saved application keeps the proposer
             ' FrmMain has put on the form, a new one starts with a sample proposer and the first
             ' entry of each list. An iSolutions combo is one product, so nothing can be added to it.
-            If Me.Tag.ToString = "Edit" Then
+            If CStr(Me.Tag) = "Edit" Then
                 defaultFName = txtPDFirstName.Text
                 defaultLName = txtPDLastName.Text
                 defaultGender = cmbPDGender.SelectedIndex
@@ -341,9 +341,10 @@ Partial Public Class frmProduct
             isBtnComboVisible = Not ProdType.ToLower.Contains("combo")
             isBtnAddProdVisible = isBtnComboVisible
             isCmbProdVisible = isBtnComboVisible
-        ElseIf blnNewData Then
+        ElseIf blnNewData And Not ctrlProduct Is icare2A Then
             ' A product added to the window takes the proposer's details shown on it, through the
-            ' same handlers the load of a saved application calls.
+            ' same handlers the load of a saved application calls (the iCare II attachment gets
+            ' them from the attach choice).
             txtPDFirstName_TextChanged(Me, EventArgs.Empty)
             txtPDLastName_TextChanged(Me, EventArgs.Empty)
             cmbPDGender_SelectedIndexChanged(Me, EventArgs.Empty)
@@ -353,7 +354,7 @@ Partial Public Class frmProduct
             txtPDCurrentAge_TextChanged(Me, EventArgs.Empty)
             chkPDServiceTax_CheckedChanged(Me, EventArgs.Empty)
             chkPDDistanceMarket_CheckedChanged(Me, EventArgs.Empty)
-            If Not ctrlProduct Is icare2A Then UpdateProductList(strTableName)
+            UpdateProductList(strTableName)
         End If
         GPBelow.Location = New Point(6, intTop)
     End Sub

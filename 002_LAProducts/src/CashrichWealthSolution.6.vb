@@ -93,7 +93,7 @@ Partial Public Class CashrichWealthSolution
     ''' the summary from objInput and one row per policy year from objInputA. Returns its path.
     ''' </summary>
     Private Function CashRichWealthSolutionPDF(ByVal objInput As InputFiles, ByVal objInputA() As InputFiles, ByVal dsEBI As DataSet, ByVal ebiOutputWBII() As TraditionalOutputParameters) As String
-        Dim folder As String = AppDomain.CurrentDomain.BaseDirectory & "PDFs"
+        Dim folder As String = System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PDFs")
         System.IO.Directory.CreateDirectory(folder)
         Dim pdfPath As String = System.IO.Path.Combine(folder, "CashrichWealthSolution_EBI_" & DateTime.Now.ToString("yyyyMMddHHmmss") & ".pdf")
         Dim doc As New iTextSharp.text.Document(iTextSharp.text.PageSize.A4, 20, 20, 30, 30)

@@ -210,7 +210,7 @@ Partial Public Class EBIParameters
             intBinaryFile = FreeFile()
             ' The folder path is joined to the file name with no separator, so
             ' getWorkingFolderPath must already end with one.
-            FileOpen(intBinaryFile, LAProducts.dbUtility.getWorkingFolderPath & "binary.dat", OpenMode.Binary, OpenAccess.Read)
+            FileOpen(intBinaryFile, LAProducts.dbUtility.getWorkingFolderPath & "binary.dat", OpenMode.Binary, OpenAccess.Read, OpenShare.Shared)
             ' FileGet without a position reads from the current position. The file header and then
             ' the info headers are therefore read back to back, in the file's own order.
             FileGet(intBinaryFile, FileHead)
@@ -233,7 +233,7 @@ Partial Public Class EBIParameters
 
             ' A second failure here is not caught, so it propagates out of New. No object is built
             ' without a readable header.
-            FileOpen(intBinaryFile, LAProducts.dbUtility.getWorkingFolderPath & "binary.dat", OpenMode.Binary, OpenAccess.Read)
+            FileOpen(intBinaryFile, LAProducts.dbUtility.getWorkingFolderPath & "binary.dat", OpenMode.Binary, OpenAccess.Read, OpenShare.Shared)
             FileGet(intBinaryFile, FileHead)
             ReDim InfoHead(FileHead.intNumArrays - 1)
             FileGet(intBinaryFile, InfoHead)
@@ -246,6 +246,12 @@ Partial Public Class EBIParameters
         ' Construction opens the data file and reads the headers. A failure after the retry in
         ' Class_Initialize_Renamed leaves no usable object.
         Class_Initialize_Renamed()
+    End Sub
+
+    ' The readers are let go by setting them to Nothing; the file is closed when one is collected.
+    Protected Overrides Sub Finalize()
+        If intBinaryFile <> 0 Then Class_Terminate_Renamed()
+        MyBase.Finalize()
     End Sub
 
     Public Function getInitialChargesLTSP(ByVal dPremiumAmount As Double, ByVal iYear As Short) As Double

@@ -100,7 +100,7 @@ Partial Public Class EliteRetirementSolutionII
     ''' Returns its path.
     ''' </summary>
     Private Function CreateEliteWealth_PDF(ByVal InputValues As InputFiles, ByVal CIR_InputValues() As InputFiles, ByVal dsEBI As DataSet) As String
-        Dim folder As String = AppDomain.CurrentDomain.BaseDirectory & "PDFs"
+        Dim folder As String = System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PDFs")
         System.IO.Directory.CreateDirectory(folder)
         Dim pdfPath As String = System.IO.Path.Combine(folder, "EliteRetirementSolutionII_EBI_" & DateTime.Now.ToString("yyyyMMddHHmmss") & ".pdf")
         Dim doc As New iTextSharp.text.Document(iTextSharp.text.PageSize.A4.Rotate(), 20, 20, 30, 30)

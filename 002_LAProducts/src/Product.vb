@@ -2800,7 +2800,8 @@ Public MustInherit Class Product
     End Property
     Public Property TotalFPD()
         Get
-            Return Me.dblTotalFPD
+            ' Read as text by the products (compared with "" and parsed), so it is handed out as text.
+            Return CStr(Me.dblTotalFPD)
         End Get
         Set(ByVal Value)
             ' An empty string is stored as 0. Any other value is converted implicitly, so

@@ -20,7 +20,7 @@ Partial Public Class RetirmentSolutionII
 
     ''' <summary>
     ''' Builds the spouse birth date from the month/day/year combos. When the status is not married,
-    ''' the spouse date is taken as five years before EbiInput.DateOfBirth.
+    ''' the spouse date is taken as five years before the applicant's date of birth.
     ''' </summary>
     Private Function Calculation_Annuaty(ByVal purchaseprice As Double, ByVal EbiInput_term As Integer) As Double
 
@@ -30,7 +30,7 @@ Partial Public Class RetirmentSolutionII
         If UCase(MaritalStatus) = "MARRIED" Then
             tradinput.SpouseBirthDate = DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)
         Else
-            tradinput.SpouseBirthDate = EbiInput.DateOfBirth.AddYears(-5)
+            tradinput.SpouseBirthDate = tradinput.DateOfBirth.AddYears(-5)
         End If
         tradinput.Gender = Gender
 

@@ -20,7 +20,7 @@ Partial Public Class SmartKidPremier
     End Sub
     Public Sub Enable_PAn()
         'this function is used to enable pan, Form60 and nri check box if the first payment mode is selected and premium amount >= 45000
-        If CStr(TotalFPD) <> "" Then
+        If TotalFPD <> "" Then
             ' Only the first payment mode (index 0) with a total of at least 45000 enables the
             ' options, so 45000 qualifies and 44999.99 does not. VB's And evaluates both sides, so
             ' TotalFPD is parsed even when another mode is selected.

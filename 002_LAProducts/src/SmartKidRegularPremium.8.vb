@@ -676,7 +676,7 @@ Partial Public Class SmartKidRegularPremium
     ''' </summary>
     Sub Enable_PAn()
 
-        If CStr(TotalFPD) <> "" Then
+        If TotalFPD <> "" Then
             If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True

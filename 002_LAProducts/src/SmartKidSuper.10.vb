@@ -454,7 +454,7 @@ Partial Public Class SmartKidSuper
     ''' Otherwise all three are disabled and cleared. An empty TotalFPD leaves them unchanged.
     ''' </summary>
     Sub Enable_PAn()
-        If CStr(TotalFPD) <> "" Then
+        If TotalFPD <> "" Then
             If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(CStr(TotalFPD)) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True

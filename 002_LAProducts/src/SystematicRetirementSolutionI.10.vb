@@ -590,7 +590,7 @@ Partial Public Class SystematicRetirementSolutionI
     ''' clears them.
     ''' </summary>
     Public Sub Enable_PAn()
-        If CStr(TotalFPD) <> "" Then
+        If TotalFPD <> "" Then
             If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True

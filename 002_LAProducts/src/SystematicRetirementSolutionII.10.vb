@@ -484,7 +484,7 @@ Partial Public Class SystematicRetirementSolutionII
     Public Sub Enable_PAn()
         ''Enable Pan and Form 60 Check BOx based on condition
 
-        If CStr(TotalFPD) <> "" Then
+        If TotalFPD <> "" Then
             If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True

@@ -560,7 +560,7 @@ ErrHandler:
     Public Sub Enable_PAn()
         ' An empty TotalFPD leaves the checkboxes and flags as they were. A non-numeric value
         ' makes Double.Parse throw.
-        If CStr(TotalFPD) <> "" Then
+        If TotalFPD <> "" Then
             ' Only the first payment mode with a total of 45000 or more, 45000 included, enables
             ' the tax-ID options.
             If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then

@@ -389,7 +389,7 @@ Partial Public Class WealthBuilderII
     ''' TotalFPD leaves everything as it is. Non-numeric text makes Double.Parse throw.
     ''' </summary>
     Public Sub Enable_PAn()
-        If CStr(TotalFPD) <> "" Then
+        If TotalFPD <> "" Then
             If (cmbLAPayModeFPD.SelectedIndex = 0 And (Double.Parse(TotalFPD) >= 45000)) Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True

@@ -417,7 +417,7 @@ Partial Public Class WholeLife
     ''' non-numeric text.
     ''' </summary>
     Public Sub Enable_PAn()
-        If CStr(TotalFPD) <> "" Then
+        If TotalFPD <> "" Then
             ' Only payment mode index 0 with a total of at least 45000 enables the PAN, Form 60
             ' and NRI options. Otherwise all three are disabled and cleared.
             If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then

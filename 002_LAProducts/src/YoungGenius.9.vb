@@ -114,7 +114,7 @@ Partial Public Class YoungGenius
     End Sub
     Sub Enable_PAn()
         ' With an empty total, the controls keep whatever state they already had.
-        If CStr(TotalFPD) <> "" Then
+        If TotalFPD <> "" Then
             ' The three tax-ID options are offered only when the first pay mode is selected and
             ' the total is at least 45000. A total of 44999.99 disables them. It also clears all
             ' three flags, so no earlier declaration survives.

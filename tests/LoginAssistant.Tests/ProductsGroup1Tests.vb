@@ -4,6 +4,24 @@ Imports LAProducts
 ' hosts it; message boxes are caught and closed so a refused input can be checked by its text.
 Public Class ProductsGroup1Tests
 
+    ' The parameter file is opened once per EBIParameters object and never closed (Class_Terminate_Renamed
+    ' is not called), and Visual Basic file numbers are counted per thread, 255 at most. Each test
+    ' therefore runs on a thread of its own, as one program session would.
+    Private Shared Sub OnOwnThread(body As Action)
+        Dim failure As Exception = Nothing
+        Dim th As New Threading.Thread(Sub()
+                                           Try
+                                               body()
+                                           Catch ex As Exception
+                                               failure = ex
+                                           End Try
+                                       End Sub)
+        th.SetApartmentState(Threading.ApartmentState.STA)
+        th.Start()
+        th.Join()
+        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
+    End Sub
+
     ' Stands in for frmProduct where a product calls back into it (late bound).
     Public Class HostStub
         Public Tag As Object = "New"
@@ -101,19 +119,33 @@ Public Class ProductsGroup1Tests
         p.Age = age
     End Sub
 
+    ' Puts the whole premium in the product's first fund, as an adviser fills the allocation,
+    ' unless the screen already proposes one.
+    Private Shared Sub FillFund(p As Product)
+        For Each name In {"TxtBalancedFund", "txtFRDGrowth", "txtMultiCapGrowth"}
+            Dim found = p.Controls.Find(name, True)
+            If found.Length > 0 Then
+                If found(0).Text = "" OrElse found(0).Text = "0" Then found(0).Text = "100"
+                Exit Sub
+            End If
+        Next
+    End Sub
+
     Private Shared Function Ctl(p As Control, name As String) As Control
         Return p.Controls.Find(name, True)(0)
     End Function
 
     <Fact>
     Public Sub CashAdvantage_Loads()
-        Dim p As New CashAdvantage
-        Dim f = Host(p, 30, "Male")
-        Try
-            Assert.Equal("30000", Ctl(p, "txtPODModalPremium").Text)
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New CashAdvantage
+            Dim f = Host(p, 30, "Male")
+            Try
+                Assert.Equal("30000", Ctl(p, "txtPODModalPremium").Text)
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
     End Sub
 
     ' Reads one value from TALMERO.MDB through the library's own database class.
@@ -123,397 +155,439 @@ Public Class ProductsGroup1Tests
 
     <Fact>
     Public Sub CashAdvantage_MaturityBenefitAndIllustration()
-        Dim p As New CashAdvantage
-        Dim f = Host(p, 30, "Male")
-        Try
-            Using mc As New MessageCatcher
-                Assert.True(p.ValidateInputData())
-                Assert.Empty(mc.Seen)
-            End Using
-            ' 5 pay, SA multiple 10 at age 30: CADV_GMB10 gives 555000 per 100000 of annual premium,
-            ' so 30000 a year gives 166500; the monthly cash benefit is 1% of it.
-            Assert.Equal("10", Ctl(p, "cmbSAMult").Text)
-            Assert.Equal("166500", Ctl(p, "txtMaturityBenefit").Text)
-            Assert.Equal("1665", Ctl(p, "txtCashBenefit").Text)
-            p.EBI_Generate()
-            Assert.Equal(15, CInt(DbScalar("select count(*) from CA")))
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New CashAdvantage
+            Dim f = Host(p, 30, "Male")
+            Try
+                Using mc As New MessageCatcher
+                    Assert.True(p.ValidateInputData())
+                    Assert.Empty(mc.Seen)
+                End Using
+                ' 5 pay, SA multiple 10 at age 30: CADV_GMB10 gives 555000 per 100000 of annual premium,
+                ' so 30000 a year gives 166500; the monthly cash benefit is 1% of it.
+                Assert.Equal("10", Ctl(p, "cmbSAMult").Text)
+                Assert.Equal("166500", Ctl(p, "txtMaturityBenefit").Text)
+                Assert.Equal("1665", Ctl(p, "txtCashBenefit").Text)
+                p.EBI_Generate()
+                Assert.Equal(15, CInt(DbScalar("select count(*) from CA")))
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
     End Sub
 
     <Fact>
     Public Sub CashAdvantage_RefusesAgeAboveSixty()
-        Dim p As New CashAdvantage
-        Dim f = Host(p, 30, "Male")
-        Try
-            Using mc As New MessageCatcher
-                SetAge(p, 61)
-                Assert.False(p.ValidateInputData())
-                Assert.Contains(mc.Seen, Function(m) m.EndsWith("|Maximum age should be 60"))
-            End Using
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New CashAdvantage
+            Dim f = Host(p, 30, "Male")
+            Try
+                Using mc As New MessageCatcher
+                    SetAge(p, 61)
+                    Assert.False(p.ValidateInputData())
+                    Assert.Contains(mc.Seen, Function(m) m.EndsWith("|Maximum age should be 60"))
+                End Using
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
     End Sub
 
     <Fact>
     Public Sub Ace_LoadsValidatesAndWritesIllustration()
-        Dim p As New Ace
-        Dim f = Host(p, 30, "Male")
-        Try
-            ' Terms 10 to 30; the minimum premium 20000 and five times it as sum assured.
-            Dim term = CType(Ctl(p, "cmbPODTermofIllustration"), ComboBox)
-            Assert.Equal(21, term.Items.Count)
-            Assert.Equal("20000", Ctl(p, "txtPODModalPremium").Text)
-            Assert.Equal("100000", Ctl(p, "txtPODSumAssured").Text)
-            Using mc As New MessageCatcher
-                Assert.True(p.ValidateInputData())
-                Assert.Empty(mc.Seen)
-            End Using
-            p.EBI_Generate()
-            ' Two rows a year: scenario 2 (6%) and scenario 1 (10%).
-            Assert.Equal(2 * CInt(term.Text), CInt(DbScalar("select count(*) from AC")))
-            Dim fv6 = CDbl(DbScalar("select FundValue from AC where Scenario = '2' order by rowid desc limit 1"))
-            Dim fv10 = CDbl(DbScalar("select FundValue from AC where Scenario = '1' order by rowid desc limit 1"))
-            Assert.True(fv10 > fv6 AndAlso fv6 > 0)
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New Ace
+            Dim f = Host(p, 30, "Male")
+            Try
+                ' Terms 10 to 30; the minimum premium 20000 and five times it as sum assured.
+                Dim term = CType(Ctl(p, "cmbPODTermofIllustration"), ComboBox)
+                Assert.Equal(21, term.Items.Count)
+                Assert.Equal("20000", Ctl(p, "txtPODModalPremium").Text)
+                Assert.Equal("100000", Ctl(p, "txtPODSumAssured").Text)
+                Using mc As New MessageCatcher
+                    Assert.True(p.ValidateInputData())
+                    Assert.Empty(mc.Seen)
+                End Using
+                p.EBI_Generate()
+                ' Two rows a year: scenario 2 (6%) and scenario 1 (10%).
+                Assert.Equal(2 * CInt(term.Text), CInt(DbScalar("select count(*) from AC")))
+                Dim fv6 = CDbl(DbScalar("select FundValue from AC where Scenario = '2' order by rowid desc limit 1"))
+                Dim fv10 = CDbl(DbScalar("select FundValue from AC where Scenario = '1' order by rowid desc limit 1"))
+                Assert.True(fv10 > fv6 AndAlso fv6 > 0)
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
     End Sub
 
     <Fact>
     Public Sub Ace_RefusesSumAssuredAboveTheAgeMultiple()
-        Dim p As New Ace
-        Dim f = Host(p, 40, "Male")
-        Try
-            ' At 40 the sum assured may be at most 15 times the annual premium of 20000.
-            Ctl(p, "txtPODSumAssured").Text = "400000"
-            Using mc As New MessageCatcher
-                Assert.False(p.ValidateInputData())
-                Assert.Contains(mc.Seen, Function(m) m.EndsWith("|The maximum Sum Assured allowed is Rs.300000"))
-            End Using
-            Assert.Equal("300000", Ctl(p, "txtPODSumAssured").Text)
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New Ace
+            Dim f = Host(p, 40, "Male")
+            Try
+                ' At 40 the sum assured may be at most 15 times the annual premium of 20000.
+                Ctl(p, "txtPODSumAssured").Text = "400000"
+                Using mc As New MessageCatcher
+                    Assert.False(p.ValidateInputData())
+                    Assert.Contains(mc.Seen, Function(m) m.EndsWith("|The maximum Sum Assured allowed is Rs.300000"))
+                End Using
+                Assert.Equal("300000", Ctl(p, "txtPODSumAssured").Text)
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
     End Sub
 
     <Fact>
     Public Sub AnmolBachat_SinglePayIllustration()
-        Dim p As New AnmolBachat
-        Dim f = Host(p, 30, "Male")
-        Try
-            ' Single pay: premium 2500 at least, sum assured twice the premium, terms 5 and 10.
-            Assert.Equal("2500", Ctl(p, "txtPODModalPremium").Text)
-            Assert.Equal("5000", Ctl(p, "txtPODSumAssured").Text)
-            Assert.Equal(2, CType(Ctl(p, "cmbTerm"), ComboBox).Items.Count)
-            Using mc As New MessageCatcher
-                Assert.True(p.ValidateInputData())
-                p.EBI_Generate()
-                Assert.Empty(mc.Seen)
-            End Using
-            Assert.Equal(5, CInt(DbScalar("select count(*) from AB")))
-            ' The guaranteed maturity benefit is the ab_gmbValues rate (120500 per 100000 of
-            ' premium at age 30, term 5) applied to the premium: 2500 * 1.205.
-            Assert.Equal(3012.5, CDbl(DbScalar("select GuaranteedMaturityBenefit from AB where policyYear = '5'")), 6)
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New AnmolBachat
+            Dim f = Host(p, 30, "Male")
+            Try
+                ' Single pay: premium 2500 at least, sum assured twice the premium, terms 5 and 10.
+                Assert.Equal("2500", Ctl(p, "txtPODModalPremium").Text)
+                Assert.Equal("5000", Ctl(p, "txtPODSumAssured").Text)
+                Assert.Equal(2, CType(Ctl(p, "cmbTerm"), ComboBox).Items.Count)
+                Using mc As New MessageCatcher
+                    Assert.True(p.ValidateInputData())
+                    p.EBI_Generate()
+                    Assert.Empty(mc.Seen)
+                End Using
+                Assert.Equal(5, CInt(DbScalar("select count(*) from AB")))
+                ' The guaranteed maturity benefit is the ab_gmbValues rate (120500 per 100000 of
+                ' premium at age 30, term 5) applied to the premium: 2500 * 1.205.
+                Assert.Equal(3012.5, CDbl(DbScalar("select GuaranteedMaturityBenefit from AB where policyYear = '5'")), 6)
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
     End Sub
 
     <Fact>
     Public Sub AnmolBachat_RefusesPremiumAboveTheMaximum()
-        Dim p As New AnmolBachat
-        Dim f = Host(p, 30, "Male")
-        Try
-            Ctl(p, "txtPODModalPremium").Text = "20000"
-            Using mc As New MessageCatcher
-                Assert.False(p.ValidateInputData())
-                Assert.Contains(mc.Seen, Function(m) m.EndsWith("|Modal Premium cannot be more than 15000"))
-            End Using
-            Assert.Equal("15000", Ctl(p, "txtPODModalPremium").Text)
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New AnmolBachat
+            Dim f = Host(p, 30, "Male")
+            Try
+                Ctl(p, "txtPODModalPremium").Text = "20000"
+                Using mc As New MessageCatcher
+                    Assert.False(p.ValidateInputData())
+                    Assert.Contains(mc.Seen, Function(m) m.EndsWith("|Modal Premium cannot be more than 15000"))
+                End Using
+                Assert.Equal("15000", Ctl(p, "txtPODModalPremium").Text)
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
     End Sub
 
     <Fact>
     Public Sub AssuredSavingInsurancePlan_Illustration()
-        Dim p As New AssuredSavingInsurancePlan
-        Dim f = Host(p, 30, "Male")
-        Try
-            ' Regular pay, 7 years, term 10: premium 18000 and ten times it as sum assured.
-            Assert.Equal("18000", Ctl(p, "txtPODModalPremium").Text)
-            Assert.Equal("180000", Ctl(p, "txtPODSumAssured").Text)
-            Using mc As New MessageCatcher
-                Assert.True(p.ValidateInputData())
-                p.EBI_Generate()
-                Assert.Empty(mc.Seen)
-            End Using
-            Assert.Equal(10, CInt(DbScalar("select count(*) from AB")))
-            ' GMB = ceiling(1e8 / factor) units of 1/100000 of the yearly premium, no mode discount.
-            Dim factor = CDbl(DbScalar("select [7_10] from GMB_ASIP where age = 30"))
-            Dim gmb = Math.Ceiling(100000000 / factor) * 18000 / 100000
-            Assert.Equal(gmb, CDbl(DbScalar("select GuaranteedMaturityBenefit from AB where policyYear = '10'")), 2)
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New AssuredSavingInsurancePlan
+            Dim f = Host(p, 30, "Male")
+            Try
+                ' Regular pay, 7 years, term 10: premium 18000 and ten times it as sum assured.
+                Assert.Equal("18000", Ctl(p, "txtPODModalPremium").Text)
+                Assert.Equal("180000", Ctl(p, "txtPODSumAssured").Text)
+                Using mc As New MessageCatcher
+                    Assert.True(p.ValidateInputData())
+                    p.EBI_Generate()
+                    Assert.Empty(mc.Seen)
+                End Using
+                Assert.Equal(10, CInt(DbScalar("select count(*) from AB")))
+                ' GMB = ceiling(1e8 / factor) units of 1/100000 of the yearly premium, no mode discount.
+                Dim factor = CDbl(DbScalar("select [7_10] from GMB_ASIP where age = 30"))
+                Dim gmb = Math.Ceiling(100000000 / factor) * 18000 / 100000
+                Assert.Equal(gmb, CDbl(DbScalar("select GuaranteedMaturityBenefit from AB where policyYear = '10'")), 2)
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
     End Sub
 
     <Fact>
     Public Sub AssuredSavingInsurancePlan_RefusesAgeAboveSixty()
-        Dim p As New AssuredSavingInsurancePlan
-        Dim f = Host(p, 30, "Male")
-        Try
-            Using mc As New MessageCatcher
-                SetAge(p, 61)
-                Assert.False(p.ValidateInputData())
-                Assert.Contains(mc.Seen, Function(m) m.Contains("|Max allowed age is 60 yrs for "))
-            End Using
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New AssuredSavingInsurancePlan
+            Dim f = Host(p, 30, "Male")
+            Try
+                Using mc As New MessageCatcher
+                    SetAge(p, 61)
+                    Assert.False(p.ValidateInputData())
+                    Assert.Contains(mc.Seen, Function(m) m.Contains("|Max allowed age is 60 yrs for "))
+                End Using
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
     End Sub
     <Fact>
     Public Sub CashBak_PremiumAndIllustration()
-        Dim p As New CashBak
-        Dim f = Host(p, 30, "Male")
-        Try
-            Using mc As New MessageCatcher
-                Assert.True(p.ValidateInputData())
-                ' Term 15 at 30: 92 per 1000 sum assured, less the 2% yearly discount, on 100000.
-                Assert.Equal("9016", Ctl(p, "txtCashBakPremInst").Text)
-                p.EBI_Generate()
-                Assert.Empty(mc.Seen)
-            End Using
-            Assert.Equal(15, CInt(DbScalar("select count(*) from CB")))
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New CashBak
+            Dim f = Host(p, 30, "Male")
+            Try
+                Using mc As New MessageCatcher
+                    Assert.True(p.ValidateInputData())
+                    ' Term 15 at 30: 92 per 1000 sum assured, less the 2% yearly discount, on 100000.
+                    Assert.Equal("9016", Ctl(p, "txtCashBakPremInst").Text)
+                    p.EBI_Generate()
+                    Assert.Empty(mc.Seen)
+                End Using
+                Assert.Equal(15, CInt(DbScalar("select count(*) from CB")))
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
     End Sub
 
     <Fact>
     Public Sub CashBak_HalfYearlyModeUsesItsDiscountAndFactor()
-        Dim p As New CashBak
-        Dim f = Host(p, 30, "Male")
-        Try
-            Using mc As New MessageCatcher
-                CType(Ctl(p, "cmbPODPaymentMode"), ComboBox).Text = "Half-Yearly"
-                Assert.True(p.ValidateInputData())
-            End Using
-            ' 92 less 1%, times the half-yearly factor 0.51, on 100 thousands: 4645.08, rounded.
-            Assert.Equal("4645", Ctl(p, "txtCashBakPremInst").Text)
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New CashBak
+            Dim f = Host(p, 30, "Male")
+            Try
+                Using mc As New MessageCatcher
+                    CType(Ctl(p, "cmbPODPaymentMode"), ComboBox).Text = "Half-Yearly"
+                    Assert.True(p.ValidateInputData())
+                End Using
+                ' 92 less 1%, times the half-yearly factor 0.51, on 100 thousands: 4645.08, rounded.
+                Assert.Equal("4645", Ctl(p, "txtCashBakPremInst").Text)
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
     End Sub
 
     <Fact>
     Public Sub CashBak_RefusesAgeOutsideTheTermLimits()
-        Dim p As New CashBak
-        Dim f = Host(p, 30, "Male")
-        Try
-            Using mc As New MessageCatcher
-                SetAge(p, 56)
-                Assert.False(p.ValidateInputData())
-                Assert.Contains(mc.Seen, Function(m) m.EndsWith("|Invalid Age"))
-            End Using
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New CashBak
+            Dim f = Host(p, 30, "Male")
+            Try
+                Using mc As New MessageCatcher
+                    SetAge(p, 56)
+                    Assert.False(p.ValidateInputData())
+                    Assert.Contains(mc.Seen, Function(m) m.EndsWith("|Invalid Age"))
+                End Using
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
     End Sub
     <Fact>
     Public Sub CrisisCover_PremiumAndIllustration()
-        Dim p As New CrisisCover
-        Dim f = Host(p, 30, "Male")
-        Try
-            Using mc As New MessageCatcher
-                CType(Ctl(p, "cmbPODTermofIllustration"), ComboBox).Text = "10"
-                Assert.True(p.ValidateInputData())
-                ' 500000 falls in the band that takes 0.1 off the mortality rate (1.9) and 0.2 off
-                ' the morbidity rate (4.0) per 1000: 900 + 1900 a year.
-                Assert.Equal("900", Ctl(p, "txtPremium1").Text)
-                Assert.Equal("1900", Ctl(p, "txtPremium2").Text)
-                Assert.Equal("2800", Ctl(p, "txtPremium3").Text)
-                p.EBI_Generate()
-                Assert.Empty(mc.Seen)
-            End Using
-            Assert.Equal(2800, CInt(DbScalar("select dFinalPremium from CRIS")))
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New CrisisCover
+            Dim f = Host(p, 30, "Male")
+            Try
+                Using mc As New MessageCatcher
+                    CType(Ctl(p, "cmbPODTermofIllustration"), ComboBox).Text = "10"
+                    Assert.True(p.ValidateInputData())
+                    ' 500000 falls in the band that takes 0.1 off the mortality rate (1.9) and 0.2 off
+                    ' the morbidity rate (4.0) per 1000: 900 + 1900 a year.
+                    Assert.Equal("900", Ctl(p, "txtPremium1").Text)
+                    Assert.Equal("1900", Ctl(p, "txtPremium2").Text)
+                    Assert.Equal("2800", Ctl(p, "txtPremium3").Text)
+                    p.EBI_Generate()
+                    Assert.Empty(mc.Seen)
+                End Using
+                Assert.Equal(2800, CInt(DbScalar("select dFinalPremium from CRIS")))
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
     End Sub
 
     <Fact>
     Public Sub CrisisCover_RefusesSumAssuredAboveTheMaximum()
-        Dim p As New CrisisCover
-        Dim f = Host(p, 30, "Male")
-        Try
-            Using mc As New MessageCatcher
-                CType(Ctl(p, "cmbPODTermofIllustration"), ComboBox).Text = "10"
-                Ctl(p, "txtPODSumAssured").Text = "2500000"
-                Assert.False(p.ValidateInputData())
-                Assert.Contains(mc.Seen, Function(m) m.EndsWith("|Sum Assured cannot be greater than 2000000"))
-            End Using
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New CrisisCover
+            Dim f = Host(p, 30, "Male")
+            Try
+                Using mc As New MessageCatcher
+                    CType(Ctl(p, "cmbPODTermofIllustration"), ComboBox).Text = "10"
+                    Ctl(p, "txtPODSumAssured").Text = "2500000"
+                    Assert.False(p.ValidateInputData())
+                    Assert.Contains(mc.Seen, Function(m) m.EndsWith("|Sum Assured cannot be greater than 2000000"))
+                End Using
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
     End Sub
     <Fact>
     Public Sub DiabetesCare_Illustration()
-        Dim p As New DiabetesCare
-        Dim f = Host(p, 30, "Male")
-        Try
-            Using mc As New MessageCatcher
-                Assert.True(p.ValidateInputData())
-                p.EBI_Generate()
-                Assert.Empty(mc.Seen)
-            End Using
-            ' Sum assured 300000 (the smallest), yearly: the male rate at 30 with no modal loading.
-            Assert.Equal(4050.0, CDbl(DbScalar("select dBasePremium1 from DC")), 6)
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New DiabetesCare
+            Dim f = Host(p, 30, "Male")
+            Try
+                Using mc As New MessageCatcher
+                    Assert.True(p.ValidateInputData())
+                    p.EBI_Generate()
+                    Assert.Empty(mc.Seen)
+                End Using
+                ' Sum assured 300000 (the smallest), yearly: the male rate at 30 with no modal loading.
+                Assert.Equal(4050.0, CDbl(DbScalar("select dBasePremium1 from DC")), 6)
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
     End Sub
 
     <Fact>
     Public Sub DiabetesCare_RefusesAgeOutsideLimits()
-        Dim p As New DiabetesCare
-        Dim f = Host(p, 30, "Male")
-        Try
-            Using mc As New MessageCatcher
-                SetAge(p, 61)
-                Assert.False(p.ValidateInputData())
-                Assert.Contains(mc.Seen, Function(m) m.EndsWith("|Age should be between 25 to 60"))
-            End Using
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New DiabetesCare
+            Dim f = Host(p, 30, "Male")
+            Try
+                Using mc As New MessageCatcher
+                    SetAge(p, 61)
+                    Assert.False(p.ValidateInputData())
+                    Assert.Contains(mc.Seen, Function(m) m.EndsWith("|Age should be between 25 to 60"))
+                End Using
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
     End Sub
 
     <Fact>
     Public Sub DiabetesActive_Illustration()
-        Dim p As New DiabetesActive
-        Dim f = Host(p, 30, "Male")
-        Try
-            Using mc As New MessageCatcher
-                Assert.True(p.ValidateInputData())
-                p.EBI_Generate()
-                Assert.Empty(mc.Seen)
-            End Using
-            ' Yearly: the table rate (4155 for 300000 over 15 years at 30) less 2%, and 14% tax on
-            ' the rounded premium.
-            Assert.Equal(4071.9, CDbl(DbScalar("select dBasePremium1 from DCActive")), 6)
-            Assert.Equal(4642.0, CDbl(DbScalar("select dEBITotalFirstPrem from DCActive")), 6)
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New DiabetesActive
+            Dim f = Host(p, 30, "Male")
+            Try
+                Using mc As New MessageCatcher
+                    Assert.True(p.ValidateInputData())
+                    p.EBI_Generate()
+                    Assert.Empty(mc.Seen)
+                End Using
+                ' Yearly: the table rate (4155 for 300000 over 15 years at 30) less 2%, and 14% tax on
+                ' the rounded premium.
+                Assert.Equal(4071.9, CDbl(DbScalar("select dBasePremium1 from DCActive")), 6)
+                Assert.Equal(4642.0, CDbl(DbScalar("select dEBITotalFirstPrem from DCActive")), 6)
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
     End Sub
 
     <Fact>
     Public Sub DiabetesActive_RefusesSmallHalfYearlyPremium()
-        Dim p As New DiabetesActive
-        Dim f = Host(p, 30, "Male")
-        Try
-            Using mc As New MessageCatcher
-                CType(Ctl(p, "cmbPODPaymentMode"), ComboBox).Text = "Half-Yearly"
-                Assert.False(p.ValidateInputData())
-                Assert.Contains(mc.Seen, Function(m) m.EndsWith("|Premium should be greater than 3000 for  Half-Yearly "))
-            End Using
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New DiabetesActive
+            Dim f = Host(p, 30, "Male")
+            Try
+                Using mc As New MessageCatcher
+                    CType(Ctl(p, "cmbPODPaymentMode"), ComboBox).Text = "Half-Yearly"
+                    Assert.False(p.ValidateInputData())
+                    Assert.Contains(mc.Seen, Function(m) m.EndsWith("|Premium should be greater than 3000 for  Half-Yearly "))
+                End Using
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
     End Sub
 
     <Fact>
     Public Sub DiabetesAssure_Illustration()
-        Dim p As New DiabetesAssure
-        Dim f = Host(p, 30, "Male")
-        Try
-            ' Terms run from DCA_MinTerm to DCA_MaxTerm.
-            Assert.Equal(11, CType(Ctl(p, "cmbPODTermofIllustration"), ComboBox).Items.Count)
-            Using mc As New MessageCatcher
-                Assert.True(p.ValidateInputData())
-                p.EBI_Generate()
-                Assert.Empty(mc.Seen)
-            End Using
-            ' 200000 at 30: table rate 2540, less 2% for yearly payers (2489), plus 14% tax (348).
-            Assert.Equal(2489.0, CDbl(DbScalar("select dBase_PremAmt from DCAssure")), 6)
-            Assert.Equal(2837.0, CDbl(DbScalar("select dEBITotalFirstPrem from DCAssure")), 6)
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New DiabetesAssure
+            Dim f = Host(p, 30, "Male")
+            Try
+                ' Terms run from DCA_MinTerm to DCA_MaxTerm.
+                Assert.Equal(11, CType(Ctl(p, "cmbPODTermofIllustration"), ComboBox).Items.Count)
+                Using mc As New MessageCatcher
+                    Assert.True(p.ValidateInputData())
+                    p.EBI_Generate()
+                    Assert.Empty(mc.Seen)
+                End Using
+                ' 200000 at 30: table rate 2540, less 2% for yearly payers (2489), plus 14% tax (348).
+                Assert.Equal(2489.0, CDbl(DbScalar("select dBase_PremAmt from DCAssure")), 6)
+                Assert.Equal(2837.0, CDbl(DbScalar("select dEBITotalFirstPrem from DCAssure")), 6)
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
     End Sub
 
     <Fact>
     Public Sub DiabetesAssure_RefusesAgeBelowTwentyFive()
-        Dim p As New DiabetesAssure
-        Dim f = Host(p, 30, "Male")
-        Try
-            Using mc As New MessageCatcher
-                SetAge(p, 24)
-                Assert.False(p.ValidateInputData())
-                Assert.Contains(mc.Seen, Function(m) m.EndsWith("|Age should be between 25 to 60"))
-            End Using
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New DiabetesAssure
+            Dim f = Host(p, 30, "Male")
+            Try
+                Using mc As New MessageCatcher
+                    SetAge(p, 24)
+                    Assert.False(p.ValidateInputData())
+                    Assert.Contains(mc.Seen, Function(m) m.EndsWith("|Age should be between 25 to 60"))
+                End Using
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
     End Sub
     ' ACR: the advisor's confidential report a product opens for an application (Product.ShowACR).
     <Fact>
     Public Sub ACR_SavesTheReportAndLoadsItBack()
-        Dim p As New CashAdvantage
-        Dim f = Host(p, 30, "Male")
-        Try
-            Dim appNo = "87654321"
-            Dim fill = Sub(acr As ACR)
-                           Ctl(acr, "purposeofinsuranceTextBox").Text = "Savings"
-                           Ctl(acr, "natureofworkTextBox").Text = "Engineer"
-                           Ctl(acr, "livestobeinsuredTextBox").Text = "Friend"
-                           Ctl(acr, "incomedetailsSalariedTextBox").Text = "500000"
-                           Ctl(acr, "incomedetailsbusinessTextBox").Text = "0"
-                           Ctl(acr, "incomedetailsagricultureTextBox").Text = "0"
-                           Ctl(acr, "incomedetailsothersTextBox").Text = "0"
-                           Ctl(acr, "incomedetailstotalTextBox").Text = "500000"
-                           Ctl(acr, "anyotherriskTextBox").Text = "None"
-                           Ctl(acr, "otherremarksTextBox").Text = "None"
-                           CType(Ctl(acr, "submitButton"), Button).PerformClick()
-                       End Sub
-            Using mc As New MessageCatcher, w As New WhenShown(Of ACR)(fill)
-                Assert.True(p.ShowACR(appNo))
-                Assert.Empty(mc.Seen)
-            End Using
-            Assert.Equal("Engineer", CStr(DbScalar("select Natureofwork from PQS_MA where APPLICATION_FORM_NO = '" & appNo & "'")))
-            ' Opened again for the same application, the form shows what was saved; cancel keeps it.
-            Dim shownWork As String = Nothing
-            Using w As New WhenShown(Of ACR)(Sub(acr)
-                                                 shownWork = Ctl(acr, "natureofworkTextBox").Text
-                                                 CType(Ctl(acr, "cancelBtn"), Button).PerformClick()
-                                             End Sub)
-                Assert.False(p.ShowACR(appNo))
-            End Using
-            Assert.Equal("Engineer", shownWork)
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New CashAdvantage
+            Dim f = Host(p, 30, "Male")
+            Try
+                Dim appNo = "87654321"
+                Dim fill = Sub(acr As ACR)
+                               Ctl(acr, "purposeofinsuranceTextBox").Text = "Savings"
+                               Ctl(acr, "natureofworkTextBox").Text = "Engineer"
+                               Ctl(acr, "livestobeinsuredTextBox").Text = "Friend"
+                               Ctl(acr, "incomedetailsSalariedTextBox").Text = "500000"
+                               Ctl(acr, "incomedetailsbusinessTextBox").Text = "0"
+                               Ctl(acr, "incomedetailsagricultureTextBox").Text = "0"
+                               Ctl(acr, "incomedetailsothersTextBox").Text = "0"
+                               Ctl(acr, "incomedetailstotalTextBox").Text = "500000"
+                               Ctl(acr, "anyotherriskTextBox").Text = "None"
+                               Ctl(acr, "otherremarksTextBox").Text = "None"
+                               CType(Ctl(acr, "submitButton"), Button).PerformClick()
+                           End Sub
+                Using mc As New MessageCatcher, w As New WhenShown(Of ACR)(fill)
+                    Assert.True(p.ShowACR(appNo))
+                    Assert.Empty(mc.Seen)
+                End Using
+                Assert.Equal("Engineer", CStr(DbScalar("select Natureofwork from PQS_MA where APPLICATION_FORM_NO = '" & appNo & "'")))
+                ' Opened again for the same application, the form shows what was saved; cancel keeps it.
+                Dim shownWork As String = Nothing
+                Using w As New WhenShown(Of ACR)(Sub(acr)
+                                                     shownWork = Ctl(acr, "natureofworkTextBox").Text
+                                                     CType(Ctl(acr, "cancelBtn"), Button).PerformClick()
+                                                 End Sub)
+                    Assert.False(p.ShowACR(appNo))
+                End Using
+                Assert.Equal("Engineer", shownWork)
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
     End Sub
 
     <Fact>
     Public Sub ACR_RefusesAnEmptyPurpose()
-        Dim p As New CashAdvantage
-        Dim f = Host(p, 30, "Male")
-        Try
-            Using mc As New MessageCatcher, w As New WhenShown(Of ACR)(Sub(acr)
-                                                                            CType(Ctl(acr, "submitButton"), Button).PerformClick()
-                                                                            CType(Ctl(acr, "cancelBtn"), Button).PerformClick()
-                                                                        End Sub)
-                Assert.False(p.ShowACR("11223344"))
-                Assert.Contains("Login Assistant|Please Enter Purpose of Insurance", mc.Seen)
-            End Using
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New CashAdvantage
+            Dim f = Host(p, 30, "Male")
+            Try
+                Using mc As New MessageCatcher, w As New WhenShown(Of ACR)(Sub(acr)
+                                                                                CType(Ctl(acr, "submitButton"), Button).PerformClick()
+                                                                                CType(Ctl(acr, "cancelBtn"), Button).PerformClick()
+                                                                            End Sub)
+                    Assert.False(p.ShowACR("11223344"))
+                    Assert.Contains("Login Assistant|Please Enter Purpose of Insurance", mc.Seen)
+                End Using
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
     End Sub
     ' Annuity: the immediate annuity rate lookup Product.vb uses for pension products.
     Private Shared Function AnnuityInput(age As Integer) As TradInputParameter
@@ -526,50 +600,263 @@ Public Class ProductsGroup1Tests
 
     <Fact>
     Public Sub Annuity_YearlyLifeAnnuityFromThePurchasePrice()
-        Using mc As New MessageCatcher
-            Dim result = New Annuity().calculateAnnuity(1000000, 0, "Yearly", 0, AnnuityInput(60), 1, 0)
-            Assert.Empty(mc.Seen)
-            ' Option 1 (life annuity), yearly, age 60: the IARate price per 1000, and the 0.6%
-            ' discount of the 48000 to 120000 band.
-            Dim price = Math.Round(CDbl(DbScalar("select LTI_Yearly_12_1 from IARate where age = 60")), 2, MidpointRounding.AwayFromZero)
-            Dim gross = Math.Round(1000000 / price * 1000)
-            Assert.InRange(gross, 48000, 119999)
-            Assert.Equal(Math.Round(1000000.0 * 1000 / (price * 0.994), 0), result)
-        End Using
+        OnOwnThread(Sub()
+            Using mc As New MessageCatcher
+                Dim result = New Annuity().calculateAnnuity(1000000, 0, "Yearly", 0, AnnuityInput(60), 1, 0)
+                Assert.Empty(mc.Seen)
+                ' Option 1 (life annuity), yearly, age 60: the IARate price per 1000, and the 0.6%
+                ' discount of the 48000 to 120000 band.
+                Dim price = Math.Round(CDbl(DbScalar("select LTI_Yearly_12_1 from IARate where age = 60")), 2, MidpointRounding.AwayFromZero)
+                Dim gross = Math.Round(1000000 / price * 1000)
+                Assert.InRange(gross, 48000, 119999)
+                Assert.Equal(Math.Round(1000000.0 * 1000 / (price * 0.994), 0), result)
+            End Using
+                    End Sub)
     End Sub
 
     <Fact>
     Public Sub Annuity_WarnsBelowTheMinimum()
-        Using mc As New MessageCatcher
-            ' 5000 buys about 550 a year at 60, under LTI_MinAnnuity.
-            Call New Annuity().calculateAnnuity(5000, 0, "Yearly", 0, AnnuityInput(60), 1, 0)
-            Assert.Contains("|Premium cannot be less than 1000", mc.Seen)
-        End Using
-    End Sub
-    <Fact>
-    Public Sub Probe_All()
-        For Each pt In New Type() {GetType(CrorepatiSolution)}
-            Dim stage = "new"
-            Dim f As Form = Nothing
+        OnOwnThread(Sub()
             Using mc As New MessageCatcher
-                Try
-                    Dim p = CType(Activator.CreateInstance(pt), Product)
-                    stage = "load"
-                    f = Host(p, 40, "Male")
-                    If p.Controls.Find("cmbPODTermofIllustration", True).Length > 0 AndAlso CType(Ctl(p, "cmbPODTermofIllustration"), ComboBox).Items.Count > 0 AndAlso CType(Ctl(p, "cmbPODTermofIllustration"), ComboBox).SelectedIndex < 0 Then CType(Ctl(p, "cmbPODTermofIllustration"), ComboBox).SelectedIndex = 3
-                    stage = "validate"
-                    Dim ok = p.ValidateInputData()
-                    Console.WriteLine("PROBE " & pt.Name & " valid=" & ok & " msgs=" & String.Join(";", mc.Seen))
-                    mc.Seen.Clear()
-                    stage = "ebi"
-                    p.EBI_Generate()
-                    Console.WriteLine("PROBE " & pt.Name & " ebi ok msgs=" & String.Join(";", mc.Seen))
-                Catch ex As Exception
-                    Console.WriteLine("PROBE " & pt.Name & " FAILED at " & stage & ": " & ex.GetType().Name & ": " & ex.Message.Replace(vbLf, " ") & " @ " & ex.StackTrace.Split(CChar(vbLf)).FirstOrDefault(Function(l) l.Contains("LAProducts")) & " msgs=" & String.Join(";", mc.Seen))
-                Finally
-                    If f IsNot Nothing Then f.Dispose()
-                End Try
+                ' 5000 buys about 550 a year at 60, under LTI_MinAnnuity.
+                Call New Annuity().calculateAnnuity(5000, 0, "Yearly", 0, AnnuityInput(60), 1, 0)
+                Assert.Contains("|Premium cannot be less than 1000", mc.Seen)
             End Using
-        Next
+                    End Sub)
     End Sub
+    ' Runs an illustration that ends by opening its PDF with the desktop's viewer and returns the
+    ' PDFs written meanwhile. Where no viewer is installed (no xdg-open), Mono refuses to open the
+    ' file (Win32Exception, or its message when the product shows it); the file is written first.
+    Private Shared Function PdfsWrittenBy(generate As Action) As List(Of String)
+        Dim folders = {IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PDFs"), AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "PDFs"}
+        IO.Directory.CreateDirectory(folders(0))
+        Dim since = Date.Now.AddSeconds(-1)
+        Using mc As New MessageCatcher
+            Try
+                generate()
+            Catch ex As ComponentModel.Win32Exception
+            End Try
+            Assert.Empty(mc.Seen.Where(Function(m) Not m.EndsWith("|Access denied")))
+        End Using
+        Return folders.Where(AddressOf IO.Directory.Exists).SelectMany(Function(d) IO.Directory.GetFiles(d, "*.pdf")).Where(Function(pdf) IO.File.GetLastWriteTime(pdf) >= since AndAlso New IO.FileInfo(pdf).Length > 1000).ToList()
+    End Function
+
+    ' Loads a product for a 40-year-old man with the premium in one fund, checks it validates.
+    Private Shared Function Ready(p As Product) As Form
+        Dim f = Host(p, 40, "Male")
+        FillFund(p)
+        Using mc As New MessageCatcher
+            Assert.True(p.ValidateInputData(), String.Join(";", mc.Seen))
+            Assert.Empty(mc.Seen)
+        End Using
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub EasyRetirement_Illustration()
+        OnOwnThread(Sub()
+            Dim p As New EasyRetirement
+            Dim f = Ready(p)
+            Try
+                Using mc As New MessageCatcher
+                    p.EBI_Generate()
+                    Assert.Empty(mc.Seen)
+                End Using
+                ' Two rows a policy year (the two growth scenarios), with a fund value that grows.
+                Dim rows = CInt(DbScalar("select count(*) from ER"))
+                Assert.True(rows >= 10 AndAlso rows Mod 2 = 0, rows.ToString())
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EasyRetirementSP_Illustration()
+        OnOwnThread(Sub()
+            Dim p As New EasyRetirementSP
+            Dim f = Ready(p)
+            Try
+                Using mc As New MessageCatcher
+                    p.EBI_Generate()
+                    Assert.Empty(mc.Seen)
+                End Using
+                ' Two rows a policy year (the two growth scenarios), with a fund value that grows.
+                Dim rows = CInt(DbScalar("select count(*) from ERSP"))
+                Assert.True(rows >= 10 AndAlso rows Mod 2 = 0, rows.ToString())
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EliteLifeII_Illustration()
+        OnOwnThread(Sub()
+            Dim p As New EliteLifeII
+            Dim f = Ready(p)
+            Try
+                Using mc As New MessageCatcher
+                    p.EBI_Generate()
+                    Assert.Empty(mc.Seen)
+                End Using
+                ' Two rows a policy year (the two growth scenarios), with a fund value that grows.
+                Dim rows = CInt(DbScalar("select count(*) from ELII"))
+                Assert.True(rows >= 10 AndAlso rows Mod 2 = 0, rows.ToString())
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EliteWealthII_Illustration()
+        OnOwnThread(Sub()
+            Dim p As New EliteWealthII
+            Dim f = Ready(p)
+            Try
+                Using mc As New MessageCatcher
+                    p.EBI_Generate()
+                    Assert.Empty(mc.Seen)
+                End Using
+                ' Two rows a policy year (the two growth scenarios), with a fund value that grows.
+                Dim rows = CInt(DbScalar("select count(*) from EWII"))
+                Assert.True(rows >= 10 AndAlso rows Mod 2 = 0, rows.ToString())
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EllitePension2_Illustration()
+        OnOwnThread(Sub()
+            Dim p As New EllitePension2
+            Dim f = Ready(p)
+            Try
+                Using mc As New MessageCatcher
+                    p.EBI_Generate()
+                    Assert.Empty(mc.Seen)
+                End Using
+                ' Two rows a policy year (the two growth scenarios), with a fund value that grows.
+                Dim rows = CInt(DbScalar("select count(*) from EP2"))
+                Assert.True(rows >= 10 AndAlso rows Mod 2 = 0, rows.ToString())
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CrorepatiSolution_IllustrationPdf()
+        OnOwnThread(Sub()
+            Dim p As New CrorepatiSolution
+            Dim f = Ready(p)
+            Try
+                Assert.NotEmpty(PdfsWrittenBy(AddressOf p.EBI_Generate))
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EarlyCashSolution_IllustrationPdf()
+        OnOwnThread(Sub()
+            Dim p As New EarlyCashSolution
+            Dim f = Ready(p)
+            Try
+                Assert.NotEmpty(PdfsWrittenBy(AddressOf p.EBI_Generate))
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EliteRetirementSolutionII_IllustrationPdf()
+        OnOwnThread(Sub()
+            Dim p As New EliteRetirementSolutionII
+            Dim f = Ready(p)
+            Try
+                Assert.NotEmpty(PdfsWrittenBy(AddressOf p.EBI_Generate))
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EliteWealthRetirement_IllustrationPdf()
+        OnOwnThread(Sub()
+            Dim p As New EliteWealthRetirement
+            Dim f = Ready(p)
+            Try
+                Assert.NotEmpty(PdfsWrittenBy(AddressOf p.EBI_Generate))
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CashrichRetirementSolution_IllustrationPdf()
+        OnOwnThread(Sub()
+            Dim p As New CashrichRetirementSolution
+            Dim f = Ready(p)
+            Try
+                Assert.NotEmpty(PdfsWrittenBy(AddressOf p.EBI_Generate))
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CashrichWealthSolution_IllustrationPdf()
+        OnOwnThread(Sub()
+            Dim p As New CashrichWealthSolution
+            Dim f = Ready(p)
+            Try
+                Assert.NotEmpty(PdfsWrittenBy(AddressOf p.EBI_Generate))
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EasyRetirement_RefusesAgeBelowThirtyFive()
+        OnOwnThread(Sub()
+            Dim p As New EasyRetirement
+            Dim f = Host(p, 40, "Male")
+            Try
+                FillFund(p)
+                Using mc As New MessageCatcher
+                    SetAge(p, 30)
+                    Assert.False(p.ValidateInputData())
+                    Assert.Contains(mc.Seen, Function(m) m.EndsWith("|Minimum Age is 35"))
+                End Using
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CashrichRetirementSolution_RefusesAnEmptyFundAllocation()
+        OnOwnThread(Sub()
+            Dim p As New CashrichRetirementSolution
+            Dim f = Host(p, 40, "Male")
+            Try
+                Using mc As New MessageCatcher
+                    Assert.False(p.ValidateInputData())
+                    Assert.Contains(mc.Seen, Function(m) m.EndsWith("|Please enter Fund Allocation"))
+                End Using
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
+    End Sub
+
 End Class

@@ -58,6 +58,7 @@ Public Class ProductsGroup3Tests
             p.FirstName = "Test"
             p.LastName = "Person"
             p.MaritalStatus = "Married"
+            p.AgeProof = "Birth Certificate"
             p.DateOfBirth = Date.Today.AddYears(-age).AddDays(-10)
             p.Gender = gender
             p.Age = age
@@ -304,6 +305,158 @@ Public Class ProductsGroup3Tests
             p.LoadDataonProduct("90000001")
             Assert.Equal("90000", Ctl(p, "txtPODModalPremium").Text)
             Assert.Equal("Yearly", Ctl(p, "cmbPODPaymentMode").Text)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+    <Fact>
+    Public Sub IncomePlan_PremiumFromIncome()
+        Dim p As New IncomePlan
+        Dim f = Host(p, 30)
+        Try
+            ' Future plan, 5 x single premium cover, policy term 10, yearly income 100000 (band 3):
+            ' IP_F510A3 at age 30, reference-rate step 14 (8.6%), times the income.
+            Dim factor As Double = New EBIParameters().getValueLookUp("IP_F510A3", 14, 30)
+            Assert.Equal(Math.Round(factor * 100000), CDbl(Ctl(p, "txtSinglePremium").Text))
+            Assert.True(ValidThenIllustrate(p, "IP") > 0)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LifeStageAssure_RefusesUnsustainableSumAssured()
+        Dim p As New LifeStageAssure
+        Dim f = Host(p, 30)
+        Try
+            ' Term 15 at age 30 sustains at most 31 times the annual premium of 10000.
+            Dim limit As Double = New EBIParameters().getValueLookUp("LSA_SustainabilityMatrix", 2, 30)
+            Ctl(p, "txtPODSumAssured").Text = CStr(10000 * limit + 1000)
+            Refused(p, "Sum Assured is not sustainable")
+            Ctl(p, "txtPODSumAssured").Text = CStr(10000 * limit)
+            Assert.True(ValidThenIllustrate(p, "LSA") > 0)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LifeLinkWealthSP_SumAssuredAndIllustration()
+        Dim p As New LifeLinkWealthSP
+        Dim f = Host(p, 30)
+        Try
+            ' 125% of the single premium of 40000.
+            Assert.Equal("50000", Ctl(p, "txtPODSA").Text)
+            Assert.Equal(20, ValidThenIllustrate(p, "LLW"))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LifeLinkSuperPension_Illustration()
+        Dim p As New LifeLinkSuperPension
+        Dim f = Host(p, 30)
+        Try
+            Assert.True(ValidThenIllustrate(p, "LLSP") > 0)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LifeStageRPPension_Illustration()
+        Dim p As New LifeStageRPPension
+        Dim f = Host(p, 30)
+        Try
+            Assert.True(ValidThenIllustrate(p, "LSP") > 0)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub InstallmentBasedSolution_RefusesMissingFundAllocation()
+        Dim p As New InstallmentBasedSolution
+        Dim f = Host(p, 30)
+        Try
+            Refused(p, "Please enter Fund Allocation")
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+    ' Runs the illustration of a product that writes its own PDF and then opens it; returns whether
+    ' a PDF of the screen was written. Opening needs a PDF viewer, which the test machine lacks
+    ' (Process.Start then fails with Win32Exception after the file is written).
+    Private Shared Function PdfWritten(p As Product) As Boolean
+        Dim folder = AppDomain.CurrentDomain.BaseDirectory & "PDFs"
+        Dim before As New HashSet(Of String)(If(IO.Directory.Exists(folder), IO.Directory.GetFiles(folder), New String() {}))
+        Dim ok As Boolean
+        Assert.Empty(Shown(Sub() ok = p.ValidateInputData()))
+        Assert.True(ok)
+        Shown(Sub()
+                  Try
+                      p.EBI_Generate()
+                  Catch ex As ComponentModel.Win32Exception
+                  End Try
+              End Sub)
+        Return IO.Directory.GetFiles(folder, p.Name & "_EBI_*.pdf").Any(Function(x) Not before.Contains(x) AndAlso New IO.FileInfo(x).Length > 0)
+    End Function
+
+    <Fact>
+    Public Sub IncomeForever_IllustrationPdf()
+        Dim p As New IncomeForever With {.Name = "IncomeForever"}
+        Dim f = Host(p, 30)
+        Try
+            Assert.Equal("50000", Ctl(p, "txtPODModalPremium").Text)
+            Assert.True(PdfWritten(p))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub IncomeForever_RefusesAgeBelow25()
+        Dim p As New IncomeForever
+        Dim f = Host(p, 30)
+        Try
+            Shown(Sub() p.Age = 24)
+            Refused(p, "Minimum age should be 25")
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub IncomeForever2_IllustrationPdf()
+        Dim p As New IncomeForever2 With {.Name = "IncomeForever2"}
+        Dim f = Host(p, 30)
+        Try
+            Assert.True(PdfWritten(p))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MoneyBackSolution_IllustrationPdf()
+        Dim p As New MoneyBackSolution With {.Name = "MoneyBackSolution"}
+        Dim f = Host(p, 30)
+        Try
+            ' Sum assured is the chosen multiple (10) of the annual premium.
+            Assert.Equal("900000", Ctl(p, "txtSumAssured").Text)
+            Assert.True(PdfWritten(p))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MultipleWealthBuilder_IllustrationPdf()
+        Dim p As New MultipleWealthBuilder With {.Name = "MultipleWealthBuilder"}
+        Dim f = Host(p, 30)
+        Try
+            Assert.True(PdfWritten(p))
         Finally
             f.Dispose()
         End Try

@@ -49,7 +49,18 @@ Public Class ProgramTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' A failed test may leave windows open; they would stand in the next test's way.
+        For Each f In Application.OpenForms.Cast(Of Form)().OrderBy(Function(x) If(TypeOf x Is FrmMain, 1, 0)).ToList()
+            Try
+                f.Close()
+            Catch ex As Exception
+                f.Dispose()
+            End Try
+        Next
         Boxes.Dispose()
+        ' Parameter readers let go by the windows give back their file numbers.
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
     End Sub
 
     ' Errors inside event handlers would open Mono's error dialog; they are kept for the asserts.
@@ -118,17 +129,29 @@ Public Class ProgramTests
         End Try
     End Sub
 
+    ' FrmMain's own pick handlers (the lists are disabled by the expiry check, so the pick is set
+    ' from here): frmProduct opens with the picked product and FrmMain hides.
+    Private Shared Function Pick(main As FrmMain, list As String, text As String) As frmProduct
+        Dim combo = Ctl(Of ComboBox)(main, list)
+        combo.SelectedIndex = combo.Items.IndexOf(text)
+        Application.DoEvents()
+        Return Application.OpenForms.OfType(Of frmProduct)().Single()
+    End Function
+
     <Fact>
     Public Sub ProductPick_OpensFrmProductWithThatProductAndDefaults()
         Dim main = OpenMain()
-        Dim frm = OpenProduct(main, "Cash Advantage")
+        Dim frm = Pick(main, "cmbProduct", "OBTERO Pru Cash Advantage")
         Try
+            Assert.False(main.Visible)
             Dim ca = frm.getObject("Cash Advantage", "", "")
             Assert.IsType(Of LAProducts.CashAdvantage)(ca)
             Assert.Same(frm, ca.Parent)
             Assert.Equal("SAMPLE", Ctl(Of TextBox)(frm, "txtPDFirstName").Text)
             Assert.Equal("SAMPLE", ca.FirstName)
+            Assert.True(Ctl(Of Button)(frm, "btnAddProduct").Visible)
             Assert.Equal(1, CInt(Scalar("select ProductSequence from Product where ProductName = 'Cash Advantage' and ProductAlreadyLoaded = True")))
+            Assert.DoesNotContain("Login Assistant Unable to Load This Product", Boxes.Texts)
             Assert.Empty(OwnErrors())
         Finally
             frm.Close()
@@ -136,14 +159,14 @@ Public Class ProgramTests
         End Try
     End Sub
 
-
     <Fact>
     Public Sub Start_OpensFrmMainAfterTheOneInstanceAndStructureChecks()
         Dim title As String = Nothing
+        Dim before = Application.OpenForms.Cast(Of Form)().ToList()
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms
-                                   If TypeOf f Is FrmMain Then
+                                   If TypeOf f Is FrmMain AndAlso Not before.Contains(f) Then
                                        title = f.Text
                                        f.Close()
                                        Exit For
@@ -170,8 +193,9 @@ Public Class ProgramTests
     <Fact>
     Public Sub ComboPick_OpensTheSolutionWithoutAddingControls()
         Dim main = OpenMain()
-        Dim frm = OpenProduct(main, "Retirement Income Solution", "combo")
+        Dim frm = Pick(main, "cmbCombo", "OBTERO Prudential Retirement Income Solution")
         Try
+            Assert.False(main.Visible)
             Assert.IsType(Of LAProducts.ForeverIncome)(frm.getObject("Retirement Income Solution", "", ""))
             Assert.False(Ctl(Of Button)(frm, "btnAddProduct").Visible)
             Assert.False(Ctl(Of Button)(frm, "btnCombo").Visible)
@@ -182,6 +206,8 @@ Public Class ProgramTests
             frm.Close()
             main.Close()
         End Try
+        ' Closing the product window shows FrmMain again with its lists back at the top.
+        Assert.Equal(0, Ctl(Of ComboBox)(main, "cmbCombo").SelectedIndex)
     End Sub
 
     ' Adds a product the way the Add button does.
@@ -291,19 +317,23 @@ Public Class ProgramTests
         Dim frm As New frmProduct()
         Try
             Dim ds = CType(New LAProducts.DBSQL().ExecuteSQLQuery("select ProductName, Type from Product", LAProducts.DBSQL.ReturnType.DataSet), DataSet)
+            Dim failed As New List(Of String)
             For Each r As DataRow In ds.Tables(0).Rows
                 Dim name = CStr(r(0))
                 Dim tableName As String = Nothing
-                Dim product = frm.getObject(name, "", tableName)
-                If CStr(r(1)) = "HEADER" Then
-                    Assert.Null(product)
-                Else
-                    Assert.True(TypeOf product Is Product, name)
-                    Assert.Equal(name, tableName)
-                    ' The same screen again, also by the name it carries once placed.
-                    Assert.Same(product, frm.getObject(name, "", ""))
-                End If
+                Try
+                    Dim product = frm.getObject(name, "", tableName)
+                    If CStr(r(1)) = "HEADER" Then
+                        Assert.Null(product)
+                    ElseIf Not (TypeOf product Is Product AndAlso tableName = name AndAlso product Is frm.getObject(name, "", "")) Then
+                        failed.Add(name)
+                    End If
+                Catch ex As Exception
+                    ' A product screen that cannot be made (its own fault) is named here.
+                    failed.Add(name & ": " & ex.Message)
+                End Try
             Next
+            Assert.Empty(failed)
             ' The names the saved rows and lists use for some products.
             Dim pinnacle As String = Nothing
             Assert.Same(frm.getObject("PinnacleII", "", ""), frm.getObject("Pinnacle II", "", pinnacle))
@@ -519,6 +549,32 @@ Public Class ProgramTests
             Ctl(Of ComboBox)(frm, "cmbIsIcareii").SelectedIndex = 0
             Assert.True(attachment.IsDisposed)
             Assert.False(CBool(ca.IsIcareII))
+            Assert.Empty(OwnErrors())
+        Finally
+            frm.Close()
+            main.Close()
+        End Try
+    End Sub
+
+
+    <Fact>
+    Public Sub PrintInstaQuote_SavesTheApplicationAndShowsTheQuotation()
+        Dim main = OpenMain()
+        Dim frm = OpenProduct(main, "Cash Advantage")
+        Try
+            AddProduct(frm, "Future Secure")
+            Ctl(Of TextBox)(frm, "txtPDFirstName").Text = "MEERA"
+            FillLoginSection(frm, "20150612")
+            Boxes.Texts.Clear()
+            Ctl(Of Button)(frm, "btnPrintInstaQuote").PerformClick()
+            Application.DoEvents()
+            ' Both products in Combo, the applicant and both products saved under the number.
+            Assert.Equal(2, CInt(Scalar("select count(*) from Combo")))
+            Assert.Equal("MEERA", CStr(Scalar("select FIRST_NAME from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO = '20150612'")))
+            Assert.Equal(2, CInt(Scalar("select count(*) from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO = '20150612'")))
+            Dim report = Application.OpenForms.OfType(Of CRV)().SingleOrDefault()
+            Assert.NotNull(report)
+            report.Close()
             Assert.Empty(OwnErrors())
         Finally
             frm.Close()
