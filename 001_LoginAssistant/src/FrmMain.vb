@@ -77,6 +77,8 @@ Public Class FrmMain
             lblExpiry.Text = "Version will expire on " & EBIObj.getValueForDate("ValidDate", 0).ToLongDateString()
             lblMSG1.Text = ""
         End If
+        ' The dates are read; the reader lets go of binary.dat.
+        EBIObj.Class_Terminate_Renamed()
         btnRetrieve.Enabled = False
         strDatabasepath = dbUtility.getDbPath
 

@@ -46,6 +46,8 @@ Partial Public Class frmProduct
         ' v is declared as Object, so getValueForDate is bound late at run time. A missing member
         ' fails only when this line runs.
         Me.Text = "Login Assistant (Version will expire on " + v.getValueForDate("ValidDate", 0).ToLongDateString + " )"
+        ' The reader holds binary.dat open until it is terminated.
+        v.Class_Terminate_Renamed()
         v = Nothing
         ' Paired with SetLoadComplete(True) after the Edit/New setup. The steps in between run
         ' with the load marked as incomplete.

@@ -248,12 +248,6 @@ Partial Public Class EBIParameters
         Class_Initialize_Renamed()
     End Sub
 
-    ' The readers are let go by setting them to Nothing; the file is closed when one is collected.
-    Protected Overrides Sub Finalize()
-        If intBinaryFile <> 0 Then Class_Terminate_Renamed()
-        MyBase.Finalize()
-    End Sub
-
     Public Function getInitialChargesLTSP(ByVal dPremiumAmount As Double, ByVal iYear As Short) As Double
         ' Bands are: under 20,000 uses row 0, 20,000 to under 50,000 uses row 1, and 50,000 or
         ' more uses row 2. Columns 2, 3 and 4 hold the rates for year 1, year 2 and years 3 to 10.

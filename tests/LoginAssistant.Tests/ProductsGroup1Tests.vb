@@ -1,4 +1,5 @@
 Imports LAProducts
+Imports LoginAssistant
 
 ' Product screens of group 1 (A to E). Each product control is hosted on a form as frmProduct
 ' hosts it; message boxes are caught and closed so a refused input can be checked by its text.
@@ -21,25 +22,6 @@ Public Class ProductsGroup1Tests
         th.Join()
         If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
     End Sub
-
-    ' Stands in for frmProduct where a product calls back into it (late bound).
-    Public Class HostStub
-        Public Tag As Object = "New"
-        Public Function ValidateBasicInput() As Boolean
-            Return False
-        End Function
-        Public Sub UpdateLADataINALLPRODUCT()
-        End Sub
-        Public Sub UpdatePayMode()
-        End Sub
-        Public Sub ComboShowPopUpFocus()
-        End Sub
-        Public Sub SetControlsAfterDeleteButton(ByVal name As String)
-        End Sub
-        ' frmProduct passes these changes on to an attached iCare II; none is attached here.
-        Public Sub UserControl_SelectedIndexChanged(ByVal item As String, ByVal strType As String, ByVal totalPrem As Integer)
-        End Sub
-    End Class
 
     ' Closes every message box shown while it is alive and keeps "caption|text" of each.
     Private Class MessageCatcher
@@ -90,34 +72,76 @@ Public Class ProductsGroup1Tests
         End Sub
     End Class
 
-    ' Hosts the product as frmProduct does: the control is added and shown (its Load runs), then the
-    ' proposer's details are pushed to it, then LoadEXE is set.
-    Private Shared Function Host(p As Product, age As Integer, gender As String) As Form
-        Dim f As New Form
-        Dim hostForm As New HostStub
-        CallByName(p, "objFrmProduct", CallType.Let, hostForm)
-        Dim notify = p.GetType().GetField("NotifyPropertyChange")
-        If notify IsNot Nothing Then notify.SetValue(p, New Product.UCPropertyChangeDelegate(AddressOf hostForm.UserControl_SelectedIndexChanged))
-        f.Controls.Add(p)
-        Using mc As New MessageCatcher
-            p.LoadEXE = False
-            f.Show()
+    ' A product screen opened as FrmMain's product list (ProdType "products") or iSolutions list
+    ' ("combo") opens it: frmProduct with Tag "New", LoadProduct, objfMain, SetDefault, Show. The
+    ' proposer (male, as SetDefault leaves him) is then born `age` years ago today, chosen in
+    ' frmProduct's date of birth lists; P is the screen frmProduct's getObject hands out.
+    Private Class Session
+        Implements IDisposable
+        Public ReadOnly Main As New FrmMain()
+        Public ReadOnly Frm As New frmProduct()
+        Public ReadOnly P As Product
+        Public Sub New(productName As String, prodType As String, age As Integer)
+            Using mc As New MessageCatcher
+                Main.Show()
+                Application.DoEvents()
+                Frm.Tag = "New"
+                Frm.ProdType = prodType
+                Frm.LoadProduct(productName, 1, True, "")
+                Frm.objfMain = Main
+                Frm.SetDefault()
+                Frm.Show()
+                Application.DoEvents()
+                P = CType(Frm.getObject(productName, "", ""), Product)
+                SetAge(age)
+            End Using
+        End Sub
+        Public Sub SetAge(age As Integer)
+            Dim born = Date.Today.AddYears(-age)
+            CType(Frm.Controls.Find("cmbPDYear", True)(0), ComboBox).Text = born.Year.ToString()
+            CType(Frm.Controls.Find("cmbPDMonth", True)(0), ComboBox).Text = born.Month.ToString()
+            CType(Frm.Controls.Find("cmbPDDay", True)(0), ComboBox).Text = born.Day.ToString()
             Application.DoEvents()
-            p.FirstName = "Test"
-            p.LastName = "Person"
-            p.Gender = gender
-            SetAge(p, age)
-            p.LoadEXE = True
-            If mc.Seen.Count > 0 Then Console.WriteLine("HOST " & p.GetType().Name & ": " & String.Join(";", mc.Seen))
-        End Using
-        Return f
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            ' The life-assured section is shared by all screens; the next test starts afresh.
+            If P IsNot Nothing Then P.ClearLADetails()
+            Frm.Dispose()
+            Main.Dispose()
+        End Sub
+    End Class
+
+    Private Shared Function Open(Of T As Product)(age As Integer) As Session
+        Dim name = ProductNames(GetType(T).Name)
+        Dim s As New Session(name(0), name(1), age)
+        Assert.IsType(Of T)(s.P)
+        Assert.Equal(age, CInt(s.P.Age))
+        Return s
     End Function
 
-    ' The proposer's age changes as frmProduct changes it: birth date first, then age.
-    Private Shared Sub SetAge(p As Product, age As Integer)
-        p.DateOfBirth = Date.Today.AddYears(-age)
-        p.Age = age
-    End Sub
+    ' The names the Product table lists the screens under, and the list each one is in.
+    Private Shared ReadOnly ProductNames As New Dictionary(Of String, String()) From {
+        {"Ace", {"Ace", "products"}},
+        {"CashAdvantage", {"Cash Advantage", "products"}},
+        {"CashBak", {"Cash Bak", "products"}},
+        {"AssuredSavingInsurancePlan", {"Assured Savings Insurance Plan", "products"}},
+        {"AnmolBachat", {"Anmol Bachat", "products"}},
+        {"DiabetesCare", {"Diabetes Care", "products"}},
+        {"DiabetesAssure", {"Diabetes Assure", "products"}},
+        {"DiabetesActive", {"Diabetes Care Active", "products"}},
+        {"CrisisCover", {"Crisis Cover", "products"}},
+        {"CrorepatiSolution", {"Crorepati Solution", "combo"}},
+        {"EliteWealthRetirement", {"Elite Retirement Solution", "combo"}},
+        {"EliteRetirementSolutionII", {"Elite Retirement Solution II", "combo"}},
+        {"CashrichWealthSolution", {"Cash Rich Wealth Solution", "combo"}},
+        {"CashrichRetirementSolution", {"Cash Rich Retirement Solution", "combo"}},
+        {"EarlyCashSolution", {"Early Cash Solution", "combo"}},
+        {"EasyRetirement", {"Easy Retirement RP", "products"}},
+        {"EasyRetirementSP", {"Easy Retirement SP", "products"}},
+        {"EliteLifeII", {"Elite Life II", "products"}},
+        {"EliteWealthII", {"Elite Wealth II", "products"}},
+        {"EllitePension2", {"Elite Pension II", "products"}}
+    }
 
     ' Puts the whole premium in the product's first fund, as an adviser fills the allocation,
     ' unless the screen already proposes one.
@@ -138,8 +162,8 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub CashAdvantage_Loads()
         OnOwnThread(Sub()
-            Dim p As New CashAdvantage
-            Dim f = Host(p, 30, "Male")
+            Dim f = Open(Of CashAdvantage)(30)
+            Dim p = CType(f.P, CashAdvantage)
             Try
                 Assert.Equal("30000", Ctl(p, "txtPODModalPremium").Text)
             Finally
@@ -150,14 +174,14 @@ Public Class ProductsGroup1Tests
 
     ' Reads one value from TALMERO.MDB through the library's own database class.
     Private Shared Function DbScalar(sql As String) As Object
-        Return New DBSQL().ExecuteSQLQuery(sql, DBSQL.ReturnType.Scaler)
+        Return New LAProducts.DBSQL().ExecuteSQLQuery(sql, LAProducts.DBSQL.ReturnType.Scaler)
     End Function
 
     <Fact>
     Public Sub CashAdvantage_MaturityBenefitAndIllustration()
         OnOwnThread(Sub()
-            Dim p As New CashAdvantage
-            Dim f = Host(p, 30, "Male")
+            Dim f = Open(Of CashAdvantage)(30)
+            Dim p = CType(f.P, CashAdvantage)
             Try
                 Using mc As New MessageCatcher
                     Assert.True(p.ValidateInputData())
@@ -179,11 +203,11 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub CashAdvantage_RefusesAgeAboveSixty()
         OnOwnThread(Sub()
-            Dim p As New CashAdvantage
-            Dim f = Host(p, 30, "Male")
+            Dim f = Open(Of CashAdvantage)(30)
+            Dim p = CType(f.P, CashAdvantage)
             Try
                 Using mc As New MessageCatcher
-                    SetAge(p, 61)
+                    f.SetAge(61)
                     Assert.False(p.ValidateInputData())
                     Assert.Contains(mc.Seen, Function(m) m.EndsWith("|Maximum age should be 60"))
                 End Using
@@ -196,8 +220,8 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub Ace_LoadsValidatesAndWritesIllustration()
         OnOwnThread(Sub()
-            Dim p As New Ace
-            Dim f = Host(p, 30, "Male")
+            Dim f = Open(Of Ace)(30)
+            Dim p = CType(f.P, Ace)
             Try
                 ' Terms 10 to 30; the minimum premium 20000 and five times it as sum assured.
                 Dim term = CType(Ctl(p, "cmbPODTermofIllustration"), ComboBox)
@@ -223,8 +247,8 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub Ace_RefusesSumAssuredAboveTheAgeMultiple()
         OnOwnThread(Sub()
-            Dim p As New Ace
-            Dim f = Host(p, 40, "Male")
+            Dim f = Open(Of Ace)(40)
+            Dim p = CType(f.P, Ace)
             Try
                 ' At 40 the sum assured may be at most 15 times the annual premium of 20000.
                 Ctl(p, "txtPODSumAssured").Text = "400000"
@@ -242,8 +266,8 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub AnmolBachat_SinglePayIllustration()
         OnOwnThread(Sub()
-            Dim p As New AnmolBachat
-            Dim f = Host(p, 30, "Male")
+            Dim f = Open(Of AnmolBachat)(30)
+            Dim p = CType(f.P, AnmolBachat)
             Try
                 ' Single pay: premium 2500 at least, sum assured twice the premium, terms 5 and 10.
                 Assert.Equal("2500", Ctl(p, "txtPODModalPremium").Text)
@@ -267,8 +291,8 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub AnmolBachat_RefusesPremiumAboveTheMaximum()
         OnOwnThread(Sub()
-            Dim p As New AnmolBachat
-            Dim f = Host(p, 30, "Male")
+            Dim f = Open(Of AnmolBachat)(30)
+            Dim p = CType(f.P, AnmolBachat)
             Try
                 Ctl(p, "txtPODModalPremium").Text = "20000"
                 Using mc As New MessageCatcher
@@ -285,8 +309,8 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub AssuredSavingInsurancePlan_Illustration()
         OnOwnThread(Sub()
-            Dim p As New AssuredSavingInsurancePlan
-            Dim f = Host(p, 30, "Male")
+            Dim f = Open(Of AssuredSavingInsurancePlan)(30)
+            Dim p = CType(f.P, AssuredSavingInsurancePlan)
             Try
                 ' Regular pay, 7 years, term 10: premium 18000 and ten times it as sum assured.
                 Assert.Equal("18000", Ctl(p, "txtPODModalPremium").Text)
@@ -310,11 +334,11 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub AssuredSavingInsurancePlan_RefusesAgeAboveSixty()
         OnOwnThread(Sub()
-            Dim p As New AssuredSavingInsurancePlan
-            Dim f = Host(p, 30, "Male")
+            Dim f = Open(Of AssuredSavingInsurancePlan)(30)
+            Dim p = CType(f.P, AssuredSavingInsurancePlan)
             Try
                 Using mc As New MessageCatcher
-                    SetAge(p, 61)
+                    f.SetAge(61)
                     Assert.False(p.ValidateInputData())
                     Assert.Contains(mc.Seen, Function(m) m.Contains("|Max allowed age is 60 yrs for "))
                 End Using
@@ -326,8 +350,8 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub CashBak_PremiumAndIllustration()
         OnOwnThread(Sub()
-            Dim p As New CashBak
-            Dim f = Host(p, 30, "Male")
+            Dim f = Open(Of CashBak)(30)
+            Dim p = CType(f.P, CashBak)
             Try
                 Using mc As New MessageCatcher
                     Assert.True(p.ValidateInputData())
@@ -346,8 +370,8 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub CashBak_HalfYearlyModeUsesItsDiscountAndFactor()
         OnOwnThread(Sub()
-            Dim p As New CashBak
-            Dim f = Host(p, 30, "Male")
+            Dim f = Open(Of CashBak)(30)
+            Dim p = CType(f.P, CashBak)
             Try
                 Using mc As New MessageCatcher
                     CType(Ctl(p, "cmbPODPaymentMode"), ComboBox).Text = "Half-Yearly"
@@ -364,11 +388,11 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub CashBak_RefusesAgeOutsideTheTermLimits()
         OnOwnThread(Sub()
-            Dim p As New CashBak
-            Dim f = Host(p, 30, "Male")
+            Dim f = Open(Of CashBak)(30)
+            Dim p = CType(f.P, CashBak)
             Try
                 Using mc As New MessageCatcher
-                    SetAge(p, 56)
+                    f.SetAge(56)
                     Assert.False(p.ValidateInputData())
                     Assert.Contains(mc.Seen, Function(m) m.EndsWith("|Invalid Age"))
                 End Using
@@ -380,8 +404,8 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub CrisisCover_PremiumAndIllustration()
         OnOwnThread(Sub()
-            Dim p As New CrisisCover
-            Dim f = Host(p, 30, "Male")
+            Dim f = Open(Of CrisisCover)(30)
+            Dim p = CType(f.P, CrisisCover)
             Try
                 Using mc As New MessageCatcher
                     CType(Ctl(p, "cmbPODTermofIllustration"), ComboBox).Text = "10"
@@ -404,8 +428,8 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub CrisisCover_RefusesSumAssuredAboveTheMaximum()
         OnOwnThread(Sub()
-            Dim p As New CrisisCover
-            Dim f = Host(p, 30, "Male")
+            Dim f = Open(Of CrisisCover)(30)
+            Dim p = CType(f.P, CrisisCover)
             Try
                 Using mc As New MessageCatcher
                     CType(Ctl(p, "cmbPODTermofIllustration"), ComboBox).Text = "10"
@@ -421,8 +445,8 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub DiabetesCare_Illustration()
         OnOwnThread(Sub()
-            Dim p As New DiabetesCare
-            Dim f = Host(p, 30, "Male")
+            Dim f = Open(Of DiabetesCare)(30)
+            Dim p = CType(f.P, DiabetesCare)
             Try
                 Using mc As New MessageCatcher
                     Assert.True(p.ValidateInputData())
@@ -440,11 +464,11 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub DiabetesCare_RefusesAgeOutsideLimits()
         OnOwnThread(Sub()
-            Dim p As New DiabetesCare
-            Dim f = Host(p, 30, "Male")
+            Dim f = Open(Of DiabetesCare)(30)
+            Dim p = CType(f.P, DiabetesCare)
             Try
                 Using mc As New MessageCatcher
-                    SetAge(p, 61)
+                    f.SetAge(61)
                     Assert.False(p.ValidateInputData())
                     Assert.Contains(mc.Seen, Function(m) m.EndsWith("|Age should be between 25 to 60"))
                 End Using
@@ -457,8 +481,8 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub DiabetesActive_Illustration()
         OnOwnThread(Sub()
-            Dim p As New DiabetesActive
-            Dim f = Host(p, 30, "Male")
+            Dim f = Open(Of DiabetesActive)(30)
+            Dim p = CType(f.P, DiabetesActive)
             Try
                 Using mc As New MessageCatcher
                     Assert.True(p.ValidateInputData())
@@ -478,8 +502,8 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub DiabetesActive_RefusesSmallHalfYearlyPremium()
         OnOwnThread(Sub()
-            Dim p As New DiabetesActive
-            Dim f = Host(p, 30, "Male")
+            Dim f = Open(Of DiabetesActive)(30)
+            Dim p = CType(f.P, DiabetesActive)
             Try
                 Using mc As New MessageCatcher
                     CType(Ctl(p, "cmbPODPaymentMode"), ComboBox).Text = "Half-Yearly"
@@ -495,8 +519,8 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub DiabetesAssure_Illustration()
         OnOwnThread(Sub()
-            Dim p As New DiabetesAssure
-            Dim f = Host(p, 30, "Male")
+            Dim f = Open(Of DiabetesAssure)(30)
+            Dim p = CType(f.P, DiabetesAssure)
             Try
                 ' Terms run from DCA_MinTerm to DCA_MaxTerm.
                 Assert.Equal(11, CType(Ctl(p, "cmbPODTermofIllustration"), ComboBox).Items.Count)
@@ -517,11 +541,11 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub DiabetesAssure_RefusesAgeBelowTwentyFive()
         OnOwnThread(Sub()
-            Dim p As New DiabetesAssure
-            Dim f = Host(p, 30, "Male")
+            Dim f = Open(Of DiabetesAssure)(30)
+            Dim p = CType(f.P, DiabetesAssure)
             Try
                 Using mc As New MessageCatcher
-                    SetAge(p, 24)
+                    f.SetAge(24)
                     Assert.False(p.ValidateInputData())
                     Assert.Contains(mc.Seen, Function(m) m.EndsWith("|Age should be between 25 to 60"))
                 End Using
@@ -534,8 +558,8 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub ACR_SavesTheReportAndLoadsItBack()
         OnOwnThread(Sub()
-            Dim p As New CashAdvantage
-            Dim f = Host(p, 30, "Male")
+            Dim f = Open(Of CashAdvantage)(30)
+            Dim p = CType(f.P, CashAdvantage)
             Try
                 Dim appNo = "87654321"
                 Dim fill = Sub(acr As ACR)
@@ -574,8 +598,8 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub ACR_RefusesAnEmptyPurpose()
         OnOwnThread(Sub()
-            Dim p As New CashAdvantage
-            Dim f = Host(p, 30, "Male")
+            Dim f = Open(Of CashAdvantage)(30)
+            Dim p = CType(f.P, CashAdvantage)
             Try
                 Using mc As New MessageCatcher, w As New WhenShown(Of ACR)(Sub(acr)
                                                                                 CType(Ctl(acr, "submitButton"), Button).PerformClick()
@@ -642,8 +666,8 @@ Public Class ProductsGroup1Tests
     End Function
 
     ' Loads a product for a 40-year-old man with the premium in one fund, checks it validates.
-    Private Shared Function Ready(p As Product) As Form
-        Dim f = Host(p, 40, "Male")
+    Private Shared Function Ready(f As Session) As Session
+        Dim p = f.P
         FillFund(p)
         Using mc As New MessageCatcher
             Assert.True(p.ValidateInputData(), String.Join(";", mc.Seen))
@@ -655,8 +679,8 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub EasyRetirement_Illustration()
         OnOwnThread(Sub()
-            Dim p As New EasyRetirement
-            Dim f = Ready(p)
+            Dim f = Ready(Open(Of EasyRetirement)(40))
+            Dim p = CType(f.P, EasyRetirement)
             Try
                 Using mc As New MessageCatcher
                     p.EBI_Generate()
@@ -674,8 +698,8 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub EasyRetirementSP_Illustration()
         OnOwnThread(Sub()
-            Dim p As New EasyRetirementSP
-            Dim f = Ready(p)
+            Dim f = Ready(Open(Of EasyRetirementSP)(40))
+            Dim p = CType(f.P, EasyRetirementSP)
             Try
                 Using mc As New MessageCatcher
                     p.EBI_Generate()
@@ -693,8 +717,8 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub EliteLifeII_Illustration()
         OnOwnThread(Sub()
-            Dim p As New EliteLifeII
-            Dim f = Ready(p)
+            Dim f = Ready(Open(Of EliteLifeII)(40))
+            Dim p = CType(f.P, EliteLifeII)
             Try
                 Using mc As New MessageCatcher
                     p.EBI_Generate()
@@ -712,8 +736,8 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub EliteWealthII_Illustration()
         OnOwnThread(Sub()
-            Dim p As New EliteWealthII
-            Dim f = Ready(p)
+            Dim f = Ready(Open(Of EliteWealthII)(40))
+            Dim p = CType(f.P, EliteWealthII)
             Try
                 Using mc As New MessageCatcher
                     p.EBI_Generate()
@@ -731,8 +755,8 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub EllitePension2_Illustration()
         OnOwnThread(Sub()
-            Dim p As New EllitePension2
-            Dim f = Ready(p)
+            Dim f = Ready(Open(Of EllitePension2)(40))
+            Dim p = CType(f.P, EllitePension2)
             Try
                 Using mc As New MessageCatcher
                     p.EBI_Generate()
@@ -750,8 +774,8 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub CrorepatiSolution_IllustrationPdf()
         OnOwnThread(Sub()
-            Dim p As New CrorepatiSolution
-            Dim f = Ready(p)
+            Dim f = Ready(Open(Of CrorepatiSolution)(40))
+            Dim p = CType(f.P, CrorepatiSolution)
             Try
                 Assert.NotEmpty(PdfsWrittenBy(AddressOf p.EBI_Generate))
             Finally
@@ -763,8 +787,8 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub EarlyCashSolution_IllustrationPdf()
         OnOwnThread(Sub()
-            Dim p As New EarlyCashSolution
-            Dim f = Ready(p)
+            Dim f = Ready(Open(Of EarlyCashSolution)(40))
+            Dim p = CType(f.P, EarlyCashSolution)
             Try
                 Assert.NotEmpty(PdfsWrittenBy(AddressOf p.EBI_Generate))
             Finally
@@ -776,8 +800,8 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub EliteRetirementSolutionII_IllustrationPdf()
         OnOwnThread(Sub()
-            Dim p As New EliteRetirementSolutionII
-            Dim f = Ready(p)
+            Dim f = Ready(Open(Of EliteRetirementSolutionII)(40))
+            Dim p = CType(f.P, EliteRetirementSolutionII)
             Try
                 Assert.NotEmpty(PdfsWrittenBy(AddressOf p.EBI_Generate))
             Finally
@@ -789,8 +813,8 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub EliteWealthRetirement_IllustrationPdf()
         OnOwnThread(Sub()
-            Dim p As New EliteWealthRetirement
-            Dim f = Ready(p)
+            Dim f = Ready(Open(Of EliteWealthRetirement)(40))
+            Dim p = CType(f.P, EliteWealthRetirement)
             Try
                 Assert.NotEmpty(PdfsWrittenBy(AddressOf p.EBI_Generate))
             Finally
@@ -802,8 +826,8 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub CashrichRetirementSolution_IllustrationPdf()
         OnOwnThread(Sub()
-            Dim p As New CashrichRetirementSolution
-            Dim f = Ready(p)
+            Dim f = Ready(Open(Of CashrichRetirementSolution)(40))
+            Dim p = CType(f.P, CashrichRetirementSolution)
             Try
                 Assert.NotEmpty(PdfsWrittenBy(AddressOf p.EBI_Generate))
             Finally
@@ -815,8 +839,8 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub CashrichWealthSolution_IllustrationPdf()
         OnOwnThread(Sub()
-            Dim p As New CashrichWealthSolution
-            Dim f = Ready(p)
+            Dim f = Ready(Open(Of CashrichWealthSolution)(40))
+            Dim p = CType(f.P, CashrichWealthSolution)
             Try
                 Assert.NotEmpty(PdfsWrittenBy(AddressOf p.EBI_Generate))
             Finally
@@ -828,12 +852,12 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub EasyRetirement_RefusesAgeBelowThirtyFive()
         OnOwnThread(Sub()
-            Dim p As New EasyRetirement
-            Dim f = Host(p, 40, "Male")
+            Dim f = Open(Of EasyRetirement)(40)
+            Dim p = CType(f.P, EasyRetirement)
             Try
                 FillFund(p)
                 Using mc As New MessageCatcher
-                    SetAge(p, 30)
+                    f.SetAge(30)
                     Assert.False(p.ValidateInputData())
                     Assert.Contains(mc.Seen, Function(m) m.EndsWith("|Minimum Age is 35"))
                 End Using
@@ -846,8 +870,8 @@ Public Class ProductsGroup1Tests
     <Fact>
     Public Sub CashrichRetirementSolution_RefusesAnEmptyFundAllocation()
         OnOwnThread(Sub()
-            Dim p As New CashrichRetirementSolution
-            Dim f = Host(p, 40, "Male")
+            Dim f = Open(Of CashrichRetirementSolution)(40)
+            Dim p = CType(f.P, CashrichRetirementSolution)
             Try
                 Using mc As New MessageCatcher
                     Assert.False(p.ValidateInputData())
@@ -859,4 +883,182 @@ Public Class ProductsGroup1Tests
                     End Sub)
     End Sub
 
+    ' The rules engine's answer for the application (what the PQS save reads back from
+    ' C:\Blaze\Advisor61\SampleGenerateQPEResponse.xml): decisions and the application number.
+    Private Shared Sub WriteRulesResponse(appNo As String)
+        Dim ds As New DataSet("root")
+        For Each t In {"finalApplicationDecision", "finalProductDecision", "ruleDecisions"}
+            Dim dt = ds.Tables.Add(t)
+            For Each c In {"products_Id", "ruleName", "decision", "comment", "requirement"}
+                dt.Columns.Add(c)
+            Next
+            dt.Rows.Add("0", "R1", "ACCEPTED", "ok", "none")
+            dt.Rows.Add("1", "R1", "ACCEPTED", "ok", "none")
+        Next
+        Dim app = ds.Tables.Add("applicant")
+        app.Columns.Add("ageProofType")
+        app.Rows.Add("Standard")
+        Dim prods = ds.Tables.Add("products")
+        prods.Columns.Add("applicationNumber")
+        prods.Columns.Add("productFPD")
+        prods.Rows.Add(appNo, "100000")
+        prods.Rows.Add(appNo, "100000")
+        IO.Directory.CreateDirectory("C:\Blaze\Advisor61")
+        ds.WriteXml("C:\Blaze\Advisor61\SampleGenerateQPEResponse.xml")
+    End Sub
+
+    ' Saves the screen's inputs to the PQS tables (InsertApplicantData), opens the product again
+    ' and reads them back (LoadDataonProduct).
+    Private Shared Sub SaveAndLoad(Of T As Product)(appNo As String, change As Action(Of Product), check As Action(Of Product, Product))
+        WriteRulesResponse(appNo)
+        Using f = Open(Of T)(40), mc As New MessageCatcher
+            change(f.P)
+            Application.DoEvents()
+            f.P.AppNo = appNo
+            f.P.InsertApplicantData("PQS", 1)
+            Assert.Empty(mc.Seen)
+            Assert.Equal("ACCEPTED", CStr(DbScalar("select Decision from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & appNo & "'")))
+            Using g = Open(Of T)(40)
+                g.P.LoadDataonProduct(appNo)
+                Application.DoEvents()
+                check(f.P, g.P)
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CashAdvantage_SaveAndLoadRoundTrip()
+        OnOwnThread(Sub()
+                        SaveAndLoad(Of CashAdvantage)("60000001",
+                            Sub(p) CType(Ctl(p, "cmbPODPaymentMode"), ComboBox).Text = "Half-Yearly",
+                            Sub(saved, loaded)
+                                Assert.Equal("Half-Yearly", Ctl(loaded, "cmbPODPaymentMode").Text)
+                                Assert.Equal(Ctl(saved, "txtPODSumAssured").Text, Ctl(loaded, "txtPODSumAssured").Text)
+                                Assert.Equal("15", Ctl(loaded, "txtPolicyTerm").Text)
+                            End Sub)
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CashBak_SaveAndLoadRoundTrip()
+        OnOwnThread(Sub()
+                        SaveAndLoad(Of CashBak)("60000002",
+                            Sub(p)
+                                Ctl(p, "txtPODSumAssured").Text = "200000"
+                                CType(Ctl(p, "cmbPODTermofIllustration"), ComboBox).Text = "20"
+                            End Sub,
+                            Sub(saved, loaded)
+                                Assert.Equal("200000", Ctl(loaded, "txtPODSumAssured").Text)
+                                Assert.Equal("20", Ctl(loaded, "cmbPODTermofIllustration").Text)
+                            End Sub)
+                    End Sub)
+    End Sub
+    ' The combined solutions save their two parts (U94 and E05) and read the premium back.
+    <Fact>
+    Public Sub CashrichRetirementSolution_SaveAndLoadRoundTrip()
+        OnOwnThread(Sub()
+                        SaveAndLoad(Of CashrichRetirementSolution)("60000003",
+                            Sub(p)
+                                FillFund(p)
+                                Ctl(p, "txtPODModalPremium").Text = "150000"
+                            End Sub,
+                            Sub(saved, loaded)
+                                Assert.Equal("150000", Ctl(loaded, "txtPODModalPremium").Text)
+                                Assert.Equal(2, CInt(DbScalar("select count(*) from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='60000003'")))
+                                ' The E05 part carries seven times its half of the premium as sum assured.
+                                Assert.Equal(75000.0 * 7, CDbl(DbScalar("select BASEPLANSUMASSURED from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='60000003' and PRODUCT_CODE='E05'")), 6)
+                            End Sub)
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CashrichWealthSolution_SaveAndLoadRoundTrip()
+        OnOwnThread(Sub()
+                        SaveAndLoad(Of CashrichWealthSolution)("60000004",
+                            Sub(p)
+                                FillFund(p)
+                                Ctl(p, "txtModalPremium").Text = "120000"
+                            End Sub,
+                            Sub(saved, loaded)
+                                Assert.Equal("120000", Ctl(loaded, "txtModalPremium").Text)
+                                Assert.Equal("ACCEPTED", CStr(DbScalar("select Decision from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='60000004' and PROD_SEQUENCE=2")))
+                            End Sub)
+                    End Sub)
+    End Sub
+    ' Ace's top-up button opens frmTopUpNew with a year list for each top-up running over the term.
+    <Fact>
+    Public Sub Ace_TopUpScreenOpensWithThePolicyYears()
+        OnOwnThread(Sub()
+                        Using f = Open(Of Ace)(30), mc As New MessageCatcher
+                            Dim term = Ctl(f.P, "cmbPODTermofIllustration").Text
+                            Dim years As Integer = -1
+                            Using w As New WhenShown(Of frmTopUpNew)(Sub(dlg)
+                                                                       years = dlg.GetRequiredTopUp_YearCombo(1).Items.Count
+                                                                       dlg.Close()
+                                                                   End Sub)
+                                CType(Ctl(f.P, "btnTopUp"), Button).PerformClick()
+                            End Using
+                            Assert.Equal(CInt(term), years)
+                        End Using
+                    End Sub)
+    End Sub
+    ' Easy Retirement's top-up screen offers the years up to five before vesting.
+    <Fact>
+    Public Sub EasyRetirement_TopUpScreenStopsFiveYearsBeforeVesting()
+        OnOwnThread(Sub()
+                        Using f = Open(Of EasyRetirement)(40), mc As New MessageCatcher
+                            Dim term = CInt(Ctl(f.P, "cmbPolicyTerm").Text)
+                            Dim years As Integer = -1
+                            Using w As New WhenShown(Of frmTopUpEasyRet)(Sub(dlg)
+                                                                           years = dlg.GetRequiredTopUp_YearCombo(1).Items.Count
+                                                                           dlg.Close()
+                                                                       End Sub)
+                                CType(Ctl(f.P, "btntopup"), Button).PerformClick()
+                            End Using
+                            Assert.Equal(term - 5, years)
+                        End Using
+                    End Sub)
+    End Sub
+    ' Insta-quote: the product's QPE button saves the quotation rows and shows the report.
+    <Fact>
+    Public Sub CashAdvantage_InstaQuoteSavesTheQuotation()
+        OnOwnThread(Sub()
+                        Using f = Open(Of CashAdvantage)(30), mc As New MessageCatcher
+                            CType(Ctl(f.P, "btnGenerateQPE"), Button).PerformClick()
+                            Application.DoEvents()
+                            Assert.Empty(mc.Seen)
+                            ' 30000 a year plus 3.5% service tax on a traditional plan; cover ten times the premium.
+                            Assert.Equal(31050.0, CDbl(DbScalar("select TOTAL_FIRST_PREMIUM from QPE_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO = '1' and PROD_NAME = 'Cash Advantage' order by rowid desc limit 1")), 6)
+                            Assert.Equal(300000.0, CDbl(DbScalar("select BASEPLANSUMASSURED from QPE_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO = '1' and PROD_NAME = 'Cash Advantage' order by rowid desc limit 1")), 6)
+                            Assert.Contains(Application.OpenForms.Cast(Of Form), Function(frm) TypeOf frm Is CRV)
+                            For Each viewer In Application.OpenForms.OfType(Of CRV).ToList()
+                                viewer.Close()
+                            Next
+                        End Using
+                    End Sub)
+    End Sub
+    ' Each screen refuses a proposer above its age limits with its own message (Elite Pension II by
+    ' offering no vesting age at all).
+    <Theory>
+    <InlineData(GetType(EliteLifeII), 70, "Invalid Maturity Age, Max maturity allowed age is ")>
+    <InlineData(GetType(EliteWealthII), 71, "Invalid Maturity Age, Max maturity allowed age is ")>
+    <InlineData(GetType(EllitePension2), 70, "Please select Vesting Age")>
+    <InlineData(GetType(EasyRetirementSP), 81, "Maximum Age is 80")>
+    <InlineData(GetType(EarlyCashSolution), 70, "Maximum age should be 60")>
+    <InlineData(GetType(CrorepatiSolution), 70, "Invalid Age,Maximum Age is 57")>
+    <InlineData(GetType(EliteRetirementSolutionII), 70, "Maximum Age is 65")>
+    <InlineData(GetType(EliteWealthRetirement), 70, "Maximum Age is 65")>
+    <InlineData(GetType(CashrichWealthSolution), 70, "Maximum age should be 60")>
+    Public Sub Product_RefusesAgeAboveItsMaximum(productType As Type, age As Integer, message As String)
+        OnOwnThread(Sub()
+                        Dim name = ProductNames(productType.Name)
+                        Using f As New Session(name(0), name(1), 40), mc As New MessageCatcher
+                            FillFund(f.P)
+                            f.SetAge(age)
+                            mc.Seen.Clear()
+                            Assert.False(f.P.ValidateInputData())
+                            Assert.Contains(mc.Seen, Function(m) m.Contains("|" & message))
+                        End Using
+                    End Sub)
+    End Sub
 End Class

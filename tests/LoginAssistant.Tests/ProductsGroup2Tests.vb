@@ -103,6 +103,21 @@ Public Class ProductsGroup2Tests
         End Using
     End Sub
 
+    ' Validates (no message), writes the illustration and returns the PDF it made in the program
+    ' folder's PDFs folder (Product.CreatePDF names it after the screen). Opening the PDF needs a
+    ' desktop viewer; where there is none the product reports that, so those messages are not checked.
+    Private Shared Function EbiPdf(p As Product) As IO.FileInfo
+        Dim since As Date = Date.Now.AddSeconds(-1)
+        Using mc As New MessageCatcher
+            Assert.True(p.ValidateInputData())
+            Assert.Empty(mc.Seen)
+            p.EBI_Generate()
+            Application.DoEvents()
+        End Using
+        Dim folder As New IO.DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory & "PDFs")
+        Return folder.GetFiles(p.Name & "_EBI_*.pdf").Where(Function(x) x.LastWriteTime >= since).OrderBy(Function(x) x.LastWriteTime).LastOrDefault()
+    End Function
+
     <Fact>
     Public Sub HospitalCareII_EbiWritesTheIllustrationRow()
         Dim p As New HospitalCareII
@@ -296,6 +311,84 @@ Public Class ProductsGroup2Tests
         Try
             Enter(p, "txtModalPremium", "40000")
             Assert.Contains("Guaranteed Wealth Protector|Minimum Modal Premium is 48000", Refused(p))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+    <Fact>
+    Public Sub FamilyIncomeSolutionAggressive_RefusesAgeBelowMinimum()
+        Dim p As New FamilyIncomeSolutionAggressive
+        Dim f = Host(p, 30)
+        Try
+            Assert.Contains("Family Income Solution – Aggressive|Minimum Age is 35", Refused(p))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FamilyIncomeSolutionAggressive_EbiWritesPdf()
+        Dim p As New FamilyIncomeSolutionAggressive
+        Dim f = Host(p, 40)
+        Try
+            Enter(p, "txtFRDGrowth", "100")
+            Dim pdf = EbiPdf(p)
+            Assert.NotNull(pdf)
+            Assert.True(pdf.Length > 1000)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FamilyIncomeSolutionModerate_EbiWritesPdf()
+        Dim p As New FamilyIncomeSolutionModerate
+        Dim f = Host(p, 40)
+        Try
+            Dim pdf = EbiPdf(p)
+            Assert.NotNull(pdf)
+            Assert.True(pdf.Length > 1000)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FamilyIncomeSolution2Aggressive_RefusesMissingFundAllocation()
+        Dim p As New FamilyIncomeSolution2Aggressive
+        Dim f = Host(p, 40)
+        Try
+            Assert.Contains("Family Income Solution II – Aggressive|Please enter Fund Allocation", Refused(p))
+            Enter(p, "txtFRDGrowth", "100")
+            Dim pdf = EbiPdf(p)
+            Assert.NotNull(pdf)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GrandParentGiftingSolutionAggressive_EbiWritesPdf()
+        Dim p As New GrandParentGiftingSolutionAggressive
+        Dim f = Host(p, 40)
+        Try
+            Enter(p, "txtFRDGrowth", "100")
+            Dim pdf = EbiPdf(p)
+            Assert.NotNull(pdf)
+            Assert.True(pdf.Length > 1000)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GrandParentGiftingSolutionModerate_EbiWritesPdf()
+        Dim p As New GrandParentGiftingSolutionModerate
+        Dim f = Host(p, 40)
+        Try
+            Enter(p, "txtFRDGrowth", "100")
+            Dim pdf = EbiPdf(p)
+            Assert.NotNull(pdf)
         Finally
             f.Dispose()
         End Try

@@ -461,4 +461,60 @@ Public Class ProductsGroup3Tests
             f.Dispose()
         End Try
     End Sub
+    <Fact>
+    Public Sub MediAssure_WritesProductRow()
+        Dim p As New MediAssure
+        Dim f = Host(p, 30)
+        Try
+            Dim ds As New DataSet
+            Dim t = ds.Tables.Add("products")
+            For Each c In New String() {"Application_Id", "products_Id", "productCode", "productName", "productSubName", "basePlanSumAssured", "basePremium", "totalPremiumWOXRT", "totalPremiumXRT", "modeOfPayment", "modeOfPaymentFPD", "totalFirstPremiumWOXRT", "totalFirstPremiumXRT", "collectedProductFPD", "comboSeqNo", "productTerm", "productMaturityAge", "productVestingAge", "modalPremium", "productFPD"}
+                t.Columns.Add(c)
+            Next
+            p.WriteProductData(ds, 2, 1)
+            Assert.Equal(1, t.Rows.Count)
+            Assert.Equal("T19", t.Rows(0)("productCode"))
+            Assert.Equal("2", t.Rows(0)("products_Id"))
+            Assert.Equal("200000", t.Rows(0)("basePlanSumAssured"))
+            Assert.Equal("4482", t.Rows(0)("modalPremium"))
+            Assert.Equal("Premium", t.Rows(0)("productSubName"))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MediAssure_LoadsSavedPlan()
+        Dim p As New MediAssure
+        Dim f = Host(p, 30)
+        Try
+            ' ExecuteNonSql runs every statement but the array's last slot.
+            Call New DBSQL().ExecuteNonSql(New String() {"Delete from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = 'MA90000002'", _
+                "insert into PQS_LA_PRODUCT_DETAILS (APPLICATION_FORM_NO, APPLICATION_NUMBER, PROD_SEQUENCE, PROD_NAME, MODEOFPAYMENT, BASEPLANSUMASSURED, PRODUCTTERM, POLICY_COMMENCE_DATE, MA_SPOUSE, MA_SPOUSENAME, MA_CHILD1, MA_CHILD1NAME, MA_CHILD1GENDER, MA_CHILD1DOB, MA_CHILD2, MA_CHILD3, MA_GOLDSILVER, MA_ZONE, ADDRESS_PROOF, IDENTITY_PROOF, INCOME_PROOF, MICR_CODE, PIN_CODE, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD, EBI_PROOF, HT_WT, NOM_AP, PAN, ECSCITY_UI) " & _
+                "values ('90000002', 'MA90000002', 1, 'MediAssure', 'Yearly', 500000, 3, '2026-12-01', 0, 'Test Person', 1, 'Kid', 'Female', '2019-05-12', 0, 0, 'Classic', 'False', '', '', '', '123456789', '400001', 0, '', 'Submitted', 'Not Submitted', 'Not Submitted', 'PAN', '')", ""})
+            p.LoadDataonProduct("MA90000002")
+            Assert.Equal("90000002", CStr(p.AppNo))
+            Assert.Equal("500000", Ctl(p, "cmbPODNoOfUnits").Text)
+            Assert.Equal("Classic", Ctl(p, "cboSilverGold").Text)
+            Assert.True(CType(Ctl(p, "chkChild1"), CheckBox).Checked)
+            Assert.Equal("Kid", Ctl(p, "txtChild1").Text)
+            Assert.Equal("Female", Ctl(p, "cmbChild1Gender").Text)
+            Assert.False(CType(Ctl(p, "chkChild2"), CheckBox).Checked)
+            Assert.True(CBool(p.IsSignedBI))
+            Assert.True(CBool(p.IsPan))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LifeLinkPensionSP_Illustration()
+        Dim p As New LifeLinkPensionSP
+        Dim f = Host(p, 45)
+        Try
+            Assert.True(ValidThenIllustrate(p, "LLPSP") > 0)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
 End Class

@@ -314,39 +314,46 @@ Public Class ProgramTests
 
     <Fact>
     Public Sub GetObject_HandsOutAProductForEveryNameOfTheProductTable()
-        Dim frm As New frmProduct()
-        Try
-            Dim ds = CType(New LAProducts.DBSQL().ExecuteSQLQuery("select ProductName, Type from Product", LAProducts.DBSQL.ReturnType.DataSet), DataSet)
-            Dim failed As New List(Of String)
-            For Each r As DataRow In ds.Tables(0).Rows
-                Dim name = CStr(r(0))
-                Dim tableName As String = Nothing
+        Dim failed As New List(Of String)
+        ' On a thread of its own: making ~90 product screens takes many of binary.dat's file
+        ' numbers, which belong to the thread that opens them.
+        Dim worker As New Threading.Thread(
+            Sub()
+                Dim frm As New frmProduct()
                 Try
-                    Dim product = frm.getObject(name, "", tableName)
-                    If CStr(r(1)) = "HEADER" Then
-                        Assert.Null(product)
-                    ElseIf Not (TypeOf product Is Product AndAlso tableName = name AndAlso product Is frm.getObject(name, "", "")) Then
-                        failed.Add(name)
-                    End If
-                Catch ex As Exception
-                    ' A product screen that cannot be made (its own fault) is named here.
-                    failed.Add(name & ": " & ex.Message)
+                    Dim ds = CType(New LAProducts.DBSQL().ExecuteSQLQuery("select ProductName, Type from Product", LAProducts.DBSQL.ReturnType.DataSet), DataSet)
+                    For Each r As DataRow In ds.Tables(0).Rows
+                        Dim name = CStr(r(0))
+                        Dim tableName As String = Nothing
+                        Try
+                            Dim product = frm.getObject(name, "", tableName)
+                            If CStr(r(1)) = "HEADER" Then
+                                If product IsNot Nothing Then failed.Add(name)
+                            ElseIf Not (TypeOf product Is Product AndAlso tableName = name AndAlso product Is frm.getObject(name, "", "")) Then
+                                ' Not a product, another name, or a new screen on the second ask.
+                                failed.Add(name)
+                            End If
+                        Catch ex As Exception
+                            ' A product screen that cannot be made (its own fault) is named here.
+                            failed.Add(name & ": " & If(ex.InnerException, ex).Message)
+                        End Try
+                    Next
+                    ' The names the saved rows and lists use for some products.
+                    Dim pinnacle As String = Nothing
+                    If frm.getObject("PinnacleII", "", "") IsNot frm.getObject("Pinnacle II", "", pinnacle) OrElse pinnacle <> "PinnacleII" Then failed.Add("Pinnacle II")
+                    Dim report As String = Nothing
+                    frm.getObject("Savings Suraksha", report, "")
+                    If report <> "SS" Then failed.Add("Savings Suraksha report " & report)
+                    If frm.getObject("cmbProduct", "", "") IsNot Nothing Then failed.Add("cmbProduct")
+                Finally
+                    frm.Dispose()
                 End Try
-            Next
-            Assert.Empty(failed)
-            ' The names the saved rows and lists use for some products.
-            Dim pinnacle As String = Nothing
-            Assert.Same(frm.getObject("PinnacleII", "", ""), frm.getObject("Pinnacle II", "", pinnacle))
-            Assert.Equal("PinnacleII", pinnacle)
-            Dim report As String = Nothing
-            frm.getObject("Savings Suraksha", report, "")
-            Assert.Equal("SS", report)
-            Assert.Null(frm.getObject("cmbProduct", "", ""))
-        Finally
-            frm.Dispose()
-        End Try
+            End Sub)
+        worker.SetApartmentState(Threading.ApartmentState.STA)
+        worker.Start()
+        worker.Join()
+        Assert.Empty(failed)
     End Sub
-
 
     ' The login section filled the way the adviser fills it.
     Private Shared Sub FillLoginSection(frm As frmProduct, appNo As String)

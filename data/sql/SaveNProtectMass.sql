@@ -1,0 +1,32 @@
+-- Save N Protect Mass illustration rows (EBI_Generate), one per policy year.
+-- The code inserts 27 values by position ("Insert into SNPM values(...)") with no column list,
+-- so the columns carry only their place; text and numbers both fit (SQLite typeless columns).
+CREATE TABLE IF NOT EXISTS SNPM (
+    C01,
+    C02,
+    C03,
+    C04,
+    C05,
+    C06,
+    C07,
+    C08,
+    C09,
+    C10,
+    C11,
+    C12,
+    C13,
+    C14,
+    C15,
+    C16,
+    C17,
+    C18,
+    C19,
+    C20,
+    C21,
+    C22,
+    C23,
+    C24,
+    C25,
+    C26,
+    C27
+);
