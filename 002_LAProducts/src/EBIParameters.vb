@@ -195,6 +195,14 @@ Partial Public Class EBIParameters
     ''' </summary>
     Private intBinaryFile As Short
 
+    ''' <summary>
+    ''' One open binary.dat per thread serves every reader made on it: VB file numbers belong to the
+    ''' thread that opened them, and most readers are let go without Class_Terminate_Renamed, so a
+    ''' file per reader would use up the thread's file numbers. The last reader to terminate closes it.
+    ''' </summary>
+    <ThreadStatic> Private Shared intSharedFile As Short
+    <ThreadStatic> Private Shared intSharedReaders As Integer
+
     Private FileHead As FILEHEADER
     Private InfoHead() As INFOHEADER
 
@@ -207,13 +215,19 @@ Partial Public Class EBIParameters
         'Read header.
         'Read info header.
         Try
-            intBinaryFile = FreeFile()
-            ' The folder path is joined to the file name with no separator, so
-            ' getWorkingFolderPath must already end with one.
-            FileOpen(intBinaryFile, LAProducts.dbUtility.getWorkingFolderPath & "binary.dat", OpenMode.Binary, OpenAccess.Read, OpenShare.Shared)
-            ' FileGet without a position reads from the current position. The file header and then
-            ' the info headers are therefore read back to back, in the file's own order.
-            FileGet(intBinaryFile, FileHead)
+            If intSharedFile = 0 Then
+                intBinaryFile = FreeFile()
+                ' The folder path is joined to the file name with no separator, so
+                ' getWorkingFolderPath must already end with one.
+                FileOpen(intBinaryFile, LAProducts.dbUtility.getWorkingFolderPath & "binary.dat", OpenMode.Binary, OpenAccess.Read, OpenShare.Shared)
+                intSharedFile = intBinaryFile
+            Else
+                intBinaryFile = intSharedFile
+            End If
+            intSharedReaders += 1
+            ' The file header is read from the start; FileGet without a position then reads on
+            ' from there, so the info headers follow it in the file's own order.
+            FileGet(intBinaryFile, FileHead, 1)
             ' The upper bound is intNumArrays - 1, so the array holds exactly intNumArrays
             ' entries. Array-form FileGet reads as many records as the array holds, so this sizing
             ' must come before the read. A count of zero leaves the array empty, and every later
@@ -1006,9 +1020,14 @@ Partial Public Class EBIParameters
 
 
     Public Sub Class_Terminate_Renamed()
-        ' After this, the file number no longer refers to an open file. Any later lookup on this
-        ' object will read through a closed number.
-        FileClose(intBinaryFile)
+        ' After this, the object holds no file number, and the thread's file is closed once its
+        ' last reader has terminated. Any later lookup on this object reads through number 0.
+        intSharedReaders -= 1
+        If intSharedReaders <= 0 Then
+            FileClose(intBinaryFile)
+            intSharedFile = 0
+            intSharedReaders = 0
+        End If
         intBinaryFile = 0   'this is to indicate that the object has been terminated.
     End Sub
 

@@ -44,7 +44,7 @@ Partial Public Class InstallmentBasedSolution
     ''' </summary>
     Private EbiOutputGSIP() As TraditionalOutputParameters
     Private EbiInput_PinSup As EBIInputParameters
-    Private EbiInput As TradInputParameter
+    Private EbiInput As New TradInputParameter
     ''' <summary>
     ''' This field is Public, so code outside the class can change it. Any value derived from it is
     ''' only as current as the last assignment.
@@ -108,11 +108,11 @@ Partial Public Class InstallmentBasedSolution
     Private ReadOnly strComboProductName1 As String
     Private ReadOnly strComboProductName2 As String
 
-    Private ebiInput4 As TradInputParameter
+    Private ebiInput4 As New TradInputParameter
     Private ebiOutput As TraditionalOutputParameters
 
     Private ebiInputIA As TradInputParameter
-    Private ebiInputUlip As TradInputParameter
+    Private ebiInputUlip As New TradInputParameter
 
     Private strModeOfPayment As String
     Private dblProduct1Premium As Double

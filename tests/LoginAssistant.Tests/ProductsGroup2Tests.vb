@@ -6,6 +6,24 @@ Imports LAProducts
 ' TALMERO.MDB (data/binary/<Class>.txt, data/sql/<Class>.sql).
 Public Class ProductsGroup2Tests
 
+    ' Every EBIParameters object opens binary.dat under a new file number that nothing closes, and
+    ' Visual Basic counts file numbers per thread (255 at most). Each test therefore runs on a
+    ' thread of its own, as one program session would.
+    Private Shared Sub OnOwnThread(body As Action)
+        Dim failure As Exception = Nothing
+        Dim th As New Threading.Thread(Sub()
+                                           Try
+                                               body()
+                                           Catch ex As Exception
+                                               failure = ex
+                                           End Try
+                                       End Sub)
+        th.SetApartmentState(Threading.ApartmentState.STA)
+        th.Start()
+        th.Join()
+        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
+    End Sub
+
     ' Stands in for frmProduct where a product calls back into it (late bound).
     Public Class HostStub
         Public Tag As Object = "New"
@@ -85,6 +103,14 @@ Public Class ProductsGroup2Tests
         End Using
     End Sub
 
+    ' Leaves a control as a user would (its Validated handlers run), closing any message shown.
+    Private Shared Sub Leave(p As Control, name As String)
+        Using New MessageCatcher
+            GetType(Control).GetMethod("OnValidated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ctl(p, name), {EventArgs.Empty})
+            Application.DoEvents()
+        End Using
+    End Sub
+
     ' Runs ValidateInputData and returns the messages it showed.
     Private Shared Function Refused(p As Product) As List(Of String)
         Using mc As New MessageCatcher
@@ -118,279 +144,615 @@ Public Class ProductsGroup2Tests
         Return folder.GetFiles(p.Name & "_EBI_*.pdf").Where(Function(x) x.LastWriteTime >= since).OrderBy(Function(x) x.LastWriteTime).LastOrDefault()
     End Function
 
+    ' Writes the illustration of a product that builds its own PDF under the program folder and
+    ' then opens it; without a desktop viewer the opening fails (Win32Exception), which is not the
+    ' product's concern here. Returns the newest PDF whose name starts with prefix.
+    Private Shared Function OwnPdf(p As Product, prefix As String) As IO.FileInfo
+        Dim baseDir As String = AppDomain.CurrentDomain.SetupInformation.ApplicationBase
+        ' The products join "Images\" and "/PDFs" to this folder as it is given; under the test
+        ' runner it has no trailing separator, so the program folder's images are put where that
+        ' joined path points.
+        Dim images As String = baseDir & "Images"
+        If Not IO.Directory.Exists(images) Then
+            IO.Directory.CreateDirectory(images)
+            For Each img In IO.Directory.GetFiles(IO.Path.Combine(baseDir, "Images"))
+                IO.File.Copy(img, IO.Path.Combine(images, IO.Path.GetFileName(img)))
+            Next
+        End If
+        Dim since As Date = Date.Now.AddSeconds(-1)
+        Using mc As New MessageCatcher
+            Assert.True(p.ValidateInputData())
+            Assert.Empty(mc.Seen)
+            Try
+                p.EBI_Generate()
+            Catch ex As System.ComponentModel.Win32Exception
+            End Try
+            Application.DoEvents()
+        End Using
+        Dim folder As New IO.DirectoryInfo(IO.Path.Combine(baseDir, "PDFs"))
+        Return folder.GetFiles(prefix & "*.pdf").Where(Function(x) x.LastWriteTime >= since).OrderBy(Function(x) x.LastWriteTime).LastOrDefault()
+    End Function
+
     <Fact>
     Public Sub HospitalCareII_EbiWritesTheIllustrationRow()
-        Dim p As New HospitalCareII
-        Dim f = Host(p, 30)
-        Try
-            ValidAndEbi(p)
-            ' Plan A, male, yearly: the age-30 rate of HCII_PremiumRates (2938), 12% service tax
-            ' (353) and 3% cess on it (11) make the first premium 3302.
-            Assert.Equal("2938", CStr(DbScalar("select c8 from HCII")))
-            Assert.Equal("3302", CStr(DbScalar("select c11 from HCII")))
-            Assert.Equal("Test Person", CStr(DbScalar("select c1 from HCII")))
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New HospitalCareII
+            Dim f = Host(p, 30)
+            Try
+                ValidAndEbi(p)
+                ' Plan A, male, yearly: the age-30 rate of HCII_PremiumRates (2938), 12% service tax
+                ' (353) and 3% cess on it (11) make the first premium 3302.
+                Assert.Equal("2938", CStr(DbScalar("select c8 from HCII")))
+                Assert.Equal("3302", CStr(DbScalar("select c11 from HCII")))
+                Assert.Equal("Test Person", CStr(DbScalar("select c1 from HCII")))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub HospitalCareII_RefusesAgeAboveMaximum()
-        Dim p As New HospitalCareII
-        Dim f = Host(p, 56)
-        Try
-            Assert.Contains("Hospital Care II|Max Applicant age should be 55 years", Refused(p))
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New HospitalCareII
+            Dim f = Host(p, 56)
+            Try
+                Assert.Contains("Hospital Care II|Max Applicant age should be 55 years", Refused(p))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub GSIP_EbiWritesOneRowPerPolicyYear()
-        Dim p As New GSIP
-        Dim f = Host(p, 30)
-        Try
-            ValidAndEbi(p)
-            ' 7-pay, 15-year term: the sum assured is 7 yearly premiums of 18000.
-            Assert.Equal(15, CInt(DbScalar("select count(*) from GSIP")))
-            Assert.Equal("126000", CStr(DbScalar("select SumAssured from GSIP where Year='1'")))
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New GSIP
+            Dim f = Host(p, 30)
+            Try
+                ValidAndEbi(p)
+                ' 7-pay, 15-year term: the sum assured is 7 yearly premiums of 18000.
+                Assert.Equal(15, CInt(DbScalar("select count(*) from GSIP")))
+                Assert.Equal("126000", CStr(DbScalar("select SumAssured from GSIP where Year='1'")))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub FutureSecure_EbiWritesOneRowPerPolicyYear()
-        Dim p As New FutureSecure
-        Dim f = Host(p, 30)
-        Try
-            ValidAndEbi(p)
-            Assert.Equal(10, CInt(DbScalar("select count(*) from FS")))
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New FutureSecure
+            Dim f = Host(p, 30)
+            Try
+                ValidAndEbi(p)
+                Assert.Equal(10, CInt(DbScalar("select count(*) from FS")))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub FutureSecure_RefusesAgeBelowMinimum()
-        Dim p As New FutureSecure
-        Dim f = Host(p, 17)
-        Try
-            Assert.Contains("Future Secure|Min age at entry should be 18 years", Refused(p))
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New FutureSecure
+            Dim f = Host(p, 17)
+            Try
+                Assert.Contains("Future Secure|Min age at entry should be 18 years", Refused(p))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
     End Sub
     <Fact>
     Public Sub GIncomePlan_EbiWritesOneRowPerPolicyYear()
-        Dim p As New GIncomePlan
-        Dim f = Host(p, 30)
-        Try
-            ValidAndEbi(p)
-            ' Cover A, 7-pay, sum assured 100000: the age-30 rate of GIP_PremiumRate is 128 per
-            ' 1000, so the yearly premium is 12800 and 8.5% of the cover is paid as income.
-            Assert.Equal("12800", Ctl(p, "txtModalPrem").Text)
-            Assert.Equal("8500", Ctl(p, "txtRegularIncome").Text)
-            Assert.Equal(22, CInt(DbScalar("select count(*) from GIP")))
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New GIncomePlan
+            Dim f = Host(p, 30)
+            Try
+                ValidAndEbi(p)
+                ' Cover A, 7-pay, sum assured 100000: the age-30 rate of GIP_PremiumRate is 128 per
+                ' 1000, so the yearly premium is 12800 and 8.5% of the cover is paid as income.
+                Assert.Equal("12800", Ctl(p, "txtModalPrem").Text)
+                Assert.Equal("8500", Ctl(p, "txtRegularIncome").Text)
+                Assert.Equal(22, CInt(DbScalar("select count(*) from GIP")))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub GIncomePlan_LargerCoverLowersTheRate()
-        Dim p As New GIncomePlan
-        Dim f = Host(p, 30)
-        Try
-            ' From 300000 the rate drops by 5.9 per 1000: (128 - 5.9) x 300 = 36630.
-            Enter(p, "txtSA", "300000")
-            Assert.Equal("36630", Ctl(p, "txtModalPrem").Text)
-            ' Half-yearly: 2.6% loading, paid in two instalments.
-            CType(Ctl(p, "cmbPODPaymentMode"), ComboBox).Text = "Half-Yearly"
-            Enter(p, "txtSA", "100000")
-            Assert.Equal("6566", Ctl(p, "txtModalPrem").Text)
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New GIncomePlan
+            Dim f = Host(p, 30)
+            Try
+                ' From 300000 the rate drops by 5.9 per 1000: (128 - 5.9) x 300 = 36630.
+                Enter(p, "txtSA", "300000")
+                Assert.Equal("36630", Ctl(p, "txtModalPrem").Text)
+                ' Half-yearly: 2.6% loading, paid in two instalments.
+                CType(Ctl(p, "cmbPODPaymentMode"), ComboBox).Text = "Half-Yearly"
+                Enter(p, "txtSA", "100000")
+                Assert.Equal("6566", Ctl(p, "txtModalPrem").Text)
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub GIncomePlan_RefusesCoverBAboveFiftyLakh()
-        Dim p As New GIncomePlan
-        Dim f = Host(p, 30)
-        Try
-            CType(Ctl(p, "cmbLifeCover"), ComboBox).SelectedIndex = 1
-            Enter(p, "txtSA", "6000000")
-            Assert.Contains("Guaranteed Income Plan|Maximum Sum Assured for Life Cover B is Rs. 50,00,000 ", Refused(p))
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New GIncomePlan
+            Dim f = Host(p, 30)
+            Try
+                CType(Ctl(p, "cmbLifeCover"), ComboBox).SelectedIndex = 1
+                Enter(p, "txtSA", "6000000")
+                Assert.Contains("Guaranteed Income Plan|Maximum Sum Assured for Life Cover B is Rs. 50,00,000 ", Refused(p))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
     End Sub
     <Fact>
     Public Sub HomeProtect_EbiWritesOneRowPerPolicyYear()
-        Dim p As New HomeProtect
-        Dim f = Host(p, 30)
-        Try
-            ValidAndEbi(p)
-            ' Level cover for the 5-year loan: HP_LSA_LT_I_M gives 1.017 per 1000 at age 30, term
-            ' 5, so 100000 costs 102 a year; with 12% service tax the first premium is 114.
-            Assert.Equal(5, CInt(DbScalar("select count(*) from HP")))
-            Assert.Equal("102", CStr(DbScalar("select c8 from HP where c1='1'")))
-            Assert.Equal(114.0, CDbl(DbScalar("select FirstPremium from Combo where ProductName='HomeProtect (T33)'")))
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New HomeProtect
+            Dim f = Host(p, 30)
+            Try
+                ValidAndEbi(p)
+                ' Level cover for the 5-year loan: HP_LSA_LT_I_M gives 1.017 per 1000 at age 30, term
+                ' 5, so 100000 costs 102 a year; with 12% service tax the first premium is 114.
+                Assert.Equal(5, CInt(DbScalar("select count(*) from HP")))
+                Assert.Equal("102", CStr(DbScalar("select c8 from HP where c1='1'")))
+                Assert.Equal(114.0, CDbl(DbScalar("select FirstPremium from Combo where ProductName='HomeProtect (T33)'")))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub HomeProtect_RefusesCoverAboveTheLoan()
-        Dim p As New HomeProtect
-        Dim f = Host(p, 30)
-        Try
-            Enter(p, "txtPODSumAssured", "150000")
-            Assert.Contains("HomeProtect (T33)|Sum Assured cannot be greater than Outstanding Loan Amount", Refused(p))
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New HomeProtect
+            Dim f = Host(p, 30)
+            Try
+                Enter(p, "txtPODSumAssured", "150000")
+                Assert.Contains("HomeProtect (T33)|Sum Assured cannot be greater than Outstanding Loan Amount", Refused(p))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub HealthSaver_EbiWritesOneRowPerYearToAgeHundred()
-        Dim p As New HealthSaver
-        Dim f = Host(p, 30)
-        Try
-            ValidAndEbi(p)
-            Assert.Equal(70, CInt(DbScalar("select count(*) from HS")))
-            Assert.Equal("10000", CStr(DbScalar("select c3 from HS where c1='1'")))
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New HealthSaver
+            Dim f = Host(p, 30)
+            Try
+                ValidAndEbi(p)
+                Assert.Equal(70, CInt(DbScalar("select count(*) from HS")))
+                Assert.Equal("10000", CStr(DbScalar("select c3 from HS where c1='1'")))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub HealthSaver_RefusesZeroPremium()
-        Dim p As New HealthSaver
-        Dim f = Host(p, 30)
-        Try
-            Enter(p, "txtPODModalPremium", "0")
-            Assert.Contains("Health Saver|Please Enter Modal Premium", Refused(p))
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New HealthSaver
+            Dim f = Host(p, 30)
+            Try
+                Enter(p, "txtPODModalPremium", "0")
+                Assert.Contains("Health Saver|Please Enter Modal Premium", Refused(p))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub HSFutureSecure_EbiWritesOneRowPerYearToAgeHundred()
-        Dim p As New HSFutureSecure
-        Dim f = Host(p, 30)
-        Try
-            ValidAndEbi(p)
-            Assert.Equal(70, CInt(DbScalar("select count(*) from HSFS")))
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New HSFutureSecure
+            Dim f = Host(p, 30)
+            Try
+                ValidAndEbi(p)
+                Assert.Equal(70, CInt(DbScalar("select count(*) from HSFS")))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub GuaranteedWealthProtector_EbiWritesBothScenarios()
-        Dim p As New GuaranteedWealthProtector
-        Dim f = Host(p, 30)
-        Try
-            ValidAndEbi(p)
-            ' Ten policy years for each of the two growth scenarios.
-            Assert.Equal(20, CInt(DbScalar("select count(*) from WBII")))
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New GuaranteedWealthProtector
+            Dim f = Host(p, 30)
+            Try
+                ValidAndEbi(p)
+                ' Ten policy years for each of the two growth scenarios.
+                Assert.Equal(20, CInt(DbScalar("select count(*) from WBII")))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub GuaranteedWealthProtector_RefusesPremiumBelowMinimum()
-        Dim p As New GuaranteedWealthProtector
-        Dim f = Host(p, 30)
-        Try
-            Enter(p, "txtModalPremium", "40000")
-            Assert.Contains("Guaranteed Wealth Protector|Minimum Modal Premium is 48000", Refused(p))
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New GuaranteedWealthProtector
+            Dim f = Host(p, 30)
+            Try
+                Enter(p, "txtModalPremium", "40000")
+                Assert.Contains("Guaranteed Wealth Protector|Minimum Modal Premium is 48000", Refused(p))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
     End Sub
     <Fact>
     Public Sub FamilyIncomeSolutionAggressive_RefusesAgeBelowMinimum()
-        Dim p As New FamilyIncomeSolutionAggressive
-        Dim f = Host(p, 30)
-        Try
-            Assert.Contains("Family Income Solution – Aggressive|Minimum Age is 35", Refused(p))
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New FamilyIncomeSolutionAggressive
+            Dim f = Host(p, 30)
+            Try
+                Assert.Contains("Family Income Solution – Aggressive|Minimum Age is 35", Refused(p))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub FamilyIncomeSolutionAggressive_EbiWritesPdf()
-        Dim p As New FamilyIncomeSolutionAggressive
-        Dim f = Host(p, 40)
-        Try
-            Enter(p, "txtFRDGrowth", "100")
-            Dim pdf = EbiPdf(p)
-            Assert.NotNull(pdf)
-            Assert.True(pdf.Length > 1000)
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New FamilyIncomeSolutionAggressive
+            Dim f = Host(p, 40)
+            Try
+                Enter(p, "txtFRDGrowth", "100")
+                Dim pdf = EbiPdf(p)
+                Assert.NotNull(pdf)
+                Assert.True(pdf.Length > 1000)
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub FamilyIncomeSolutionModerate_EbiWritesPdf()
-        Dim p As New FamilyIncomeSolutionModerate
-        Dim f = Host(p, 40)
-        Try
-            Dim pdf = EbiPdf(p)
-            Assert.NotNull(pdf)
-            Assert.True(pdf.Length > 1000)
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New FamilyIncomeSolutionModerate
+            Dim f = Host(p, 40)
+            Try
+                Dim pdf = EbiPdf(p)
+                Assert.NotNull(pdf)
+                Assert.True(pdf.Length > 1000)
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub FamilyIncomeSolution2Aggressive_RefusesMissingFundAllocation()
-        Dim p As New FamilyIncomeSolution2Aggressive
-        Dim f = Host(p, 40)
-        Try
-            Assert.Contains("Family Income Solution II – Aggressive|Please enter Fund Allocation", Refused(p))
-            Enter(p, "txtFRDGrowth", "100")
-            Dim pdf = EbiPdf(p)
-            Assert.NotNull(pdf)
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New FamilyIncomeSolution2Aggressive
+            Dim f = Host(p, 40)
+            Try
+                Assert.Contains("Family Income Solution II – Aggressive|Please enter Fund Allocation", Refused(p))
+                Enter(p, "txtFRDGrowth", "100")
+                Dim pdf = EbiPdf(p)
+                Assert.NotNull(pdf)
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub GrandParentGiftingSolutionAggressive_EbiWritesPdf()
-        Dim p As New GrandParentGiftingSolutionAggressive
-        Dim f = Host(p, 40)
-        Try
-            Enter(p, "txtFRDGrowth", "100")
-            Dim pdf = EbiPdf(p)
-            Assert.NotNull(pdf)
-            Assert.True(pdf.Length > 1000)
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New GrandParentGiftingSolutionAggressive
+            Dim f = Host(p, 40)
+            Try
+                Enter(p, "txtFRDGrowth", "100")
+                Dim pdf = EbiPdf(p)
+                Assert.NotNull(pdf)
+                Assert.True(pdf.Length > 1000)
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub GrandParentGiftingSolutionModerate_EbiWritesPdf()
-        Dim p As New GrandParentGiftingSolutionModerate
-        Dim f = Host(p, 40)
-        Try
-            Enter(p, "txtFRDGrowth", "100")
-            Dim pdf = EbiPdf(p)
-            Assert.NotNull(pdf)
-        Finally
-            f.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim p As New GrandParentGiftingSolutionModerate
+            Dim f = Host(p, 40)
+            Try
+                Enter(p, "txtFRDGrowth", "100")
+                Dim pdf = EbiPdf(p)
+                Assert.NotNull(pdf)
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+    <Fact>
+    Public Sub GSIPLakhpati_PremiumForTheDesiredFundAndPdf()
+        OnOwnThread(Sub()
+            Dim p As New GSIPLakhpati
+            Dim f = Host(p, 30)
+            Try
+                ' 500000 wanted after 7 yearly premiums: Lakhpati_Fundvalue_7 gives 43478 a year,
+                ' raised to the next 100.
+                Enter(p, "txtMaturity", "500000")
+                Leave(p, "txtMaturity")
+                Assert.Equal("43500", Ctl(p, "txtPODModalPremium").Text)
+                Dim pdf = OwnPdf(p, "Lakhpati")
+                Assert.NotNull(pdf)
+                Assert.True(pdf.Length > 1000)
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ForeverIncome_EbiWritesPdf()
+        OnOwnThread(Sub()
+            Dim p As New ForeverIncome
+            Dim f = Host(p, 35)
+            Try
+                Dim pdf = OwnPdf(p, "GSIP_IA")
+                Assert.NotNull(pdf)
+                Assert.True(pdf.Length > 1000)
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ForeverIncome_RefusesAgeBelowMinimum()
+        OnOwnThread(Sub()
+            Dim p As New ForeverIncome
+            Dim f = Host(p, 29)
+            Try
+                Assert.Contains("Retirement Income Solution|Minimum Age is 30", Refused(p))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+    <Fact>
+    Public Sub FamilyIncomeSolutionConservative_EbiWritesPdf()
+        OnOwnThread(Sub()
+            Dim p As New FamilyIncomeSolutionConservative
+            Dim f = Host(p, 40)
+            Try
+                Dim pdf = EbiPdf(p)
+                Assert.NotNull(pdf)
+                Assert.True(pdf.Length > 1000)
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FamilyIncomeSolution2Conservative_EbiWritesPdf()
+        OnOwnThread(Sub()
+            Dim p As New FamilyIncomeSolution2Conservative
+            Dim f = Host(p, 40)
+            Try
+                Dim pdf = EbiPdf(p)
+                Assert.NotNull(pdf)
+                Assert.True(pdf.Length > 1000)
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GrandParentGiftingSolutionConservative_EbiWritesPdf()
+        OnOwnThread(Sub()
+            Dim p As New GrandParentGiftingSolutionConservative
+            Dim f = Host(p, 40)
+            Try
+                Dim pdf = EbiPdf(p)
+                Assert.NotNull(pdf)
+                Assert.True(pdf.Length > 1000)
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+    <Fact>
+    Public Sub ForeverLife_EbiWritesOneRowPerPolicyYear()
+        OnOwnThread(Sub()
+            Dim p As New ForeverLife
+            Dim f = Host(p, 30)
+            Try
+                ValidAndEbi(p)
+                ' Sum assured 225000 for 15 years at 30: FEL_PremiumRatesBase gives 62.13 per 1000,
+                ' less the volume discount of 1 per 1000 from 2 lakh, so 61.13 x 225 = 13754.25.
+                Assert.Equal(15, CInt(DbScalar("select count(*) from FEL")))
+                Assert.Equal(13754.25, CDbl(DbScalar("select c2 from FEL where c1='1'")), 2)
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ForeverLife_RefusesAgeAboveMaximum()
+        OnOwnThread(Sub()
+            Dim p As New ForeverLife
+            Dim f = Host(p, 61)
+            Try
+                Assert.Contains("Forever Life RP|Invalid Age", Refused(p))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+    <Fact>
+    Public Sub HealthProtector_PremiumAndBenefitsForTheAge()
+        OnOwnThread(Sub()
+            Dim p As New HealthProtector
+            Dim f = Host(p, 30)
+            Try
+                Using mc As New MessageCatcher
+                    Assert.True(p.ValidateInputData())
+                    Assert.Empty(mc.Seen)
+                End Using
+                ' Option I is a fixed 13350 a year; the benefits are the age-30 row of HPRates.
+                Assert.Equal("13350", Ctl(p, "txtAnnualPremium").Text)
+                Assert.Equal("6500", Ctl(p, "txtHealthReimburse").Text)
+                Assert.Equal("120000", Ctl(p, "txtHolderIBR").Text)
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+    ' The insta-quote steps of Product.QPE without its report: the Sample.xml set filled by
+    ' WriteApplicantData/WriteProductData, then InsertApplicantData("QPE").
+    Private Shared Sub InstaQuote(p As Product)
+        DbScalar("delete from QPE_LA_CUSTOMER_DETAILS")
+        DbScalar("delete from QPE_LA_PRODUCT_DETAILS")
+        Using mc As New MessageCatcher
+            ' The login section (application number not yet given, proofs), as frmProduct passes it on.
+            p.AppNo = ""
+            p.AddressPhotoProof = "Aadhaar Card"
+            p.IdentityProof = "Aadhaar Card"
+            p.IncomeProof = "Bank Statement - 6 Months"
+            Assert.True(p.ValidateInputData())
+            p.GenerateQPE(True)
+            p.InsertApplicantData("QPE", 1)
+            Assert.Empty(mc.Seen)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FamilyIncomeSolutionAggressive_InstaQuoteSavesApplicantAndProduct()
+        OnOwnThread(Sub()
+            Dim p As New FamilyIncomeSolutionAggressive
+            Dim f = Host(p, 40)
+            Try
+                Enter(p, "txtFRDGrowth", "100")
+                InstaQuote(p)
+                Assert.Equal("Test", CStr(DbScalar("select FIRST_NAME from QPE_LA_CUSTOMER_DETAILS")))
+                Assert.Equal(CDbl(Ctl(p, "txtModalPremium").Text), CDbl(DbScalar("select MODALPREMIUM from QPE_LA_PRODUCT_DETAILS where PROD_SEQUENCE=1")))
+                Assert.Equal(1.0, CDbl(DbScalar("select MAXIMISER from QPE_LA_PRODUCT_DETAILS")))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GuaranteedWealthProtector_InstaQuoteSavesApplicantAndProduct()
+        OnOwnThread(Sub()
+            Dim p As New GuaranteedWealthProtector
+            Dim f = Host(p, 30)
+            Try
+                InstaQuote(p)
+                Assert.Equal("Test", CStr(DbScalar("select FIRST_NAME from QPE_LA_CUSTOMER_DETAILS")))
+                Assert.Equal(48000.0, CDbl(DbScalar("select MODALPREMIUM from QPE_LA_PRODUCT_DETAILS where PROD_SEQUENCE=1")))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+    ' Print quotation and save, as frmProduct does it for an application number: the Sample.xml set
+    ' goes through the rules-engine stand-in (Run.bat in the program folder), InsertApplicantData
+    ' ("PQS") saves the rows, and a fresh screen loads them back by the application number the
+    ' engine gave. Returns that fresh screen.
+    Private Shared Function SaveAndReload(p As Product, fresh As Product, age As Integer) As Product
+        Using mc As New MessageCatcher
+            p.AppNo = "12345678"
+            p.MicrCode = "400002003"
+            p.PinCode = "400001"
+            p.TotalFPD = "50000"
+            p.AddressPhotoProof = "Aadhaar Card"
+            p.IdentityProof = "Aadhaar Card"
+            p.IncomeProof = "Bank Statement - 6 Months"
+            Assert.True(p.ValidateInputData())
+            p.GenerateQPE(False)
+            p.InsertApplicantData("PQS", 1)
+            Assert.Empty(mc.Seen)
+        End Using
+        Dim appNumber As String = CStr(DbScalar("select APPLICATION_NUMBER from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='12345678' and PROD_SEQUENCE=1"))
+        Assert.False(String.IsNullOrEmpty(appNumber))
+        Assert.Equal("Test", CStr(DbScalar("select FIRST_NAME from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='12345678'")))
+        Dim f = Host(fresh, age)
+        Using New MessageCatcher
+            fresh.LoadDataonProduct(appNumber)
+        End Using
+        Return fresh
+    End Function
+
+    <Fact>
+    Public Sub FamilyIncomeSolutionAggressive_SavedApplicationLoadsBack()
+        OnOwnThread(Sub()
+            Dim p As New FamilyIncomeSolutionAggressive
+            Dim f = Host(p, 40)
+            Try
+                Enter(p, "txtFRDGrowth", "100")
+                Dim again = SaveAndReload(p, New FamilyIncomeSolutionAggressive, 40)
+                Assert.Equal("12345678", CStr(again.AppNo))
+                Assert.Equal("400002003", CStr(again.MicrCode))
+                Assert.Equal("400001", CStr(again.PinCode))
+                Assert.Equal("50000", CStr(again.TotalFPD))
+                Assert.Equal("Aadhaar Card", CType(Ctl(again, "cmbLAAddressProof"), ComboBox).Text)
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+    <Fact>
+    Public Sub HospitalCareII_SavedApplicationLoadsBack()
+        OnOwnThread(Sub()
+            Dim p As New HospitalCareII
+            Dim f = Host(p, 30)
+            Try
+                Dim again = SaveAndReload(p, New HospitalCareII, 30)
+                Assert.Equal("400002003", CStr(again.MicrCode))
+                Assert.Equal("400001", CStr(again.PinCode))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+
+
+    <Fact>
+    Public Sub GIncomePlan_SavedApplicationLoadsBack()
+        OnOwnThread(Sub()
+            Dim p As New GIncomePlan
+            Dim f = Host(p, 30)
+            Try
+                Dim again = SaveAndReload(p, New GIncomePlan, 30)
+                Assert.Equal("400002003", CStr(again.MicrCode))
+                Assert.Equal("400001", CStr(again.PinCode))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
     End Sub
 End Class

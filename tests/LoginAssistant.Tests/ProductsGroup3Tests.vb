@@ -4,6 +4,27 @@ Imports LAProducts
 ' hosts it (the form's late-bound calls answered by HostStub), then given the proposer's details;
 ' message boxes are caught and closed so a refused input can be checked by its text.
 Public Class ProductsGroup3Tests
+    Implements IDisposable
+
+    ' Errors inside event handlers are kept (unhandled, they would end the run's message loop).
+    Private Shared ReadOnly HandlerErrors As New List(Of Exception)
+    Shared Sub New()
+        AddHandler Application.ThreadException, Sub(sender, e) HandlerErrors.Add(e.Exception)
+    End Sub
+
+    ' Windows a test leaves open are closed, and the parameter readers it let go give back their
+    ' file numbers (binary.dat is opened by every EBIParameters).
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f In Application.OpenForms.Cast(Of Form)().ToList()
+            Try
+                f.Close()
+            Catch ex As Exception
+                f.Dispose()
+            End Try
+        Next
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+    End Sub
 
     ' Stands in for frmProduct where a product calls back into it (late bound).
     Public Class HostStub
@@ -51,6 +72,10 @@ Public Class ProductsGroup3Tests
         Dim f As New Form
         CallByName(p, "objFrmProduct", CallType.Let, New HostStub)
         Using New MessageCatcher
+            ' What an earlier screen left in the shared login details and base payment mode is
+            ' cleared, as frmProduct's closing does.
+            p.ClearLADetails()
+            Product.BaseProdPaymentMode = ""
             p.LoadEXE = False
             f.Controls.Add(p)
             f.Show()
@@ -74,7 +99,7 @@ Public Class ProductsGroup3Tests
     End Function
 
     Private Shared Function DbScalar(sql As String) As Object
-        Return New DBSQL().ExecuteSQLQuery(sql, DBSQL.ReturnType.Scaler)
+        Return New LAProducts.DBSQL().ExecuteSQLQuery(sql, LAProducts.DBSQL.ReturnType.Scaler)
     End Function
 
     ' Runs a check with message boxes caught; returns what was shown.
@@ -376,11 +401,14 @@ Public Class ProductsGroup3Tests
     End Sub
 
     <Fact>
-    Public Sub InstallmentBasedSolution_RefusesMissingFundAllocation()
-        Dim p As New InstallmentBasedSolution
+    Public Sub InstallmentBasedSolution_FundAllocationAndIllustration()
+        Dim p As New InstallmentBasedSolution With {.Name = "InstallmentBasedSolution"}
         Dim f = Host(p, 30)
         Try
             Refused(p, "Please enter Fund Allocation")
+            ' All of the premium to the multi-cap balanced fund.
+            Ctl(p, "txtFRDBalance").Text = "100"
+            Assert.True(PdfWritten(p))
         Finally
             f.Dispose()
         End Try
@@ -489,7 +517,7 @@ Public Class ProductsGroup3Tests
         Dim f = Host(p, 30)
         Try
             ' ExecuteNonSql runs every statement but the array's last slot.
-            Call New DBSQL().ExecuteNonSql(New String() {"Delete from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = 'MA90000002'", _
+            Call New LAProducts.DBSQL().ExecuteNonSql(New String() {"Delete from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = 'MA90000002'", _
                 "insert into PQS_LA_PRODUCT_DETAILS (APPLICATION_FORM_NO, APPLICATION_NUMBER, PROD_SEQUENCE, PROD_NAME, MODEOFPAYMENT, BASEPLANSUMASSURED, PRODUCTTERM, POLICY_COMMENCE_DATE, MA_SPOUSE, MA_SPOUSENAME, MA_CHILD1, MA_CHILD1NAME, MA_CHILD1GENDER, MA_CHILD1DOB, MA_CHILD2, MA_CHILD3, MA_GOLDSILVER, MA_ZONE, ADDRESS_PROOF, IDENTITY_PROOF, INCOME_PROOF, MICR_CODE, PIN_CODE, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD, EBI_PROOF, HT_WT, NOM_AP, PAN, ECSCITY_UI) " & _
                 "values ('90000002', 'MA90000002', 1, 'MediAssure', 'Yearly', 500000, 3, '2026-12-01', 0, 'Test Person', 1, 'Kid', 'Female', '2019-05-12', 0, 0, 'Classic', 'False', '', '', '', '123456789', '400001', 0, '', 'Submitted', 'Not Submitted', 'Not Submitted', 'PAN', '')", ""})
             p.LoadDataonProduct("MA90000002")
@@ -516,5 +544,68 @@ Public Class ProductsGroup3Tests
         Finally
             f.Dispose()
         End Try
+    End Sub
+    ' frmProduct as FrmMain's product or combo pick opens it (the expiry check keeps FrmMain's lists
+    ' closed, so the test starts where its handlers do), with its own sample proposer.
+    Private Shared Function OpenInFrmProduct(productName As String, prodType As String) As Global.LoginAssistant.frmProduct
+        ' The shared state the screens keep (login details, base payment mode, load flag) starts
+        ' as a fresh program has it.
+        Using fresh As New iAssure
+            fresh.ClearLADetails()
+            fresh.LoadEXE = False
+            fresh.ServiceTaxNotApplicable = False
+            fresh.DistanceMarket = False
+        End Using
+        Product.BaseProdPaymentMode = ""
+        Dim frm As New Global.LoginAssistant.frmProduct()
+        frm.Tag = "New"
+        frm.ProdType = prodType
+        frm.LoadProduct(productName, 1, True, "")
+        frm.SetDefault()
+        frm.Show()
+        Application.DoEvents()
+        Return frm
+    End Function
+
+    ' Every product of the group, picked by its name in the Product table, opens in frmProduct:
+    ' getObject hands out the screen that sits on the form under that name, with its lists
+    ' filled. (Its checks, premium and illustration are the tests above, on the screen alone.)
+    <Theory>
+    <InlineData("iAssure Single Premium", "products")>
+    <InlineData("iCare II", "products")>
+    <InlineData("Immediate Annuity", "products")>
+    <InlineData("Income Plan", "products")>
+    <InlineData("iProtect", "products")>
+    <InlineData("LifeGuard", "products")>
+    <InlineData("LifeLink Pension SP", "products")>
+    <InlineData("LifeLink Super Pension", "products")>
+    <InlineData("LifeLink Wealth SP", "products")>
+    <InlineData("Life Stage Assure", "products")>
+    <InlineData("Life Stage Pension", "products")>
+    <InlineData("LifeStage WealthII", "products")>
+    <InlineData("Life Time Premier", "products")>
+    <InlineData("LoanProtect", "products")>
+    <InlineData("MediAssure", "products")>
+    <InlineData("Income Forever Solution", "combo")>
+    <InlineData("Installment Based Savings Solution", "combo")>
+    <InlineData("Money Back Solution", "combo")>
+    <InlineData("Systematic Income Solution", "combo")>
+    Public Sub OpensFromFrmProduct(productName As String, prodType As String)
+        Using New MessageCatcher
+            Dim frm = OpenInFrmProduct(productName, prodType)
+            Try
+                Dim p = CType(frm.getObject(productName, "", ""), Product)
+                Assert.NotNull(p)
+                Assert.Same(p, frm.Controls(productName))
+                Assert.True(p.Visible)
+                Dim lists = p.Controls.Find("cmbLAAddressProof", True)
+                Assert.True(lists.Length = 0 OrElse CType(lists(0), ComboBox).Items.Count > 0)
+            Finally
+                ' Let go without FrmMain's closing round (the test opened no FrmMain); the shared
+                ' login details are cleared as that round does.
+                CType(frm.getObject(productName, "", ""), Product).ClearLADetails()
+                frm.Dispose()
+            End Try
+        End Using
     End Sub
 End Class

@@ -10,6 +10,29 @@ Imports LoginAssistant
 <Collection("Program")>
 Public Class ProductsGroup4Tests
 
+    ' Message boxes can open while a screen loads, so one catcher runs for the whole test.
+    <ThreadStatic> Private Shared boxes As MessageBoxes
+
+    ' Each test runs on a thread of its own: every New EBIParameters keeps a VB file number of its
+    ' thread open (at most 255 a thread), so one thread for all tests would run out.
+    Private Shared Sub OnOwnThread(body As Action)
+        Dim failure As Exception = Nothing
+        Dim th As New Threading.Thread(Sub()
+                                           boxes = New MessageBoxes
+                                           Try
+                                               body()
+                                           Catch ex As Exception
+                                               failure = ex
+                                           Finally
+                                               boxes.Dispose()
+                                           End Try
+                                       End Sub)
+        th.SetApartmentState(Threading.ApartmentState.STA)
+        th.Start()
+        th.Join()
+        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
+    End Sub
+
     Private Class MessageBoxes
         Implements IDisposable
         Public ReadOnly Texts As New List(Of String)
@@ -37,8 +60,15 @@ Public Class ProductsGroup4Tests
     Private Shared ReadOnly Combos As String() = {"Retirement Income Solution II", "Retirement Income Solution III", "Retirement Income Solution IV", _
         "Retirement Benefit Solution", "Shubh Vivah Solution", "Premium Guarantee Retirement Solution"}
 
+    <ThreadStatic> Private Shared main As FrmMain
+
+    ' FrmMain as submod.Main opens it, then frmProduct as its product pick does.
     Private Shared Function Open(productName As String, age As Integer, Optional prodType As String = Nothing) As frmProduct
+        main = New FrmMain()
+        main.Show()
+        Application.DoEvents()
         Dim frm As New frmProduct()
+        frm.objfMain = main
         frm.Tag = "New"
         frm.ProdType = If(prodType, If(Combos.Contains(productName), "combo", "products"))
         frm.LoadProduct(productName, 1, True, "")
@@ -52,6 +82,14 @@ Public Class ProductsGroup4Tests
         Application.DoEvents()
         Return frm
     End Function
+
+    ' Closing frmProduct resets the Product table and the shared login details, as the user's close does.
+    Private Shared Sub Shut(frm As frmProduct)
+        frm.Close()
+        frm.Dispose()
+        main.Close()
+        main.Dispose()
+    End Sub
 
     Private Shared Function Prod(frm As frmProduct, productName As String) As Product
         Return CType(frm.getObject(productName, "", ""), Product)
@@ -70,32 +108,23 @@ Public Class ProductsGroup4Tests
         Return IO.Directory.GetFiles(root, "*.pdf", IO.SearchOption.AllDirectories)
     End Function
 
-    ' Validates (no message expected) and generates the illustration.
-    Private Shared Sub ValidAndEbi(p As Product)
-        Using boxes As New MessageBoxes
-            Assert.True(p.ValidateInputData(), String.Join(" | ", boxes.Texts))
-            Try
-                p.EBI_Generate()
-            Catch ex As ComponentModel.Win32Exception
-                ' No PDF viewer on this machine.
-            End Try
-            Application.DoEvents()
-            Assert.DoesNotContain(boxes.Texts, Function(t) t.Contains("SQLite") Or t.Contains("Exception"))
-        End Using
+    ' Validates (no message expected), then presses the screen's Generate EBI button, which
+    ' validates again and writes the illustration.
+    Private Sub ValidAndEbi(p As Product)
+        boxes.Texts.Clear()
+        Assert.True(p.ValidateInputData(), String.Join(" | ", boxes.Texts))
+        Try
+            Ctl(Of Button)(p, "btnGenerateEBI").PerformClick()
+        Catch ex As ComponentModel.Win32Exception
+            ' No PDF viewer on this machine.
+        End Try
+        Application.DoEvents()
+        Assert.DoesNotContain(boxes.Texts, Function(t) t.Contains("SQLite") Or t.Contains("Exception"))
     End Sub
 
-    ' Products that write their illustration rows to a table of their own.
-    <Theory>
-    <InlineData("PinnacleII", 40, "PINAII", 20, "")>
-    <InlineData("Pinnacle Super", 40, "PINSUP", 20, "txtFRDBalance")>
-    <InlineData("Premier Wealth", 30, "PW", 40, "")>
-    <InlineData("PureProtect", 40, "PP", 39, "")>
-    <InlineData("Save N Protect Mass", 36, "SNPM", 10, "")>
-    <InlineData("Savings Suraksha", 36, "SS", 10, "")>
-    <InlineData("Shubh Retirement", 36, "SR", 20, "")>
-    <InlineData("Shubh Retirement SP", 36, "SRSP", 20, "")>
-    <InlineData("Shubh Retirement SP1", 36, "SRSP", 20, "")>
-    Public Sub Product_ValidInputWritesIllustrationRows(name As String, age As Integer, table As String, rows As Integer, fundBox As String)
+    ' Products that write their illustration rows to a table of their own (two rows a year where
+    ' the product shows two growth scenarios).
+    Private Sub IllustrationRows(name As String, age As Integer, table As String, rows As Integer, Optional fundBox As String = "")
         Dim frm = Open(name, age)
         Try
             Dim p = Prod(frm, name)
@@ -103,114 +132,234 @@ Public Class ProductsGroup4Tests
             ValidAndEbi(p)
             Assert.Equal(rows, CInt(Scalar("select count(*) from " & table)))
         Finally
-            frm.Dispose()
+            Shut(frm)
         End Try
     End Sub
 
     <Fact>
-    Public Sub SaveNProtect_PremiumFromSumAssuredAndIllustration()
-        Dim frm = Open("Save N Protect", 36)
-        Try
-            Dim p = Prod(frm, "Save N Protect")
-            Ctl(Of TextBox)(p, "txtPODSumAssured").Text = "500000"
-            ValidAndEbi(p)
-            Assert.Equal(10, CInt(Scalar("select count(*) from SNP")))
-        Finally
-            frm.Dispose()
-        End Try
+    Public Sub PinnacleII_ValidInputWritesIllustration()
+        OnOwnThread(Sub()
+            IllustrationRows("PinnacleII", 40, "PINAII", 20)
+        End Sub)
     End Sub
 
-    ' Combos and products that write a PDF.
-    <Theory>
-    <InlineData("Retirement Income Solution II", "")>
-    <InlineData("Retirement Income Solution III", "")>
-    <InlineData("Retirement Income Solution IV", "")>
-    <InlineData("Retirement Benefit Solution", "txtFRDBalance")>
-    <InlineData("Premium Guarantee Retirement Solution", "")>
-    <InlineData("Shubh Vivah Solution", "txtChildName")>
-    Public Sub Combo_ValidInputWritesPdf(name As String, box As String)
+    <Fact>
+    Public Sub PinnacleSuper_ValidInputWritesIllustration()
+        OnOwnThread(Sub()
+            IllustrationRows("Pinnacle Super", 40, "PINSUP", 20, "txtFRDBalance")
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PremierWealth_ValidInputWritesIllustration()
+        OnOwnThread(Sub()
+            IllustrationRows("Premier Wealth", 30, "PW", 40)
+        End Sub)
+    End Sub
+
+    ' One PP row per year of the term chosen on the screen.
+    <Fact>
+    Public Sub PureProtect_ValidInputWritesIllustration()
+        OnOwnThread(Sub()
+            Dim frm = Open("PureProtect", 36)
+            Try
+                Dim p = Prod(frm, "PureProtect")
+                ValidAndEbi(p)
+                Assert.Equal(CInt(Ctl(Of ComboBox)(p, "cmbPODTermofIllustration").Text), CInt(Scalar("select count(*) from PP")))
+            Finally
+                Shut(frm)
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SaveNProtectMass_ValidInputWritesIllustration()
+        OnOwnThread(Sub()
+            IllustrationRows("Save N Protect Mass", 36, "SNPM", 10)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SavingSuraksha_ValidInputWritesIllustration()
+        OnOwnThread(Sub()
+            IllustrationRows("Savings Suraksha", 36, "SS", 10)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ShubhRetirement_ValidInputWritesIllustration()
+        OnOwnThread(Sub()
+            IllustrationRows("Shubh Retirement", 36, "SR", 20)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ShubhRetirementSP_ValidInputWritesIllustration()
+        OnOwnThread(Sub()
+            IllustrationRows("Shubh Retirement SP", 36, "SRSP", 20)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ShubhRetirementSP1_ValidInputWritesIllustration()
+        OnOwnThread(Sub()
+            IllustrationRows("Shubh Retirement SP1", 36, "SRSP", 20)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SaveNProtect_PremiumFromSumAssuredAndIllustration()
+        OnOwnThread(Sub()
+            Dim frm = Open("Save N Protect", 36)
+            Try
+                Dim p = Prod(frm, "Save N Protect")
+                Ctl(Of TextBox)(p, "txtPODSumAssured").Text = "500000"
+                ValidAndEbi(p)
+                Assert.Equal(10, CInt(Scalar("select count(*) from SNP")))
+            Finally
+                Shut(frm)
+            End Try
+        End Sub)
+    End Sub
+
+    ' Combos that write their illustration as a PDF.
+    Private Sub IllustrationPdf(name As String, Optional box As String = "")
         Dim frm = Open(name, 36)
         Try
             Dim p = Prod(frm, name)
             If box = "txtFRDBalance" Then Ctl(Of TextBox)(p, box).Text = "100"
             If box = "txtChildName" Then Ctl(Of TextBox)(p, box).Text = "Asha"
-            Dim before = Pdfs()
+            Dim started = Date.Now.AddSeconds(-1)
             ValidAndEbi(p)
-            Assert.NotEmpty(Pdfs().Except(before).Union(Pdfs().Where(Function(f) f.EndsWith("Crorpati.pdf") And IO.File.GetLastWriteTime(f) > Date.Now.AddMinutes(-1))))
+            Assert.Contains(Pdfs(), Function(f) IO.File.GetLastWriteTime(f) >= started)
         Finally
-            frm.Dispose()
+            Shut(frm)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub RetirmentSolutionII_ValidInputWritesPdf()
+        OnOwnThread(Sub()
+            IllustrationPdf("Retirement Income Solution II")
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RetirementIncomeSolutionIII_ValidInputWritesPdf()
+        OnOwnThread(Sub()
+            IllustrationPdf("Retirement Income Solution III")
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RetirementIncomeSolutionIV_ValidInputWritesPdf()
+        OnOwnThread(Sub()
+            IllustrationPdf("Retirement Income Solution IV")
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RetirementBenefit_ValidInputWritesPdf()
+        OnOwnThread(Sub()
+            IllustrationPdf("Retirement Benefit Solution", "txtFRDBalance")
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ShubhRetirementSolution_ValidInputWritesPdf()
+        OnOwnThread(Sub()
+            IllustrationPdf("Premium Guarantee Retirement Solution")
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ShubhVivahSolution_ValidInputWritesPdf()
+        OnOwnThread(Sub()
+            IllustrationPdf("Shubh Vivah Solution", "txtChildName")
+        End Sub)
     End Sub
 
     ' Protect Plus lacks the btnGenerateQPE that frmProduct's load hides for products of the
     ' product list, so it is opened the way frmProduct opens the combos.
     <Fact>
     Public Sub ProtectPlus_ValidInputBuildsIllustration()
-        Dim frm = Open("Protect Plus", 36, "combo")
-        Try
-            Dim p = Prod(frm, "Protect Plus")
-            Using boxes As New MessageBoxes
+        OnOwnThread(Sub()
+            Dim frm = Open("Protect Plus", 36, "combo")
+            Try
+                Dim p = Prod(frm, "Protect Plus")
+                boxes.Texts.Clear()
                 Assert.True(p.ValidateInputData(), String.Join(" | ", boxes.Texts))
-                p.EBI_Generate()
+                Ctl(Of Button)(p, "btnGenerateEBI").PerformClick()
                 Application.DoEvents()
                 Assert.DoesNotContain(boxes.Texts, Function(t) t.Contains("SQLite"))
-            End Using
-        Finally
-            frm.Dispose()
-        End Try
+            Finally
+                Shut(frm)
+            End Try
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub ShubhLife_ValidInputWritesIllustration()
-        Dim frm = Open("Shubh Life", 36)
-        Try
-            ValidAndEbi(Prod(frm, "Shubh Life"))
-            Assert.True(CInt(Scalar("select count(*) from ELII")) > 0)
-        Finally
-            frm.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim frm = Open("Shubh Life", 36)
+            Try
+                ValidAndEbi(Prod(frm, "Shubh Life"))
+                Assert.True(CInt(Scalar("select count(*) from ELII")) > 0)
+            Finally
+                Shut(frm)
+            End Try
+        End Sub)
     End Sub
 
     ' ---- validation branches: the product's own message refuses the input ----
 
-    Private Shared Sub Refused(name As String, age As Integer, expected As String, Optional setUp As Action(Of Product) = Nothing)
+    Private Sub Refused(name As String, age As Integer, expected As String, Optional setUp As Action(Of Product) = Nothing)
         Dim frm = Open(name, age)
         Try
             Dim p = Prod(frm, name)
             If setUp IsNot Nothing Then setUp(p)
-            Using boxes As New MessageBoxes
-                Assert.False(p.ValidateInputData())
-                Application.DoEvents()
-                Assert.Contains(boxes.Texts, Function(t) t.Contains(expected))
-            End Using
+            boxes.Texts.Clear()
+            Assert.False(p.ValidateInputData())
+            Application.DoEvents()
+            Assert.Contains(boxes.Texts, Function(t) t.Contains(expected))
         Finally
-            frm.Dispose()
+            Shut(frm)
         End Try
     End Sub
 
     <Fact>
     Public Sub ShubhRetirement_RefusesAgeBelow35()
-        Refused("Shubh Retirement", 30, "Minimum Age is 35")
+        OnOwnThread(Sub()
+            Refused("Shubh Retirement", 30, "Minimum Age is 35")
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub PinnacleII_RefusesSumAssuredBelowTenTimesPremiumUnder45()
-        Refused("PinnacleII", 40, "Your Sum Assured Amount cannot be less than Rs. 150000", Sub(p) Ctl(Of TextBox)(p, "txtPODSumAssured").Text = "100000")
+        OnOwnThread(Sub()
+            Refused("PinnacleII", 40, "Your Sum Assured Amount cannot be less than Rs. 150000", Sub(p) Ctl(Of TextBox)(p, "txtPODSumAssured").Text = "100000")
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub PinnacleSuper_RefusesMissingFundAllocation()
-        Refused("Pinnacle Super", 40, "Please enter Fund Allocation")
+        OnOwnThread(Sub()
+            Refused("Pinnacle Super", 40, "Please enter Fund Allocation")
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub SaveNProtect_RefusesPremiumBelowMinimum()
-        Refused("Save N Protect", 36, "Minimum Annual Premium Should be Rs.12000", Sub(p) Ctl(Of TextBox)(p, "txtPODSumAssured").Text = "100000")
+        OnOwnThread(Sub()
+            Refused("Save N Protect", 36, "Minimum Annual Premium Should be Rs.12000", Sub(p) Ctl(Of TextBox)(p, "txtPODSumAssured").Text = "100000")
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub ShubhVivah_RefusesMissingChildName()
-        Refused("Shubh Vivah Solution", 36, "Please Enter Child Name")
+        OnOwnThread(Sub()
+            Refused("Shubh Vivah Solution", 36, "Please Enter Child Name")
+        End Sub)
     End Sub
 
     ' ---- calculation rules ----
@@ -219,27 +368,27 @@ Public Class ProductsGroup4Tests
     ' Marriage_ratio for the term (20 years: column 3) and the parent's age band (36-40: band 4).
     <Fact>
     Public Sub ShubhVivah_CostOfMarriagePremiumIsAmountOverRatio()
-        Dim frm = Open("Shubh Vivah Solution", 36)
-        Try
-            Dim p = Prod(frm, "Shubh Vivah Solution")
-            Ctl(Of RadioButton)(p, "chkCostOfMarriage").Checked = True
-            Application.DoEvents()
-            Dim amount = CDbl(Ctl(Of ComboBox)(p, "cmbAmountRequired").Text)
-            Dim ratio = New EBIParameters().getValueLookUp("Marriage_ratio", 3, 4)
-            Assert.True(ratio > 0)
-            Assert.Equal(Math.Round(amount / ratio, 0).ToString(), Ctl(Of TextBox)(p, "txtPremiumAmount").Text)
-        Finally
-            frm.Dispose()
-        End Try
+        OnOwnThread(Sub()
+            Dim frm = Open("Shubh Vivah Solution", 36)
+            Try
+                Dim p = Prod(frm, "Shubh Vivah Solution")
+                Ctl(Of RadioButton)(p, "chkCostOfMarriage").Checked = True
+                Application.DoEvents()
+                Dim amount = CDbl(Ctl(Of ComboBox)(p, "cmbAmountRequired").Text)
+                Dim ratio = New EBIParameters().getValueLookUp("Marriage_ratio", 3, 4)
+                Assert.True(ratio > 0)
+                Assert.Equal(Math.Round(amount / ratio, 0).ToString(), Ctl(Of TextBox)(p, "txtPremiumAmount").Text)
+            Finally
+                Shut(frm)
+            End Try
+        End Sub)
     End Sub
 
     ' ---- save and load through the PQS tables ----
 
-    <Theory>
-    <InlineData("Retirement Income Solution II")>
-    <InlineData("Shubh Retirement")>
-    <InlineData("Retirement Income Solution IV")>
-    Public Sub InsertApplicantData_RoundTripsThroughPqsTables(name As String)
+    ' The product row and the applicant written by InsertApplicantData come back through
+    ' LoadDataonProduct (pin code and payment mode).
+    Private Sub RoundTrip(name As String)
         Dim frm = Open(name, 36)
         Try
             Dim p = Prod(frm, name)
@@ -254,7 +403,68 @@ Public Class ProductsGroup4Tests
             Assert.Equal("400001", p.PinCode)
             Assert.Equal(mode, Ctl(Of ComboBox)(p, "cmbPODPaymentMode").Text)
         Finally
-            frm.Dispose()
+            Shut(frm)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub RetirmentSolutionII_SavesAndLoadsThroughPqsTables()
+        OnOwnThread(Sub()
+            RoundTrip("Retirement Income Solution II")
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ShubhRetirement_SavesAndLoadsThroughPqsTables()
+        OnOwnThread(Sub()
+            RoundTrip("Shubh Retirement")
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RetirementIncomeSolutionIV_SavesAndLoadsThroughPqsTables()
+        OnOwnThread(Sub()
+            RoundTrip("Retirement Income Solution IV")
+        End Sub)
+    End Sub
+    ' The top-up button opens frmTopUpNew (modal) with each year list holding years 1 to the term.
+    Private Sub TopUpOpensWithTermYears(name As String, button As String, termBox As String)
+        Dim frm = Open(name, 36)
+        Try
+            Dim p = Prod(frm, name)
+            Dim term = CInt(p.Controls.Find(termBox, True)(0).Text)
+            Dim counts As New List(Of Integer)
+            Dim watch As New Timer With {.Interval = 50}
+            AddHandler watch.Tick, Sub()
+                                       For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                           If TypeOf f Is frmTopUpNew Then
+                                               watch.Stop()
+                                               counts.Add(CType(f, frmTopUpNew).GetRequiredTopUp_YearCombo(1).Items.Count)
+                                               counts.Add(CType(f, frmTopUpNew).GetRequiredTopUp_YearCombo(10).Items.Count)
+                                               f.Close()
+                                           End If
+                                       Next
+                                   End Sub
+            watch.Start()
+            Ctl(Of Button)(p, button).PerformClick()
+            watch.Dispose()
+            Assert.Equal({term, term}, counts.ToArray())
+        Finally
+            Shut(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PremierWealth_TopUpScreenOpensWithTermYears()
+        OnOwnThread(Sub()
+            TopUpOpensWithTermYears("Premier Wealth", "btnTopUp", "cmbPODTermofIllustration")
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PinnacleSuper_TopUpScreenOpensWithTermYears()
+        OnOwnThread(Sub()
+            TopUpOpensWithTermYears("Pinnacle Super", "btntopup", "txtPODTerm")
+        End Sub)
     End Sub
 End Class

@@ -41,26 +41,40 @@ Public Class ProgramTests
         End Sub
     End Class
 
-    ' Every test runs with the closer on; Boxes.Texts holds what the program said.
-    Private ReadOnly Boxes As New MessageBoxes()
-
     Public Sub New()
         Errors.Clear()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        ' A failed test may leave windows open; they would stand in the next test's way.
-        For Each f In Application.OpenForms.Cast(Of Form)().OrderBy(Function(x) If(TypeOf x Is FrmMain, 1, 0)).ToList()
-            Try
-                f.Close()
-            Catch ex As Exception
-                f.Dispose()
-            End Try
-        Next
-        Boxes.Dispose()
-        ' Parameter readers let go by the windows give back their file numbers.
-        GC.Collect()
-        GC.WaitForPendingFinalizers()
+    End Sub
+
+    ' Each test runs on an STA thread of its own, with its windows, its message-box closer and its
+    ' own VB file numbers (binary.dat is opened through them, and they belong to a thread).
+    Private Shared Sub OnOwnThread(body As Action(Of MessageBoxes))
+        Dim failure As Exception = Nothing
+        Dim worker As New Threading.Thread(
+            Sub()
+                Dim boxes As New MessageBoxes()
+                Try
+                    body(boxes)
+                Catch ex As Exception
+                    failure = ex
+                Finally
+                    ' A failed test may leave windows open; FrmMain goes last.
+                    For Each f In Application.OpenForms.Cast(Of Form)().OrderBy(Function(x) If(TypeOf x Is FrmMain, 1, 0)).ToList()
+                        Try
+                            f.Close()
+                        Catch ex As Exception
+                            f.Dispose()
+                        End Try
+                    Next
+                    boxes.Dispose()
+                End Try
+            End Sub)
+        worker.SetApartmentState(Threading.ApartmentState.STA)
+        worker.Start()
+        worker.Join()
+        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
     End Sub
 
     ' Errors inside event handlers would open Mono's error dialog; they are kept for the asserts.
@@ -83,6 +97,16 @@ Public Class ProgramTests
 
     Private Shared Function Scalar(sql As String) As Object
         Return New LAProducts.DBSQL().ExecuteSQLQuery(sql, LAProducts.DBSQL.ReturnType.Scaler)
+    End Function
+
+    ' The window of that kind the program opened since 'before' was taken (other tests' windows may
+    ' still be about).
+    Private Shared Function NewWindow(Of T As Form)(before As List(Of Form)) As T
+        Return Application.OpenForms.OfType(Of T)().Where(Function(f) Not before.Contains(f)).SingleOrDefault()
+    End Function
+
+    Private Shared Function Forms() As List(Of Form)
+        Return Application.OpenForms.Cast(Of Form)().ToList()
     End Function
 
     ' FrmMain as submod.Main opens it: its load fills the lists and resets the Product table.
@@ -108,106 +132,116 @@ Public Class ProgramTests
 
     <Fact>
     Public Sub FrmMainLoad_ShowsDatesExpiryAndFillsBothListsFromProductTable()
-        Dim main = OpenMain()
-        Try
-            Assert.Contains("Version will expire on " & New Date(2015, 12, 31).ToLongDateString(), main.Text)
-            Assert.Contains("Release Date - " & New Date(2015, 6, 10).ToLongDateString(), main.Text)
-            Assert.Equal("Current Version of Login Assistant has Expired.Please download a latest version.", Ctl(Of Label)(main, "lblExpiry").Text)
-            Dim products = Ctl(Of ComboBox)(main, "cmbProduct")
-            Dim combos = Ctl(Of ComboBox)(main, "cmbCombo")
-            Assert.False(products.Enabled)
-            Assert.False(Ctl(Of TextBox)(main, "txtApplicationNumber").Enabled)
-            Assert.Equal("*****Select Product ********", products.Items(0))
-            Assert.Contains("OBTERO Pru Cash Bak", products.Items.Cast(Of Object).Select(Function(o) CStr(o)))
-            Assert.Contains("**** Traditional Product ****", products.Items.Cast(Of Object).Select(Function(o) CStr(o)))
-            Assert.Equal(CInt(Scalar("select count(*) from Product where Products=True and ShowOrder < 3000")), products.Items.Count)
-            Assert.Equal(CInt(Scalar("select count(*) from Product where Products=True and ShowOrder >= 3000")), combos.Items.Count)
-            Assert.Contains("OBTERO Prudential Retirement Income Solution", combos.Items.Cast(Of Object).Select(Function(o) CStr(o)))
-            Assert.Equal(0, CInt(Scalar("select count(*) from Product where ProductAlreadyLoaded = True or ProductSequence <> 0")))
-        Finally
-            main.Close()
-        End Try
+        OnOwnThread(Sub(Boxes)
+            Dim main = OpenMain()
+            Try
+                Assert.Contains("Version will expire on " & New Date(2015, 12, 31).ToLongDateString(), main.Text)
+                Assert.Contains("Release Date - " & New Date(2015, 6, 10).ToLongDateString(), main.Text)
+                Assert.Equal("Current Version of Login Assistant has Expired.Please download a latest version.", Ctl(Of Label)(main, "lblExpiry").Text)
+                Dim products = Ctl(Of ComboBox)(main, "cmbProduct")
+                Dim combos = Ctl(Of ComboBox)(main, "cmbCombo")
+                Assert.False(products.Enabled)
+                Assert.False(Ctl(Of TextBox)(main, "txtApplicationNumber").Enabled)
+                Assert.Equal("*****Select Product ********", products.Items(0))
+                Assert.Contains("OBTERO Pru Cash Bak", products.Items.Cast(Of Object).Select(Function(o) CStr(o)))
+                Assert.Contains("**** Traditional Product ****", products.Items.Cast(Of Object).Select(Function(o) CStr(o)))
+                Assert.Equal(CInt(Scalar("select count(*) from Product where Products=True and ShowOrder < 3000")), products.Items.Count)
+                Assert.Equal(CInt(Scalar("select count(*) from Product where Products=True and ShowOrder >= 3000")), combos.Items.Count)
+                Assert.Contains("OBTERO Prudential Retirement Income Solution", combos.Items.Cast(Of Object).Select(Function(o) CStr(o)))
+                Assert.Equal(0, CInt(Scalar("select count(*) from Product where ProductAlreadyLoaded = True or ProductSequence <> 0")))
+            Finally
+                main.Close()
+            End Try
+                    End Sub)
     End Sub
 
     ' FrmMain's own pick handlers (the lists are disabled by the expiry check, so the pick is set
     ' from here): frmProduct opens with the picked product and FrmMain hides.
     Private Shared Function Pick(main As FrmMain, list As String, text As String) As frmProduct
         Dim combo = Ctl(Of ComboBox)(main, list)
+        Dim before = Forms()
         combo.SelectedIndex = combo.Items.IndexOf(text)
         Application.DoEvents()
-        Return Application.OpenForms.OfType(Of frmProduct)().Single()
+        Return NewWindow(Of frmProduct)(before)
     End Function
 
     <Fact>
     Public Sub ProductPick_OpensFrmProductWithThatProductAndDefaults()
-        Dim main = OpenMain()
-        Dim frm = Pick(main, "cmbProduct", "OBTERO Pru Cash Advantage")
-        Try
-            Assert.False(main.Visible)
-            Dim ca = frm.getObject("Cash Advantage", "", "")
-            Assert.IsType(Of LAProducts.CashAdvantage)(ca)
-            Assert.Same(frm, ca.Parent)
-            Assert.Equal("SAMPLE", Ctl(Of TextBox)(frm, "txtPDFirstName").Text)
-            Assert.Equal("SAMPLE", ca.FirstName)
-            Assert.True(Ctl(Of Button)(frm, "btnAddProduct").Visible)
-            Assert.Equal(1, CInt(Scalar("select ProductSequence from Product where ProductName = 'Cash Advantage' and ProductAlreadyLoaded = True")))
-            Assert.DoesNotContain("Login Assistant Unable to Load This Product", Boxes.Texts)
-            Assert.Empty(OwnErrors())
-        Finally
-            frm.Close()
-            main.Close()
-        End Try
+        OnOwnThread(Sub(Boxes)
+            Dim main = OpenMain()
+            Dim frm = Pick(main, "cmbProduct", "OBTERO Pru Cash Advantage")
+            Try
+                Assert.False(main.Visible)
+                Dim ca = frm.getObject("Cash Advantage", "", "")
+                Assert.IsType(Of LAProducts.CashAdvantage)(ca)
+                Assert.Same(frm, ca.Parent)
+                Assert.Equal("SAMPLE", Ctl(Of TextBox)(frm, "txtPDFirstName").Text)
+                Assert.Equal("SAMPLE", ca.FirstName)
+                Assert.True(Ctl(Of Button)(frm, "btnAddProduct").Visible)
+                Assert.Equal(1, CInt(Scalar("select ProductSequence from Product where ProductName = 'Cash Advantage' and ProductAlreadyLoaded = True")))
+                Assert.DoesNotContain("Login Assistant Unable to Load This Product", Boxes.Texts)
+                Assert.Empty(OwnErrors())
+            Finally
+                frm.Close()
+                main.Close()
+            End Try
+                    End Sub)
     End Sub
 
     <Fact>
     Public Sub Start_OpensFrmMainAfterTheOneInstanceAndStructureChecks()
-        Dim title As String = Nothing
-        Dim before = Application.OpenForms.Cast(Of Form)().ToList()
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms
-                                   If TypeOf f Is FrmMain AndAlso Not before.Contains(f) Then
-                                       title = f.Text
-                                       f.Close()
-                                       Exit For
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Dim others = Process.GetProcessesByName(Process.GetCurrentProcess.ProcessName).Length > 1
-        ' The program's entry point, submod.Main.
-        GetType(FrmMain).Assembly.EntryPoint.Invoke(Nothing, Nothing)
-        t.Stop()
-        If others Then
-            ' Another copy of the runner is open: the start stops at the one-instance message.
-            Assert.Contains("Another Instance of this Application is already running", Boxes.Texts)
-            Assert.Null(title)
-        Else
-            ' Structure.mdb's flag is clear, so no verifier runs and FrmMain opens.
-            Assert.StartsWith("Login Assistant (Version will expire on", title)
-            Assert.Empty(Boxes.Texts)
-        End If
-        Assert.Empty(OwnErrors())
+        OnOwnThread(Sub(Boxes)
+            Dim title As String = Nothing
+            Dim before = Application.OpenForms.Cast(Of Form)().ToList()
+            Dim t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms
+                                       If TypeOf f Is FrmMain AndAlso Not before.Contains(f) Then
+                                           title = f.Text
+                                           f.Close()
+                                           Exit For
+                                       End If
+                                   Next
+                               End Sub
+            t.Start()
+            Dim others = Process.GetProcessesByName(Process.GetCurrentProcess.ProcessName).Length > 1
+            ' The program's entry point, submod.Main.
+            GetType(FrmMain).Assembly.EntryPoint.Invoke(Nothing, Nothing)
+            t.Stop()
+            If others Then
+                ' Another copy of the runner is open: the start stops at the one-instance message.
+                Assert.Contains("Another Instance of this Application is already running", Boxes.Texts)
+                Assert.Null(title)
+            Else
+                ' Structure.mdb's flag is clear, so no verifier runs and FrmMain opens.
+                Assert.StartsWith("Login Assistant (Version will expire on", title)
+                Assert.Empty(Boxes.Texts)
+            End If
+            Assert.Empty(OwnErrors())
+                    End Sub)
     End Sub
 
     <Fact>
     Public Sub ComboPick_OpensTheSolutionWithoutAddingControls()
-        Dim main = OpenMain()
-        Dim frm = Pick(main, "cmbCombo", "OBTERO Prudential Retirement Income Solution")
-        Try
-            Assert.False(main.Visible)
-            Assert.IsType(Of LAProducts.ForeverIncome)(frm.getObject("Retirement Income Solution", "", ""))
-            Assert.False(Ctl(Of Button)(frm, "btnAddProduct").Visible)
-            Assert.False(Ctl(Of Button)(frm, "btnCombo").Visible)
-            Assert.False(Ctl(Of GroupBox)(frm, "gbIsIcareII").Visible)
-            Assert.Equal(1, CInt(Scalar("select ProductSequence from Product where ProductName = 'Retirement Income Solution' and ProductAlreadyLoaded = True")))
-            Assert.Empty(OwnErrors())
-        Finally
-            frm.Close()
-            main.Close()
-        End Try
-        ' Closing the product window shows FrmMain again with its lists back at the top.
-        Assert.Equal(0, Ctl(Of ComboBox)(main, "cmbCombo").SelectedIndex)
+        OnOwnThread(Sub(Boxes)
+            Dim main = OpenMain()
+            Dim frm = Pick(main, "cmbCombo", "OBTERO Prudential Retirement Income Solution")
+            Try
+                Assert.False(main.Visible)
+                Assert.IsType(Of LAProducts.ForeverIncome)(frm.getObject("Retirement Income Solution", "", ""))
+                Assert.False(Ctl(Of Button)(frm, "btnAddProduct").Visible)
+                Assert.False(Ctl(Of Button)(frm, "btnCombo").Visible)
+                Assert.False(Ctl(Of GroupBox)(frm, "gbIsIcareII").Visible)
+                Assert.Equal(1, CInt(Scalar("select ProductSequence from Product where ProductName = 'Retirement Income Solution' and ProductAlreadyLoaded = True")))
+                Assert.Empty(OwnErrors())
+                ' Closing the product window shows FrmMain again with its lists back at the top.
+                frm.Close()
+                Assert.True(main.Visible)
+                Assert.Equal(0, Ctl(Of ComboBox)(main, "cmbCombo").SelectedIndex)
+            Finally
+                main.Close()
+            End Try
+                    End Sub)
     End Sub
 
     ' Adds a product the way the Add button does.
@@ -220,139 +254,147 @@ Public Class ProgramTests
 
     <Fact>
     Public Sub AddProduct_PlacesItUnderTheFirstAndKeepsTheProductList()
-        Dim main = OpenMain()
-        Dim frm = OpenProduct(main, "Cash Advantage")
-        Try
-            Dim list = Ctl(Of ComboBox)(frm, "cmbProduct")
-            Assert.DoesNotContain("Cash Advantage", list.Items.Cast(Of Object).Select(Function(o) CStr(o)))
-            AddProduct(frm, "Future Secure")
-            Dim ca As Control = frm.getObject("Cash Advantage", "", "")
-            Dim fs As Control = frm.getObject("Future Secure", "", "")
-            Assert.Same(frm, fs.Parent)
-            Assert.Equal(ca.Top + ca.Height + Ctl(Of GroupBox)(frm, "gbIsIcareII").Height, fs.Top)
-            Assert.Equal(fs.Top + fs.Height, Ctl(Of GroupBox)(frm, "GPBelow").Top)
-            Assert.Equal(2, CInt(Scalar("select ProductSequence from Product where ProductName = 'Future Secure' and ProductAlreadyLoaded = True")))
-            Assert.DoesNotContain("Future Secure", list.Items.Cast(Of Object).Select(Function(o) CStr(o)))
-            ' The added product has its Delete button; the first one has none.
-            Assert.True(fs.Controls.Find("btnDelete", True)(0).Visible)
-            Assert.False(ca.Controls.Find("btnDelete", True)(0).Visible)
-            Assert.Empty(OwnErrors())
-        Finally
-            frm.Close()
-            main.Close()
-        End Try
-        ' Closing the window releases every product again.
-        Assert.Equal(0, CInt(Scalar("select count(*) from Product where ProductAlreadyLoaded = True")))
+        OnOwnThread(Sub(Boxes)
+            Dim main = OpenMain()
+            Dim frm = OpenProduct(main, "Cash Advantage")
+            Try
+                Dim list = Ctl(Of ComboBox)(frm, "cmbProduct")
+                Assert.DoesNotContain("Cash Advantage", list.Items.Cast(Of Object).Select(Function(o) CStr(o)))
+                AddProduct(frm, "Future Secure")
+                Dim ca As Control = frm.getObject("Cash Advantage", "", "")
+                Dim fs As Control = frm.getObject("Future Secure", "", "")
+                Assert.Same(frm, fs.Parent)
+                Assert.Equal(ca.Top + ca.Height + Ctl(Of GroupBox)(frm, "gbIsIcareII").Height, fs.Top)
+                Assert.Equal(fs.Top + fs.Height, Ctl(Of GroupBox)(frm, "GPBelow").Top)
+                Assert.Equal(2, CInt(Scalar("select ProductSequence from Product where ProductName = 'Future Secure' and ProductAlreadyLoaded = True")))
+                Assert.DoesNotContain("Future Secure", list.Items.Cast(Of Object).Select(Function(o) CStr(o)))
+                ' The added product has its Delete button; the first one has none.
+                Assert.True(fs.Controls.Find("btnDelete", True)(0).Visible)
+                Assert.False(ca.Controls.Find("btnDelete", True)(0).Visible)
+                Assert.Empty(OwnErrors())
+            Finally
+                frm.Close()
+                main.Close()
+            End Try
+            ' Closing the window releases every product again.
+            Assert.Equal(0, CInt(Scalar("select count(*) from Product where ProductAlreadyLoaded = True")))
+                    End Sub)
     End Sub
 
     <Fact>
     Public Sub ProposerDetails_ReachEveryLoadedProduct()
-        Dim main = OpenMain()
-        Dim frm = OpenProduct(main, "Cash Advantage")
-        Try
-            AddProduct(frm, "Future Secure")
-            Dim products = {frm.getObject("Cash Advantage", "", ""), frm.getObject("Future Secure", "", "")}
-            Ctl(Of TextBox)(frm, "txtPDFirstName").Text = "RAVI"
-            Ctl(Of TextBox)(frm, "txtPDLastName").Text = "KUMAR"
-            Ctl(Of ComboBox)(frm, "cmbPDGender").SelectedIndex = 1
-            Ctl(Of ComboBox)(frm, "cmbPDMaritalStatus").SelectedIndex = 1
-            Ctl(Of CheckBox)(frm, "chkPDStaff").Checked = True
-            ' Born on this day 40 years ago: 40 by either age rule.
-            Ctl(Of ComboBox)(frm, "cmbPDDay").SelectedIndex = Date.Today.Day - 1
-            Ctl(Of ComboBox)(frm, "cmbPDMonth").SelectedIndex = Date.Today.Month - 1
-            Dim year = Ctl(Of ComboBox)(frm, "cmbPDYear")
-            year.SelectedIndex = year.Items.IndexOf(Date.Today.Year - 40)
-            Application.DoEvents()
-            Dim age = CInt(Ctl(Of TextBox)(frm, "txtPDCurrentAge").Text)
-            Assert.Equal(40, age)
-            For Each p In products
-                Assert.Equal("RAVI", p.FirstName)
-                Assert.Equal("KUMAR", p.LastName)
-                Assert.Equal("Female", p.Gender)
-                Assert.Equal("Married", p.MaritalStatus)
-                Assert.True(CBool(p.Staff))
-                Assert.Equal(age, CInt(p.Age))
-                Assert.Equal(Date.Today.Year - 40, CDate(p.DateOfBirth).Year)
-            Next
-            Assert.Empty(OwnErrors())
-        Finally
-            frm.Close()
-            main.Close()
-        End Try
+        OnOwnThread(Sub(Boxes)
+            Dim main = OpenMain()
+            Dim frm = OpenProduct(main, "Cash Advantage")
+            Try
+                AddProduct(frm, "Future Secure")
+                Dim products = {frm.getObject("Cash Advantage", "", ""), frm.getObject("Future Secure", "", "")}
+                Ctl(Of TextBox)(frm, "txtPDFirstName").Text = "RAVI"
+                Ctl(Of TextBox)(frm, "txtPDLastName").Text = "KUMAR"
+                Ctl(Of ComboBox)(frm, "cmbPDGender").SelectedIndex = 1
+                Ctl(Of ComboBox)(frm, "cmbPDMaritalStatus").SelectedIndex = 1
+                Ctl(Of CheckBox)(frm, "chkPDStaff").Checked = True
+                ' Born on this day 40 years ago: 40 by either age rule.
+                Ctl(Of ComboBox)(frm, "cmbPDDay").SelectedIndex = Date.Today.Day - 1
+                Ctl(Of ComboBox)(frm, "cmbPDMonth").SelectedIndex = Date.Today.Month - 1
+                Dim year = Ctl(Of ComboBox)(frm, "cmbPDYear")
+                year.SelectedIndex = year.Items.IndexOf(Date.Today.Year - 40)
+                Application.DoEvents()
+                Dim age = CInt(Ctl(Of TextBox)(frm, "txtPDCurrentAge").Text)
+                Assert.Equal(40, age)
+                For Each p In products
+                    Assert.Equal("RAVI", p.FirstName)
+                    Assert.Equal("KUMAR", p.LastName)
+                    Assert.Equal("Female", p.Gender)
+                    Assert.Equal("Married", p.MaritalStatus)
+                    Assert.True(CBool(p.Staff))
+                    Assert.Equal(age, CInt(p.Age))
+                    Assert.Equal(Date.Today.Year - 40, CDate(p.DateOfBirth).Year)
+                Next
+                Assert.Empty(OwnErrors())
+            Finally
+                frm.Close()
+                main.Close()
+            End Try
+                    End Sub)
     End Sub
 
     <Fact>
     Public Sub DeleteProduct_MovesTheRestUpAndFreesItsRow()
-        Dim main = OpenMain()
-        Dim frm = OpenProduct(main, "Cash Advantage")
-        Try
-            AddProduct(frm, "Future Secure")
-            AddProduct(frm, "Guaranteed Savings Insurance Plan")
-            Dim fs As Control = frm.getObject("Future Secure", "", "")
-            Dim gsip As Control = frm.getObject("Guaranteed Savings Insurance Plan", "", "")
-            Dim top = fs.Top
-            Boxes.Answer = DialogResult.OK
-            frm.SetControlsAfterDeleteButton("Future Secure")
-            Assert.Contains("Are You Sure You Want To Delete This Product", Boxes.Texts)
-            Assert.True(fs.IsDisposed)
-            Assert.False(gsip.IsDisposed)
-            Assert.Equal(top, gsip.Top)
-            Assert.Equal(0, CInt(Scalar("select count(*) from Product where ProductName = 'Future Secure' and (ProductAlreadyLoaded = True or ProductSequence <> 0)")))
-            Assert.Equal(2, CInt(Scalar("select ProductSequence from Product where ProductName = 'Guaranteed Savings Insurance Plan'")))
-            Assert.Contains("Future Secure", Ctl(Of ComboBox)(frm, "cmbProduct").Items.Cast(Of Object).Select(Function(o) CStr(o)))
-            ' Added again, it gets a fresh screen in the freed slot.
-            AddProduct(frm, "Future Secure")
-            Dim fs2 As Control = frm.getObject("Future Secure", "", "")
-            Assert.NotSame(fs, fs2)
-            Assert.Equal(3, CInt(Scalar("select ProductSequence from Product where ProductName = 'Future Secure' and ProductAlreadyLoaded = True")))
-            Assert.Empty(OwnErrors())
-        Finally
-            frm.Close()
-            main.Close()
-        End Try
+        OnOwnThread(Sub(Boxes)
+            Dim main = OpenMain()
+            Dim frm = OpenProduct(main, "Cash Advantage")
+            Try
+                AddProduct(frm, "Future Secure")
+                AddProduct(frm, "Guaranteed Savings Insurance Plan")
+                Dim fs As Control = frm.getObject("Future Secure", "", "")
+                Dim gsip As Control = frm.getObject("Guaranteed Savings Insurance Plan", "", "")
+                Dim top = fs.Top
+                Boxes.Answer = DialogResult.OK
+                frm.SetControlsAfterDeleteButton("Future Secure")
+                Assert.Contains("Are You Sure You Want To Delete This Product", Boxes.Texts)
+                Assert.True(fs.IsDisposed)
+                Assert.False(gsip.IsDisposed)
+                Assert.Equal(top, gsip.Top)
+                Assert.Equal(0, CInt(Scalar("select count(*) from Product where ProductName = 'Future Secure' and (ProductAlreadyLoaded = True or ProductSequence <> 0)")))
+                Assert.Equal(2, CInt(Scalar("select ProductSequence from Product where ProductName = 'Guaranteed Savings Insurance Plan'")))
+                Assert.Contains("Future Secure", Ctl(Of ComboBox)(frm, "cmbProduct").Items.Cast(Of Object).Select(Function(o) CStr(o)))
+                ' Added again, it gets a fresh screen in the freed slot.
+                AddProduct(frm, "Future Secure")
+                Dim fs2 As Control = frm.getObject("Future Secure", "", "")
+                Assert.NotSame(fs, fs2)
+                Assert.Equal(3, CInt(Scalar("select ProductSequence from Product where ProductName = 'Future Secure' and ProductAlreadyLoaded = True")))
+                Assert.Empty(OwnErrors())
+            Finally
+                frm.Close()
+                main.Close()
+            End Try
+                    End Sub)
     End Sub
 
     <Fact>
     Public Sub GetObject_HandsOutAProductForEveryNameOfTheProductTable()
-        Dim failed As New List(Of String)
-        ' On a thread of its own: making ~90 product screens takes many of binary.dat's file
-        ' numbers, which belong to the thread that opens them.
-        Dim worker As New Threading.Thread(
-            Sub()
-                Dim frm As New frmProduct()
-                Try
-                    Dim ds = CType(New LAProducts.DBSQL().ExecuteSQLQuery("select ProductName, Type from Product", LAProducts.DBSQL.ReturnType.DataSet), DataSet)
-                    For Each r As DataRow In ds.Tables(0).Rows
-                        Dim name = CStr(r(0))
-                        Dim tableName As String = Nothing
-                        Try
-                            Dim product = frm.getObject(name, "", tableName)
-                            If CStr(r(1)) = "HEADER" Then
-                                If product IsNot Nothing Then failed.Add(name)
-                            ElseIf Not (TypeOf product Is Product AndAlso tableName = name AndAlso product Is frm.getObject(name, "", "")) Then
-                                ' Not a product, another name, or a new screen on the second ask.
-                                failed.Add(name)
-                            End If
-                        Catch ex As Exception
-                            ' A product screen that cannot be made (its own fault) is named here.
-                            failed.Add(name & ": " & If(ex.InnerException, ex).Message)
-                        End Try
-                    Next
-                    ' The names the saved rows and lists use for some products.
-                    Dim pinnacle As String = Nothing
-                    If frm.getObject("PinnacleII", "", "") IsNot frm.getObject("Pinnacle II", "", pinnacle) OrElse pinnacle <> "PinnacleII" Then failed.Add("Pinnacle II")
-                    Dim report As String = Nothing
-                    frm.getObject("Savings Suraksha", report, "")
-                    If report <> "SS" Then failed.Add("Savings Suraksha report " & report)
-                    If frm.getObject("cmbProduct", "", "") IsNot Nothing Then failed.Add("cmbProduct")
-                Finally
-                    frm.Dispose()
-                End Try
-            End Sub)
-        worker.SetApartmentState(Threading.ApartmentState.STA)
-        worker.Start()
-        worker.Join()
-        Assert.Empty(failed)
+        OnOwnThread(Sub(Boxes)
+            Dim failed As New List(Of String)
+            ' On a thread of its own: making ~90 product screens takes many of binary.dat's file
+            ' numbers, which belong to the thread that opens them.
+            Dim worker As New Threading.Thread(
+                Sub()
+                    Dim frm As New frmProduct()
+                    Try
+                        Dim ds = CType(New LAProducts.DBSQL().ExecuteSQLQuery("select ProductName, Type from Product", LAProducts.DBSQL.ReturnType.DataSet), DataSet)
+                        For Each r As DataRow In ds.Tables(0).Rows
+                            Dim name = CStr(r(0))
+                            Dim tableName As String = Nothing
+                            Try
+                                Dim product = frm.getObject(name, "", tableName)
+                                If CStr(r(1)) = "HEADER" Then
+                                    If product IsNot Nothing Then failed.Add(name)
+                                ElseIf Not (TypeOf product Is Product AndAlso tableName = name AndAlso product Is frm.getObject(name, "", "")) Then
+                                    ' Not a product, another name, or a new screen on the second ask.
+                                    failed.Add(name)
+                                End If
+                            Catch ex As Exception
+                                ' A product screen that cannot be made (its own fault) is named here.
+                                failed.Add(name & ": " & If(ex.InnerException, ex).Message)
+                            End Try
+                        Next
+                        ' The names the saved rows and lists use for some products.
+                        Dim pinnacle As String = Nothing
+                        If frm.getObject("PinnacleII", "", "") IsNot frm.getObject("Pinnacle II", "", pinnacle) OrElse pinnacle <> "PinnacleII" Then failed.Add("Pinnacle II")
+                        Dim report As String = Nothing
+                        frm.getObject("Savings Suraksha", report, "")
+                        If report <> "SS" Then failed.Add("Savings Suraksha report " & report)
+                        If frm.getObject("cmbProduct", "", "") IsNot Nothing Then failed.Add("cmbProduct")
+                    Finally
+                        frm.Dispose()
+                    End Try
+                End Sub)
+            worker.SetApartmentState(Threading.ApartmentState.STA)
+            worker.Start()
+            worker.Join()
+            Assert.Empty(failed)
+                    End Sub)
     End Sub
 
     ' The login section filled the way the adviser fills it.
@@ -366,227 +408,256 @@ Public Class ProgramTests
 
     <Fact>
     Public Sub ValidateLA_ChecksTheLoginSectionInOrder()
-        Dim main = OpenMain()
-        Dim frm = OpenProduct(main, "Cash Advantage")
-        Try
-            Boxes.Texts.Clear()
-            Assert.False(frm.Validate_LA())
-            Assert.Equal({"Please Enter the Application Number"}, Boxes.Texts)
-            FillLoginSection(frm, "1234567")
-            Boxes.Texts.Clear()
-            Assert.False(frm.Validate_LA())
-            Assert.Equal({"Application Form Number Should Not Be Less than 8 Digits or Greater than 15 Digits"}, Boxes.Texts)
-            FillLoginSection(frm, "12345678")
-            ' Filling the number opens the proofs and copies the section into the product.
-            Assert.True(Ctl(Of ComboBox)(frm, "cmbLAAddressProof").Enabled)
-            Assert.Equal("12345678", frm.getObject("Cash Advantage", "", "").AppNo)
-            Ctl(Of TextBox)(frm, "txtLAMICRCode").Text = "012345678"
-            Boxes.Texts.Clear()
-            Assert.False(frm.Validate_LA())
-            Assert.Equal({"MICR code should be of 9 characters and should not start with 0"}, Boxes.Texts)
-            Ctl(Of TextBox)(frm, "txtLAMICRCode").Text = ""
-            Ctl(Of TextBox)(frm, "txtLAPinCode").Text = "40001"
-            Boxes.Texts.Clear()
-            Assert.False(frm.Validate_LA())
-            Assert.Equal({"Pincode should be of 6 characters and should not start with 0"}, Boxes.Texts)
-            Ctl(Of TextBox)(frm, "txtLAPinCode").Text = "400001"
-            Ctl(Of TextBox)(frm, "txtLACollectedFirstPremium").Text = ""
-            Boxes.Texts.Clear()
-            Assert.False(frm.Validate_LA())
-            Assert.Equal({"Please Enter the Collected First Premium Deposit"}, Boxes.Texts)
-            Ctl(Of TextBox)(frm, "txtLACollectedFirstPremium").Text = "50000"
-            Boxes.Texts.Clear()
-            Assert.True(frm.Validate_LA())
-            Assert.Empty(Boxes.Texts)
-            Assert.Empty(OwnErrors())
-        Finally
-            frm.Close()
-            main.Close()
-        End Try
+        OnOwnThread(Sub(Boxes)
+            Dim main = OpenMain()
+            Dim frm = OpenProduct(main, "Cash Advantage")
+            Try
+                Boxes.Texts.Clear()
+                Assert.False(frm.Validate_LA())
+                Assert.Equal({"Please Enter the Application Number"}, Boxes.Texts)
+                FillLoginSection(frm, "1234567")
+                Boxes.Texts.Clear()
+                Assert.False(frm.Validate_LA())
+                Assert.Equal({"Application Form Number Should Not Be Less than 8 Digits or Greater than 15 Digits"}, Boxes.Texts)
+                FillLoginSection(frm, "12345678")
+                ' Filling the number opens the proofs and copies the section into the product.
+                Assert.True(Ctl(Of ComboBox)(frm, "cmbLAAddressProof").Enabled)
+                Assert.Equal("12345678", frm.getObject("Cash Advantage", "", "").AppNo)
+                Ctl(Of TextBox)(frm, "txtLAMICRCode").Text = "012345678"
+                Boxes.Texts.Clear()
+                Assert.False(frm.Validate_LA())
+                Assert.Equal({"MICR code should be of 9 characters and should not start with 0"}, Boxes.Texts)
+                Ctl(Of TextBox)(frm, "txtLAMICRCode").Text = ""
+                Ctl(Of TextBox)(frm, "txtLAPinCode").Text = "40001"
+                Boxes.Texts.Clear()
+                Assert.False(frm.Validate_LA())
+                Assert.Equal({"Pincode should be of 6 characters and should not start with 0"}, Boxes.Texts)
+                Ctl(Of TextBox)(frm, "txtLAPinCode").Text = "400001"
+                Ctl(Of TextBox)(frm, "txtLACollectedFirstPremium").Text = ""
+                Boxes.Texts.Clear()
+                Assert.False(frm.Validate_LA())
+                Assert.Equal({"Please Enter the Collected First Premium Deposit"}, Boxes.Texts)
+                Ctl(Of TextBox)(frm, "txtLACollectedFirstPremium").Text = "50000"
+                Boxes.Texts.Clear()
+                Assert.True(frm.Validate_LA())
+                Assert.Empty(Boxes.Texts)
+                Assert.Empty(OwnErrors())
+            Finally
+                frm.Close()
+                main.Close()
+            End Try
+                    End Sub)
     End Sub
 
     <Fact>
     Public Sub ValidateBasicInput_NeedsANameAndADayOfTheMonth()
-        Dim main = OpenMain()
-        Dim frm = OpenProduct(main, "Cash Advantage")
-        Try
-            Boxes.Texts.Clear()
-            Assert.False(frm.ValidateBasicInput())
-            Ctl(Of TextBox)(frm, "txtPDFirstName").Text = "  "
-            Assert.True(frm.ValidateBasicInput())
-            Assert.Equal({"Please Enter a First Name"}, Boxes.Texts)
-            Ctl(Of TextBox)(frm, "txtPDFirstName").Text = "RAVI"
-            ' 30 February: the date lists refuse it at once and the basic check again.
-            Ctl(Of ComboBox)(frm, "cmbPDMonth").SelectedIndex = 1
-            Boxes.Texts.Clear()
-            Ctl(Of ComboBox)(frm, "cmbPDDay").SelectedIndex = 29
-            Assert.Contains("Date of Birth is Invalid", Boxes.Texts)
-            Boxes.Texts.Clear()
-            Assert.True(frm.ValidateBasicInput())
-            Assert.Equal({"In Date of Birth, The Day is not present on this month Please Select Another Day"}, Boxes.Texts)
-            Assert.Empty(OwnErrors())
-        Finally
-            frm.Close()
-            main.Close()
-        End Try
+        OnOwnThread(Sub(Boxes)
+            Dim main = OpenMain()
+            Dim frm = OpenProduct(main, "Cash Advantage")
+            Try
+                Boxes.Texts.Clear()
+                Assert.False(frm.ValidateBasicInput())
+                Ctl(Of TextBox)(frm, "txtPDFirstName").Text = "  "
+                Assert.True(frm.ValidateBasicInput())
+                Assert.Equal({"Please Enter a First Name"}, Boxes.Texts)
+                Ctl(Of TextBox)(frm, "txtPDFirstName").Text = "RAVI"
+                ' 30 February: the date lists refuse it at once and the basic check again.
+                Ctl(Of ComboBox)(frm, "cmbPDMonth").SelectedIndex = 1
+                Boxes.Texts.Clear()
+                Ctl(Of ComboBox)(frm, "cmbPDDay").SelectedIndex = 29
+                Assert.Contains("Date of Birth is Invalid", Boxes.Texts)
+                Boxes.Texts.Clear()
+                Assert.True(frm.ValidateBasicInput())
+                Assert.Equal({"In Date of Birth, The Day is not present on this month Please Select Another Day"}, Boxes.Texts)
+                Assert.Empty(OwnErrors())
+            Finally
+                frm.Close()
+                main.Close()
+            End Try
+                    End Sub)
     End Sub
 
     <Fact>
     Public Sub NameCheck_AllowsLettersAndSpacesOnly()
-        Dim frm As New frmProduct()
-        Try
-            Dim check = GetType(frmProduct).GetMethod("txtName_Validated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-            Dim name = Ctl(Of TextBox)(frm, "txtPDFirstName")
-            name.Text = "  RAVI KUMAR"
-            check.Invoke(frm, {name, EventArgs.Empty})
-            Assert.Equal("RAVI KUMAR", name.Text)
-            Assert.Empty(Boxes.Texts)
-            name.Text = "RAVI2"
-            check.Invoke(frm, {name, EventArgs.Empty})
-            Assert.Equal({"Name Can contain [a-z],[A-Z] and white space"}, Boxes.Texts)
-        Finally
-            frm.Dispose()
-        End Try
+        OnOwnThread(Sub(Boxes)
+            Dim frm As New frmProduct()
+            Try
+                Dim check = GetType(frmProduct).GetMethod("txtName_Validated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                Dim name = Ctl(Of TextBox)(frm, "txtPDFirstName")
+                name.Text = "  RAVI KUMAR"
+                check.Invoke(frm, {name, EventArgs.Empty})
+                Assert.Equal("RAVI KUMAR", name.Text)
+                Assert.Empty(Boxes.Texts)
+                name.Text = "RAVI2"
+                check.Invoke(frm, {name, EventArgs.Empty})
+                Assert.Equal({"Name Can contain [a-z],[A-Z] and white space"}, Boxes.Texts)
+            Finally
+                frm.Dispose()
+            End Try
+                    End Sub)
     End Sub
 
     <Fact>
     Public Sub Retrieve_ChecksTheNumberLengthAndSaysWhenNothingIsSaved()
-        Dim main = OpenMain()
-        Try
-            Dim number = Ctl(Of TextBox)(main, "txtApplicationNumber")
-            Dim retrieve = Ctl(Of Button)(main, "btnRetrieve")
-            number.Text = "1234567"
-            Assert.False(retrieve.Enabled)
-            number.Text = "1234567890123456"
-            retrieve.PerformClick()
-            Assert.Equal({"Please Enter A valid Application Number (Minimum 8 Digits & Maximum 15 Digits)"}, Boxes.Texts)
-            Boxes.Texts.Clear()
-            number.Text = "99999998"
-            retrieve.PerformClick()
-            Assert.Equal({"No Data Available for the Given Application Form Number"}, Boxes.Texts)
-            Assert.Empty(OwnErrors())
-        Finally
-            main.Close()
-        End Try
+        OnOwnThread(Sub(Boxes)
+            Dim main = OpenMain()
+            Try
+                Dim number = Ctl(Of TextBox)(main, "txtApplicationNumber")
+                Dim retrieve = Ctl(Of Button)(main, "btnRetrieve")
+                number.Text = "1234567"
+                Assert.False(retrieve.Enabled)
+                number.Text = "1234567890123456"
+                retrieve.PerformClick()
+                Assert.Equal({"Please Enter A valid Application Number (Minimum 8 Digits & Maximum 15 Digits)"}, Boxes.Texts)
+                Boxes.Texts.Clear()
+                number.Text = "99999998"
+                retrieve.PerformClick()
+                Assert.Equal({"No Data Available for the Given Application Form Number"}, Boxes.Texts)
+                Assert.Empty(OwnErrors())
+            Finally
+                main.Close()
+            End Try
+                    End Sub)
     End Sub
 
     <Fact>
     Public Sub SavedApplication_OpensAgainByItsNumberWithItsProducts()
-        ' An application saved earlier: the applicant and two products in their sequence.
-        Dim db As New LAProducts.DBSQL()
-        db.ExecuteNonSql({"Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='20150611'",
-                          "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='20150611'",
-                          "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('20150611','06/11/2015','ANIL','SHAH',#03/15/1980#,'Female',35,'Passport','Married','No','No','Yes')",
-                          "insert into PQS_LA_PRODUCT_DETAILS (state,APPLICATION_FORM_NO,PROD_SEQUENCE,APPLICATION_NUMBER,PROD_NAME,MODEOFPAYMENT,BASEPLANSUMASSURED,PRODUCTTERM,ECSCITY_UI,ADDRESS_PROOF,IDENTITY_PROOF,INCOME_PROOF,MICR_CODE,PIN_CODE,COLLECTEDPRODUCTFPD,MODEOFPAYMENTFPD,EBI_PROOF,HT_WT,NOM_AP,POLICY_COMMENCE_DATE,T_AMOUNTOFCOVER,T_COVERAGETERM,T_COVERAGETILLAGE,ADBR_SA,ABR_SA,CIR_SA,T_ADBR_COVERAGE_TILL_AGE,T_ABR_COVERAGE_TILL_AGE,T_CIR_COVERAGE_TILL_AGE,SALESCHANNEL,PAN,BASEPREMIUM,CHILDAGEATENTRY) values(1,'20150611',1,'20150611','Future Secure','Yearly',300000,15,'','','','','400229001','400001',10000,'Cash','Submitted','Submitted','Submitted',#06/11/2015#,0,0,0,0,0,0,0,0,0,'Agency','No',20000,0)",
-                          "insert into PQS_LA_PRODUCT_DETAILS (state,APPLICATION_FORM_NO,PROD_SEQUENCE,APPLICATION_NUMBER,PROD_NAME,MODEOFPAYMENT,BASEPLANSUMASSURED,PRODUCTTERM,ECSCITY_UI,ADDRESS_PROOF,IDENTITY_PROOF,INCOME_PROOF,MICR_CODE,PIN_CODE,COLLECTEDPRODUCTFPD,MODEOFPAYMENTFPD,EBI_PROOF,HT_WT,NOM_AP,POLICY_COMMENCE_DATE,T_AMOUNTOFCOVER,T_COVERAGETERM,T_COVERAGETILLAGE,ADBR_SA,ABR_SA,CIR_SA,T_ADBR_COVERAGE_TILL_AGE,T_ABR_COVERAGE_TILL_AGE,T_CIR_COVERAGE_TILL_AGE,SALESCHANNEL,PAN,BASEPREMIUM,CHILDAGEATENTRY) values(1,'20150611',2,'20150612','Guaranteed Savings Insurance Plan','Yearly',500000,20,'','','','','400229001','400001',10000,'Cash','Submitted','Submitted','Submitted',#06/11/2015#,0,0,0,0,0,0,0,0,0,'Agency','No',20000,0)",
-                          ""})
-        Dim main = OpenMain()
-        Dim opened As frmProduct = Nothing
-        Try
-            Ctl(Of TextBox)(main, "txtApplicationNumber").Text = "20150611"
-            Ctl(Of Button)(main, "btnRetrieve").PerformClick()
-            Application.DoEvents()
-            opened = Application.OpenForms.OfType(Of frmProduct)().Single()
-            Assert.False(main.Visible)
-            Assert.Equal("Edit", opened.Tag)
-            Assert.Equal("ANIL", Ctl(Of TextBox)(opened, "txtPDFirstName").Text)
-            Assert.Equal("SHAH", Ctl(Of TextBox)(opened, "txtPDLastName").Text)
-            Assert.Equal("Female", Ctl(Of ComboBox)(opened, "cmbPDGender").Text)
-            Assert.Equal("1980", Ctl(Of ComboBox)(opened, "cmbPDYear").Text)
-            Assert.True(Ctl(Of CheckBox)(opened, "chkPDDistanceMarket").Checked)
-            Dim fs As Product = opened.getObject("Future Secure", "", "")
-            Dim gsip As Product = opened.getObject("Guaranteed Savings Insurance Plan", "", "")
-            Assert.Same(opened, fs.Parent)
-            Assert.Same(opened, gsip.Parent)
-            Assert.True(fs.Top < gsip.Top)
-            Assert.Equal("ANIL", gsip.FirstName)
-            ' Each product is handed its own saved row to load from.
-            Assert.Equal("20150611", fs.strApplicationNumber_ForLoad)
-            Assert.Equal("20150612", gsip.strApplicationNumber_ForLoad)
-            Assert.Equal(2, CInt(Scalar("select ProductSequence from Product where ProductName = 'Guaranteed Savings Insurance Plan' and ProductAlreadyLoaded = True")))
-            Assert.Empty(OwnErrors())
-        Finally
-            If opened IsNot Nothing Then opened.Close()
-            main.Close()
-        End Try
+        OnOwnThread(Sub(Boxes)
+            ' An application saved earlier: the applicant and two products in their sequence.
+            Dim db As New LAProducts.DBSQL()
+            db.ExecuteNonSql({"Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='20150611'",
+                              "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='20150611'",
+                              "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('20150611','06/11/2015','ANIL','SHAH',#03/15/1980#,'Female',35,'Passport','Married','No','No','Yes')",
+                              "insert into PQS_LA_PRODUCT_DETAILS (state,APPLICATION_FORM_NO,PROD_SEQUENCE,APPLICATION_NUMBER,PROD_NAME,MODEOFPAYMENT,BASEPLANSUMASSURED,PRODUCTTERM,ECSCITY_UI,ADDRESS_PROOF,IDENTITY_PROOF,INCOME_PROOF,MICR_CODE,PIN_CODE,COLLECTEDPRODUCTFPD,MODEOFPAYMENTFPD,EBI_PROOF,HT_WT,NOM_AP,POLICY_COMMENCE_DATE,T_AMOUNTOFCOVER,T_COVERAGETERM,T_COVERAGETILLAGE,ADBR_SA,ABR_SA,CIR_SA,T_ADBR_COVERAGE_TILL_AGE,T_ABR_COVERAGE_TILL_AGE,T_CIR_COVERAGE_TILL_AGE,SALESCHANNEL,PAN,BASEPREMIUM,CHILDAGEATENTRY) values(1,'20150611',1,'20150611','Future Secure','Yearly',300000,15,'','','','','400229001','400001',10000,'Cash','Submitted','Submitted','Submitted',#06/11/2015#,0,0,0,0,0,0,0,0,0,'Agency','No',20000,0)",
+                              "insert into PQS_LA_PRODUCT_DETAILS (state,APPLICATION_FORM_NO,PROD_SEQUENCE,APPLICATION_NUMBER,PROD_NAME,MODEOFPAYMENT,BASEPLANSUMASSURED,PRODUCTTERM,ECSCITY_UI,ADDRESS_PROOF,IDENTITY_PROOF,INCOME_PROOF,MICR_CODE,PIN_CODE,COLLECTEDPRODUCTFPD,MODEOFPAYMENTFPD,EBI_PROOF,HT_WT,NOM_AP,POLICY_COMMENCE_DATE,T_AMOUNTOFCOVER,T_COVERAGETERM,T_COVERAGETILLAGE,ADBR_SA,ABR_SA,CIR_SA,T_ADBR_COVERAGE_TILL_AGE,T_ABR_COVERAGE_TILL_AGE,T_CIR_COVERAGE_TILL_AGE,SALESCHANNEL,PAN,BASEPREMIUM,CHILDAGEATENTRY) values(1,'20150611',2,'20150612','Guaranteed Savings Insurance Plan','Yearly',500000,20,'','','','','400229001','400001',10000,'Cash','Submitted','Submitted','Submitted',#06/11/2015#,0,0,0,0,0,0,0,0,0,'Agency','No',20000,0)",
+                              ""})
+            Dim main = OpenMain()
+            Dim opened As frmProduct = Nothing
+            Try
+                Ctl(Of TextBox)(main, "txtApplicationNumber").Text = "20150611"
+                Dim before = Forms()
+                Ctl(Of Button)(main, "btnRetrieve").PerformClick()
+                Application.DoEvents()
+                opened = NewWindow(Of frmProduct)(before)
+                Assert.False(main.Visible)
+                Assert.Equal("Edit", opened.Tag)
+                Assert.Equal("ANIL", Ctl(Of TextBox)(opened, "txtPDFirstName").Text)
+                Assert.Equal("SHAH", Ctl(Of TextBox)(opened, "txtPDLastName").Text)
+                Assert.Equal("Female", Ctl(Of ComboBox)(opened, "cmbPDGender").Text)
+                Assert.Equal("1980", Ctl(Of ComboBox)(opened, "cmbPDYear").Text)
+                Assert.True(Ctl(Of CheckBox)(opened, "chkPDDistanceMarket").Checked)
+                Dim fs As Product = opened.getObject("Future Secure", "", "")
+                Dim gsip As Product = opened.getObject("Guaranteed Savings Insurance Plan", "", "")
+                Assert.Same(opened, fs.Parent)
+                Assert.Same(opened, gsip.Parent)
+                Assert.True(fs.Top < gsip.Top)
+                Assert.Equal("ANIL", gsip.FirstName)
+                ' Each product is handed its own saved row to load from.
+                Assert.Equal("20150611", fs.strApplicationNumber_ForLoad)
+                Assert.Equal("20150612", gsip.strApplicationNumber_ForLoad)
+                Assert.Equal(2, CInt(Scalar("select ProductSequence from Product where ProductName = 'Guaranteed Savings Insurance Plan' and ProductAlreadyLoaded = True")))
+                Assert.Empty(OwnErrors())
+            Finally
+                If opened IsNot Nothing Then opened.Close()
+                main.Close()
+            End Try
+                    End Sub)
     End Sub
 
 
     <Fact>
     Public Sub ComboEBI_ComputesEveryLoadedProductAndShowsTheCombinedIllustration()
-        Dim main = OpenMain()
-        Dim frm = OpenProduct(main, "Cash Advantage")
-        Try
-            AddProduct(frm, "Future Secure")
-            Boxes.Texts.Clear()
-            Ctl(Of Button)(frm, "btnCombo").PerformClick()
-            Application.DoEvents()
-            Assert.DoesNotContain("Please Contact Administrator", Boxes.Texts)
-            ' Each product put its premium into Combo; the first one is in combo mode.
-            Assert.Equal(2, CInt(Scalar("select count(*) from Combo")))
-            Assert.True(CBool(Product.Combo))
-            Dim report = Application.OpenForms.OfType(Of CRV)().SingleOrDefault()
-            Assert.NotNull(report)
-            report.Close()
-            Assert.Empty(OwnErrors())
-        Finally
-            frm.Close()
-            main.Close()
-        End Try
+        OnOwnThread(Sub(Boxes)
+            Dim main = OpenMain()
+            Dim frm = OpenProduct(main, "Cash Advantage")
+            Try
+                AddProduct(frm, "Future Secure")
+                Boxes.Texts.Clear()
+                Dim before = Forms()
+                Ctl(Of Button)(frm, "btnCombo").PerformClick()
+                Application.DoEvents()
+                Assert.DoesNotContain("Please Contact Administrator", Boxes.Texts)
+                ' Each product put its premium into Combo; the first one is in combo mode.
+                Assert.Equal(2, CInt(Scalar("select count(*) from Combo")))
+                Assert.True(CBool(Product.Combo))
+                Dim report = NewWindow(Of CRV)(before)
+                Assert.NotNull(report)
+                report.Close()
+                Assert.Empty(OwnErrors())
+            Finally
+                frm.Close()
+                main.Close()
+            End Try
+                    End Sub)
     End Sub
 
 
     <Fact>
     Public Sub ICareIIAttachment_JoinsTheBaseProductAndLeavesAgain()
-        Dim main = OpenMain()
-        Dim frm = OpenProduct(main, "Cash Advantage")
-        Try
-            Dim ca As Product = frm.getObject("Cash Advantage", "", "")
-            Ctl(Of ComboBox)(frm, "cmbIsIcareii").SelectedIndex = 1
-            Application.DoEvents()
-            Dim attachment As Product = frm.getObject("iCare II-attachment", "", "")
-            Assert.Same(frm, attachment.Parent)
-            Assert.True(CBool(ca.IsIcareII))
-            Assert.Equal(Ctl(Of GroupBox)(frm, "gbIsIcareII").Bottom, attachment.Top)
-            Assert.Equal(CInt(ca.Age), CInt(attachment.Age))
-            ' The window's own buttons take over from the base product's.
-            Assert.True(Ctl(Of Button)(frm, "btnGenerateEBI").Visible)
-            Assert.False(ca.Controls.Find("btnGenerateEBI", True)(0).Visible)
-            ' Answering No takes the attachment away again.
-            Ctl(Of ComboBox)(frm, "cmbIsIcareii").SelectedIndex = 0
-            Assert.True(attachment.IsDisposed)
-            Assert.False(CBool(ca.IsIcareII))
-            Assert.Empty(OwnErrors())
-        Finally
-            frm.Close()
-            main.Close()
-        End Try
+        OnOwnThread(Sub(Boxes)
+            Dim main = OpenMain()
+            Dim frm = OpenProduct(main, "Cash Advantage")
+            Try
+                Dim ca As Product = frm.getObject("Cash Advantage", "", "")
+                Ctl(Of ComboBox)(frm, "cmbIsIcareii").SelectedIndex = 1
+                Application.DoEvents()
+                Dim attachment As Product = frm.getObject("iCare II-attachment", "", "")
+                Assert.Same(frm, attachment.Parent)
+                Assert.True(CBool(ca.IsIcareII))
+                Assert.Equal(Ctl(Of GroupBox)(frm, "gbIsIcareII").Bottom, attachment.Top)
+                Assert.Equal(CInt(ca.Age), CInt(attachment.Age))
+                ' The window's own buttons take over from the base product's.
+                Assert.True(Ctl(Of Button)(frm, "btnGenerateEBI").Visible)
+                Assert.False(ca.Controls.Find("btnGenerateEBI", True)(0).Visible)
+                ' Answering No takes the attachment away again.
+                Ctl(Of ComboBox)(frm, "cmbIsIcareii").SelectedIndex = 0
+                Assert.True(attachment.IsDisposed)
+                Assert.False(CBool(ca.IsIcareII))
+                Assert.Empty(OwnErrors())
+            Finally
+                frm.Close()
+                main.Close()
+            End Try
+                    End Sub)
     End Sub
 
 
     <Fact>
-    Public Sub PrintInstaQuote_SavesTheApplicationAndShowsTheQuotation()
-        Dim main = OpenMain()
-        Dim frm = OpenProduct(main, "Cash Advantage")
-        Try
-            AddProduct(frm, "Future Secure")
-            Ctl(Of TextBox)(frm, "txtPDFirstName").Text = "MEERA"
-            FillLoginSection(frm, "20150612")
-            Boxes.Texts.Clear()
-            Ctl(Of Button)(frm, "btnPrintInstaQuote").PerformClick()
-            Application.DoEvents()
-            ' Both products in Combo, the applicant and both products saved under the number.
-            Assert.Equal(2, CInt(Scalar("select count(*) from Combo")))
-            Assert.Equal("MEERA", CStr(Scalar("select FIRST_NAME from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO = '20150612'")))
-            Assert.Equal(2, CInt(Scalar("select count(*) from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO = '20150612'")))
-            Dim report = Application.OpenForms.OfType(Of CRV)().SingleOrDefault()
-            Assert.NotNull(report)
-            report.Close()
-            Assert.Empty(OwnErrors())
-        Finally
-            frm.Close()
-            main.Close()
-        End Try
+    Public Sub PrintInstaQuote_SavesTheApplicationShowsTheQuotationAndOpensAgain()
+        OnOwnThread(Sub(Boxes)
+            Dim main = OpenMain()
+            Dim frm = OpenProduct(main, "Cash Advantage")
+            Try
+                AddProduct(frm, "Future Secure")
+                Ctl(Of TextBox)(frm, "txtPDFirstName").Text = "MEERA"
+                FillLoginSection(frm, "20150612")
+                Boxes.Texts.Clear()
+                Dim before = Forms()
+                Ctl(Of Button)(frm, "btnPrintInstaQuote").PerformClick()
+                Application.DoEvents()
+                ' Both products in Combo, the applicant and both products saved under the number.
+                Assert.Equal(2, CInt(Scalar("select count(*) from Combo")))
+                Assert.Equal("MEERA", CStr(Scalar("select FIRST_NAME from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO = '20150612'")))
+                Assert.Equal(2, CInt(Scalar("select count(*) from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO = '20150612'")))
+                Dim report = NewWindow(Of CRV)(before)
+                Assert.NotNull(report)
+                report.Close()
+                Assert.Empty(OwnErrors())
+                ' Opened again by its number, the saved application comes back with both products.
+                frm.Close()
+                Ctl(Of TextBox)(main, "txtApplicationNumber").Text = "20150612"
+                Dim beforeRetrieve = Forms()
+                Ctl(Of Button)(main, "btnRetrieve").PerformClick()
+                Application.DoEvents()
+                Dim opened = NewWindow(Of frmProduct)(beforeRetrieve)
+                Assert.Equal("MEERA", Ctl(Of TextBox)(opened, "txtPDFirstName").Text)
+                Assert.Same(opened, opened.getObject("Cash Advantage", "", "").Parent)
+                Assert.Same(opened, opened.getObject("Future Secure", "", "").Parent)
+                opened.Close()
+            Finally
+                main.Close()
+            End Try
+                    End Sub)
     End Sub
 
 End Class
