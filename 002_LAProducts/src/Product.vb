@@ -3639,7 +3639,7 @@ Public MustInherit Class Product
     ''' DataTable with its column names as the header row, and returns the file's path.
     ''' </summary>
     Protected Function CreatePDF(ByVal dsEBI As DataSet, Optional ByVal EbiInput As Object = Nothing) As String
-        Dim folder As String = AppDomain.CurrentDomain.BaseDirectory & "PDFs"
+        Dim folder As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PDFs")
         Directory.CreateDirectory(folder)
         Dim pdfPath As String = Path.Combine(folder, Me.Name & "_EBI_" & DateTime.Now.ToString("yyyyMMddHHmmss") & ".pdf")
         Dim doc As New iTextSharp.text.Document(iTextSharp.text.PageSize.A4.Rotate(), 20, 20, 30, 30)

@@ -506,6 +506,8 @@ Public Class ProductsGroup1Tests
             Dim p = CType(f.P, DiabetesActive)
             Try
                 Using mc As New MessageCatcher
+                    ' The minimum applies to a product quoted alone; Combo is shared by every screen.
+                    LAProducts.Product.Combo = False
                     CType(Ctl(p, "cmbPODPaymentMode"), ComboBox).Text = "Half-Yearly"
                     Assert.False(p.ValidateInputData())
                     Assert.Contains(mc.Seen, Function(m) m.EndsWith("|Premium should be greater than 3000 for  Half-Yearly "))

@@ -1,8 +1,9 @@
 Imports LAProducts
+Imports LoginAssistant
 
-' Product screens of group 2 (F to H). Each product control is put on a form and shown, then given
-' the proposer's details as frmProduct passes them on; message boxes are caught and closed so a
-' refused input can be checked by its text. The values come from the shipped binary.dat and
+' Product screens of group 2 (F to H), each opened as FrmMain opens it (frmProduct, LoadProduct,
+' SetDefault, the screen frmProduct's getObject hands out); message boxes are caught and closed so
+' a refused input can be checked by its text. The values come from the shipped binary.dat and
 ' TALMERO.MDB (data/binary/<Class>.txt, data/sql/<Class>.sql).
 Public Class ProductsGroup2Tests
 
@@ -23,22 +24,6 @@ Public Class ProductsGroup2Tests
         th.Join()
         If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
     End Sub
-
-    ' Stands in for frmProduct where a product calls back into it (late bound).
-    Public Class HostStub
-        Public Tag As Object = "New"
-        Public Function ValidateBasicInput() As Boolean
-            Return False
-        End Function
-        Public Sub UpdateLADataINALLPRODUCT()
-        End Sub
-        Public Sub UpdatePayMode()
-        End Sub
-        Public Sub ComboShowPopUpFocus()
-        End Sub
-        Public Sub SetControlsAfterDeleteButton(ByVal name As String)
-        End Sub
-    End Class
 
     ' Closes every message box shown while it is alive and keeps "caption|text" of each.
     Private Class MessageCatcher
@@ -64,27 +49,73 @@ Public Class ProductsGroup2Tests
         End Sub
     End Class
 
-    ' Shows the product on a form (its Load runs), then sets the proposer as frmProduct does.
-    Private Shared Function Host(p As Product, age As Integer) As Form
-        Dim f As New Form
-        CallByName(p, "objFrmProduct", CallType.Let, New HostStub)
+    ' A product screen opened as FrmMain's product list ("products") or iSolutions list ("combo")
+    ' opens it: frmProduct with Tag "New", LoadProduct, objfMain, SetDefault, Show. The proposer
+    ' (Test Person, male as SetDefault leaves him) is then born `age` years ago, chosen in
+    ' frmProduct's date of birth lists.
+    Private Class Session
+        Implements IDisposable
+        Public ReadOnly Main As New FrmMain()
+        Public ReadOnly Frm As New frmProduct()
+        Public P As Product
+        Public Sub Dispose() Implements IDisposable.Dispose
+            ' The life-assured section is shared by all screens; the next test starts afresh.
+            If P IsNot Nothing Then P.ClearLADetails()
+            Frm.Dispose()
+            Main.Dispose()
+        End Sub
+    End Class
+
+    Private Shared Function Host(Of T As Product)(ByRef p As T, age As Integer) As Session
+        Dim name = ProductNames(GetType(T).Name)
+        Dim s As New Session
         Using New MessageCatcher
-            f.Controls.Add(p)
-            f.Show()
+            s.Main.Show()
             Application.DoEvents()
-            ' frmProduct turns LoadEXE on for every product once its screens are loaded.
-            p.LoadEXE = True
-            p.FirstName = "Test"
-            p.LastName = "Person"
-            p.Gender = "Male"
-            p.MaritalStatus = "Single"
-            p.AgeProof = "Aadhaar Authentication"
-            p.DateOfBirth = Date.Today.AddYears(-age).AddDays(-10)
-            p.Age = age
+            s.Frm.Tag = "New"
+            s.Frm.ProdType = name(1)
+            s.Frm.LoadProduct(name(0), 1, True, "")
+            s.Frm.objfMain = s.Main
+            s.Frm.SetDefault()
+            s.Frm.Show()
+            Application.DoEvents()
+            s.P = CType(s.Frm.getObject(name(0), "", ""), Product)
+            p = CType(s.P, T)
+            Ctl(s.Frm, "txtPDFirstName").Text = "Test"
+            Ctl(s.Frm, "txtPDLastName").Text = "Person"
+            Dim born = Date.Today.AddYears(-age).AddDays(-10)
+            CType(Ctl(s.Frm, "cmbPDYear"), ComboBox).Text = born.Year.ToString()
+            CType(Ctl(s.Frm, "cmbPDMonth"), ComboBox).Text = born.Month.ToString()
+            CType(Ctl(s.Frm, "cmbPDDay"), ComboBox).Text = born.Day.ToString()
             Application.DoEvents()
         End Using
-        Return f
+        Assert.Equal(age, CInt(p.Age))
+        Return s
     End Function
+
+    ' The names the Product table lists the screens under, and the list each one is in.
+    Private Shared ReadOnly ProductNames As New Dictionary(Of String, String()) From {
+        {"GuaranteedWealthProtector", {"Guaranteed Wealth Protector", "products"}},
+        {"ForeverLife", {"ForeverLife RP", "products"}},
+        {"FutureSecure", {"Future Secure", "products"}},
+        {"GSIP", {"Guaranteed Savings Insurance Plan", "products"}},
+        {"HomeProtect", {"HomeProtect", "products"}},
+        {"GIncomePlan", {"Guaranteed Income Plan", "products"}},
+        {"HospitalCareII", {"Hospital Care II", "products"}},
+        {"HealthSaver", {"Health Saver", "products"}},
+        {"HSFutureSecure", {"Health Saver Future Secure", "products"}},
+        {"HealthProtector", {"Health Protector", "products"}},
+        {"ForeverIncome", {"Retirement Income Solution", "combo"}},
+        {"GSIPLakhpati", {"Lakhpati Solution", "combo"}},
+        {"FamilyIncomeSolutionAggressive", {"Family Income Solution Aggressive", "combo"}},
+        {"FamilyIncomeSolutionModerate", {"Family Income Solution Moderate", "combo"}},
+        {"FamilyIncomeSolutionConservative", {"Family Income Solution Conservative", "combo"}},
+        {"FamilyIncomeSolution2Aggressive", {"Family Income Solution II - Aggressive", "combo"}},
+        {"FamilyIncomeSolution2Conservative", {"Family Income Solution II - Conservative", "combo"}},
+        {"GrandParentGiftingSolutionAggressive", {"Grand Parent Gifting Solution - Aggressive", "combo"}},
+        {"GrandParentGiftingSolutionModerate", {"Grand Parent Gifting Solution - Moderate", "combo"}},
+        {"GrandParentGiftingSolutionConservative", {"Grand Parent Gifting Solution - Conservative", "combo"}}
+    }
 
     Private Shared Function Ctl(p As Control, name As String) As Control
         Return p.Controls.Find(name, True)(0)
@@ -92,7 +123,7 @@ Public Class ProductsGroup2Tests
 
     ' Reads one value from TALMERO.MDB through the library's own database class.
     Private Shared Function DbScalar(sql As String) As Object
-        Return New DBSQL().ExecuteSQLQuery(sql, DBSQL.ReturnType.Scaler)
+        Return New LAProducts.DBSQL().ExecuteSQLQuery(sql, LAProducts.DBSQL.ReturnType.Scaler)
     End Function
 
     ' Sets a control's text as a user would, closing any message its change handlers show.
@@ -176,7 +207,7 @@ Public Class ProductsGroup2Tests
     <Fact>
     Public Sub HospitalCareII_EbiWritesTheIllustrationRow()
         OnOwnThread(Sub()
-            Dim p As New HospitalCareII
+            Dim p As HospitalCareII = Nothing
             Dim f = Host(p, 30)
             Try
                 ValidAndEbi(p)
@@ -194,7 +225,7 @@ Public Class ProductsGroup2Tests
     <Fact>
     Public Sub HospitalCareII_RefusesAgeAboveMaximum()
         OnOwnThread(Sub()
-            Dim p As New HospitalCareII
+            Dim p As HospitalCareII = Nothing
             Dim f = Host(p, 56)
             Try
                 Assert.Contains("Hospital Care II|Max Applicant age should be 55 years", Refused(p))
@@ -207,7 +238,7 @@ Public Class ProductsGroup2Tests
     <Fact>
     Public Sub GSIP_EbiWritesOneRowPerPolicyYear()
         OnOwnThread(Sub()
-            Dim p As New GSIP
+            Dim p As GSIP = Nothing
             Dim f = Host(p, 30)
             Try
                 ValidAndEbi(p)
@@ -223,7 +254,7 @@ Public Class ProductsGroup2Tests
     <Fact>
     Public Sub FutureSecure_EbiWritesOneRowPerPolicyYear()
         OnOwnThread(Sub()
-            Dim p As New FutureSecure
+            Dim p As FutureSecure = Nothing
             Dim f = Host(p, 30)
             Try
                 ValidAndEbi(p)
@@ -237,7 +268,7 @@ Public Class ProductsGroup2Tests
     <Fact>
     Public Sub FutureSecure_RefusesAgeBelowMinimum()
         OnOwnThread(Sub()
-            Dim p As New FutureSecure
+            Dim p As FutureSecure = Nothing
             Dim f = Host(p, 17)
             Try
                 Assert.Contains("Future Secure|Min age at entry should be 18 years", Refused(p))
@@ -246,10 +277,11 @@ Public Class ProductsGroup2Tests
             End Try
         End Sub)
     End Sub
+
     <Fact>
     Public Sub GIncomePlan_EbiWritesOneRowPerPolicyYear()
         OnOwnThread(Sub()
-            Dim p As New GIncomePlan
+            Dim p As GIncomePlan = Nothing
             Dim f = Host(p, 30)
             Try
                 ValidAndEbi(p)
@@ -267,7 +299,7 @@ Public Class ProductsGroup2Tests
     <Fact>
     Public Sub GIncomePlan_LargerCoverLowersTheRate()
         OnOwnThread(Sub()
-            Dim p As New GIncomePlan
+            Dim p As GIncomePlan = Nothing
             Dim f = Host(p, 30)
             Try
                 ' From 300000 the rate drops by 5.9 per 1000: (128 - 5.9) x 300 = 36630.
@@ -286,7 +318,7 @@ Public Class ProductsGroup2Tests
     <Fact>
     Public Sub GIncomePlan_RefusesCoverBAboveFiftyLakh()
         OnOwnThread(Sub()
-            Dim p As New GIncomePlan
+            Dim p As GIncomePlan = Nothing
             Dim f = Host(p, 30)
             Try
                 CType(Ctl(p, "cmbLifeCover"), ComboBox).SelectedIndex = 1
@@ -297,10 +329,11 @@ Public Class ProductsGroup2Tests
             End Try
         End Sub)
     End Sub
+
     <Fact>
     Public Sub HomeProtect_EbiWritesOneRowPerPolicyYear()
         OnOwnThread(Sub()
-            Dim p As New HomeProtect
+            Dim p As HomeProtect = Nothing
             Dim f = Host(p, 30)
             Try
                 ValidAndEbi(p)
@@ -318,7 +351,7 @@ Public Class ProductsGroup2Tests
     <Fact>
     Public Sub HomeProtect_RefusesCoverAboveTheLoan()
         OnOwnThread(Sub()
-            Dim p As New HomeProtect
+            Dim p As HomeProtect = Nothing
             Dim f = Host(p, 30)
             Try
                 Enter(p, "txtPODSumAssured", "150000")
@@ -332,7 +365,7 @@ Public Class ProductsGroup2Tests
     <Fact>
     Public Sub HealthSaver_EbiWritesOneRowPerYearToAgeHundred()
         OnOwnThread(Sub()
-            Dim p As New HealthSaver
+            Dim p As HealthSaver = Nothing
             Dim f = Host(p, 30)
             Try
                 ValidAndEbi(p)
@@ -347,7 +380,7 @@ Public Class ProductsGroup2Tests
     <Fact>
     Public Sub HealthSaver_RefusesZeroPremium()
         OnOwnThread(Sub()
-            Dim p As New HealthSaver
+            Dim p As HealthSaver = Nothing
             Dim f = Host(p, 30)
             Try
                 Enter(p, "txtPODModalPremium", "0")
@@ -361,7 +394,7 @@ Public Class ProductsGroup2Tests
     <Fact>
     Public Sub HSFutureSecure_EbiWritesOneRowPerYearToAgeHundred()
         OnOwnThread(Sub()
-            Dim p As New HSFutureSecure
+            Dim p As HSFutureSecure = Nothing
             Dim f = Host(p, 30)
             Try
                 ValidAndEbi(p)
@@ -375,7 +408,7 @@ Public Class ProductsGroup2Tests
     <Fact>
     Public Sub GuaranteedWealthProtector_EbiWritesBothScenarios()
         OnOwnThread(Sub()
-            Dim p As New GuaranteedWealthProtector
+            Dim p As GuaranteedWealthProtector = Nothing
             Dim f = Host(p, 30)
             Try
                 ValidAndEbi(p)
@@ -390,7 +423,7 @@ Public Class ProductsGroup2Tests
     <Fact>
     Public Sub GuaranteedWealthProtector_RefusesPremiumBelowMinimum()
         OnOwnThread(Sub()
-            Dim p As New GuaranteedWealthProtector
+            Dim p As GuaranteedWealthProtector = Nothing
             Dim f = Host(p, 30)
             Try
                 Enter(p, "txtModalPremium", "40000")
@@ -400,10 +433,11 @@ Public Class ProductsGroup2Tests
             End Try
         End Sub)
     End Sub
+
     <Fact>
     Public Sub FamilyIncomeSolutionAggressive_RefusesAgeBelowMinimum()
         OnOwnThread(Sub()
-            Dim p As New FamilyIncomeSolutionAggressive
+            Dim p As FamilyIncomeSolutionAggressive = Nothing
             Dim f = Host(p, 30)
             Try
                 Assert.Contains("Family Income Solution – Aggressive|Minimum Age is 35", Refused(p))
@@ -416,7 +450,7 @@ Public Class ProductsGroup2Tests
     <Fact>
     Public Sub FamilyIncomeSolutionAggressive_EbiWritesPdf()
         OnOwnThread(Sub()
-            Dim p As New FamilyIncomeSolutionAggressive
+            Dim p As FamilyIncomeSolutionAggressive = Nothing
             Dim f = Host(p, 40)
             Try
                 Enter(p, "txtFRDGrowth", "100")
@@ -432,7 +466,7 @@ Public Class ProductsGroup2Tests
     <Fact>
     Public Sub FamilyIncomeSolutionModerate_EbiWritesPdf()
         OnOwnThread(Sub()
-            Dim p As New FamilyIncomeSolutionModerate
+            Dim p As FamilyIncomeSolutionModerate = Nothing
             Dim f = Host(p, 40)
             Try
                 Dim pdf = EbiPdf(p)
@@ -447,7 +481,7 @@ Public Class ProductsGroup2Tests
     <Fact>
     Public Sub FamilyIncomeSolution2Aggressive_RefusesMissingFundAllocation()
         OnOwnThread(Sub()
-            Dim p As New FamilyIncomeSolution2Aggressive
+            Dim p As FamilyIncomeSolution2Aggressive = Nothing
             Dim f = Host(p, 40)
             Try
                 Assert.Contains("Family Income Solution II – Aggressive|Please enter Fund Allocation", Refused(p))
@@ -463,7 +497,7 @@ Public Class ProductsGroup2Tests
     <Fact>
     Public Sub GrandParentGiftingSolutionAggressive_EbiWritesPdf()
         OnOwnThread(Sub()
-            Dim p As New GrandParentGiftingSolutionAggressive
+            Dim p As GrandParentGiftingSolutionAggressive = Nothing
             Dim f = Host(p, 40)
             Try
                 Enter(p, "txtFRDGrowth", "100")
@@ -479,7 +513,7 @@ Public Class ProductsGroup2Tests
     <Fact>
     Public Sub GrandParentGiftingSolutionModerate_EbiWritesPdf()
         OnOwnThread(Sub()
-            Dim p As New GrandParentGiftingSolutionModerate
+            Dim p As GrandParentGiftingSolutionModerate = Nothing
             Dim f = Host(p, 40)
             Try
                 Enter(p, "txtFRDGrowth", "100")
@@ -490,10 +524,11 @@ Public Class ProductsGroup2Tests
             End Try
         End Sub)
     End Sub
+
     <Fact>
     Public Sub GSIPLakhpati_PremiumForTheDesiredFundAndPdf()
         OnOwnThread(Sub()
-            Dim p As New GSIPLakhpati
+            Dim p As GSIPLakhpati = Nothing
             Dim f = Host(p, 30)
             Try
                 ' 500000 wanted after 7 yearly premiums: Lakhpati_Fundvalue_7 gives 43478 a year,
@@ -513,7 +548,7 @@ Public Class ProductsGroup2Tests
     <Fact>
     Public Sub ForeverIncome_EbiWritesPdf()
         OnOwnThread(Sub()
-            Dim p As New ForeverIncome
+            Dim p As ForeverIncome = Nothing
             Dim f = Host(p, 35)
             Try
                 Dim pdf = OwnPdf(p, "GSIP_IA")
@@ -528,7 +563,7 @@ Public Class ProductsGroup2Tests
     <Fact>
     Public Sub ForeverIncome_RefusesAgeBelowMinimum()
         OnOwnThread(Sub()
-            Dim p As New ForeverIncome
+            Dim p As ForeverIncome = Nothing
             Dim f = Host(p, 29)
             Try
                 Assert.Contains("Retirement Income Solution|Minimum Age is 30", Refused(p))
@@ -537,10 +572,11 @@ Public Class ProductsGroup2Tests
             End Try
         End Sub)
     End Sub
+
     <Fact>
     Public Sub FamilyIncomeSolutionConservative_EbiWritesPdf()
         OnOwnThread(Sub()
-            Dim p As New FamilyIncomeSolutionConservative
+            Dim p As FamilyIncomeSolutionConservative = Nothing
             Dim f = Host(p, 40)
             Try
                 Dim pdf = EbiPdf(p)
@@ -555,7 +591,7 @@ Public Class ProductsGroup2Tests
     <Fact>
     Public Sub FamilyIncomeSolution2Conservative_EbiWritesPdf()
         OnOwnThread(Sub()
-            Dim p As New FamilyIncomeSolution2Conservative
+            Dim p As FamilyIncomeSolution2Conservative = Nothing
             Dim f = Host(p, 40)
             Try
                 Dim pdf = EbiPdf(p)
@@ -570,7 +606,7 @@ Public Class ProductsGroup2Tests
     <Fact>
     Public Sub GrandParentGiftingSolutionConservative_EbiWritesPdf()
         OnOwnThread(Sub()
-            Dim p As New GrandParentGiftingSolutionConservative
+            Dim p As GrandParentGiftingSolutionConservative = Nothing
             Dim f = Host(p, 40)
             Try
                 Dim pdf = EbiPdf(p)
@@ -581,12 +617,17 @@ Public Class ProductsGroup2Tests
             End Try
         End Sub)
     End Sub
+
     <Fact>
     Public Sub ForeverLife_EbiWritesOneRowPerPolicyYear()
         OnOwnThread(Sub()
-            Dim p As New ForeverLife
+            Dim p As ForeverLife = Nothing
             Dim f = Host(p, 30)
             Try
+                Using New MessageCatcher
+                    CType(Ctl(p, "cmbPODTermofIllustration"), ComboBox).Text = "15"
+                    Application.DoEvents()
+                End Using
                 ValidAndEbi(p)
                 ' Sum assured 225000 for 15 years at 30: FEL_PremiumRatesBase gives 62.13 per 1000,
                 ' less the volume discount of 1 per 1000 from 2 lakh, so 61.13 x 225 = 13754.25.
@@ -601,7 +642,7 @@ Public Class ProductsGroup2Tests
     <Fact>
     Public Sub ForeverLife_RefusesAgeAboveMaximum()
         OnOwnThread(Sub()
-            Dim p As New ForeverLife
+            Dim p As ForeverLife = Nothing
             Dim f = Host(p, 61)
             Try
                 Assert.Contains("Forever Life RP|Invalid Age", Refused(p))
@@ -610,10 +651,11 @@ Public Class ProductsGroup2Tests
             End Try
         End Sub)
     End Sub
+
     <Fact>
     Public Sub HealthProtector_PremiumAndBenefitsForTheAge()
         OnOwnThread(Sub()
-            Dim p As New HealthProtector
+            Dim p As HealthProtector = Nothing
             Dim f = Host(p, 30)
             Try
                 Using mc As New MessageCatcher
@@ -650,7 +692,7 @@ Public Class ProductsGroup2Tests
     <Fact>
     Public Sub FamilyIncomeSolutionAggressive_InstaQuoteSavesApplicantAndProduct()
         OnOwnThread(Sub()
-            Dim p As New FamilyIncomeSolutionAggressive
+            Dim p As FamilyIncomeSolutionAggressive = Nothing
             Dim f = Host(p, 40)
             Try
                 Enter(p, "txtFRDGrowth", "100")
@@ -667,7 +709,7 @@ Public Class ProductsGroup2Tests
     <Fact>
     Public Sub GuaranteedWealthProtector_InstaQuoteSavesApplicantAndProduct()
         OnOwnThread(Sub()
-            Dim p As New GuaranteedWealthProtector
+            Dim p As GuaranteedWealthProtector = Nothing
             Dim f = Host(p, 30)
             Try
                 InstaQuote(p)
@@ -682,7 +724,7 @@ Public Class ProductsGroup2Tests
     ' goes through the rules-engine stand-in (Run.bat in the program folder), InsertApplicantData
     ' ("PQS") saves the rows, and a fresh screen loads them back by the application number the
     ' engine gave. Returns that fresh screen.
-    Private Shared Function SaveAndReload(p As Product, fresh As Product, age As Integer) As Product
+    Private Shared Function SaveAndReload(Of T As Product)(p As T, age As Integer, ByRef again As Session) As T
         Using mc As New MessageCatcher
             p.AppNo = "12345678"
             p.MicrCode = "400002003"
@@ -699,7 +741,8 @@ Public Class ProductsGroup2Tests
         Dim appNumber As String = CStr(DbScalar("select APPLICATION_NUMBER from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='12345678' and PROD_SEQUENCE=1"))
         Assert.False(String.IsNullOrEmpty(appNumber))
         Assert.Equal("Test", CStr(DbScalar("select FIRST_NAME from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='12345678'")))
-        Dim f = Host(fresh, age)
+        Dim fresh As T = Nothing
+        again = Host(fresh, age)
         Using New MessageCatcher
             fresh.LoadDataonProduct(appNumber)
         End Using
@@ -709,48 +752,53 @@ Public Class ProductsGroup2Tests
     <Fact>
     Public Sub FamilyIncomeSolutionAggressive_SavedApplicationLoadsBack()
         OnOwnThread(Sub()
-            Dim p As New FamilyIncomeSolutionAggressive
+            Dim p As FamilyIncomeSolutionAggressive = Nothing
             Dim f = Host(p, 40)
+            Dim s2 As Session = Nothing
             Try
                 Enter(p, "txtFRDGrowth", "100")
-                Dim again = SaveAndReload(p, New FamilyIncomeSolutionAggressive, 40)
+                Dim again = SaveAndReload(p, 40, s2)
                 Assert.Equal("12345678", CStr(again.AppNo))
                 Assert.Equal("400002003", CStr(again.MicrCode))
                 Assert.Equal("400001", CStr(again.PinCode))
                 Assert.Equal("50000", CStr(again.TotalFPD))
                 Assert.Equal("Aadhaar Card", CType(Ctl(again, "cmbLAAddressProof"), ComboBox).Text)
             Finally
+                If s2 IsNot Nothing Then s2.Dispose()
                 f.Dispose()
             End Try
         End Sub)
     End Sub
+
     <Fact>
     Public Sub HospitalCareII_SavedApplicationLoadsBack()
         OnOwnThread(Sub()
-            Dim p As New HospitalCareII
+            Dim p As HospitalCareII = Nothing
             Dim f = Host(p, 30)
+            Dim s2 As Session = Nothing
             Try
-                Dim again = SaveAndReload(p, New HospitalCareII, 30)
+                Dim again = SaveAndReload(p, 30, s2)
                 Assert.Equal("400002003", CStr(again.MicrCode))
                 Assert.Equal("400001", CStr(again.PinCode))
             Finally
+                If s2 IsNot Nothing Then s2.Dispose()
                 f.Dispose()
             End Try
         End Sub)
     End Sub
-
-
 
     <Fact>
     Public Sub GIncomePlan_SavedApplicationLoadsBack()
         OnOwnThread(Sub()
-            Dim p As New GIncomePlan
+            Dim p As GIncomePlan = Nothing
             Dim f = Host(p, 30)
+            Dim s2 As Session = Nothing
             Try
-                Dim again = SaveAndReload(p, New GIncomePlan, 30)
+                Dim again = SaveAndReload(p, 30, s2)
                 Assert.Equal("400002003", CStr(again.MicrCode))
                 Assert.Equal("400001", CStr(again.PinCode))
             Finally
+                If s2 IsNot Nothing Then s2.Dispose()
                 f.Dispose()
             End Try
         End Sub)

@@ -608,4 +608,33 @@ Public Class ProductsGroup3Tests
             End Try
         End Using
     End Sub
+    ' The unit-linked screens open the top-up screen with the policy years to choose from (1 up to
+    ' the term).
+    <Theory>
+    <InlineData("LifestageWealthII", 30, "btntopup")>
+    <InlineData("LifeTimePremier", 30, "btnTopUp")>
+    <InlineData("LifeLinkSuperPension", 30, "btnTopUp")>
+    <InlineData("LifeLinkWealthSP", 30, "btnTopUp")>
+    <InlineData("LifeStageRPPension", 30, "btnTopUp")>
+    Public Sub TopUpScreenOpensWithPolicyYears(className As String, age As Integer, button As String)
+        Dim p = CType(Activator.CreateInstance(GetType(Product).Assembly.GetType("LAProducts." & className)), Product)
+        Dim f = Host(p, age)
+        Try
+            Dim years As New List(Of Object)
+            Dim tmr As New Timer With {.Interval = 50}
+            AddHandler tmr.Tick, Sub()
+                                     For Each fm In Application.OpenForms.OfType(Of frmTopUpNew)().ToList()
+                                         years.AddRange(fm.GetRequiredTopUp_YearCombo(1).Items.Cast(Of Object)())
+                                         fm.Close()
+                                     Next
+                                 End Sub
+            tmr.Start()
+            Shown(Sub() CType(Ctl(p, button), Button).PerformClick())
+            tmr.Stop()
+            Assert.NotEmpty(years)
+            Assert.Equal("1", CStr(years(0)))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
 End Class
