@@ -70,37 +70,36 @@ Partial Public Class MediAssure
             chkSpouse.Checked = drLoadPOD("MA_SPOUSE")
             txtSpouse.Text = drLoadPOD("MA_SPOUSENAME")
             cmbSpouseGender.SelectedIndex = Common.GetComboText(drLoadPOD("MA_SPOUSEGENDER").ToString, cmbSpouseGender)
-            ' IIf evaluates both branches, so Convert.ToDateTime runs even when the spouse box is
-            ' unchecked. MA_SPOUSEDOB must therefore hold a convertible date on every row. The
-            ' same holds for each child's DOB column below.
-            cmbSpouseDay.SelectedIndex = IIf(chkSpouse.Checked = True, Common.GetComboText(Convert.ToDateTime(drLoadPOD("MA_SPOUSEDOB")).Day, cmbSpouseDay), 11)
-            cmbSpouseMonth.SelectedIndex = IIf(chkSpouse.Checked = True, Common.GetComboText(Convert.ToDateTime(drLoadPOD("MA_SPOUSEDOB")).Month, cmbSpouseMonth), 4)
-            cmbSpouseYear.SelectedIndex = IIf(chkSpouse.Checked = True, Common.GetComboText(Convert.ToDateTime(drLoadPOD("MA_SPOUSEDOB")).Year, cmbSpouseYear), 25)
+            ' The date of birth is read only when the box is checked; an unchecked member's DOB
+            ' column may be empty. The same holds for each child's DOB column below.
+            cmbSpouseDay.SelectedIndex = If(chkSpouse.Checked = True, Common.GetComboText(Convert.ToDateTime(drLoadPOD("MA_SPOUSEDOB")).Day, cmbSpouseDay), 11)
+            cmbSpouseMonth.SelectedIndex = If(chkSpouse.Checked = True, Common.GetComboText(Convert.ToDateTime(drLoadPOD("MA_SPOUSEDOB")).Month, cmbSpouseMonth), 4)
+            cmbSpouseYear.SelectedIndex = If(chkSpouse.Checked = True, Common.GetComboText(Convert.ToDateTime(drLoadPOD("MA_SPOUSEDOB")).Year, cmbSpouseYear), 25)
             ' A stored age of 0 shows as an empty box.
             txtSpouseCurrentAge.Text = IIf(drLoadPOD("MA_SPOUSEAGE") <> 0, drLoadPOD("MA_SPOUSEAGE"), "")
 
             chkChild1.Checked = drLoadPOD("MA_CHILD1")
             txtChild1.Text = drLoadPOD("MA_CHILD1NAME")
             cmbChild1Gender.SelectedIndex = Common.GetComboText(drLoadPOD("MA_CHILD1GENDER").ToString, cmbChild1Gender)
-            cmbChild1Day.SelectedIndex = IIf(chkChild1.Checked = True, Common.GetComboText(Convert.ToDateTime(drLoadPOD("MA_CHILD1DOB")).Day, cmbChild1Day), 11)
-            cmbChild1Month.SelectedIndex = IIf(chkChild1.Checked = True, Common.GetComboText(Convert.ToDateTime(drLoadPOD("MA_CHILD1DOB")).Month, cmbChild1Month), 4)
-            cmbChild1Year.SelectedIndex = IIf(chkChild1.Checked = True, Common.GetComboText(Convert.ToDateTime(drLoadPOD("MA_CHILD1DOB")).Year, cmbChild1Year), 7)
+            cmbChild1Day.SelectedIndex = If(chkChild1.Checked = True, Common.GetComboText(Convert.ToDateTime(drLoadPOD("MA_CHILD1DOB")).Day, cmbChild1Day), 11)
+            cmbChild1Month.SelectedIndex = If(chkChild1.Checked = True, Common.GetComboText(Convert.ToDateTime(drLoadPOD("MA_CHILD1DOB")).Month, cmbChild1Month), 4)
+            cmbChild1Year.SelectedIndex = If(chkChild1.Checked = True, Common.GetComboText(Convert.ToDateTime(drLoadPOD("MA_CHILD1DOB")).Year, cmbChild1Year), 7)
             txtChild1CurrentAge.Text = IIf(drLoadPOD("MA_CHILD1AGE") <> 0, drLoadPOD("MA_CHILD1AGE"), "")
 
             chkChild2.Checked = drLoadPOD("MA_CHILD2")
             txtChild2.Text = drLoadPOD("MA_CHILD2NAME")
             cmbChild2Gender.SelectedIndex = Common.GetComboText(drLoadPOD("MA_CHILD2GENDER").ToString, cmbChild2Gender)
-            cmbChild2Day.SelectedIndex = IIf(chkChild2.Checked = True, Common.GetComboText(Convert.ToDateTime(drLoadPOD("MA_CHILD2DOB")).Day, cmbChild2Day), 11)
-            cmbChild2Month.SelectedIndex = IIf(chkChild2.Checked = True, Common.GetComboText(Convert.ToDateTime(drLoadPOD("MA_CHILD2DOB")).Month, cmbChild2Month), 4)
-            cmbChild2Year.SelectedIndex = IIf(chkChild2.Checked = True, Common.GetComboText(Convert.ToDateTime(drLoadPOD("MA_CHILD2DOB")).Year, cmbChild2Year), 6)
+            cmbChild2Day.SelectedIndex = If(chkChild2.Checked = True, Common.GetComboText(Convert.ToDateTime(drLoadPOD("MA_CHILD2DOB")).Day, cmbChild2Day), 11)
+            cmbChild2Month.SelectedIndex = If(chkChild2.Checked = True, Common.GetComboText(Convert.ToDateTime(drLoadPOD("MA_CHILD2DOB")).Month, cmbChild2Month), 4)
+            cmbChild2Year.SelectedIndex = If(chkChild2.Checked = True, Common.GetComboText(Convert.ToDateTime(drLoadPOD("MA_CHILD2DOB")).Year, cmbChild2Year), 6)
             txtChild2CurrentAge.Text = IIf(drLoadPOD("MA_CHILD2AGE") <> 0, drLoadPOD("MA_CHILD2AGE"), "")
 
             chkChild3.Checked = drLoadPOD("MA_CHILD3")
             txtChild3.Text = drLoadPOD("MA_CHILD3NAME")
             cmbChild3Gender.SelectedIndex = Common.GetComboText(drLoadPOD("MA_CHILD3GENDER").ToString, cmbChild3Gender)
-            cmbChild3Day.SelectedIndex = IIf(chkChild3.Checked = True, Common.GetComboText(Convert.ToDateTime(drLoadPOD("MA_CHILD3DOB")).Day, cmbChild3Day), 11)
-            cmbChild3Month.SelectedIndex = IIf(chkChild3.Checked = True, Common.GetComboText(Convert.ToDateTime(drLoadPOD("MA_CHILD3DOB")).Month, cmbChild3Month), 4)
-            cmbChild3Year.SelectedIndex = IIf(chkChild3.Checked = True, Common.GetComboText(Convert.ToDateTime(drLoadPOD("MA_CHILD3DOB")).Year, cmbChild3Year), 5)
+            cmbChild3Day.SelectedIndex = If(chkChild3.Checked = True, Common.GetComboText(Convert.ToDateTime(drLoadPOD("MA_CHILD3DOB")).Day, cmbChild3Day), 11)
+            cmbChild3Month.SelectedIndex = If(chkChild3.Checked = True, Common.GetComboText(Convert.ToDateTime(drLoadPOD("MA_CHILD3DOB")).Month, cmbChild3Month), 4)
+            cmbChild3Year.SelectedIndex = If(chkChild3.Checked = True, Common.GetComboText(Convert.ToDateTime(drLoadPOD("MA_CHILD3DOB")).Year, cmbChild3Year), 5)
             txtChild3CurrentAge.Text = IIf(drLoadPOD("MA_CHILD3AGE") <> 0, drLoadPOD("MA_CHILD3AGE"), "")
 
             cboSilverGold.SelectedIndex = Common.GetComboText(drLoadPOD("MA_GOLDSILVER").ToString, cboSilverGold)
@@ -236,9 +235,8 @@ Partial Public Class MediAssure
             drproducts("products_Id") = ProductID
             drproducts("productCode") = strProductCode
             drproducts("productName") = StrProductName
-            ' Only this path scales the units combo, for example 3 becomes 300000. The ProductID =
-            ' 0 path writes the combo text unscaled.
-            drproducts("basePlanSumAssured") = (Double.Parse(cmbPODNoOfUnits.Text) * 100000)
+            ' The units combo holds the sum assured itself, as in the ProductID = 0 path.
+            drproducts("basePlanSumAssured") = Double.Parse(cmbPODNoOfUnits.Text)
             drproducts("basePremium") = dFinalPremium
             drproducts("totalPremiumWOXRT") = dFinalPremium + dServiceTax + dEduCess
             drproducts("totalPremiumXRT") = dFinalPremium + dServiceTax + dEduCess

@@ -210,7 +210,16 @@ Public Class ProductsGroup2Tests
             Dim p As HospitalCareII = Nothing
             Dim f = Host(p, 30)
             Try
-                ValidAndEbi(p)
+                ' Generate EBI as the user clicks it: the row is written and the report opens in the
+                ' report viewer (CRV, through the Crystal stand-in).
+                Using mc As New MessageCatcher
+                    CType(Ctl(p, "btnGenerateEBI"), Button).PerformClick()
+                    Application.DoEvents()
+                    Assert.Empty(mc.Seen)
+                End Using
+                Dim viewer = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) TypeOf x Is CRV)
+                Assert.NotNull(viewer)
+                viewer.Close()
                 ' Plan A, male, yearly: the age-30 rate of HCII_PremiumRates (2938), 12% service tax
                 ' (353) and 3% cess on it (11) make the first premium 3302.
                 Assert.Equal("2938", CStr(DbScalar("select c8 from HCII")))

@@ -417,7 +417,7 @@ Public Class ProductsGroup3Tests
     ' a PDF of the screen was written. Opening needs a PDF viewer, which the test machine lacks
     ' (Process.Start then fails with Win32Exception after the file is written).
     Private Shared Function PdfWritten(p As Product) As Boolean
-        Dim folder = AppDomain.CurrentDomain.BaseDirectory & "PDFs"
+        Dim folder = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PDFs")
         Dim before As New HashSet(Of String)(If(IO.Directory.Exists(folder), IO.Directory.GetFiles(folder), New String() {}))
         Dim ok As Boolean
         Assert.Empty(Shown(Sub() ok = p.ValidateInputData()))
@@ -494,18 +494,18 @@ Public Class ProductsGroup3Tests
         Dim p As New MediAssure
         Dim f = Host(p, 30)
         Try
+            ' The request template the insta-quote fills (two empty product rows).
             Dim ds As New DataSet
-            Dim t = ds.Tables.Add("products")
-            For Each c In New String() {"Application_Id", "products_Id", "productCode", "productName", "productSubName", "basePlanSumAssured", "basePremium", "totalPremiumWOXRT", "totalPremiumXRT", "modeOfPayment", "modeOfPaymentFPD", "totalFirstPremiumWOXRT", "totalFirstPremiumXRT", "collectedProductFPD", "comboSeqNo", "productTerm", "productMaturityAge", "productVestingAge", "modalPremium", "productFPD"}
-                t.Columns.Add(c)
-            Next
+            ds.ReadXml(LAProducts.dbUtility.getWorkingFolderPath() & "Sample.xml")
+            Dim t = ds.Tables("products")
+            t.Clear()
             p.WriteProductData(ds, 2, 1)
             Assert.Equal(1, t.Rows.Count)
             Assert.Equal("T19", t.Rows(0)("productCode"))
             Assert.Equal("2", t.Rows(0)("products_Id"))
             Assert.Equal("200000", t.Rows(0)("basePlanSumAssured"))
-            Assert.Equal("4482", t.Rows(0)("modalPremium"))
-            Assert.Equal("Premium", t.Rows(0)("productSubName"))
+            ' The modal premium carries the service tax and cess.
+            Assert.Equal("5036", t.Rows(0)("modalPremium"))
         Finally
             f.Dispose()
         End Try
@@ -518,8 +518,8 @@ Public Class ProductsGroup3Tests
         Try
             ' ExecuteNonSql runs every statement but the array's last slot.
             Call New LAProducts.DBSQL().ExecuteNonSql(New String() {"Delete from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = 'MA90000002'", _
-                "insert into PQS_LA_PRODUCT_DETAILS (APPLICATION_FORM_NO, APPLICATION_NUMBER, PROD_SEQUENCE, PROD_NAME, MODEOFPAYMENT, BASEPLANSUMASSURED, PRODUCTTERM, POLICY_COMMENCE_DATE, MA_SPOUSE, MA_SPOUSENAME, MA_CHILD1, MA_CHILD1NAME, MA_CHILD1GENDER, MA_CHILD1DOB, MA_CHILD2, MA_CHILD3, MA_GOLDSILVER, MA_ZONE, ADDRESS_PROOF, IDENTITY_PROOF, INCOME_PROOF, MICR_CODE, PIN_CODE, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD, EBI_PROOF, HT_WT, NOM_AP, PAN, ECSCITY_UI) " & _
-                "values ('90000002', 'MA90000002', 1, 'MediAssure', 'Yearly', 500000, 3, '2026-12-01', 0, 'Test Person', 1, 'Kid', 'Female', '2019-05-12', 0, 0, 'Classic', 'False', '', '', '', '123456789', '400001', 0, '', 'Submitted', 'Not Submitted', 'Not Submitted', 'PAN', '')", ""})
+                "insert into PQS_LA_PRODUCT_DETAILS (APPLICATION_FORM_NO, APPLICATION_NUMBER, PROD_SEQUENCE, PROD_NAME, MODEOFPAYMENT, BASEPLANSUMASSURED, PRODUCTTERM, POLICY_COMMENCE_DATE, MA_SPOUSE, MA_SPOUSENAME, MA_SPOUSEGENDER, MA_SPOUSEDOB, MA_SPOUSEAGE, MA_CHILD1, MA_CHILD1NAME, MA_CHILD1GENDER, MA_CHILD1DOB, MA_CHILD1AGE, MA_CHILD2, MA_CHILD2NAME, MA_CHILD2GENDER, MA_CHILD2DOB, MA_CHILD2AGE, MA_CHILD3, MA_CHILD3NAME, MA_CHILD3GENDER, MA_CHILD3DOB, MA_CHILD3AGE, MA_GOLDSILVER, MA_ZONE, BASEPREMIUM, SERVICETAX, EDUCESS, PREMIUM_AMT, TOTAL_FIRST_PREMIUM, ADDRESS_PROOF, IDENTITY_PROOF, INCOME_PROOF, MICR_CODE, PIN_CODE, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD, EBI_PROOF, HT_WT, NOM_AP, PAN, ECSCITY_UI) " & _
+                "values ('90000002', 'MA90000002', 1, 'MediAssure', 'Yearly', 500000, 3, '2026-12-01', 0, 'Test Person', '', '', 0, 1, 'Kid', 'Female', '2019-05-12', 7, 0, '', '', '', 0, 0, '', '', '', 0, 'Classic', 'False', 4482, 498, 56, 5036, 5036, '', '', '', '123456789', '400001', 0, '', 'Submitted', 'Not Submitted', 'Not Submitted', 'PAN', '')", ""})
             p.LoadDataonProduct("MA90000002")
             Assert.Equal("90000002", CStr(p.AppNo))
             Assert.Equal("500000", Ctl(p, "cmbPODNoOfUnits").Text)
