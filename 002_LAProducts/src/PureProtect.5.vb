@@ -230,9 +230,10 @@ Partial Public Class PureProtect
             chkPODRider3.Checked = False
             chkPODRider3.Enabled = False
             txtPODRiderAmountCover2.Enabled = False
-            ' Outside the rider entry ages, rider amounts are cleared as well as disabled.
+            ' Outside the rider entry ages, rider amounts are cleared (the ADB cover to 0, which the
+            ' premium and illustration read as a number) as well as disabled.
             txtWOP.Text = ""
-            txtPODRiderAmountCover2.Text = ""
+            txtPODRiderAmountCover2.Text = "0"
             txtADBRRider.Text = ""
         End If
     End Sub

@@ -422,6 +422,20 @@ Public Class ProductsGroup4Tests
     End Sub
 
     <Fact>
+    Public Sub RetirementIncomeSolutionIII_SavesAndLoadsThroughPqsTables()
+        OnOwnThread(Sub()
+            RoundTrip("Retirement Income Solution III")
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ShubhRetirementSolution_SavesAndLoadsThroughPqsTables()
+        OnOwnThread(Sub()
+            RoundTrip("Premium Guarantee Retirement Solution")
+        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub RetirementIncomeSolutionIV_SavesAndLoadsThroughPqsTables()
         OnOwnThread(Sub()
             RoundTrip("Retirement Income Solution IV")
@@ -465,6 +479,47 @@ Public Class ProductsGroup4Tests
     Public Sub PinnacleSuper_TopUpScreenOpensWithTermYears()
         OnOwnThread(Sub()
             TopUpOpensWithTermYears("Pinnacle Super", "btntopup", "txtPODTerm")
+        End Sub)
+    End Sub
+    ' An age outside the rider entry ages clears the riders; coming back to a valid age the
+    ' illustration still reads the accident cover as a number.
+    <Fact>
+    Public Sub PureProtect_IllustrationAfterAgeOutsideRiderAges()
+        OnOwnThread(Sub()
+            Dim frm = Open("PureProtect", 36)
+            Try
+                Dim p = Prod(frm, "PureProtect")
+                Ctl(Of ComboBox)(frm, "cmbPDYear").SelectedIndex = 62
+                Application.DoEvents()
+                Ctl(Of ComboBox)(frm, "cmbPDYear").SelectedIndex = 36
+                Application.DoEvents()
+                ValidAndEbi(p)
+                Assert.Equal(CInt(Ctl(Of ComboBox)(p, "cmbPODTermofIllustration").Text), CInt(Scalar("select count(*) from PP")))
+            Finally
+                Shut(frm)
+            End Try
+        End Sub)
+    End Sub
+    ' The screen's quotation button: applicant and product rows written through WriteApplicantData,
+    ' WriteProductData and InsertApplicantData("QPE"), then the quotation report.
+    <Fact>
+    Public Sub PinnacleII_QuotationWritesQpeRows()
+        OnOwnThread(Sub()
+            Dim frm = Open("PinnacleII", 40)
+            Try
+                Dim p = Prod(frm, "PinnacleII")
+                boxes.Texts.Clear()
+                Ctl(Of Button)(p, "btnGenerateQPE").PerformClick()
+                Application.DoEvents()
+                Assert.DoesNotContain(boxes.Texts, Function(t) t.Contains("SQLite") Or t.Contains("Exception"))
+                Assert.Equal(1, CInt(Scalar("select count(*) from QPE_LA_PRODUCT_DETAILS where PRODUCT_CODE = 'U77'")))
+                Assert.Equal(1, CInt(Scalar("select count(*) from QPE_LA_CUSTOMER_DETAILS")))
+            Finally
+                For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) TypeOf x Is CRV).ToList()
+                    f.Close()
+                Next
+                Shut(frm)
+            End Try
         End Sub)
     End Sub
 End Class
