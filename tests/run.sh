@@ -1,14 +1,24 @@
 #!/usr/bin/env bash
 # Builds the solution and runs the xunit tests under Mono and Xvfb (the README's test command).
+# Each test class runs in a process of its own, one test at a time: the forms share static state
+# (the shared Combo flag, open windows) and Mono's GDI+ does not stand many window threads in one process.
 set -euo pipefail
 cd "$(dirname "$0")/.."
 dotnet build LoginAssistant.sln -nologo -v q
 cd tests/LoginAssistant.Tests/bin/Debug/net48
+runner="$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 rc=0
-MONO_IOMAP=all xvfb-run -a mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
-  LoginAssistant.Tests.dll -parallel none -xml results.xml || rc=$?
-python3 -c "
-import xml.etree.ElementTree as E
-a=E.parse('results.xml').getroot().find('assembly')
-print(f\"{int(a.get('passed'))} passed, {int(a.get('failed'))+int(a.get('errors', 0))} failed, {a.get('skipped')} skipped\")" || true
+rm -f results-*.xml
+for cls in $(grep -ho "^Public Class [A-Za-z0-9]*Tests" ../../../*.vb | awk '{print $3}' | sort); do
+  MONO_IOMAP=all xvfb-run -a mono "$runner" LoginAssistant.Tests.dll -parallel none \
+    -class "AssistantTests.$cls" -xml "results-$cls.xml" || rc=1
+done
+python3 - <<'PY'
+import glob, xml.etree.ElementTree as E
+p = f = s = 0
+for x in glob.glob('results-*.xml'):
+    a = E.parse(x).getroot().find('assembly')
+    p += int(a.get('passed')); f += int(a.get('failed')) + int(a.get('errors', 0)); s += int(a.get('skipped'))
+print(f"{p} passed, {f} failed, {s} skipped")
+PY
 exit $rc

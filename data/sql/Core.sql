@@ -30,7 +30,7 @@ INSERT INTO Product (ID, ProductName, ProductAlreadyLoaded, ProductSequence, Typ
 INSERT INTO Product (ID, ProductName, ProductAlreadyLoaded, ProductSequence, Type, Products, ShowOrder, ProductAdd) VALUES (26, 'Shubh Retirement SP1', 0, 0, 'ULIP', 1, 124, 1);  -- ShubhRetirementSP1
 INSERT INTO Product (ID, ProductName, ProductAlreadyLoaded, ProductSequence, Type, Products, ShowOrder, ProductAdd) VALUES (27, 'Easy Retirement RP', 0, 0, 'ULIP', 1, 125, 1);  -- EasyRetirement
 INSERT INTO Product (ID, ProductName, ProductAlreadyLoaded, ProductSequence, Type, Products, ShowOrder, ProductAdd) VALUES (28, 'Easy Retirement SP', 0, 0, 'ULIP', 1, 126, 1);  -- EasyRetirementSP
-INSERT INTO Product (ID, ProductName, ProductAlreadyLoaded, ProductSequence, Type, Products, ShowOrder, ProductAdd) VALUES (29, 'Protect Plus', 0, 0, 'ULIP', 1, 127, 1);  -- ProtectPlus
+INSERT INTO Product (ID, ProductName, ProductAlreadyLoaded, ProductSequence, Type, Products, ShowOrder, ProductAdd) VALUES (29, 'Protect Plus', 0, 0, 'COMBO', 1, 3023, 0);  -- ProtectPlus: an illustration solution with no insta-quote button, like the other iSolutions
 INSERT INTO Product (ID, ProductName, ProductAlreadyLoaded, ProductSequence, Type, Products, ShowOrder, ProductAdd) VALUES (30, '**** Traditional Product ****', 0, 0, 'HEADER', 1, 1000, 0);
 INSERT INTO Product (ID, ProductName, ProductAlreadyLoaded, ProductSequence, Type, Products, ShowOrder, ProductAdd) VALUES (31, 'Cash Bak', 0, 0, 'TRAD', 1, 1001, 1);  -- CashBak
 INSERT INTO Product (ID, ProductName, ProductAlreadyLoaded, ProductSequence, Type, Products, ShowOrder, ProductAdd) VALUES (32, 'Cash Advantage', 0, 0, 'TRAD', 1, 1002, 1);  -- CashAdvantage

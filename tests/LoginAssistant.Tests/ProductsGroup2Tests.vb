@@ -171,7 +171,7 @@ Public Class ProductsGroup2Tests
             p.EBI_Generate()
             Application.DoEvents()
         End Using
-        Dim folder As New IO.DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory & "PDFs")
+        Dim folder As New IO.DirectoryInfo(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PDFs"))
         Return folder.GetFiles(p.Name & "_EBI_*.pdf").Where(Function(x) x.LastWriteTime >= since).OrderBy(Function(x) x.LastWriteTime).LastOrDefault()
     End Function
 

@@ -279,8 +279,7 @@ Public Class ProductsGroup4Tests
         End Sub)
     End Sub
 
-    ' Protect Plus lacks the btnGenerateQPE that frmProduct's load hides for products of the
-    ' product list, so it is opened the way frmProduct opens the combos.
+    ' Protect Plus is listed with the iSolutions (it has no insta-quote button), so it opens as a combo.
     <Fact>
     Public Sub ProtectPlus_ValidInputBuildsIllustration()
         OnOwnThread(Sub()

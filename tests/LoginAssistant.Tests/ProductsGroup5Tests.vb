@@ -119,7 +119,7 @@ Public Class ProductsGroup5Tests
             Sub(frm, p, boxes)
                 If premium <> "" Then SetText(p, "txtPODModalPremium", premium)
                 Assert.True(p.ValidateInputData(), String.Join(" / ", boxes.Texts))
-                Dim folder = AppDomain.CurrentDomain.BaseDirectory & "PDFs"
+                Dim folder = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PDFs")
                 Dim before = If(IO.Directory.Exists(folder), IO.Directory.GetFiles(folder, productName & "_EBI_*.pdf").Length, 0)
                 Try
                     p.EBI_Generate()
