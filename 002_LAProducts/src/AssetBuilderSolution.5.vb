@@ -263,53 +263,9 @@ Partial Public Class AssetBuilderSolution
     ''' details that LoadDataonProduct reads back.
     ''' </summary>
     Public Sub InsertApplicantData1(ByVal QPEorPQS As String, ByVal term As Integer, ByVal PPterm As Integer, ByVal SA As Double, ByVal Prem As Double, ByVal strProd_name As String, ByVal strProductCode1 As String, Optional ByVal ProdSeq As Integer = 1)
-        ' The QPE rows always use form number "1"; PQS rows use the application number.
-        Dim formNo As String = IIf(QPEorPQS = "QPE", "1", AppNo)
-        Dim con As New OleDbConnection(ConnectionString)
-        con.Open()
-        Try
-            If ProdSeq = 1 Then
-                If QPEorPQS = "PQS" Then
-                    RunInsertSql(con, "Delete from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO = ?", formNo)
-                    RunInsertSql(con, "Delete from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO = ?", formNo)
-                End If
-                RunInsertSql(con, "insert into " & QPEorPQS & "_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values(?,?,?,?,?,?,?,?,?,?,?)", _
-                    formNo, FirstName, LastName, DateOfBirth, Gender, Age, AgeProof, MaritalStatus, IIf(Staff, "Yes", "No"), IIf(NoServiceTax, "Yes", "No"), IIf(Convert.ToBoolean(DistanceMarket), "Yes", "No"))
-            End If
-            ' Each part carries its share as modal and annual premium; TOTAL_FIRST_PREMIUM holds the
-            ' premium entered on the screen, which LoadDataonProduct puts back in the premium box.
-            Dim productSql As String = "insert into " & QPEorPQS & "_LA_PRODUCT_DETAILS (APPLICATION_FORM_NO,PROD_SEQUENCE,APPLICATION_NUMBER,PRODUCT_CODE,PROD_NAME,MODEOFPAYMENT,BASEPLANSUMASSURED,PRODUCTTERM,PAYMENTTERM,MODALPREMIUM,ANNUALPREMIUM,TOTAL_FIRST_PREMIUM,SALESCHANNEL"
-            Dim values As New List(Of Object)(New Object() {formNo, ProdSeq, formNo, strProductCode1, strProd_name, cmbPODPaymentMode.Text, SA, term, PPterm, Prem, Prem, Val(txtPODModalPremium.Text), cmbSalesChannel.Text})
-            If QPEorPQS = "PQS" Then
-                productSql &= ",ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP,COLLECTEDPRODUCTFPD,MODEOFPAYMENTFPD"
-                values.AddRange(New Object() {AddressPhotoProof, IdentityProof, PinCode, MicrCode, IIf(IsHtWtSubmitted, "Submitted", "Not Submitted"), IncomeProof, IIf(IsSignedBI, "Submitted", "Not Submitted"), IIf(IsNomPropAppointee, "Submitted", "Not Submitted"), TotalFPD, PayModeFPD})
-            End If
-            productSql &= ") values(" & String.Join(",", Enumerable.Repeat("?", values.Count).ToArray()) & ")"
-            RunInsertSql(con, productSql, values.ToArray())
-            If QPEorPQS = "PQS" Then
-                ' The rules engine's answer: the application's and this part's decisions, and the
-                ' application number it gives the part.
-                Dim dsRules As New DataSet
-                dsRules.ReadXml(strFilePath)
-                Dim appDecision As DataRow = dsRules.Tables("finalApplicationDecision").Rows(0)
-                Dim prodDecision As DataRow = dsRules.Tables("finalProductDecision").Rows(ProdSeq - 1)
-                RunInsertSql(con, "Update PQS_LA_CUSTOMER_DETAILS set RuleName = ?, Decision = ?, Comment = ?, Requirement = ? where APPLICATION_FORM_NO = ?", _
-                    appDecision("ruleName"), appDecision("decision"), appDecision("comment"), appDecision("requirement"), formNo)
-                RunInsertSql(con, "Update PQS_LA_PRODUCT_DETAILS set RuleName = ?, Decision = ?, Comment = ?, Requirement = ?, APPLICATION_NUMBER = ? where APPLICATION_FORM_NO = ? and PROD_SEQUENCE = ?", _
-                    prodDecision("ruleName"), prodDecision("decision"), prodDecision("comment"), prodDecision("requirement"), dsRules.Tables("products").Rows(ProdSeq - 1)("applicationNumber"), formNo, ProdSeq)
-            End If
-        Finally
-            con.Close()
-        End Try
-    End Sub
-
-    ''' <summary>Runs one statement on con with its ? markers bound to values in order.</summary>
-    Private Sub RunInsertSql(ByVal con As OleDbConnection, ByVal sql As String, ByVal ParamArray values() As Object)
-        Using cmd As New OleDbCommand(sql, con)
-            For Each value As Object In values
-                cmd.Parameters.AddWithValue("?", If(value, ""))
-            Next
-            cmd.ExecuteNonQuery()
-        End Using
+        ' Each part carries its share as modal and annual premium; TOTAL_FIRST_PREMIUM holds the
+        ' premium entered on the screen, which LoadDataonProduct puts back in the premium box.
+        SaveProductRows.SaveProductColumns(Me, ConnectionString, QPEorPQS, ProdSeq, New String() {"PRODUCT_CODE", "PROD_NAME", "MODEOFPAYMENT", "BASEPLANSUMASSURED", "PRODUCTTERM", "PAYMENTTERM", "MODALPREMIUM", "ANNUALPREMIUM", "TOTAL_FIRST_PREMIUM", "SALESCHANNEL"}, _
+            New Object() {strProductCode1, strProd_name, cmbPODPaymentMode.Text, SA, term, PPterm, Prem, Prem, Val(txtPODModalPremium.Text), cmbSalesChannel.Text}, Nothing, strFilePath)
     End Sub
 End Class

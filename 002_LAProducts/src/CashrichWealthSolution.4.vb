@@ -439,28 +439,9 @@ Partial Public Class CashrichWealthSolution
 #End Region
 
     ''' <summary>
-    ''' Empty illustration tables that EBI_Generate clones and fills: one entry per table, its
-    ''' columns after the colon. Columns hold the values as written (type Object).
+    ''' Empty illustration tables that EBI_Generate clones and fills (those of the traditional plans).
     ''' </summary>
     Function create_dataSet() As DataSet
-        Dim dsSchema As New DataSet
-        For Each tableDef As String In New String() { _
-            "EBIResponse:FirstName,LastName,DateOfBirth,ChildAge,PremiumPaymentMode,Gender,PPT2,PolicyTerm," & _
-            "MaritalStatus,Age,Staff,AgeProof,Term_1,ErrorCode,ErrorMessage", _
-            "BenefitDetails:AnnualPremium_1,PremiumPaymentTerm,SumAssured_1,AnnualisedGuaranteedCashBenefit_1," & _
-            "MonthlyGuaranteedCashBenefit_1,GuaranteedMaturityBenefit_1,GuaranteedSurrenderValue_1," & _
-            "Est_acc_reversionary6_1,Est_acc_reversionary10_1,Est_terminal6_1,Est_terminal10_1," & _
-            "Est_death_benefit6_1,Est_death_benefit10_1,Non_Guaranteed_Surrender6_1," & _
-            "Non_Guaranteed_Surrender10_1,TotalGCB_1,Est_acc_rev6_1,Est_acc_rev10_1,Terminal_bonus6_1," & _
-            "Terminal_bonus10_1,ModalPremium_1,ServiceTax_1,ServiceTax2_1,EduCess_1,EduCess2_1," & _
-            "PremiumInstallment_1,PremiumInstallment2_1,EstimatedTotalMaturityBenefit10_1," & _
-            "EstimatedTotalMaturityBenefit6_1"}
-            Dim parts() As String = tableDef.Split(":"c)
-            Dim tbl As DataTable = dsSchema.Tables.Add(parts(0))
-            For Each colName As String In parts(1).Split(","c)
-                tbl.Columns.Add(colName, GetType(Object))
-            Next
-        Next
-        Return dsSchema
+        Return SaveProductRows.TradEbiTables()
     End Function
 End Class

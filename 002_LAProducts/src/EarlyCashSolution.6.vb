@@ -91,8 +91,7 @@ Partial Public Class EarlyCashSolution
     ''' columns after the colon. Columns hold the values as written (type Object).
     ''' </summary>
     Function create_dataSet() As DataSet
-        Dim dsSchema As New DataSet
-        For Each tableDef As String In New String() { _
+        Return SaveProductRows.EbiTables( _
             "EBIResponse:FirstName,LastName,DateOfBirth,ChildAge,PremiumPaymentMode,Gender,PPT2,PolicyTerm," & _
             "MaritalStatus,Age,Staff,AgeProof,Term_2,ErrorCode,ErrorMessage,Term_1,PPT1", _
             "BenefitDetails:PremiumPaymentTerm,AnnualPremium_1,SumAssured_1,AnnualisedGuaranteedCashBenefit_1," & _
@@ -109,13 +108,6 @@ Partial Public Class EarlyCashSolution
             "Est_death_benefit10_2,Non_Guaranteed_Surrender6_2,Non_Guaranteed_Surrender10_2,TotalGCB_2," & _
             "Est_acc_rev6_2,Est_acc_rev10_2,Terminal_bonus6_2,Terminal_bonus10_2,ModalPremium_2," & _
             "ServiceTax_2,ServiceTax2_2,EduCess_2,EduCess2_2,PremiumInstallment_2,PremiumInstallment2_2," & _
-            "EstimatedTotalMaturityBenefit10_2,EstimatedTotalMaturityBenefit6_2"}
-            Dim parts() As String = tableDef.Split(":"c)
-            Dim tbl As DataTable = dsSchema.Tables.Add(parts(0))
-            For Each colName As String In parts(1).Split(","c)
-                tbl.Columns.Add(colName, GetType(Object))
-            Next
-        Next
-        Return dsSchema
+            "EstimatedTotalMaturityBenefit10_2,EstimatedTotalMaturityBenefit6_2")
     End Function
 End Class

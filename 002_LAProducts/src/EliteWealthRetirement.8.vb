@@ -1689,8 +1689,7 @@ Partial Public Class EliteWealthRetirement
     ''' columns after the colon. Columns hold the values as written (type Object).
     ''' </summary>
     Function create_dataSet() As DataSet
-        Dim dsSchema As New DataSet
-        For Each tableDef As String In New String() { _
+        Return SaveProductRows.EbiTables( _
             "EBIResponse:FirstName,LastName,DateOfBirth,Gender,MaritalStatus,Age,SpouseAge,Staff,AgeProof", _
             "ComboInvestmentReturn:PolicyYear,Age,AnnualPremium,DeathBenefit6,DeathBenefit10,DeathBenefit_IA6," & _
             "DeathBenefit_IA10,FundValue6,FundValue10,ATF6,ATF10,AnnualIncome6,AnnualIncome10", _
@@ -1706,13 +1705,6 @@ Partial Public Class EliteWealthRetirement
             "DeathBenefit,PremiumInstallmentWithTax,TotalFirstPremium,PremiumPaymentTerm,SalesChannel," & _
             "PortfolioStrategy,Yield6,Yield10,AnnuityScene6,AnnuityScene10,TargetFundATP,ATPTransferDate," & _
             "ATPAmount", _
-            "Fund:Name,Value"}
-            Dim parts() As String = tableDef.Split(":"c)
-            Dim tbl As DataTable = dsSchema.Tables.Add(parts(0))
-            For Each colName As String In parts(1).Split(","c)
-                tbl.Columns.Add(colName, GetType(Object))
-            Next
-        Next
-        Return dsSchema
+            "Fund:Name,Value")
     End Function
 End Class

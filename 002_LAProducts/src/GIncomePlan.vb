@@ -1113,11 +1113,11 @@ Exit_Function:
         ' If several rows match, the last one read wins. If none match, the controls keep the
         ' values set during Load.
         Do While myReader.Read
-            txtPayout.Text = CStr(myReader("PRODUCTTERM"))
+            txtPayout.Text = CStr(myReader("CHILDAGEATMATURITY"))
             Me.cmbIncomeMode.SelectedIndex = Common.GetComboText(myReader("T_BENEFITILLUSTRATION").ToString, Me.cmbIncomeMode)
             Me.txtPolicyTerm.Text = myReader("PRODUCTTERM")
             Me.txtModalPrem.Text = myReader("MODALPREMIUM")
-            Me.txtRegularIncome.Text = myReader("T_AMOUNTOFCOVER")
+            Me.txtRegularIncome.Text = myReader("CHILDAGEATENTRY")
             Me.txtPremInst.Text = myReader("T_PREMIUM_INSTALLMENT")
             Me.txtTotFirstPrem.Text = myReader("TOTAL_FIRST_PREMIUM")
             ' The two stored tax parts are added back to give the single combined figure the

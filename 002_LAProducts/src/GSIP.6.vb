@@ -41,7 +41,7 @@ Partial Public Class GSIP
             txtPODModalPremium.Text = _reader.Item("BASEPREMIUM")
             txtFRDRiderSumAssured1.Text = _reader.Item("T_AMOUNTOFCOVER")
             txtFRDRiderCoverageTerm1.Text = _reader.Item("T_COVERAGETERM")
-            txtFRDRiderCoverageAge1.Text = _reader.Item("T_COVERAGETILLAGE")
+            txtFRDRiderCoverageAge1.Text = Age + _reader.Item("T_COVERAGETERM")
 
 
             chkFRDRider2.Checked = False

@@ -33,7 +33,7 @@ Partial Public Class GSIPLakhpati
             txtPODTerm.Text = appReader("PRODUCTTERM")
             txtFRDRiderSumAssured1.Text = appReader("T_AMOUNTOFCOVER")
             txtFRDRiderCoverageTerm1.Text = appReader("T_COVERAGETERM")
-            txtFRDRiderCoverageAge1.Text = appReader("T_COVERAGETILLAGE")
+            txtFRDRiderCoverageAge1.Text = Age + appReader("T_COVERAGETERM")
             AppNo = appReader("APPLICATION_FORM_NO")
             cmbLAAddressProof.SelectedIndex = GetComboText(appReader("ADDRESS_PROOF").ToString, CType(cmbLAAddressProof, ComboBox))
             cmbLAIdentityProof.SelectedIndex = GetComboText(appReader("IDENTITY_PROOF").ToString, CType(cmbLAIdentityProof, ComboBox))

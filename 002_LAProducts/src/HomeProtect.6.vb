@@ -75,8 +75,8 @@ Partial Public Class HomeProtect
             IsHtWtSubmitted = IIf(objDR.Item("HT_WT") = "Submitted", True, False)
             IsNomPropAppointee = IIf(objDR.Item("NOM_AP") = "Submitted", True, False)
 
-            txtOutstandLoanAmt.Text = objDR.Item("PREMIUMINSTALLMENT")
-            txtLoanTenure.Text = objDR.Item("PERIODICITY")
+            txtOutstandLoanAmt.Text = objDR.Item("BASEPLANSUMASSURED")
+            txtLoanTenure.Text = objDR.Item("PRODUCTTYPE")
 
             ' If PAN holds neither value after trimming and upper-casing, both flags stay False.
             IsPan = IIf(objDR.Item("PAN").ToString.Trim.ToUpper = "PAN", True, False)

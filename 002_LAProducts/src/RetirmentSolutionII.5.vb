@@ -193,50 +193,7 @@ Partial Public Class RetirmentSolutionII
     ''' planned age and the premiums WriteProductData reports) to the QPE or PQS tables.
     ''' </summary>
     Public Overrides Sub InsertApplicantData(ByVal QPEorPQS As String, Optional ByVal ProdSeq As Integer = 1)
-        SaveProductRow(QPEorPQS, ProdSeq, New String() {"PRODUCT_CODE", "PROD_NAME", "BASEPLANSUMASSURED", "PRODUCTTERM", "MODALPREMIUM", "ANNUALPREMIUM", "TOTAL_FIRST_PREMIUM"}, _
-            New Object() {strProductCode, StrProductName, SUM_Assured, Integer.Parse(cmbPlannedAge.Text) - Age, Math.Round(dFinalPremium), Math.Round(dFinalPremium), Math.Round(IIf(AgeProofType(AgeProof), dTotalFirstPremXRT, dTotalFirstPremWOXRT))})
-    End Sub
-
-    ''' <summary>
-    ''' Writes this product's rows to the QPE or PQS tables. With ProdSeq 1 the customer row is
-    ''' written first (for PQS after the form's earlier rows are cleared); then one product row
-    ''' with the given columns, and for PQS the login details LoadDataonProduct reads back.
-    ''' </summary>
-    Private Sub SaveProductRow(ByVal QPEorPQS As String, ByVal ProdSeq As Integer, ByVal cols() As String, ByVal vals() As Object)
-        ' QPE rows always use form number "1"; PQS rows use the application number.
-        Dim formNo As String = IIf(QPEorPQS = "QPE", "1", AppNo)
-        Dim con As New OleDb.OleDbConnection(ConnectionString)
-        con.Open()
-        Try
-            If ProdSeq = 1 Then
-                If QPEorPQS = "PQS" Then
-                    RunSaveSql(con, "Delete from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO = ?", formNo)
-                    RunSaveSql(con, "Delete from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO = ?", formNo)
-                End If
-                RunSaveSql(con, "insert into " & QPEorPQS & "_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values(?,?,?,?,?,?,?,?,?,?,?)", _
-                    formNo, FirstName, LastName, DateOfBirth, Gender, Age, AgeProof, MaritalStatus, IIf(Staff, "Yes", "No"), IIf(NoServiceTax, "Yes", "No"), IIf(Convert.ToBoolean(DistanceMarket), "Yes", "No"))
-            End If
-            Dim names As New List(Of String)(New String() {"APPLICATION_FORM_NO", "PROD_SEQUENCE", "APPLICATION_NUMBER", "MODEOFPAYMENT", "SALESCHANNEL"})
-            Dim values As New List(Of Object)(New Object() {formNo, ProdSeq, formNo, cmbPODPaymentMode.Text, cmbSalesChannel.Text})
-            names.AddRange(cols)
-            values.AddRange(vals)
-            If QPEorPQS = "PQS" Then
-                names.AddRange(New String() {"ADDRESS_PROOF", "IDENTITY_PROOF", "PIN_CODE", "MICR_CODE", "HT_WT", "INCOME_PROOF", "EBI_PROOF", "NOM_AP", "COLLECTEDPRODUCTFPD", "MODEOFPAYMENTFPD", "PAN"})
-                values.AddRange(New Object() {AddressPhotoProof, IdentityProof, PinCode, MicrCode, IIf(IsHtWtSubmitted, "Submitted", "Not Submitted"), IncomeProof, IIf(IsSignedBI, "Submitted", "Not Submitted"), IIf(IsNomPropAppointee, "Submitted", "Not Submitted"), TotalFPD, PayModeFPD, IIf(IsPan, ChkPan.Text, IIf(IsForm60, chkFrm60.Text, IIf(IsPanDeclarationNRI, ChkNRI.Text, "")))})
-            End If
-            RunSaveSql(con, "insert into " & QPEorPQS & "_LA_PRODUCT_DETAILS (" & String.Join(",", names.ToArray()) & ") values(" & String.Join(",", Enumerable.Repeat("?", values.Count).ToArray()) & ")", values.ToArray())
-        Finally
-            con.Close()
-        End Try
-    End Sub
-
-    ''' <summary>Runs one statement on con with its ? markers bound to values in order.</summary>
-    Private Sub RunSaveSql(ByVal con As OleDb.OleDbConnection, ByVal sql As String, ByVal ParamArray values() As Object)
-        Using cmd As New OleDb.OleDbCommand(sql, con)
-            For Each value As Object In values
-                cmd.Parameters.AddWithValue("?", If(value, ""))
-            Next
-            cmd.ExecuteNonQuery()
-        End Using
+        SaveProductRows.SaveProductColumns(Me, ConnectionString, QPEorPQS, ProdSeq, New String() {"MODEOFPAYMENT", "SALESCHANNEL", "PRODUCT_CODE", "PROD_NAME", "BASEPLANSUMASSURED", "PRODUCTTERM", "MODALPREMIUM", "ANNUALPREMIUM", "TOTAL_FIRST_PREMIUM"}, _
+            New Object() {cmbPODPaymentMode.Text, cmbSalesChannel.Text, strProductCode, StrProductName, SUM_Assured, Integer.Parse(cmbPlannedAge.Text) - Age, Math.Round(dFinalPremium), Math.Round(dFinalPremium), Math.Round(IIf(AgeProofType(AgeProof), dTotalFirstPremXRT, dTotalFirstPremWOXRT))}, IIf(IsPan, ChkPan.Text, IIf(IsForm60, chkFrm60.Text, IIf(IsPanDeclarationNRI, ChkNRI.Text, ""))), Nothing)
     End Sub
 End Class

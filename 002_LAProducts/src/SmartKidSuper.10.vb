@@ -130,20 +130,12 @@ Partial Public Class SmartKidSuper
             ElseIf IsPanDeclarationNRI Then
                 strPAN = ChkNRI.Text
             End If
-            Dim drApp As DataRow = dsDecision.Tables("finalApplicationDecision").Rows(0)
             Dim drProd As DataRow = dsDecision.Tables("finalProductDecision").Rows(ProdSeq - 1)
             Dim strApplicationNumber As String = dsDecision.Tables("products").Rows(ProdSeq - 1)("applicationNumber")
             ExecuteParamSql("Update PQS_LA_PRODUCT_DETAILS set state=1,ADDRESS_PROOF=?,IDENTITY_PROOF=?,PIN_CODE=?,MICR_CODE=?,HT_WT=?,INCOME_PROOF=?,EBI_PROOF=?,NOM_AP=?,COLLECTEDPRODUCTFPD=?,MODEOFPAYMENTFPD=?,Pan=?,RuleName=?,Decision=?,Comment=?,Requirement=?,APPLICATION_NUMBER=? where APPLICATION_FORM_NO=? and PROD_SEQUENCE=?", _
                             AddressPhotoProof, IdentityProof, PinCode, MicrCode, IIf(IsHtWtSubmitted, "Submitted", "Not Submitted"), IncomeProof, IIf(IsSignedBI, "Submitted", "Not Submitted"), IIf(IsNomPropAppointee, "Submitted", "Not Submitted"), Val(TotalFPD), PayModeFPD, _
                             strPAN, drProd("ruleName"), drProd("decision"), drProd("comment"), drProd("requirement"), strApplicationNumber, AppNo, ProdSeq)
-            ExecuteParamSql("Update PQS_LA_CUSTOMER_DETAILS set RuleName=?,Decision=?,Comment=?,Requirement=? where APPLICATION_FORM_NO=?", _
-                            drApp("ruleName"), drApp("decision"), drApp("comment"), drApp("requirement"), AppNo)
-            For Each drRule As DataRow In dsDecision.Tables("ruleDecisions").Rows
-                If drRule("products_Id") = ProdSeq - 1 Then
-                    ExecuteParamSql("Insert into PQS_BRE_DETAILS Values (?,?,?,?,?)", strApplicationNumber, drRule("ruleName"), drRule("decision"), drRule("comment"), drRule("requirement"))
-                End If
-            Next
-            ExecuteParamSql("Insert into PQS_BRE_DETAILS Values (?,'','ACCEPTED','Total First Premium',?)", strApplicationNumber, dsDecision.Tables("products").Rows(ProdSeq - 1)("productFPD"))
+            SaveProductRows.WriteRuleDecisions(ConnectionString, dsDecision, ProdSeq, AppNo)
         End If
         SetSummaryFPD(dsDecision.Tables("products").Rows(ProdSeq - 1)("productFPD"), AppNo)
         dsDecision.Dispose()

@@ -803,9 +803,75 @@ Public Class ProductsGroup2Tests
             Dim f = Host(p, 30)
             Dim s2 As Session = Nothing
             Try
+                Dim payout = Ctl(p, "txtPayout").Text
+                Dim income = Ctl(p, "txtRegularIncome").Text
                 Dim again = SaveAndReload(p, 30, s2)
                 Assert.Equal("400002003", CStr(again.MicrCode))
                 Assert.Equal("400001", CStr(again.PinCode))
+                ' The payout term and the regular income come back from the columns they were saved in.
+                Assert.Equal(payout, Ctl(again, "txtPayout").Text)
+                Assert.Equal(income, Ctl(again, "txtRegularIncome").Text)
+            Finally
+                If s2 IsNot Nothing Then s2.Dispose()
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HomeProtect_SavedApplicationLoadsBack()
+        OnOwnThread(Sub()
+            Dim p As HomeProtect = Nothing
+            Dim f = Host(p, 30)
+            Dim s2 As Session = Nothing
+            Try
+                ' Term 10 for a 12-year loan of 200000 with cover 150000.
+                Enter(p, "txtLoanTenure", "12")
+                Enter(p, "cmbPODTermofIllustration", "10")
+                Enter(p, "txtOutstandLoanAmt", "200000")
+                Enter(p, "txtPODSumAssured", "150000")
+                Leave(p, "txtPODSumAssured")
+                Dim again = SaveAndReload(p, 30, s2)
+                Assert.Equal("10", CType(Ctl(again, "cmbPODTermofIllustration"), ComboBox).Text)
+                Assert.Equal("12", Ctl(again, "txtLoanTenure").Text)
+                ' No column keeps the loan amount; it comes back as the saved cover.
+                Assert.Equal("150000", Ctl(again, "txtOutstandLoanAmt").Text)
+            Finally
+                If s2 IsNot Nothing Then s2.Dispose()
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GSIP_SavedApplicationLoadsBack()
+        OnOwnThread(Sub()
+            Dim p As GSIP = Nothing
+            Dim f = Host(p, 30)
+            Dim s2 As Session = Nothing
+            Try
+                Dim again = SaveAndReload(p, 30, s2)
+                ' Rider 1 covers the 15-year term, so up to age 45.
+                Assert.Equal("15", Ctl(again, "txtFRDRiderCoverageTerm1").Text)
+                Assert.Equal("45", Ctl(again, "txtFRDRiderCoverageAge1").Text)
+            Finally
+                If s2 IsNot Nothing Then s2.Dispose()
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GSIPLakhpati_SavedApplicationLoadsBack()
+        OnOwnThread(Sub()
+            Dim p As GSIPLakhpati = Nothing
+            Dim f = Host(p, 30)
+            Dim s2 As Session = Nothing
+            Try
+                Dim term = Ctl(p, "txtPODTerm").Text
+                Dim again = SaveAndReload(p, 30, s2)
+                Assert.Equal(term, Ctl(again, "txtFRDRiderCoverageTerm1").Text)
+                Assert.Equal(CStr(30 + CInt(term)), Ctl(again, "txtFRDRiderCoverageAge1").Text)
             Finally
                 If s2 IsNot Nothing Then s2.Dispose()
                 f.Dispose()
