@@ -93,31 +93,12 @@ Partial Public Class CashrichWealthSolution
     ''' the summary from objInput and one row per policy year from objInputA. Returns its path.
     ''' </summary>
     Private Function CashRichWealthSolutionPDF(ByVal objInput As InputFiles, ByVal objInputA() As InputFiles, ByVal dsEBI As DataSet, ByVal ebiOutputWBII() As TraditionalOutputParameters) As String
-        Dim folder As String = System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PDFs")
-        System.IO.Directory.CreateDirectory(folder)
-        Dim pdfPath As String = System.IO.Path.Combine(folder, "CashrichWealthSolution_EBI_" & DateTime.Now.ToString("yyyyMMddHHmmss") & ".pdf")
-        Dim doc As New iTextSharp.text.Document(iTextSharp.text.PageSize.A4, 20, 20, 30, 30)
-        Using fs As New System.IO.FileStream(pdfPath, System.IO.FileMode.Create)
-            iTextSharp.text.pdf.PdfWriter.GetInstance(doc, fs)
-            doc.Open()
-            Dim cellFont As New iTextSharp.text.Font(iTextSharp.text.Font.HELVETICA, 7)
-            doc.Add(New iTextSharp.text.Paragraph("Benefit Illustration - " & StrProductName))
-            doc.Add(New iTextSharp.text.Paragraph("Name: " & objInput.nameCRW & "   Gender: " & objInput.Gender & "   Age: " & objInput.EBI_Age, cellFont))
-            doc.Add(New iTextSharp.text.Paragraph("Premium: " & objInput.PPayable & "   Sum assured: " & objInput.PS_DeathBenefit & "   Term: " & objInput.PS_Term & "   Premium payment term: " & objInput.PS_PremiumPaymentTerm & "   Cash benefit mode: " & objInput.S_CashBenefitMode, cellFont))
-            Dim headers() As String = {"Policy Year", "Age", "Annual Premium", "Death Benefit (Scenario 1)", "Death Benefit (Scenario 2)", "Maturity Benefit (Scenario 1)", "Maturity Benefit (Scenario 2)", "Annualised Guaranteed Cash Benefit"}
-            Dim pdfTable As New iTextSharp.text.pdf.PdfPTable(headers.Length)
-            pdfTable.WidthPercentage = 100
-            For Each header As String In headers
-                pdfTable.AddCell(New iTextSharp.text.Phrase(header, cellFont))
-            Next
-            For Each yearRow As InputFiles In objInputA
-                For Each value As Double In New Double() {yearRow.PYear, yearRow.age_a, yearRow.aPremium, yearRow.deathB, yearRow.deathBA, yearRow.maturityB, yearRow.maturityBA, yearRow.annualisedGuaranteedCB}
-                    pdfTable.AddCell(New iTextSharp.text.Phrase(value.ToString(), cellFont))
-                Next
-            Next
-            doc.Add(pdfTable)
-            doc.Close()
-        End Using
-        Return pdfPath
+        Return WriteEbiPdf("CashrichWealthSolution", StrProductName, iTextSharp.text.PageSize.A4, _
+            Sub(doc, cellFont)
+                doc.Add(New iTextSharp.text.Paragraph("Name: " & objInput.nameCRW & "   Gender: " & objInput.Gender & "   Age: " & objInput.EBI_Age, cellFont))
+                doc.Add(New iTextSharp.text.Paragraph("Premium: " & objInput.PPayable & "   Sum assured: " & objInput.PS_DeathBenefit & "   Term: " & objInput.PS_Term & "   Premium payment term: " & objInput.PS_PremiumPaymentTerm & "   Cash benefit mode: " & objInput.S_CashBenefitMode, cellFont))
+                Dim headers() As String = {"Policy Year", "Age", "Annual Premium", "Death Benefit (Scenario 1)", "Death Benefit (Scenario 2)", "Maturity Benefit (Scenario 1)", "Maturity Benefit (Scenario 2)", "Annualised Guaranteed Cash Benefit"}
+                doc.Add(PdfGrid(headers, objInputA.Select(Function(yearRow) New Double() {yearRow.PYear, yearRow.age_a, yearRow.aPremium, yearRow.deathB, yearRow.deathBA, yearRow.maturityB, yearRow.maturityBA, yearRow.annualisedGuaranteedCB}), cellFont))
+            End Sub)
     End Function
 End Class

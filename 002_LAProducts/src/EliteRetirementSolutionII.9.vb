@@ -100,31 +100,12 @@ Partial Public Class EliteRetirementSolutionII
     ''' Returns its path.
     ''' </summary>
     Private Function CreateEliteWealth_PDF(ByVal InputValues As InputFiles, ByVal CIR_InputValues() As InputFiles, ByVal dsEBI As DataSet) As String
-        Dim folder As String = System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PDFs")
-        System.IO.Directory.CreateDirectory(folder)
-        Dim pdfPath As String = System.IO.Path.Combine(folder, "EliteRetirementSolutionII_EBI_" & DateTime.Now.ToString("yyyyMMddHHmmss") & ".pdf")
-        Dim doc As New iTextSharp.text.Document(iTextSharp.text.PageSize.A4.Rotate(), 20, 20, 30, 30)
-        Using fs As New System.IO.FileStream(pdfPath, System.IO.FileMode.Create)
-            iTextSharp.text.pdf.PdfWriter.GetInstance(doc, fs)
-            doc.Open()
-            Dim cellFont As New iTextSharp.text.Font(iTextSharp.text.Font.HELVETICA, 7)
-            doc.Add(New iTextSharp.text.Paragraph("Benefit Illustration - Elite Retirement Solution II"))
-            doc.Add(New iTextSharp.text.Paragraph("Age: " & InputValues.EBI_Age & "   Spouse age: " & InputValues.EBI_Spouse & "   Annual premium: " & InputValues.PS_AnnualPremium & "   Sum assured: " & InputValues.PS_DeathBenefit & "   Mode: " & InputValues.PS_ModeOfPayment & "   Term: " & InputValues.PS_Term & "   Premium payment term: " & InputValues.PS_PremiumPaymentTerm, cellFont))
-            doc.Add(New iTextSharp.text.Paragraph("Annuity at 10%: " & InputValues.A10_AnnuityAmount & " (purchase price " & InputValues.A10_PurchasePrice & ")   Annuity at 6%: " & InputValues.A6_AnnuityAmount & " (purchase price " & InputValues.A6_PurchasePrice & ")", cellFont))
-            Dim headers() As String = {"Policy Year", "Age", "Annual Premium", "Death Benefit 6%", "Death Benefit 10%", "Fund Value 6%", "Fund Value 10%", "Addition to Fund 6%", "Addition to Fund 10%", "Annual Income 6%", "Annual Income 10%"}
-            Dim pdfTable As New iTextSharp.text.pdf.PdfPTable(headers.Length)
-            pdfTable.WidthPercentage = 100
-            For Each header As String In headers
-                pdfTable.AddCell(New iTextSharp.text.Phrase(header, cellFont))
-            Next
-            For Each yearRow As InputFiles In CIR_InputValues
-                For Each value As Double In New Double() {yearRow.CIR_PolicyYear, yearRow.CIR_Age, yearRow.CIR_AnnualPremium, yearRow.CIR_DeathBenefit6, yearRow.CIR_DeathBenefit10, yearRow.CIR_FundValue6, yearRow.CIR_FundValue10, yearRow.CIR_ATF6, yearRow.CIR_ATF10, yearRow.CIR_AnnualIncome6, yearRow.CIR_AnnualIncome10}
-                    pdfTable.AddCell(New iTextSharp.text.Phrase(value.ToString(), cellFont))
-                Next
-            Next
-            doc.Add(pdfTable)
-            doc.Close()
-        End Using
-        Return pdfPath
+        Return WriteEbiPdf("EliteRetirementSolutionII", "Elite Retirement Solution II", iTextSharp.text.PageSize.A4.Rotate(), _
+            Sub(doc, cellFont)
+                doc.Add(New iTextSharp.text.Paragraph("Age: " & InputValues.EBI_Age & "   Spouse age: " & InputValues.EBI_Spouse & "   Annual premium: " & InputValues.PS_AnnualPremium & "   Sum assured: " & InputValues.PS_DeathBenefit & "   Mode: " & InputValues.PS_ModeOfPayment & "   Term: " & InputValues.PS_Term & "   Premium payment term: " & InputValues.PS_PremiumPaymentTerm, cellFont))
+                doc.Add(New iTextSharp.text.Paragraph("Annuity at 10%: " & InputValues.A10_AnnuityAmount & " (purchase price " & InputValues.A10_PurchasePrice & ")   Annuity at 6%: " & InputValues.A6_AnnuityAmount & " (purchase price " & InputValues.A6_PurchasePrice & ")", cellFont))
+                Dim headers() As String = {"Policy Year", "Age", "Annual Premium", "Death Benefit 6%", "Death Benefit 10%", "Fund Value 6%", "Fund Value 10%", "Addition to Fund 6%", "Addition to Fund 10%", "Annual Income 6%", "Annual Income 10%"}
+                doc.Add(PdfGrid(headers, CIR_InputValues.Select(Function(yearRow) New Double() {yearRow.CIR_PolicyYear, yearRow.CIR_Age, yearRow.CIR_AnnualPremium, yearRow.CIR_DeathBenefit6, yearRow.CIR_DeathBenefit10, yearRow.CIR_FundValue6, yearRow.CIR_FundValue10, yearRow.CIR_ATF6, yearRow.CIR_ATF10, yearRow.CIR_AnnualIncome6, yearRow.CIR_AnnualIncome10}), cellFont))
+            End Sub)
     End Function
 End Class

@@ -3639,32 +3639,50 @@ Public MustInherit Class Product
     ''' DataTable with its column names as the header row, and returns the file's path.
     ''' </summary>
     Protected Function CreatePDF(ByVal dsEBI As DataSet, Optional ByVal EbiInput As Object = Nothing) As String
+        Return WriteEbiPdf(Me.Name, Me.Name, iTextSharp.text.PageSize.A4.Rotate(), _
+            Sub(doc, cellFont)
+                For Each tbl As DataTable In dsEBI.Tables
+                    If tbl.Columns.Count = 0 Then Continue For
+                    doc.Add(New iTextSharp.text.Paragraph(tbl.TableName))
+                    doc.Add(PdfGrid(tbl.Columns.Cast(Of DataColumn).Select(Function(col) col.ColumnName), tbl.Rows.Cast(Of DataRow).Select(Function(row) row.ItemArray), cellFont))
+                Next
+            End Sub)
+    End Function
+
+    ''' <summary>
+    ''' Writes PDFs/&lt;fileStem&gt;_EBI_&lt;time&gt;.pdf under the program folder: the line "Benefit Illustration -
+    ''' title", then what body adds (given the document and the 7-point cell font). Returns its path.
+    ''' </summary>
+    Protected Function WriteEbiPdf(ByVal fileStem As String, ByVal title As String, ByVal pageSize As iTextSharp.text.Rectangle, ByVal body As Action(Of iTextSharp.text.Document, iTextSharp.text.Font)) As String
         Dim folder As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PDFs")
         Directory.CreateDirectory(folder)
-        Dim pdfPath As String = Path.Combine(folder, Me.Name & "_EBI_" & DateTime.Now.ToString("yyyyMMddHHmmss") & ".pdf")
-        Dim doc As New iTextSharp.text.Document(iTextSharp.text.PageSize.A4.Rotate(), 20, 20, 30, 30)
+        Dim pdfPath As String = Path.Combine(folder, fileStem & "_EBI_" & DateTime.Now.ToString("yyyyMMddHHmmss") & ".pdf")
+        Dim doc As New iTextSharp.text.Document(pageSize, 20, 20, 30, 30)
         Using fs As New FileStream(pdfPath, FileMode.Create)
             iTextSharp.text.pdf.PdfWriter.GetInstance(doc, fs)
             doc.Open()
             Dim cellFont As New iTextSharp.text.Font(iTextSharp.text.Font.HELVETICA, 7)
-            doc.Add(New iTextSharp.text.Paragraph("Benefit Illustration - " & Me.Name))
-            For Each tbl As DataTable In dsEBI.Tables
-                If tbl.Columns.Count = 0 Then Continue For
-                doc.Add(New iTextSharp.text.Paragraph(tbl.TableName))
-                Dim pdfTable As New iTextSharp.text.pdf.PdfPTable(tbl.Columns.Count)
-                pdfTable.WidthPercentage = 100
-                For Each col As DataColumn In tbl.Columns
-                    pdfTable.AddCell(New iTextSharp.text.Phrase(col.ColumnName, cellFont))
-                Next
-                For Each row As DataRow In tbl.Rows
-                    For Each item As Object In row.ItemArray
-                        pdfTable.AddCell(New iTextSharp.text.Phrase(Convert.ToString(item), cellFont))
-                    Next
-                Next
-                doc.Add(pdfTable)
-            Next
+            doc.Add(New iTextSharp.text.Paragraph("Benefit Illustration - " & title))
+            body(doc, cellFont)
             doc.Close()
         End Using
         Return pdfPath
+    End Function
+
+    ''' <summary>
+    ''' A full-width table: the headers as its first row, then one row per item of rows.
+    ''' </summary>
+    Protected Shared Function PdfGrid(ByVal headers As IEnumerable(Of String), ByVal rows As IEnumerable(Of IEnumerable), ByVal cellFont As iTextSharp.text.Font) As iTextSharp.text.pdf.PdfPTable
+        Dim pdfTable As New iTextSharp.text.pdf.PdfPTable(headers.Count())
+        pdfTable.WidthPercentage = 100
+        For Each header As String In headers
+            pdfTable.AddCell(New iTextSharp.text.Phrase(header, cellFont))
+        Next
+        For Each row As IEnumerable In rows
+            For Each item As Object In row
+                pdfTable.AddCell(New iTextSharp.text.Phrase(Convert.ToString(item), cellFont))
+            Next
+        Next
+        Return pdfTable
     End Function
 End Class
