@@ -255,6 +255,9 @@ Partial Public Class frmProduct
             Case "Grand Parent Gifting Solution - Aggressive" : objProduct = ProductScreen(GPGSA)
             Case "Grand Parent Gifting Solution - Moderate" : objProduct = ProductScreen(GPGSM)
             Case "Grand Parent Gifting Solution - Conservative" : objProduct = ProductScreen(GPGSC)
+            Case "Wealth Protection Solution Conservative"
+                If WealthProtectionSolutionConservative Is Nothing OrElse WealthProtectionSolutionConservative.IsDisposed Then WealthProtectionSolutionConservative = New LAProducts.GrandParentSolutionConservative
+                objProduct = WealthProtectionSolutionConservative
             Case Else
                 Return Nothing
         End Select

@@ -290,6 +290,7 @@ Partial Public Class GrandParentSolutionConservative
             EBIResponse.Append("</EBIResponse>")
 
             ds = create_dataSet(EBIResponse)
+            strOutputFile = Me.CreatePDF(ds, EbiInput)
 
             If System.IO.File.Exists(strOutputFile) = True Then
                 System.Diagnostics.Process.Start(strOutputFile)

@@ -96,6 +96,7 @@ INSERT INTO Product (ID, ProductName, ProductAlreadyLoaded, ProductSequence, Typ
 INSERT INTO Product (ID, ProductName, ProductAlreadyLoaded, ProductSequence, Type, Products, ShowOrder, ProductAdd) VALUES (92, 'Grand Parent Gifting Solution - Aggressive', 0, 0, 'ULIP', 1, 3106, 0);  -- GrandParentGiftingSolutionAggressive
 INSERT INTO Product (ID, ProductName, ProductAlreadyLoaded, ProductSequence, Type, Products, ShowOrder, ProductAdd) VALUES (93, 'Grand Parent Gifting Solution - Moderate', 0, 0, 'ULIP', 1, 3107, 0);  -- GrandParentGiftingSolutionModerate
 INSERT INTO Product (ID, ProductName, ProductAlreadyLoaded, ProductSequence, Type, Products, ShowOrder, ProductAdd) VALUES (94, 'Grand Parent Gifting Solution - Conservative', 0, 0, 'COMBO', 1, 3108, 0);  -- GrandParentGiftingSolutionConservative
+INSERT INTO Product (ID, ProductName, ProductAlreadyLoaded, ProductSequence, Type, Products, ShowOrder, ProductAdd) VALUES (96, 'Wealth Protection Solution Conservative', 0, 0, 'COMBO', 1, 3109, 0);  -- GrandParentSolutionConservative
 INSERT INTO Product (ID, ProductName, ProductAlreadyLoaded, ProductSequence, Type, Products, ShowOrder, ProductAdd) VALUES (95, 'iCare II-attachment', 0, 0, 'TRAD', 0, 9000, 0);  -- iCareIIAttachment
 
 -- Payment modes by list type (Product/frmProduct.PopulatePayModeRP); the row order is the list order.

@@ -114,7 +114,8 @@ Public Class ProductsGroup2Tests
         {"FamilyIncomeSolution2Conservative", {"Family Income Solution II - Conservative", "combo"}},
         {"GrandParentGiftingSolutionAggressive", {"Grand Parent Gifting Solution - Aggressive", "combo"}},
         {"GrandParentGiftingSolutionModerate", {"Grand Parent Gifting Solution - Moderate", "combo"}},
-        {"GrandParentGiftingSolutionConservative", {"Grand Parent Gifting Solution - Conservative", "combo"}}
+        {"GrandParentGiftingSolutionConservative", {"Grand Parent Gifting Solution - Conservative", "combo"}},
+        {"GrandParentSolutionConservative", {"Wealth Protection Solution Conservative", "combo"}}
     }
 
     Private Shared Function Ctl(p As Control, name As String) As Control
@@ -628,6 +629,34 @@ Public Class ProductsGroup2Tests
     End Sub
 
     <Fact>
+    Public Sub GrandParentSolutionConservative_EbiWritesPdf()
+        OnOwnThread(Sub()
+            Dim p As GrandParentSolutionConservative = Nothing
+            Dim f = Host(p, 40)
+            Try
+                Dim pdf = EbiPdf(p)
+                Assert.NotNull(pdf)
+                Assert.True(pdf.Length > 1000)
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GrandParentSolutionConservative_RefusesAgeAboveMaximum()
+        OnOwnThread(Sub()
+            Dim p As GrandParentSolutionConservative = Nothing
+            Dim f = Host(p, 51)
+            Try
+                Assert.Contains("Wealth Protection Solution - Conservative|Maximum Age is 50", Refused(p))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ForeverLife_EbiWritesOneRowPerPolicyYear()
         OnOwnThread(Sub()
             Dim p As ForeverLife = Nothing
@@ -789,6 +818,26 @@ Public Class ProductsGroup2Tests
                 Dim again = SaveAndReload(p, 30, s2)
                 Assert.Equal("400002003", CStr(again.MicrCode))
                 Assert.Equal("400001", CStr(again.PinCode))
+            Finally
+                If s2 IsNot Nothing Then s2.Dispose()
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GrandParentSolutionConservative_SavedApplicationLoadsBack()
+        OnOwnThread(Sub()
+            Dim p As GrandParentSolutionConservative = Nothing
+            Dim f = Host(p, 40)
+            Dim s2 As Session = Nothing
+            Try
+                Dim modal = CDbl(Ctl(p, "txtModalPremium").Text)
+                Dim again = SaveAndReload(p, 40, s2)
+                Assert.Equal(modal, CDbl(DbScalar("select MODALPREMIUM from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='12345678'")))
+                Assert.Equal("400002003", CStr(again.MicrCode))
+                Assert.Equal("50000", CStr(again.TotalFPD))
+                Assert.Equal("Aadhaar Card", CType(Ctl(again, "cmbLAIdentityProof"), ComboBox).Text)
             Finally
                 If s2 IsNot Nothing Then s2.Dispose()
                 f.Dispose()
