@@ -216,7 +216,7 @@ Partial Public Class HealthProtector
         sarrdbsql(0) = sarrdbsql(0) & " values('" & strTitle & Replace(EbiTrad.FirstName, "'", "''") & "',' " & Replace(EbiTrad.LastName, "'", "''") & "','" & EbiTrad.Age & "','" & EbiTrad.Term & "','" & EbiTrad.PremiumOption & "',"
         sarrdbsql(0) = sarrdbsql(0) & " '" & EbiTrad.Gender & "'," & Math.Round(EbiTrad.SumAssured) & "," & Math.Round(EbiTrad.ModalPremium) & ",'" & Math.Round(EbiTrad.AnnualPremium) & "','" & Math.Round(EbiTrad.ADBRSumAssured) & "',"
         ' Jet reads a date literal between # signs.
-        sarrdbsql(0) = sarrdbsql(0) & " #" & DateOfBirth & "#,'" & iAge_Parent.ToString & "','" & EbiTrad.ServiceTaxFirstYear & "','" & EbiTrad.SinglePremium & "','" & EbiTrad.AnnualIncome_R1 & "','" & cmbCoverageOption.Text & "')"
+        sarrdbsql(0) = sarrdbsql(0) & " #" & DateOfBirth & "#,'" & iAge_Parent.ToString & "','" & EbiTrad.ServiceTaxFirstYear & "','" & EbiTrad.SinglePremium & "','" & EbiTrad.AnnualIncome_R1 & "','" & cmbCoverageOption.Text & "','0','0')"
         objDB.ExecuteNonSql(sarrdbsql)
     End Sub
     Public Function getDeathBenefitRate(ByVal searchStringDBR As String, ByVal counterY As Integer, ByVal payType As String, ByVal policyTerm As Integer) As Double

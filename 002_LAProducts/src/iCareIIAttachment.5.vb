@@ -240,7 +240,7 @@ Partial Public Class iCareIIAttachment
         sarrdbsql(0) += " '" & EbiTrad.Gender.Replace("'", "''") & "'," & Math.Round(EbiTrad.SumAssured) & "," & Math.Round(EbiTrad.ModalPremium) & ",'" & Math.Round(EbiTrad.AnnualPremium) & "','" & Math.Round(EbiTrad.ADBRSumAssured) & "',"
         ' DateOfBirth is written as a Jet date literal between # signs, so its text form must be
         ' one Jet can parse.
-        sarrdbsql(0) += " #" & DateOfBirth & "#,'" & EbiTrad.PremiumPayOption.Replace("'", "''") & "','" & EbiTrad.ServiceTaxFirstYear & "','" & EbiTrad.SinglePremium & "','" & EbiTrad.AnnualIncome_R1 & "','" & cmbCoverageOption.Text.Replace("'", "''") & "','" & Convert.ToInt64(txtCombinedPrem.Text) & "')"
+        sarrdbsql(0) += " #" & DateOfBirth & "#,'" & EbiTrad.PremiumPayOption.Replace("'", "''") & "','" & EbiTrad.ServiceTaxFirstYear & "','" & EbiTrad.SinglePremium & "','" & EbiTrad.AnnualIncome_R1 & "','" & cmbCoverageOption.Text.Replace("'", "''") & "','" & Convert.ToInt64(txtCombinedPrem.Text) & "','0')"
         objDB.ExecuteNonSql(sarrdbsql)
 
     End Sub

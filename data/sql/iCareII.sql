@@ -1,6 +1,7 @@
 -- iCareII: the illustration table(s) its EBI_Generate fills with positional inserts (values in the
 -- order the code writes them; the report reads them by position). Column names are descriptive only.
--- iCare II illustration row (also written by iProtect and iCareIIAttachment).
+-- iCare II illustration row (also written by iProtect, iCareIIAttachment and HealthProtector, which fill the
+-- columns they do not use with 0, as iCareII does its last two).
 CREATE TABLE IF NOT EXISTS ICII (C1, C2, C3, C4, C5, C6, C7, C8, C9, C10, C11, C12, C13, C14, C15, C16, C17, C18);
 -- iCare II (class iCareII, also iCareIIAttachment): premium rate per 1000 of sum assured by pay type
 -- (S one pay, R regular pay), age (female ages are read two years younger, 18 at least), term and

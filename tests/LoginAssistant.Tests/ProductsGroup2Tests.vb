@@ -709,6 +709,29 @@ Public Class ProductsGroup2Tests
             End Try
         End Sub)
     End Sub
+    <Fact>
+    Public Sub HealthProtector_EbiWritesTheIllustrationRow()
+        OnOwnThread(Sub()
+            Dim p As HealthProtector = Nothing
+            Dim f = Host(p, 30)
+            Try
+                ' Generate EBI as the user clicks it: the row goes into ICII and the option I report
+                ' opens in the report viewer.
+                Using mc As New MessageCatcher
+                    CType(Ctl(p, "btnGenerateEBI"), Button).PerformClick()
+                    Application.DoEvents()
+                    Assert.Empty(mc.Seen)
+                End Using
+                Dim viewer = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) TypeOf x Is CRV)
+                Assert.NotNull(viewer)
+                viewer.Close()
+                Assert.Equal("Mr.Test", CStr(DbScalar("select C1 from ICII")))
+                Assert.Equal("6500", CStr(DbScalar("select C7 from ICII")))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
     ' The insta-quote steps of Product.QPE without its report: the Sample.xml set filled by
     ' WriteApplicantData/WriteProductData, then InsertApplicantData("QPE").
     Private Shared Sub InstaQuote(p As Product)

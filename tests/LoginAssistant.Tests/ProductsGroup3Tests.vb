@@ -265,6 +265,22 @@ Public Class ProductsGroup3Tests
     End Sub
 
     <Fact>
+    Public Sub iCareIIAttachment_EbiWritesTheIllustrationRow()
+        Dim p As New iCareIIAttachment
+        Dim f = Host(p, 30)
+        Try
+            ' Sum assured 10 lakh lifts the yearly premium over the 2400 floor; the row fills the
+            ' 18 columns of ICII, the combined premium in the 17th.
+            Ctl(p, "txtPODSumAssured").Text = "1000000"
+            Shown(Sub() GetType(Control).GetMethod("OnValidated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ctl(p, "txtPODSumAssured"), {EventArgs.Empty}))
+            Assert.Equal(1, ValidThenIllustrate(p, "ICII"))
+            Assert.Equal(CLng(Ctl(p, "txtCombinedPrem").Text), CLng(DbScalar("select C17 from ICII")))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub iProtect_PremiumFromRateTable()
         Dim p As New iProtect
         Dim f = Host(p, 30)
