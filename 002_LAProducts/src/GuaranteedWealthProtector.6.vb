@@ -151,7 +151,7 @@ Partial Public Class GuaranteedWealthProtector
         ' Each row overwrites the same controls and fields, so with several rows the last one
         ' wins. With no rows, nothing changes.
         Do While objReader.Read
-            cmbPODPaymentMode.SelectedIndex = ""
+            cmbPODPaymentMode.SelectedIndex = GetComboText(objReader("MODEOFPAYMENT"), cmbPODPaymentMode)
             txtPODTotalFirstPremium.Text = objReader("TOTAL_FIRST_PREMIUM")
             AppNo = objReader("APPLICATION_FORM_NO")
             cmbLAAddressProof.SelectedIndex = GetComboText(objReader("ADDRESS_PROOF").ToString, cmbLAAddressProof)

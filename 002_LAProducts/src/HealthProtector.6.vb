@@ -46,8 +46,8 @@ Partial Public Class HealthProtector
             IsSignedBI = IIf(dr("EBI_PROOF") = "Submitted", True, False)
             IsHtWtSubmitted = IIf(dr("HT_WT") = "Submitted", True, False)
             IsNomPropAppointee = IIf(dr("NOM_AP") = "Submitted", True, False)
-            txtAnnualPremium.Text = dr("PREMIUMINSTALLMENT")
-            txtHolderIBR.Text = dr("PERIODICITY")
+            txtAnnualPremium.Text = dr("T_PREMIUM_INSTALLMENT")
+            txtHolderIBR.Text = dr("PRODUCTTYPE")
             ' The tax-form column is compared trimmed and upper-cased. Any value other than "PAN"
             ' or "FORM60/61" clears both flags.
             IsPan = IIf(dr("PAN").ToString.Trim.ToUpper = "PAN", True, False)
