@@ -91,7 +91,7 @@ Partial Public Class FamilyIncomeSolution2Conservative
                 "RICH2," + _
                 "FLEXIBAL2," + _
                 "MAXIMISER5," + _
-                "MAXIMISER52) " + _
+                "MAXIMISER52,CHILDAGEATENTRY,PREMIUMARREAR,T_PREMIUM_INSTALLMENT,SERVICETAX,EDUCESS) " + _
                 "values('" & 1 & "',0,0," & CStr(0) & ",'Fixed'," & ProdSeq & ",'APP" & 1 & "','" & strProductCode & "','Systematic Retirement Solution','" & strPayModeforFPDTable & "'," & txtModalPremium.Text & "," & (0) & "," & (0) & "," & (IncomeFundPer) & "," & (MoneyMarketPer) & "," & (0) & "," & (0) & "," & (0) & "," & (0) & "," & (0) & "," & (0) & "," & (0) & "," & (0) & "," & txtModalPremium.Text & "," & Integer.Parse(ppt) & "," & (0)
         ElseIf QPEorPQS = "PQS" Then
             strInsertDataSQL(1) = "insert into " & QPEorPQS & "_LA_PRODUCT_DETAILS (" + _

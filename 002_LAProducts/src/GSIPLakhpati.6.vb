@@ -143,6 +143,7 @@ Partial Public Class GSIPLakhpati
 
 
         If QPEorPQS = "QPE" Then
+            strInsertDataSQL(1) = ""
         ElseIf QPEorPQS = "PQS" Then
             strInsertDataSQL(1) = "insert into PQS_LA_PRODUCT_DETAILS (state,APPLICATION_FORM_NO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, BASEPLANSUMASSURED, PRODUCTTERM, T_AMOUNTOFCOVER, T_COVERAGETERM, CHILDAGEATENTRY, ADBR_SA, ADBR_TERM, T_ADBR_COVERAGE_TILL_AGE, ABR_SA, ABR_TERM, T_ABR_COVERAGE_TILL_AGE, CIR_SA, CIR_TERM, T_CIR_COVERAGE_TILL_AGE, POLICY_COMMENCE_DATE, BASEPREMIUM, T_ADBR_PREMIUM, T_ABR_PREMIUM, T_CIR_PREMIUM, NONSTDAGEPROOFEXTRA, T_PREMIUM_INSTALLMENT,SERVICETAX,EDUCESS,PREMIUMARREAR,STANDEDUCESSARREARS, INTERESTAMOUNT, TOTAL_FIRST_PREMIUM, ECSCITY_UI, SALESCHANNEL, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD) values(" & 1 & ",'" & AppNo & "'," & ProdSeq & ",'" & AppNo & _
                                          "','AQ','Lakhpati Solution','" & _
@@ -160,8 +161,8 @@ Partial Public Class GSIPLakhpati
             strInsertDataSQL(1) = strInsertDataSQL(1) & IIf(IsNomPropAppointee, ",'Submitted'", ",'Not Submitted'")
             strInsertDataSQL(1) = strInsertDataSQL(1) & "," & TotalFPD
             strInsertDataSQL(1) = strInsertDataSQL(1) & ",'" & PayModeFPD & "'"
+            strInsertDataSQL(1) += ")"
         End If
-        strInsertDataSQL(1) += ")"
 
 
         If QPEorPQS = "QPE" Then

@@ -64,7 +64,7 @@ Partial Public Class GrandParentGiftingSolutionConservative
             "TOTAL_FIRST_PREMIUM,MAXIMISER, BALANCER, PROTECTOR, PRESERVER,MULTIPLIER,RICH,FLEXIBAL,NAVA,NAVB,NAVC,RGF5,RGF10, " & _
             "ANNUALPREMIUM, PAYMENTTERM,BASEPLANSUMASSURED, PRODUCTTERM, MODALPREMIUM, ADBR_SA, CIR_SA, " & _
             "WOPR_SA, ADBR_TERM, CIR_TERM, WOPR_TERM,SalesChannel,ECSCITY_UI, ECSCITY_NAME," + _
-            "MAXIMISER2, BALANCER2, PROTECTOR2, PRESERVER2,MULTIPLIER2,RICH2,FLEXIBAL2,MAXIMISER5,MAXIMISER52)" + _
+            "MAXIMISER2, BALANCER2, PROTECTOR2, PRESERVER2,MULTIPLIER2,RICH2,FLEXIBAL2,MAXIMISER5,MAXIMISER52,CHILDAGEATENTRY,PREMIUMARREAR,T_PREMIUM_INSTALLMENT,SERVICETAX,EDUCESS)" + _
             " values(" & _
             "'" & 1 & "',0,0," & Convert.ToInt64(0) & ",'" & "Fixed" & "'," & ProdSeq & ",'" & "APP" & 1 & "','" & Replace(strProductCode & "", "'", "''") & "','Systematic Retirement Solution','" & Replace(strPaymentMode & "", "'", "''") & "'," & _
             "" & txtModalPremium.Text & "," & 0 & "," & 0 & "," & IncomeFundPer & "," & MoneyMarketPer & "," & _
