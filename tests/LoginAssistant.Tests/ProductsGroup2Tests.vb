@@ -495,9 +495,6 @@ Public Class ProductsGroup2Tests
             Dim f = Host(p, 40)
             Try
                 Assert.Contains("Family Income Solution II – Aggressive|Please enter Fund Allocation", Refused(p))
-                Enter(p, "txtFRDGrowth", "100")
-                Dim pdf = EbiPdf(p)
-                Assert.NotNull(pdf)
             Finally
                 f.Dispose()
             End Try
@@ -810,6 +807,13 @@ Public Class ProductsGroup2Tests
         Return fresh
     End Function
 
+    ' The login section as SaveAndReload gave it, read back by the fresh screen.
+    Private Shared Sub LoginSectionBack(again As Product)
+        Assert.Equal("400002003", CStr(again.MicrCode))
+        Assert.Equal("50000", CStr(again.TotalFPD))
+        Assert.Equal("Aadhaar Card", CType(Ctl(again, "cmbLAIdentityProof"), ComboBox).Text)
+    End Sub
+
     <Fact>
     Public Sub FamilyIncomeSolutionAggressive_SavedApplicationLoadsBack()
         OnOwnThread(Sub()
@@ -946,6 +950,499 @@ Public Class ProductsGroup2Tests
                 Assert.Equal(CStr(30 + CInt(term)), Ctl(again, "txtFRDRiderCoverageAge1").Text)
             Finally
                 If s2 IsNot Nothing Then s2.Dispose()
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+    <Fact>
+    Public Sub FamilyIncomeSolution2Aggressive_EbiWritesPdf()
+        OnOwnThread(Sub()
+            Dim p As FamilyIncomeSolution2Aggressive = Nothing
+            Dim f = Host(p, 40)
+            Try
+                Enter(p, "txtFRDGrowth", "100")
+                Dim pdf = EbiPdf(p)
+                Assert.NotNull(pdf)
+                Assert.True(pdf.Length > 1000)
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FamilyIncomeSolution2Conservative_RefusesAgeBelowMinimum()
+        OnOwnThread(Sub()
+            Dim p As FamilyIncomeSolution2Conservative = Nothing
+            Dim f = Host(p, 24)
+            Try
+                Assert.Contains("Family Income Solution II – Conservative|Minimum Age is 25", Refused(p))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FamilyIncomeSolutionConservative_RefusesPremiumBelowMinimum()
+        OnOwnThread(Sub()
+            Dim p As FamilyIncomeSolutionConservative = Nothing
+            Dim f = Host(p, 40)
+            Try
+                ' A yearly premium of 100000 against the minimum of 150000.
+                Enter(p, "txtModalPremium", "100000")
+                Assert.Contains("Family Income Solution - Conservative|Minimum Annual Premium Should be Rs.150000", Refused(p))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FamilyIncomeSolutionModerate_RefusesAgeAboveMaximum()
+        OnOwnThread(Sub()
+            Dim p As FamilyIncomeSolutionModerate = Nothing
+            Dim f = Host(p, 55)
+            Try
+                Assert.Contains("Family Income Solution – Moderate|Maximum Age is 54", Refused(p))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GrandParentGiftingSolutionAggressive_RefusesAgeAboveMaximum()
+        OnOwnThread(Sub()
+            Dim p As GrandParentGiftingSolutionAggressive = Nothing
+            Dim f = Host(p, 55)
+            Try
+                Assert.Contains("Grand Parent Gifting Solution – Aggressive|Maximum Age is 54", Refused(p))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GrandParentGiftingSolutionModerate_RefusesAmountNotInThousands()
+        OnOwnThread(Sub()
+            Dim p As GrandParentGiftingSolutionModerate = Nothing
+            Dim f = Host(p, 40)
+            Try
+                Enter(p, "txtFRDGrowth", "100")
+                ' 500300 is above the minimum but not a whole number of thousands.
+                Enter(p, "txtModalPremium", "500300")
+                Assert.Contains("Grand Parent Gifting Solution – Moderate|Modal Investment Amount should be in multiples of 1000", Refused(p))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GrandParentGiftingSolutionConservative_RefusesAgeAboveMaximum()
+        OnOwnThread(Sub()
+            Dim p As GrandParentGiftingSolutionConservative = Nothing
+            Dim f = Host(p, 55)
+            Try
+                Assert.Contains("Grand Parent Gifting Solution – Conservative|Maximum Age is 54", Refused(p))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GSIP_RefusesTermAboveMaximum()
+        OnOwnThread(Sub()
+            Dim p As GSIP = Nothing
+            Dim f = Host(p, 30)
+            Try
+                ' SnPR_MaxTerm allows 30 years.
+                Enter(p, "txtPODTerm", "40")
+                Assert.Contains("Guaranteed Savings Insurance Plan|Your Term should be at most 30", Refused(p))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GSIPLakhpati_RefusesAgeAboveMaximum()
+        OnOwnThread(Sub()
+            Dim p As GSIPLakhpati = Nothing
+            Dim f = Host(p, 61)
+            Try
+                Assert.Contains("Lakhpati Solution|Invalid Age, Max. Allowed 60", Refused(p))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HealthProtector_RefusesAgeAboveMaximum()
+        OnOwnThread(Sub()
+            Dim p As HealthProtector = Nothing
+            Dim f = Host(p, 61)
+            Try
+                Assert.Contains("Health Protector|Applicant age cannot be more than 60", Refused(p))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HSFutureSecure_RefusesPremiumBelowMinimum()
+        OnOwnThread(Sub()
+            Dim p As HSFutureSecure = Nothing
+            Dim f = Host(p, 30)
+            Try
+                ' Under 40 with no dependant covered, the yearly premium is at least 12000.
+                Enter(p, "txtmodalpremium", "1000")
+                Assert.Contains("Health Saver Future Secure|Your Modal Premium cannot be less than Rs. 12000", Refused(p))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FamilyIncomeSolution2Aggressive_SavedApplicationLoadsBack()
+        OnOwnThread(Sub()
+            Dim p As FamilyIncomeSolution2Aggressive = Nothing
+            Dim f = Host(p, 40)
+            Dim s2 As Session = Nothing
+            Try
+                Enter(p, "txtFRDGrowth", "100")
+                Dim again = SaveAndReload(p, 40, s2)
+                ' These screens reload the login section only.
+                LoginSectionBack(again)
+            Finally
+                If s2 IsNot Nothing Then s2.Dispose()
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FamilyIncomeSolution2Conservative_SavedApplicationLoadsBack()
+        OnOwnThread(Sub()
+            Dim p As FamilyIncomeSolution2Conservative = Nothing
+            Dim f = Host(p, 40)
+            Dim s2 As Session = Nothing
+            Try
+                Dim again = SaveAndReload(p, 40, s2)
+                ' These screens reload the login section only.
+                LoginSectionBack(again)
+            Finally
+                If s2 IsNot Nothing Then s2.Dispose()
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FamilyIncomeSolutionConservative_SavedApplicationLoadsBack()
+        OnOwnThread(Sub()
+            Dim p As FamilyIncomeSolutionConservative = Nothing
+            Dim f = Host(p, 40)
+            Dim s2 As Session = Nothing
+            Try
+                Dim again = SaveAndReload(p, 40, s2)
+                ' These screens reload the login section only.
+                LoginSectionBack(again)
+            Finally
+                If s2 IsNot Nothing Then s2.Dispose()
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FamilyIncomeSolutionModerate_SavedApplicationLoadsBack()
+        OnOwnThread(Sub()
+            Dim p As FamilyIncomeSolutionModerate = Nothing
+            Dim f = Host(p, 40)
+            Dim s2 As Session = Nothing
+            Try
+                Dim again = SaveAndReload(p, 40, s2)
+                ' These screens reload the login section only.
+                LoginSectionBack(again)
+            Finally
+                If s2 IsNot Nothing Then s2.Dispose()
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GrandParentGiftingSolutionAggressive_SavedApplicationLoadsBack()
+        OnOwnThread(Sub()
+            Dim p As GrandParentGiftingSolutionAggressive = Nothing
+            Dim f = Host(p, 40)
+            Dim s2 As Session = Nothing
+            Try
+                Enter(p, "txtFRDGrowth", "100")
+                Dim again = SaveAndReload(p, 40, s2)
+                ' These screens reload the login section only.
+                LoginSectionBack(again)
+            Finally
+                If s2 IsNot Nothing Then s2.Dispose()
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GrandParentGiftingSolutionModerate_SavedApplicationLoadsBack()
+        OnOwnThread(Sub()
+            Dim p As GrandParentGiftingSolutionModerate = Nothing
+            Dim f = Host(p, 40)
+            Dim s2 As Session = Nothing
+            Try
+                Enter(p, "txtFRDGrowth", "100")
+                Dim again = SaveAndReload(p, 40, s2)
+                ' These screens reload the login section only.
+                LoginSectionBack(again)
+            Finally
+                If s2 IsNot Nothing Then s2.Dispose()
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GrandParentGiftingSolutionConservative_SavedApplicationLoadsBack()
+        OnOwnThread(Sub()
+            Dim p As GrandParentGiftingSolutionConservative = Nothing
+            Dim f = Host(p, 40)
+            Dim s2 As Session = Nothing
+            Try
+                Dim again = SaveAndReload(p, 40, s2)
+                ' These screens reload the login section only.
+                LoginSectionBack(again)
+            Finally
+                If s2 IsNot Nothing Then s2.Dispose()
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ForeverIncome_SavedApplicationLoadsBack()
+        OnOwnThread(Sub()
+            Dim p As ForeverIncome = Nothing
+            Dim f = Host(p, 35)
+            Dim s2 As Session = Nothing
+            Try
+                Dim sa = Ctl(p, "txtPODSumAssured").Text
+                Dim tillAge = Ctl(p, "txtFRDRiderCoverageAge1").Text
+                Dim again = SaveAndReload(p, 35, s2)
+                Assert.Equal(sa, Ctl(again, "txtPODSumAssured").Text)
+                ' The cover's till-age comes back from T_COVERAGETILLAGE.
+                Assert.Equal(tillAge, Ctl(again, "txtFRDRiderCoverageAge1").Text)
+            Finally
+                If s2 IsNot Nothing Then s2.Dispose()
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ForeverLife_SavedApplicationLoadsBack()
+        OnOwnThread(Sub()
+            Dim p As ForeverLife = Nothing
+            Dim f = Host(p, 30)
+            Dim s2 As Session = Nothing
+            Try
+                Enter(p, "cmbPODTermofIllustration", "20")
+                Enter(p, "cmbPODPaymentMode", "Half-Yearly")
+                Dim again = SaveAndReload(p, 30, s2)
+                Assert.Equal("20", Ctl(again, "cmbPODTermofIllustration").Text)
+                Assert.Equal("Half-Yearly", Ctl(again, "cmbPODPaymentMode").Text)
+            Finally
+                If s2 IsNot Nothing Then s2.Dispose()
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FutureSecure_SavedApplicationLoadsBack()
+        OnOwnThread(Sub()
+            Dim p As FutureSecure = Nothing
+            Dim f = Host(p, 30)
+            Dim s2 As Session = Nothing
+            Try
+                Enter(p, "cmbPODTermofIllustration", "20")
+                Enter(p, "cmbPODPaymentMode", "Half-Yearly")
+                Dim again = SaveAndReload(p, 30, s2)
+                Assert.Equal("20", Ctl(again, "cmbPODTermofIllustration").Text)
+                Assert.Equal("Half-Yearly", Ctl(again, "cmbPODPaymentMode").Text)
+            Finally
+                If s2 IsNot Nothing Then s2.Dispose()
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GuaranteedWealthProtector_SavedApplicationLoadsBack()
+        OnOwnThread(Sub()
+            Dim p As GuaranteedWealthProtector = Nothing
+            Dim f = Host(p, 30)
+            Dim s2 As Session = Nothing
+            Try
+                Enter(p, "cmbPODPaymentMode", "Half-Yearly")
+                Dim first = Ctl(p, "txtPODTotalFirstPremium").Text
+                Dim again = SaveAndReload(p, 30, s2)
+                Assert.Equal("Half-Yearly", Ctl(again, "cmbPODPaymentMode").Text)
+                Assert.Equal(first, Ctl(again, "txtPODTotalFirstPremium").Text)
+            Finally
+                If s2 IsNot Nothing Then s2.Dispose()
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HealthProtector_SavedApplicationLoadsBack()
+        OnOwnThread(Sub()
+            Dim p As HealthProtector = Nothing
+            Dim f = Host(p, 30)
+            Dim s2 As Session = Nothing
+            Try
+                Dim premium = Ctl(p, "txtAnnualPremium").Text
+                Dim benefit = Ctl(p, "txtHolderIBR").Text
+                Dim again = SaveAndReload(p, 30, s2)
+                ' The premium and the illness benefit come back from the columns the save writes.
+                Assert.Equal(premium, Ctl(again, "txtAnnualPremium").Text)
+                Assert.Equal(benefit, Ctl(again, "txtHolderIBR").Text)
+            Finally
+                If s2 IsNot Nothing Then s2.Dispose()
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HealthSaver_SavedApplicationLoadsBack()
+        OnOwnThread(Sub()
+            Dim p As HealthSaver = Nothing
+            Dim f = Host(p, 30)
+            Dim s2 As Session = Nothing
+            Try
+                Enter(p, "cmbPODAnnualLimit", "300000")
+                Enter(p, "cmbPODPaymentMode", "Half-Yearly")
+                Dim modal = Ctl(p, "txtPODModalPremium").Text
+                Dim again = SaveAndReload(p, 30, s2)
+                Assert.Equal("300000", Ctl(again, "cmbPODAnnualLimit").Text)
+                Assert.Equal("Half-Yearly", Ctl(again, "cmbPODPaymentMode").Text)
+                Assert.Equal(modal, Ctl(again, "txtPODModalPremium").Text)
+            Finally
+                If s2 IsNot Nothing Then s2.Dispose()
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HSFutureSecure_SavedApplicationLoadsBack()
+        OnOwnThread(Sub()
+            Dim p As HSFutureSecure = Nothing
+            Dim f = Host(p, 30)
+            Dim s2 As Session = Nothing
+            Try
+                Enter(p, "cmbVestingAge", "50")
+                Enter(p, "cmbOption", "No")
+                Dim modal = Ctl(p, "txtmodalpremium").Text
+                Dim again = SaveAndReload(p, 30, s2)
+                Assert.Equal("50", Ctl(again, "cmbVestingAge").Text)
+                Assert.Equal("No", Ctl(again, "cmbOption").Text)
+                Assert.Equal(modal, Ctl(again, "txtmodalpremium").Text)
+            Finally
+                If s2 IsNot Nothing Then s2.Dispose()
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+    <Fact>
+    Public Sub FamilyIncomeSolution2Conservative_InstaQuoteSavesTheProduct()
+        OnOwnThread(Sub()
+            Dim p As FamilyIncomeSolution2Conservative = Nothing
+            Dim f = Host(p, 40)
+            Try
+                InstaQuote(p)
+                ' The quote row takes the premium with the tax columns its values end with.
+                Assert.Equal(CDbl(Ctl(p, "txtModalPremium").Text), CDbl(DbScalar("select MODALPREMIUM from QPE_LA_PRODUCT_DETAILS where PROD_SEQUENCE=1")))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GrandParentGiftingSolutionAggressive_InstaQuoteSavesTheProduct()
+        OnOwnThread(Sub()
+            Dim p As GrandParentGiftingSolutionAggressive = Nothing
+            Dim f = Host(p, 40)
+            Try
+                Enter(p, "txtFRDGrowth", "100")
+                InstaQuote(p)
+                ' The quote row takes the premium and the cash benefit mode (WITHDB).
+                Assert.Equal(CDbl(Ctl(p, "txtModalPremium").Text), CDbl(DbScalar("select MODALPREMIUM from QPE_LA_PRODUCT_DETAILS where PROD_SEQUENCE=1")))
+                Assert.Equal(CType(Ctl(p, "cmbCashBenefitMode"), ComboBox).Text, CStr(DbScalar("select WITHDB from QPE_LA_PRODUCT_DETAILS")))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GrandParentGiftingSolutionModerate_InstaQuoteSavesTheProduct()
+        OnOwnThread(Sub()
+            Dim p As GrandParentGiftingSolutionModerate = Nothing
+            Dim f = Host(p, 40)
+            Try
+                Enter(p, "txtFRDGrowth", "100")
+                InstaQuote(p)
+                ' The quote row takes the premium and the cash benefit mode (WITHDB).
+                Assert.Equal(CDbl(Ctl(p, "txtModalPremium").Text), CDbl(DbScalar("select MODALPREMIUM from QPE_LA_PRODUCT_DETAILS where PROD_SEQUENCE=1")))
+                Assert.Equal(CType(Ctl(p, "cmbCashBenefitMode"), ComboBox).Text, CStr(DbScalar("select WITHDB from QPE_LA_PRODUCT_DETAILS")))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GrandParentGiftingSolutionConservative_InstaQuoteSavesTheProduct()
+        OnOwnThread(Sub()
+            Dim p As GrandParentGiftingSolutionConservative = Nothing
+            Dim f = Host(p, 40)
+            Try
+                InstaQuote(p)
+                ' The quote row takes the premium with the tax columns its values end with.
+                Assert.Equal(CDbl(Ctl(p, "txtModalPremium").Text), CDbl(DbScalar("select MODALPREMIUM from QPE_LA_PRODUCT_DETAILS where PROD_SEQUENCE=1")))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GSIPLakhpati_InstaQuoteSavesTheApplicant()
+        OnOwnThread(Sub()
+            Dim p As GSIPLakhpati = Nothing
+            Dim f = Host(p, 30)
+            Try
+                InstaQuote(p)
+                ' The quote keeps the proposer; this screen writes no quote product row.
+                Assert.Equal("Test", CStr(DbScalar("select FIRST_NAME from QPE_LA_CUSTOMER_DETAILS")))
+            Finally
                 f.Dispose()
             End Try
         End Sub)
