@@ -66,7 +66,7 @@ Partial Public Class LifeLinkPensionSP
 
 
         End If
-        strInsertDataSQL(1) = strInsertDataSQL(1) & "," & cmbPODVestingAge.Text
+        strInsertDataSQL(1) = strInsertDataSQL(1) & "," & txtVestingAge.Text
 
         strInsertDataSQL(1) = strInsertDataSQL(1) & ",'" & IIf(optFRDAnnuityLifeWoRPP.Checked, "True", "False") & "'"
         strInsertDataSQL(1) = strInsertDataSQL(1) & ",'" & IIf(optFRDAnnuityLifeWRPP.Checked, "True", "False") & "'"

@@ -104,7 +104,7 @@ Partial Public Class iAssure
                     "BASEPLANSUMASSURED, PREMIUM_TYPE, VESTINGAGE, LIFEANNUITYWROP, LIFEANNUITYROP, LASTSURVIVORROP, LASTSURVIVORWROP, LIFEANNUITYGUARANTEEDFOR, FREQUENCYOFPENSION, SPOUSE_AGE, " & _
                     "ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, " & _
                     "COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD,SALESCHANNEL,RGFTerm) " & _
-                    "values(" & "'" & QuoteSqlText(AppNo) & "','" & "Single Premium'," & Double.Parse(txtPODSA.Text) & "," & Convert.ToInt64(cmbPODTerm.Text) & "," & Convert.ToInt64(Age) + Convert.ToInt64(cmbPODTerm.Text) & "," & Double.Parse(txtPODTotalFirstPremium.Text) & _
+                    "values(1," & "'" & QuoteSqlText(AppNo) & "','" & "Single Premium'," & Double.Parse(txtPODSA.Text) & "," & Convert.ToInt64(cmbPODTerm.Text) & "," & Convert.ToInt64(Age) + Convert.ToInt64(cmbPODTerm.Text) & "," & Double.Parse(txtPODTotalFirstPremium.Text) & _
                     "," & Double.Parse(txtPODTotalFirstPremium.Text) & "," & Double.Parse(CStr(Double.Parse(txtPODSinglePremium.Text) * dServiceTax)) & "," & Double.Parse(CStr(Double.Parse(txtPODSinglePremium.Text) * dServiceTax * 0.03)) & "," & ProdSeq & ",'" & QuoteSqlText(AppNo) & _
                     "','E06','iAssure Single Premium'," & Convert.ToInt64(cmbPODTerm.Text) & "," & Double.Parse(txtPODSinglePremium.Text) & "," & intToltalPremiumPaid & "," & Double.Parse(txtPODSA.Text) & ",'" & "No" & "',0"
 
