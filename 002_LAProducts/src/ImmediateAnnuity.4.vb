@@ -13,7 +13,9 @@ Partial Public Class ImmediateAnnuity
         oComm.Connection = oConn
         oDR = oComm.ExecuteReader
         ' Each row overwrites the controls, so the last row wins. With no rows, the controls keep
-        ' their previous values.
+        ' their previous values. The handlers wait while the options are cleared and set (with
+        ' none chosen there is no annuity to work out), then the screen is worked out once.
+        LoadComplete = False
         Do While oDR.Read
             With oDR
                 cmbPODPeriodicity.SelectedIndex = GetComboText(oDR("PERIODICITY"), cmbPODPeriodicity)
@@ -63,6 +65,8 @@ Partial Public Class ImmediateAnnuity
                 IsNomPropAppointee = IIf(.Item("NOM_AP") = "Submitted", True, False)
             End With
         Loop
+        LoadComplete = True
+        PopulateUpfront()
         oDR.Close()
         oComm.Dispose()
         oConn.Close()

@@ -1015,12 +1015,12 @@ Public Class IncomePlan
 
         ' Each matching row overwrites the controls, so the last row read stays on screen.
         While LoadReader.Read
-            cmbPODProductType.SelectedIndex = GetComboText(LoadReader("PRODUCTTYPE"), cmbPayoutTerm)
-            cmbPayoutTerm.SelectedIndex = GetComboText(LoadReader("PRODUCTTERM"), cmbPayoutTerm)
-            cmbIncomeMode.SelectedIndex = ""
+            cmbPODProductType.SelectedIndex = GetComboText(LoadReader("PRODUCTTYPE"), cmbPODProductType)
+            cmbPayoutTerm.SelectedIndex = GetComboText(LoadReader("T_BENEFITILLUSTRATION"), cmbPayoutTerm)
+            cmbIncomeMode.SelectedIndex = 0
             txtPolicyTerm.Text = LoadReader("PRODUCTTERM")
             txtSinglePremium.Text = LoadReader("MODALPREMIUM")
-            txtRegularIncome.Text = LoadReader("T_AMOUNTOFCOVER")
+            txtRegularIncome.Text = LoadReader("CHILDAGEATENTRY")
             txtPremInst.Text = LoadReader("T_PREMIUM_INSTALLMENT")
             txtTotFirstPrem.Text = LoadReader("TOTAL_FIRST_PREMIUM")
             txtServiceTax.Text = LoadReader("SERVICETAX") + LoadReader("EDUCESS")

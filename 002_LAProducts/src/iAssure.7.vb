@@ -27,7 +27,7 @@ Partial Public Class iAssure
         While DbRead1.Read()
             cmbPODTerm.SelectedIndex = GetComboText(DbRead1("T_COVERAGETERM"), cmbPODTerm)
             txtPODSinglePremium.Text = DbRead1("MODALPREMIUM")
-            txtPODTotalFirstPremium.Text = DbRead1("TOTAL_FIRST_PREMIUM")
+            txtPODTotalFirstPremium.Text = DbRead1("BASEPREMIUM")
             If (NoServiceTax = True) Then
                 txtServiceTax.Text = 0
                 txtEduTax.Text = 0

@@ -55,9 +55,9 @@ Partial Public Class iCareII
             IsHtWtSubmitted = IIf(objOLEDR.Item("HT_WT") = "Submitted", True, False)
             IsNomPropAppointee = IIf(objOLEDR.Item("NOM_AP") = "Submitted", True, False)
 
-            txtAnnualPremium.Text = objOLEDR("PREMIUMINSTALLMENT")
+            txtAnnualPremium.Text = objOLEDR("BASEPREMIUM")
 
-            txtADB.Text = objOLEDR("PERIODICITY")
+            txtADB.Text = objOLEDR("T_BENEFITILLUSTRATION")
 
             ' Spaces and case are ignored. A value other than PAN or FORM60/61 leaves both flags
             ' False.

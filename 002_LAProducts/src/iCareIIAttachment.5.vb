@@ -45,8 +45,8 @@ Partial Public Class iCareIIAttachment
             IsSignedBI = IIf(oDR("EBI_PROOF") = "Submitted", True, False)
             IsHtWtSubmitted = IIf(oDR("HT_WT") = "Submitted", True, False)
             IsNomPropAppointee = IIf(oDR("NOM_AP") = "Submitted", True, False)
-            txtAnnualPremium.Text = oDR("PREMIUMINSTALLMENT")
-            txtADB.Text = oDR("PERIODICITY")
+            txtAnnualPremium.Text = oDR("BASEPREMIUM")
+            txtADB.Text = oDR("T_BENEFITILLUSTRATION")
             ' The PAN column is trimmed and upper-cased first, so " pan " counts as PAN. A value
             ' matching neither text leaves both flags False.
             IsPan = IIf(oDR("PAN").ToString.Trim.ToUpper = "PAN", True, False)

@@ -58,9 +58,9 @@ Partial Public Class iProtect
             IsSignedBI = IIf(objReader("EBI_PROOF") = "Submitted", True, False)
             IsHtWtSubmitted = IIf(objReader("HT_WT") = "Submitted", True, False)
             IsNomPropAppointee = IIf(objReader("NOM_AP") = "Submitted", True, False)
-            txtAnnualPremium.Text = objReader("PREMIUMINSTALLMENT")
+            txtAnnualPremium.Text = objReader("BASEPREMIUM")
 
-            txtADB.Text = objReader("PERIODICITY")
+            txtADB.Text = objReader("T_BENEFITILLUSTRATION")
             ' PAN is trimmed and upper-cased before comparing, so at most one of IsPan and
             ' IsForm60 is True. Both stay False for any other value.
             IsPan = IIf(objReader("PAN").ToString.Trim.ToUpper = "PAN", True, False)        ' for STP

@@ -39,8 +39,8 @@ Partial Public Class LoanProtect
             IsSignedBI = IIf(rs("EBI_PROOF") = "Submitted", True, False)
             IsHtWtSubmitted = IIf(rs("HT_WT") = "Submitted", True, False)
             IsNomPropAppointee = IIf(rs("NOM_AP") = "Submitted", True, False)
-            txtOutstandLoanAmt.Text = rs("PREMIUMINSTALLMENT")
-            txtLoanTenure.Text = rs("PERIODICITY")
+            txtOutstandLoanAmt.Text = rs("T_AMOUNTOFCOVER")
+            txtLoanTenure.Text = rs("PRODUCTTYPE")
             ' PAN holds either "PAN" or "FORM60/61", so at most one flag is set. Any other value
             ' leaves both flags False.
             IsPan = IIf(rs("PAN").ToString().Trim().ToUpper() = "PAN", True, False)
