@@ -344,10 +344,10 @@ Partial Public Class frmProduct
             isBtnComboVisible = Not ProdType.ToLower.Contains("combo")
             isBtnAddProdVisible = isBtnComboVisible
             isCmbProdVisible = isBtnComboVisible
-        ElseIf blnNewData And Not ctrlProduct Is icare2A Then
+        ElseIf blnNewData Then
             ' A product added to the window takes the proposer's details shown on it, through the
-            ' same handlers the load of a saved application calls (the iCare II attachment gets
-            ' them from the attach choice).
+            ' same handlers the load of a saved application calls; the iCare II attachment goes
+            ' with its base product and is not listed on its own.
             txtPDFirstName_TextChanged(Me, EventArgs.Empty)
             txtPDLastName_TextChanged(Me, EventArgs.Empty)
             cmbPDGender_SelectedIndexChanged(Me, EventArgs.Empty)
@@ -357,7 +357,7 @@ Partial Public Class frmProduct
             txtPDCurrentAge_TextChanged(Me, EventArgs.Empty)
             chkPDServiceTax_CheckedChanged(Me, EventArgs.Empty)
             chkPDDistanceMarket_CheckedChanged(Me, EventArgs.Empty)
-            UpdateProductList(strTableName)
+            If Not ctrlProduct Is icare2A Then UpdateProductList(strTableName)
         End If
         GPBelow.Location = New Point(6, intTop)
     End Sub
