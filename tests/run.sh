@@ -10,7 +10,7 @@ runner="$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.conso
 rc=0
 rm -f results-*.xml
 for cls in $(grep -ho "^Public Class [A-Za-z0-9]*Tests" ../../../*.vb | awk '{print $3}' | sort); do
-  MONO_IOMAP=all xvfb-run -a mono "$runner" LoginAssistant.Tests.dll -parallel none \
+  MONO_IOMAP=all timeout 900 xvfb-run -a mono "$runner" LoginAssistant.Tests.dll -parallel none \
     -class "AssistantTests.$cls" -xml "results-$cls.xml" || rc=1
 done
 python3 - <<'PY'
