@@ -5,48 +5,6 @@ Imports LoginAssistant
 ' hosts it; message boxes are caught and closed so a refused input can be checked by its text.
 Public Class ProductsGroup1Tests
 
-    ' The parameter file is opened once per EBIParameters object and never closed (Class_Terminate_Renamed
-    ' is not called), and Visual Basic file numbers are counted per thread, 255 at most. Each test
-    ' therefore runs on a thread of its own, as one program session would.
-    Private Shared Sub OnOwnThread(body As Action)
-        Dim failure As Exception = Nothing
-        Dim th As New Threading.Thread(Sub()
-                                           Try
-                                               body()
-                                           Catch ex As Exception
-                                               failure = ex
-                                           End Try
-                                       End Sub)
-        th.SetApartmentState(Threading.ApartmentState.STA)
-        th.Start()
-        th.Join()
-        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
-    End Sub
-
-    ' Closes every message box shown while it is alive and keeps "caption|text" of each.
-    Private Class MessageCatcher
-        Implements IDisposable
-        Public ReadOnly Seen As New List(Of String)
-        Private ReadOnly tmr As New Timer With {.Interval = 30}
-        Public Sub New()
-            AddHandler tmr.Tick, AddressOf Tick
-            tmr.Start()
-        End Sub
-        Private Sub Tick(sender As Object, e As EventArgs)
-            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                If f.GetType().Name = "MessageBoxForm" Then
-                    Dim fld = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                    Seen.Add(f.Text & "|" & If(fld Is Nothing, "", CStr(fld.GetValue(f))))
-                    f.Close()
-                End If
-            Next
-        End Sub
-        Public Sub Dispose() Implements IDisposable.Dispose
-            tmr.Stop()
-            tmr.Dispose()
-        End Sub
-    End Class
-
     ' Runs an action once on the first open form of type T (a dialog shown modally by the code).
     Private Class WhenShown(Of T As Form)
         Implements IDisposable
@@ -155,10 +113,6 @@ Public Class ProductsGroup1Tests
         Next
     End Sub
 
-    Private Shared Function Ctl(p As Control, name As String) As Control
-        Return p.Controls.Find(name, True)(0)
-    End Function
-
     <Fact>
     Public Sub CashAdvantage_Loads()
         OnOwnThread(Sub()
@@ -171,11 +125,6 @@ Public Class ProductsGroup1Tests
             End Try
                     End Sub)
     End Sub
-
-    ' Reads one value from TALMERO.MDB through the library's own database class.
-    Private Shared Function DbScalar(sql As String) As Object
-        Return New LAProducts.DBSQL().ExecuteSQLQuery(sql, LAProducts.DBSQL.ReturnType.Scaler)
-    End Function
 
     <Fact>
     Public Sub CashAdvantage_MaturityBenefitAndIllustration()

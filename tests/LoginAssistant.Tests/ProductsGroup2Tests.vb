@@ -7,48 +7,6 @@ Imports LoginAssistant
 ' TALMERO.MDB (data/binary/<Class>.txt, data/sql/<Class>.sql).
 Public Class ProductsGroup2Tests
 
-    ' Every EBIParameters object opens binary.dat under a new file number that nothing closes, and
-    ' Visual Basic counts file numbers per thread (255 at most). Each test therefore runs on a
-    ' thread of its own, as one program session would.
-    Private Shared Sub OnOwnThread(body As Action)
-        Dim failure As Exception = Nothing
-        Dim th As New Threading.Thread(Sub()
-                                           Try
-                                               body()
-                                           Catch ex As Exception
-                                               failure = ex
-                                           End Try
-                                       End Sub)
-        th.SetApartmentState(Threading.ApartmentState.STA)
-        th.Start()
-        th.Join()
-        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
-    End Sub
-
-    ' Closes every message box shown while it is alive and keeps "caption|text" of each.
-    Private Class MessageCatcher
-        Implements IDisposable
-        Public ReadOnly Seen As New List(Of String)
-        Private ReadOnly tmr As New Timer With {.Interval = 30}
-        Public Sub New()
-            AddHandler tmr.Tick, AddressOf Tick
-            tmr.Start()
-        End Sub
-        Private Sub Tick(sender As Object, e As EventArgs)
-            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                If f.GetType().Name = "MessageBoxForm" Then
-                    Dim fld = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                    Seen.Add(f.Text & "|" & If(fld Is Nothing, "", CStr(fld.GetValue(f))))
-                    f.Close()
-                End If
-            Next
-        End Sub
-        Public Sub Dispose() Implements IDisposable.Dispose
-            tmr.Stop()
-            tmr.Dispose()
-        End Sub
-    End Class
-
     ' A product screen opened as FrmMain's product list ("products") or iSolutions list ("combo")
     ' opens it: frmProduct with Tag "New", LoadProduct, objfMain, SetDefault, Show. The proposer
     ' (Test Person, male as SetDefault leaves him) is then born `age` years ago, chosen in
@@ -117,15 +75,6 @@ Public Class ProductsGroup2Tests
         {"GrandParentGiftingSolutionConservative", {"Grand Parent Gifting Solution - Conservative", "combo"}},
         {"GrandParentSolutionConservative", {"Wealth Protection Solution Conservative", "combo"}}
     }
-
-    Private Shared Function Ctl(p As Control, name As String) As Control
-        Return p.Controls.Find(name, True)(0)
-    End Function
-
-    ' Reads one value from TALMERO.MDB through the library's own database class.
-    Private Shared Function DbScalar(sql As String) As Object
-        Return New LAProducts.DBSQL().ExecuteSQLQuery(sql, LAProducts.DBSQL.ReturnType.Scaler)
-    End Function
 
     ' Sets a control's text as a user would, closing any message its change handlers show.
     Private Shared Sub Enter(p As Control, name As String, text As String)
