@@ -212,7 +212,7 @@ Partial Public Class PinnacleII
                                             "ECSCITY_NAME, " & _
                                             "ADBR_SA, CIR_SA, WOPR_SA, ADBR_TERM, CIR_TERM, WOPR_TERM" & _
                                             ") " & _
-                                    "values(" & _
+                                    "values(1," & _
                                             "'" & SqlText(AppNo) & "'," & _
                                             "0,0," & _
                                             System.Convert.ToInt64(txtFRDRiderTotalPremium.Text) & "," & _

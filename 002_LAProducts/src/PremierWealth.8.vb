@@ -32,7 +32,7 @@ Partial Public Class PremierWealth
         ElseIf QPEorPQS = "PQS" Then
             strInsertDataSQL(1) = "insert into PQS_LA_PRODUCT_DETAILS (state," & "APPLICATION_FORM_NO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, TOTAL_FIRST_PREMIUM, " & "ANNUALPREMIUM,BASEPLANSUMASSURED,ADBR_SA,ADBR_TERM,CIR_SA,CIR_TERM, MAXIMISER, BALANCER, " & "PROTECTOR, PRESERVER,MULTIPLIER,RICH,FLEXIBAL, PRODUCTTERM, MODALPREMIUM, ECSCITY_UI, " &
                                   "ECSCITY_NAME,LSRP_PORTFOLIO,PREMIUM_TYPE ,PAYMENTTERM,SalesChannel,ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD,MODEOFPAYMENTFPD) " &
-                                  "values('" & AppNo & "'," & ProdSeq & ",'" & AppNo & "','" & strProductCode & "','" & StrProductName & "','" & cmbPODPaymentMode.Text & "'," & txtPODTotalFirstPremium.Text & "," & txtPODAnnualPremium.Text
+                                  "values(1,'" & AppNo & "'," & ProdSeq & ",'" & AppNo & "','" & strProductCode & "','" & StrProductName & "','" & cmbPODPaymentMode.Text & "'," & txtPODTotalFirstPremium.Text & "," & txtPODAnnualPremium.Text
         End If
         strInsertDataSQL(1) += "," & txtPODSumAssured.Text
         strInsertDataSQL(1) += "," & IIf(chkFRDRider1.Checked, txtFRDRiderSA1.Text, 0)

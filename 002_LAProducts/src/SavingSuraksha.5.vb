@@ -5,7 +5,44 @@ Partial Public Class SavingSuraksha
     Inherits Product
 
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
-
+        Dim cnLoadData As New OleDb.OleDbConnection()
+        Dim cmdLoadData As New OleDb.OleDbCommand()
+        cnLoadData.ConnectionString = ConnectionString
+        cnLoadData.Open()
+        cmdLoadData.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
+        cmdLoadData.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, String.Empty))
+        cmdLoadData.Connection = cnLoadData
+        Dim drLoadData As OleDb.OleDbDataReader = cmdLoadData.ExecuteReader()
+        ' The save keeps the payment term in CHILDAGEATENTRY; only limited pay has one shorter than
+        ' the policy term (regular pay's follows the term). The terms reset the premium, so it comes
+        ' last.
+        While drLoadData.Read()
+            cmbPremiumPaymentMode.SelectedIndex = GetComboText(drLoadData("MODEOFPAYMENT"), cmbPremiumPaymentMode)
+            cmbPODECSCity.SelectedIndex = GetComboText(drLoadData("ECSCITY_UI").ToString(), cmbPODECSCity)
+            cmbPPO.SelectedIndex = IIf(drLoadData("CHILDAGEATENTRY") = drLoadData("PRODUCTTERM"), 0, 1)
+            If cmbPPO.SelectedIndex = 1 Then cmbPPT.SelectedIndex = GetComboText(drLoadData("CHILDAGEATENTRY").ToString(), cmbPPT)
+            cmbPolicyTerm.SelectedIndex = GetComboText(drLoadData("PRODUCTTERM").ToString(), cmbPolicyTerm)
+            txtModalPremium.Text = drLoadData("BASEPREMIUM")
+            txtSumAssured.Text = drLoadData("BASEPLANSUMASSURED")
+            cmbSalesChannel.SelectedIndex = GetComboText(drLoadData("SALESCHANNEL").ToString(), cmbSalesChannel)
+            AppNo = drLoadData("APPLICATION_FORM_NO")
+            cmbLAAddressProof.SelectedIndex = GetComboText(drLoadData("ADDRESS_PROOF").ToString(), cmbLAAddressProof)
+            cmbLAIdentityProof.SelectedIndex = GetComboText(drLoadData("IDENTITY_PROOF").ToString(), cmbLAIdentityProof)
+            cmbLAIncomeProof.SelectedIndex = GetComboText(drLoadData("INCOME_PROOF").ToString(), cmbLAIncomeProof)
+            MicrCode = drLoadData("MICR_CODE")
+            PinCode = drLoadData("PIN_CODE")
+            TotalFPD = drLoadData("COLLECTEDPRODUCTFPD")
+            cmbLAPayModeFPD.SelectedIndex = GetComboText(drLoadData("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
+            IsSignedBI = IIf(drLoadData("EBI_PROOF") = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(drLoadData("HT_WT") = "Submitted", True, False)
+            IsNomPropAppointee = IIf(drLoadData("NOM_AP") = "Submitted", True, False)
+            IsPan = IIf(drLoadData("PAN").ToString().Trim.ToUpper = "PAN", True, False)
+            IsForm60 = IIf(drLoadData("PAN").ToString().Trim.ToUpper = "FORM60/61", True, False)
+            IsPanDeclarationNRI = IIf(drLoadData("PAN").ToString().Trim.ToUpper = "PAN DECLARATION (FOR NRI’S)", True, False)
+        End While
+        drLoadData.Close()
+        cmdLoadData.Dispose()
+        cnLoadData.Close()
     End Sub
 
     Public Overrides Sub EBI_Generate()

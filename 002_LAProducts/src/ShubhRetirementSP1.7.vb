@@ -94,10 +94,10 @@ Partial Public Class ShubhRetirementSP1
 
         ElseIf (QPEorPQS = "PQS") Then
             strInsertDataSQL(1) = "insert into PQS_LA_PRODUCT_DETAILS (state,APPLICATION_FORM_NO,LSRP_PORTFOLIO,VESTINGAGE,WITHDB,WITHOUTDB, T_ADBR_PREMIUM, T_ABR_PREMIUM, T_CIR_PREMIUM, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, PRODUCTTERM, MODALPREMIUM,ANNUALPREMIUM,MODEOFPAYMENT, BASEPLANSUMASSURED, TOTAL_FIRST_PREMIUM,  ECSCITY_UI,PAYMENTTERM,Premium_Option, ADBR_SA, CIR_SA, WOPR_SA, ADBR_TERM, CIR_TERM, WOPR_TERM, CHILDAGEATENTRY, CHILDAGEATMATURITY, SalesChannel,ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD,RGFTerm) values(" _
-                & "'" & SqlText(AppNo) & "','" & SqlText(cmbAnnuityOption.Text) & "'," _
+                & "1,'" & SqlText(AppNo) & "','" & SqlText(cmbAnnuityOption.Text) & "'," _
                 & PODSAge & ",'" & SqlText(cmbCategory.Text) & "','" & SqlText(cmbCategory.Text) _
                 & "',0,0," & ToInt64(0) & "," & ProdSeq & ",'" & SqlText(AppNo) & "','" & SqlText(strProductCode) _
-                & "','" & SqlText(StrProductName) & "'," & ToDouble(cmbPolicyTerm.Text) & "," & ToDouble(txtModalPremium.Text) & "," & ToDouble(txtModalPremium.Text) & ",'" & "Yearly" & "'," & 0 & "," & ToDouble(txtModalPremium.Text) _
+                & "','" & "Shubh Retirement SP1" & "'," & ToDouble(cmbPolicyTerm.Text) & "," & ToDouble(txtModalPremium.Text) & "," & ToDouble(txtModalPremium.Text) & ",'" & "Yearly" & "'," & 0 & "," & ToDouble(txtModalPremium.Text) _
                 & ",'" & "Single Premium" & "'" _
                 & "," & ToDouble(cmbPolicyTerm.Text) & _
                 ",'" & SqlText(cmbPolicyTerm.Text) & "'"

@@ -250,10 +250,10 @@ Partial Public Class SmartKidSuper
                 sender.Focus()
             End If
 
-            setBoundaryValues()
-
-
             populatePremiumAmount()
+
+
+            setBoundaryValues()
 
 
         End If

@@ -2001,7 +2001,7 @@ Partial Public Class SystematicRetirementSolutionI
                 .Rows(0)("ServiceTax") = Math.Round(GetServiceTax_Trad(Death6))
                 .Rows(0)("EduCess") = Math.Round(GetEducationCess_Trad(Death6))
                 ' Both parts are rounded first, so the total always equals the two shown figures.
-                .Rows(0)("ServiceTaxAndEduCess") = .Rows(0)("ServiceTax") + .Rows(0)("EduCess")
+                .Rows(0)("ServiceTaxAndEduCess") = CDbl(.Rows(0)("ServiceTax")) + CDbl(.Rows(0)("EduCess"))
                 .Rows(0)("AnnuityAmount") = Math.Round(Annuity6pct)
             End With
 
@@ -2011,7 +2011,7 @@ Partial Public Class SystematicRetirementSolutionI
                 .Rows(0)("PurchasePrice") = Math.Round(Death10)
                 .Rows(0)("ServiceTax") = Math.Round(GetServiceTax_Trad(Death10))
                 .Rows(0)("EduCess") = Math.Round(GetEducationCess_Trad(Death10))
-                .Rows(0)("ServiceTaxAndEduCess") = .Rows(0)("ServiceTax") + .Rows(0)("EduCess")
+                .Rows(0)("ServiceTaxAndEduCess") = CDbl(.Rows(0)("ServiceTax")) + CDbl(.Rows(0)("EduCess"))
                 .Rows(0)("AnnuityAmount") = Math.Round(AnnuityST10)
             End With
 

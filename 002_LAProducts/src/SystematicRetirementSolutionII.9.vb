@@ -240,7 +240,7 @@ Partial Public Class SystematicRetirementSolutionII
                 .Rows(0).Item("EduCess") = Math.Round(Product.GetEducationCess_Trad(Scene2DB))
                 ' The rounded values already stored in the row are added together, so the total
                 ' matches the two printed figures.
-                .Rows(0).Item("ServiceTaxAndEduCess") = .Rows(0).Item("ServiceTax") + .Rows(0).Item("EduCess")
+                .Rows(0).Item("ServiceTaxAndEduCess") = CDbl(.Rows(0).Item("ServiceTax")) + CDbl(.Rows(0).Item("EduCess"))
                 .Rows(0).Item("AnnuityAmount") = Math.Round(Scene2Annuity)
 
             End With
@@ -253,7 +253,7 @@ Partial Public Class SystematicRetirementSolutionII
                 .Rows(0).Item("PurchasePrice") = Math.Round(Scene1DB)
                 .Rows(0).Item("ServiceTax") = Math.Round(Product.GetServiceTax_Trad(Scene1DB))
                 .Rows(0).Item("EduCess") = Math.Round(Product.GetEducationCess_Trad(Scene1DB))
-                .Rows(0).Item("ServiceTaxAndEduCess") = .Rows(0).Item("ServiceTax") + .Rows(0).Item("EduCess")
+                .Rows(0).Item("ServiceTaxAndEduCess") = CDbl(.Rows(0).Item("ServiceTax")) + CDbl(.Rows(0).Item("EduCess"))
                 .Rows(0).Item("AnnuityAmount") = Math.Round(Scene1Annuity)
 
             End With

@@ -48,16 +48,16 @@ Partial Public Class WealthBuilderII
             IsHtWtSubmitted = IIf(drApplicationDetails("HT_WT") = "Submitted", True, False)
             IsNomPropAppointee = IIf(drApplicationDetails("NOM_AP") = "Submitted", True, False)
 
-            ' Maps to CmbPPo by index. "Regular pay" is index 0. Otherwise a payment term of 5 is
-            ' index 1 and any other term is index 2.
-            If drApplicationDetails("Premium_Option") = "Regular pay" Then
+            ' Maps to CmbPPo by index, in the list's order: "One Pay" is index 0 and "Regular Pay"
+            ' index 1; a limited pay is found by the text the save wrote (CmbPPo.Text).
+            If drApplicationDetails("Premium_Option") = "One Pay" Then
                 Me.CmbPPo.SelectedIndex = 0
 
             Else
-                If Convert.ToDouble(drApplicationDetails("PAYMENTTERM")) = 5 Then
+                If drApplicationDetails("Premium_Option") = "Regular Pay" Then
                     Me.CmbPPo.SelectedIndex = 1
                 Else
-                    Me.CmbPPo.SelectedIndex = 2
+                    Me.CmbPPo.SelectedIndex = Common.GetComboText(drApplicationDetails("Premium_Option"), CmbPPo)
                 End If
             End If
             cmbTerm.SelectedIndex = Common.GetComboText(drApplicationDetails("PRODUCTTERM"), cmbTerm)

@@ -231,8 +231,8 @@ Partial Public Class WealthBuilderII
                 eventSender.Focus()
             End If
 
-            Call setBoundaryValues()
             Call populatePremiumAmount()
+            Call setBoundaryValues()
         End If
     End Sub
     Public Overrides Function ValidateInputData() As Boolean

@@ -35,7 +35,9 @@ Partial Public Class YoungGenius
             .PremiumPaymentTerm = Convert.ToInt64(txtPPTerm.Text)
             .PremiumPaymentFrequencyDesc = cmbPODPaymentMode.Text.ToUpper
             .ModalPremium = Double.Parse(txtPODModalPremium.Text)
-            .DeathBenefit = Convert.ToDouble(txtSumAssured.Text)
+            ' The premium times the multiple, as the sum assured box shows it once the premium has
+            ' changed (the default premium is set while loading, before that box is filled).
+            .DeathBenefit = .ModalPremium * .SAOption
             .FirstName = Me.FirstName
             .LastName = Me.LastName
             .Gender = Me.Gender

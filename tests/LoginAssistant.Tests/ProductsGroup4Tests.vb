@@ -440,6 +440,57 @@ Public Class ProductsGroup4Tests
             RoundTrip("Retirement Income Solution IV")
         End Sub)
     End Sub
+
+    ' frmProduct's Print InstaQuote with the login section filled saves the application; FrmMain's
+    ' retrieve by that number opens it again. entries ("box=value;...") are entered (and left) first;
+    ' each box of checks shows again the text it had when the quote was printed.
+    <Theory>
+    <InlineData("PinnacleII", 40, "txtPODModalPremium=30000", "txtPODModalPremium;txtPODSumAssured")>
+    <InlineData("Premier Wealth", 30, "txtPODModalPremium=30000;txtPODSumAssured=200000", "txtPODModalPremium;txtPODSumAssured")>
+    <InlineData("Savings Suraksha", 36, "cmbPolicyTerm=15;txtModalPremium=20000", "cmbPolicyTerm;txtModalPremium")>
+    <InlineData("Shubh Life", 36, "txtModalPremium=30000", "txtPODTotalFirstPremium")>
+    <InlineData("Shubh Retirement SP1", 36, "txtModalPremium=150000", "txtModalPremium")>
+    Public Sub Product_PrintInstaQuoteSavesAndRetrieveReopens(name As String, age As Integer, entries As String, checks As String)
+        OnOwnThread(Sub()
+            Dim frm = Open(name, age)
+            Dim opened As frmProduct = Nothing
+            Try
+                Dim p = Prod(frm, name)
+                For Each entry In entries.Split(";"c)
+                    Dim box = Ctl(Of Control)(p, entry.Split("="c)(0))
+                    box.Text = entry.Split("="c)(1)
+                    GetType(Control).GetMethod("OnValidated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {EventArgs.Empty})
+                    Application.DoEvents()
+                Next
+                Ctl(Of TextBox)(frm, "txtLAApplicationNo").Text = "40404041"
+                Ctl(Of TextBox)(frm, "txtLAPinCode").Text = "400001"
+                Ctl(Of TextBox)(frm, "txtLAMICRCode").Text = "400229001"
+                Ctl(Of TextBox)(frm, "txtLACollectedFirstPremium").Text = "10000"
+                Application.DoEvents()
+                Dim saved = checks.Split(";"c).Select(Function(b) Ctl(Of Control)(p, b).Text).ToList()
+                boxes.Texts.Clear()
+                Ctl(Of Button)(frm, "btnPrintInstaQuote").PerformClick()
+                Application.DoEvents()
+                For Each f In Application.OpenForms.OfType(Of CRV)().ToList()
+                    f.Close()
+                Next
+                Assert.DoesNotContain(boxes.Texts, Function(t) t.Contains("SQLite") Or t.Contains("Exception"))
+                Assert.Equal(1, CInt(Scalar("select count(*) from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO = '40404041'")))
+                frm.Close()
+                Ctl(Of TextBox)(main, "txtApplicationNumber").Text = "40404041"
+                Ctl(Of Button)(main, "btnRetrieve").PerformClick()
+                Application.DoEvents()
+                opened = Application.OpenForms.OfType(Of frmProduct)().Single()
+                Dim again = Prod(opened, name)
+                Assert.Equal(saved, checks.Split(";"c).Select(Function(b) Ctl(Of Control)(again, b).Text).ToList())
+                Assert.Equal("400001", again.PinCode)
+                Assert.DoesNotContain(boxes.Texts, Function(t) t.Contains("SQLite") Or t.Contains("Exception"))
+            Finally
+                If opened IsNot Nothing Then opened.Close()
+                Shut(frm)
+            End Try
+        End Sub)
+    End Sub
     ' The top-up button opens frmTopUpNew (modal) with each year list holding years 1 to the term.
     Private Sub TopUpOpensWithTermYears(name As String, button As String, termBox As String)
         Dim frm = Open(name, 36)

@@ -80,7 +80,7 @@ Public Class ProductsGroup5Tests
         End Using
     End Sub
 
-    Private Shared Sub SetText(p As Product, name As String, value As String)
+    Private Shared Sub SetText(p As Control, name As String, value As String)
         Ctl(Of Control)(p, name).Text = value
         Application.DoEvents()
     End Sub
@@ -113,7 +113,7 @@ Public Class ProductsGroup5Tests
     <InlineData("Systematic Retirement Solution", 30, "")>
     <InlineData("Systematic Retirement Solution II", 30, "")>
     <InlineData("Tax Free Income Solution", 30, "")>
-    <InlineData("Young Genius", 40, "50000")>
+    <InlineData("Young Genius", 40, "")>
     Public Sub Solution_ValidInputWritesIllustrationPdf(productName As String, yearsBack As Integer, premium As String)
         WithProduct(productName, "combo", yearsBack,
             Sub(frm, p, boxes)
@@ -129,6 +129,15 @@ Public Class ProductsGroup5Tests
                 Dim pdfs = IO.Directory.GetFiles(folder, productName & "_EBI_*.pdf").OrderBy(Function(f) IO.File.GetLastWriteTime(f)).ToList()
                 Assert.True(pdfs.Count > before OrElse IO.File.GetLastWriteTime(pdfs.Last()) > Date.Now.AddSeconds(-30))
                 Assert.StartsWith("%PDF", IO.File.ReadAllText(pdfs.Last()).Substring(0, 4))
+                If productName.StartsWith("Systematic") Then
+                    ' The annuity table (six headers, then purchase price, service tax, cess, their total):
+                    ' the total is the sum of the two.
+                    Dim reader As New iTextSharp.text.pdf.PdfReader(pdfs.Last())
+                    Dim cells = Enumerable.Range(1, reader.NumberOfPages).SelectMany(Function(n) Text.RegularExpressions.Regex.Matches(Text.Encoding.ASCII.GetString(reader.GetPageContent(n)), "\((.*?)\)\s*Tj").Cast(Of Text.RegularExpressions.Match)().Select(Function(m) m.Groups(1).Value)).ToList()
+                    reader.Close()
+                    Dim v = cells.IndexOf("ServiceTaxAndEduCess") + 3
+                    Assert.Equal(CDbl(cells(v + 1)) + CDbl(cells(v + 2)), CDbl(cells(v + 3)))
+                End If
             End Sub)
     End Sub
 
@@ -173,6 +182,22 @@ Public Class ProductsGroup5Tests
                 SetText(p, "txtFRDGrowth", "60")
                 Assert.False(p.ValidateInputData())
                 Assert.Contains("Your fund allocation is adding up to 60% instead of 100%. Please re-enter values", boxes.Texts)
+            End Sub)
+    End Sub
+
+    ' Regular Pay's premium raised from 48000 to 60000 (and left): the sum assured the screen
+    ' computes for it (60000 x 15) passes validation at once.
+    <Fact>
+    Public Sub WealthBuilderII_RaisedPremiumComputedSumAssuredAccepted()
+        WithProduct("Wealth Builder II", "products", 30,
+            Sub(frm, p, boxes)
+                SetText(p, "txtFRDGrowth", "100")
+                SetText(p, "CmbPPo", "Regular Pay")
+                SetText(p, "txtPODModalPremium", "60000")
+                GetType(Control).GetMethod("OnValidated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ctl(Of TextBox)(p, "txtPODModalPremium"), {EventArgs.Empty})
+                boxes.Texts.Clear()
+                Assert.True(p.ValidateInputData(), String.Join(" / ", boxes.Texts))
+                Assert.Equal("900000", Ctl(Of TextBox)(p, "txtPODSumAssured").Text)
             End Sub)
     End Sub
 
@@ -323,11 +348,50 @@ Public Class ProductsGroup5Tests
             End Sub)
     End Sub
 
+    ' frmProduct's Print InstaQuote with the login section filled saves the application; FrmMain's
+    ' retrieve by that number opens it again. entries ("box=value;...") are entered first; each box
+    ' of checks shows again the text it had when the quote was printed.
+    <Theory>
+    <InlineData("Wealth Builder II", "txtFRDGrowth=100;CmbPPo=Regular Pay", "CmbPPo;txtPODModalPremium")>
+    Public Sub Product_PrintInstaQuoteSavesAndRetrieveReopens(productName As String, entries As String, checks As String)
+        WithProduct(productName, "products", 30,
+            Sub(frm, p, boxes)
+                For Each entry In entries.Split(";"c)
+                    SetText(p, entry.Split("="c)(0), entry.Split("="c)(1))
+                Next
+                For Each box In {"txtLAApplicationNo=55500014", "txtLAPinCode=400001", "txtLAMICRCode=400229001", "txtLACollectedFirstPremium=10000"}
+                    SetText(frm, box.Split("="c)(0), box.Split("="c)(1))
+                Next
+                Dim saved = checks.Split(";"c).Select(Function(b) Ctl(Of Control)(p, b).Text).ToList()
+                Ctl(Of Button)(frm, "btnPrintInstaQuote").PerformClick()
+                Application.DoEvents()
+                For Each f In Application.OpenForms.OfType(Of CRV)().ToList()
+                    f.Close()
+                Next
+                Assert.Equal(1, CInt(Scalar("select count(*) from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='55500014'")))
+                frm.Close()
+                SetText(frm.objfMain, "txtApplicationNumber", "55500014")
+                Ctl(Of Button)(frm.objfMain, "btnRetrieve").PerformClick()
+                Application.DoEvents()
+                Dim opened = Application.OpenForms.OfType(Of frmProduct)().Single()
+                Try
+                    Dim again = CType(opened.getObject(productName, "", ""), Product)
+                    Assert.Equal(saved, checks.Split(";"c).Select(Function(b) Ctl(Of Control)(again, b).Text).ToList())
+                    Assert.Equal("400001", again.PinCode)
+                    Assert.DoesNotContain(boxes.Texts, Function(t) t.Contains("SQLite") Or t.Contains("Exception"))
+                Finally
+                    opened.Close()
+                End Try
+            End Sub)
+    End Sub
+
     ' The withdrawal screen opens (modal) with the policy years 6 to the term in its year lists and
-    ' at most five withdrawals.
-    <Fact>
-    Public Sub SmartkidNewULRP_WithdrawalScreenOpensWithPolicyYears()
-        WithProduct("SmartKid New ULRP", "products", 30,
+    ' at most five withdrawals; 5000 withdrawn in year 6 (within a quarter of the fund) is illustrated.
+    <Theory>
+    <InlineData("SmartKid New ULRP")>
+    <InlineData("SmartKid New ULSP")>
+    Public Sub SmartkidNew_WithdrawalScreenOpensWithPolicyYearsAndWithdrawalIllustrated(productName As String)
+        WithProduct(productName, "products", 30,
             Sub(frm, p, boxes)
                 Dim years As New List(Of String)
                 Dim seen As Form = Nothing
@@ -337,10 +401,11 @@ Public Class ProductsGroup5Tests
                         For Each f As Form In Application.OpenForms
                             If TypeOf f Is frmWirhDrawalNew Then
                                 seen = f
+                                tmr.Stop()
                                 Dim combo = CType(f, frmWirhDrawalNew).GetRequired_WithDrawalCombo(4)
                                 years.AddRange(combo.Items.Cast(Of Object).Select(Function(o) o.ToString()))
-                                f.Close()
-                                tmr.Stop()
+                                CType(f, frmWirhDrawalNew).GetRequired_WithdrawlAmountTextBox(4).Text = "5000"
+                                Ctl(Of Button)(f, "btnPLGSave").PerformClick()
                                 Exit For
                             End If
                         Next
@@ -350,6 +415,11 @@ Public Class ProductsGroup5Tests
                 tmr.Dispose()
                 Assert.NotNull(seen)
                 Assert.Equal(Enumerable.Range(6, 15).Select(Function(y) y.ToString()), years)
+                SetText(p, "txtFRDGrowth", "100")
+                Assert.True(p.ValidateInputData(), String.Join(" / ", boxes.Texts))
+                p.EBI_Generate()
+                Application.DoEvents()
+                Assert.Empty(boxes.Texts)
             End Sub)
     End Sub
 
