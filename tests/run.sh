@@ -10,8 +10,15 @@ runner="$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.conso
 rc=0
 rm -f results-*.xml
 for cls in $(grep -ho "^Public Class [A-Za-z0-9]*Tests" ../../../*.vb | awk '{print $3}' | sort); do
-  MONO_IOMAP=all timeout 900 xvfb-run -a mono "$runner" LoginAssistant.Tests.dll -parallel none \
-    -class "AssistantTests.$cls" -xml "results-$cls.xml" || rc=1
+  # Mono's libgdiplus can die natively (a double free in GdipDeleteFont under load), and its crash
+  # reporter may then hang: the timeout ends mono itself, and a class whose process died without
+  # writing its results runs once more.
+  for try in 1 2; do
+    MONO_IOMAP=all xvfb-run -a timeout -k 10 900 mono "$runner" LoginAssistant.Tests.dll -parallel none \
+      -class "AssistantTests.$cls" -xml "results-$cls.xml" && break
+    [ -f "results-$cls.xml" ] && { rc=1; break; }
+    [ $try = 2 ] && rc=1 || echo "$cls: the test process died without results; running it again"
+  done
 done
 python3 - <<'PY'
 import glob, xml.etree.ElementTree as E
