@@ -188,8 +188,19 @@ Public Class ProgramTests
                     End Sub)
     End Sub
 
-    <Fact>
-    Public Sub Start_OpensFrmMainAfterTheOneInstanceAndStructureChecks()
+    ' Structure.mdb's ChangeStucture flag set, the start runs the verifier (stubs/VerifyDataBase) and
+    ' clears the flag, so the next start skips it.
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub Start_OpensFrmMainAfterTheOneInstanceAndStructureChecks(flagSet As Boolean)
+        Using cn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Structure.mdb") & ";Journal Mode=WAL"), cmd = cn.CreateCommand()
+            cn.Open()
+            cmd.CommandText = "update ChangeStucture set Change = ?"
+            cmd.Parameters.Add(New Mono.Data.Sqlite.SqliteParameter(DbType.Boolean, flagSet))
+            cmd.ExecuteNonQuery()
+            cmd.Parameters.Clear()
+            cmd.CommandText = "select Change from ChangeStucture"
         OnOwnThread(Sub(Boxes)
             Dim title As String = Nothing
             Dim before = Application.OpenForms.Cast(Of Form)().ToList()
@@ -213,12 +224,14 @@ Public Class ProgramTests
                 Assert.Contains("Another Instance of this Application is already running", Boxes.Texts)
                 Assert.Null(title)
             Else
-                ' Structure.mdb's flag is clear, so no verifier runs and FrmMain opens.
+                ' The verifier ran if the flag was set; the flag is clear and FrmMain opens.
                 Assert.StartsWith("Login Assistant (Version will expire on", title)
                 Assert.Empty(Boxes.Texts)
+                Assert.False(CBool(cmd.ExecuteScalar()))
             End If
             Assert.Empty(OwnErrors())
                     End Sub)
+        End Using
     End Sub
 
     <Fact>
