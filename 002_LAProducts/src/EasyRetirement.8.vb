@@ -317,9 +317,9 @@ Partial Public Class EasyRetirement
 		If IsNothing(frmtopup_EasyRet) Then
 			frmtopup_EasyRet = New frmTopUpEasyRet
 			frmtopup_EasyRet.CloseMe = False
-			' Top-up years run to five years before the policy term. For example, a 20-year term
-			' allows years 1 to 15. An empty term text fails the string-to-number conversion.
-			frmtopup_EasyRet.ProductTerm = cmbPolicyTerm.Text - 5
+			' The form takes the whole policy term and offers top-up years to five years before it.
+			' For example, a 20-year term allows years 1 to 15. An empty term text fails the conversion.
+			frmtopup_EasyRet.ProductTerm = cmbPolicyTerm.Text
 			frmtopup_EasyRet.AnnualPremium = txtPODAnnualPremium.Text
 			frmtopup_EasyRet.PensionProduct = False
 			Dim iSelectedIndex As Integer

@@ -442,9 +442,9 @@ Public Class frmTopUpEasyRet
 
         Next
         blnDataSuccessfullySaved = True
-        ' The form is hidden rather than closed, so the caller can still read GetDesiredData and
-        ' SavedSuccessfully.
-        Me.Hide()
+        ' The dialog ends through its DialogResult (the form stays), so the caller can still read
+        ' GetDesiredData and SavedSuccessfully.
+        Me.DialogResult = DialogResult.OK
 
     End Sub
     Private Sub txtTopUpSumAssured5_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSecuredFund5.TextChanged

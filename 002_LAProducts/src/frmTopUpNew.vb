@@ -534,9 +534,9 @@ Partial Public Class frmTopUpNew
         Next
 
         blnDataSuccessfullySaved = True
-        ' The form is hidden rather than closed so the caller can still read GetDesiredData and
-        ' SavedSuccessfully.
-        Me.Hide()
+        ' The dialog ends through its DialogResult (the form stays, so the caller can still read
+        ' GetDesiredData and SavedSuccessfully); a Hide leaves the caller's forms disabled under Mono.
+        Me.DialogResult = DialogResult.OK
 
     End Sub
 

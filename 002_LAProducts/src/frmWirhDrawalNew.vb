@@ -155,9 +155,9 @@ Public Class frmWirhDrawalNew
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPLGCancel.Click
         blnCloseMe = True
-        ' Hide rather than Close keeps the form alive, so the caller can still read CloseMe and
-        ' the other properties.
-        Me.Hide()
+        ' Ending the dialog through its DialogResult keeps the form alive, so the caller can still
+        ' read CloseMe and the other properties.
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 
     Private Sub btnClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPLGClear.Click
@@ -239,7 +239,7 @@ Public Class frmWirhDrawalNew
             End If
         Next
         blnDataSuccessfullySaved = True
-        Me.Hide()
+        Me.DialogResult = DialogResult.OK
     End Sub
 
 

@@ -222,7 +222,7 @@ Public Class ScreensTests
 
     <Fact>
     Public Sub EasyRetirementTopUp_AddNeedsTheFundSplitToMake100Percent()
-        ' As EasyRetirement opens it: term less 5, year lists filled.
+        ' As EasyRetirement opens it: the term (15), year lists filled to term - 5.
         Dim topUp As New frmTopUpEasyRet
         topUp.CloseMe = False
         topUp.ProductTerm = 15
@@ -304,6 +304,80 @@ Public Class ScreensTests
         Finally
             wd.Close()
         End Try
+    End Sub
+
+    ' A product's own top-up and withdrawal buttons, frmProduct opened as FrmMain's product pick opens it:
+    ' each dialog is answered by act (once), then frmProduct must take input again.
+    Private Shared Sub ThroughProduct(productName As String, act As Action(Of Form), ParamArray buttons As String())
+        ScreenTestSupport.OnOwnThread(Sub()
+            Dim main As New LoginAssistant.FrmMain()
+            Dim frm As New LoginAssistant.frmProduct With {.Tag = "New", .ProdType = "products"}
+            Using New MessageCatcher
+                main.Show()
+                frm.LoadProduct(productName, 1, True, "")
+                frm.objfMain = main
+                frm.SetDefault()
+                frm.Show()
+            End Using
+            Dim p = CType(frm.getObject(productName, "", ""), Product)
+            Dim answered As New List(Of Form)
+            Dim failure As Exception = Nothing
+            Try
+                Using New ModalAnswerer(Sub(f)
+                                            If answered.Contains(f) Then Return
+                                            answered.Add(f)
+                                            Try
+                                                act(f)
+                                            Catch ex As Exception
+                                                failure = ex
+                                                f.Close()
+                                            End Try
+                                        End Sub)
+                    For Each name In buttons
+                        Find(Of Button)(p, name).PerformClick()
+                        If failure IsNot Nothing Then Throw failure
+                        Assert.True(frm.Enabled, name)
+                    Next
+                End Using
+                Assert.Equal(buttons.Length, answered.Count)
+            Finally
+                p.ClearLADetails()
+                frm.Dispose()
+                main.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TopUpAndWithdrawal_SaveGivesFrmProductBack()
+        ThroughProduct("SmartKid New ULRP", Sub(f)
+                                                If TypeOf f Is frmTopUpNew Then
+                                                    CType(f, frmTopUpNew).GetRequiredTopUp_AmountTextBox(1).Text = "5000"
+                                                    f.BeginInvoke(New Action(AddressOf Find(Of Button)(f, "btnTopUpSave").PerformClick))
+                                                Else
+                                                    CType(f, frmWirhDrawalNew).GetRequired_WithdrawlAmountTextBox(4).Text = "5000"
+                                                    f.BeginInvoke(New Action(AddressOf Find(Of Button)(f, "btnPLGSave").PerformClick))
+                                                End If
+                                            End Sub, "btntopup", "btnWithDrawal")
+    End Sub
+
+    ' Easy Retirement RP at its default term 10: top-up years 1 to 5, Add offers 2 to 5, Save.
+    <Fact>
+    Public Sub EasyRetirementTopUp_Term10OffersYears1To5AndAdds()
+        Dim added As New List(Of String)
+        ThroughProduct("Easy Retirement RP", Sub(f)
+                                                 Dim t = CType(f, frmTopUpEasyRet)
+                                                 added.Add(t.GetRequiredTopUp_YearCombo(1).Items.Count.ToString())
+                                                 t.GetRequiredTopUp_AmountTextBox(1).Text = "5000"
+                                                 t.GetRequiredTopUp_BalancedFundTextBox(1).Text = "100"
+                                                 t.GetRequiredTopUp_SecuredFundTextBox(1).Text = "0"
+                                                 Find(Of Button)(f, "btnTopUpAdd").PerformClick()
+                                                 added.AddRange(t.GetRequiredTopUp_YearCombo(2).Items.Cast(Of Object).Select(Function(o) o.ToString()))
+                                                 t.GetRequiredTopUp_AmountTextBox(2).Text = "5000"
+                                                 t.GetRequiredTopUp_BalancedFundTextBox(2).Text = "100"
+                                                 f.BeginInvoke(New Action(AddressOf Find(Of Button)(f, "btnTopUpSave").PerformClick))
+                                             End Sub, "btntopup")
+        Assert.Equal({"5", "2", "3", "4", "5"}, added.ToArray())
     End Sub
 
 End Class
