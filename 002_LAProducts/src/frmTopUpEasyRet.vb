@@ -351,8 +351,8 @@ Public Class frmTopUpEasyRet
         End If
 
 
-        ' Once a row's year equals the term, no further row is added and focus moves to Save.
-        If Integer.Parse(btnTopUpAdd.Tag) >= 1 And Integer.Parse(GetRequiredTopUp_YearCombo(Integer.Parse(btnTopUpAdd.Tag)).Text) = intTerm Then
+        ' Once a row's year is the last one offered (term - 5), no further row is added and focus moves to Save.
+        If Integer.Parse(btnTopUpAdd.Tag) >= 1 And Integer.Parse(GetRequiredTopUp_YearCombo(Integer.Parse(btnTopUpAdd.Tag)).Text) = intTerm - 5 Then
             btnTopUpAdd.Enabled = False
             btnTopUpSave.Focus()
             Exit Sub

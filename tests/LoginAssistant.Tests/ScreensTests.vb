@@ -373,11 +373,16 @@ Public Class ScreensTests
                                                  t.GetRequiredTopUp_SecuredFundTextBox(1).Text = "0"
                                                  Find(Of Button)(f, "btnTopUpAdd").PerformClick()
                                                  added.AddRange(t.GetRequiredTopUp_YearCombo(2).Items.Cast(Of Object).Select(Function(o) o.ToString()))
+                                                 ' The last year offered ends the rows: Add gives way to Save.
+                                                 t.GetRequiredTopUp_YearCombo(2).SelectedIndex = 3
                                                  t.GetRequiredTopUp_AmountTextBox(2).Text = "5000"
                                                  t.GetRequiredTopUp_BalancedFundTextBox(2).Text = "100"
+                                                 t.GetRequiredTopUp_SecuredFundTextBox(2).Text = "0"
+                                                 Find(Of Button)(f, "btnTopUpAdd").PerformClick()
+                                                 added.Add(Find(Of Button)(f, "btnTopUpAdd").Enabled.ToString())
                                                  f.BeginInvoke(New Action(AddressOf Find(Of Button)(f, "btnTopUpSave").PerformClick))
                                              End Sub, "btntopup")
-        Assert.Equal({"5", "2", "3", "4", "5"}, added.ToArray())
+        Assert.Equal({"5", "2", "3", "4", "5", "False"}, added.ToArray())
     End Sub
 
 End Class
