@@ -36,8 +36,9 @@ Partial Public Class CashrichWealthSolution
         LoadEXE = True
         AllocateUpfrontValues()
         ' Saved data loads after the defaults, so it overwrites them. Tag must be set on the
-        ' parent form, or ToString throws.
-        If objFrmProduct.Tag.ToString() = "Edit" Then LoadDataonProduct(strApplicationNumber_ForLoad)
+        ' parent form, or ToString throws. The premium's change handler needs a sum-assured
+        ' multiple, which a reopened application has not chosen yet (its age comes later).
+        If objFrmProduct.Tag.ToString() = "Edit" Then AgeorPCDChange() : LoadDataonProduct(strApplicationNumber_ForLoad)
     End Sub
 
     Private Sub cmbPODPaymentMode_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -155,7 +156,7 @@ Partial Public Class CashrichWealthSolution
         ElseIf Age > iMaxAge Then
             MessageBox.Show("Maximum age should be " & iMaxAge, StrProductName, MessageBoxButtons.OK)
             Return False
-        ElseIf cmbPrmSplitOption.Text.ToUpper = "Enhanced Cash" Then
+        ElseIf cmbPrmSplitOption.Text.ToUpper = "ENHANCED CASH" AndAlso Double.Parse(txtModalPremium.Text) < iMinAnnualPremiumCA Then
             ' A premium below the option's minimum is reset to that minimum and focused so the
             ' user can retry.
             If Double.Parse(txtModalPremium.Text) < iMinAnnualPremiumCA Then
@@ -164,7 +165,7 @@ Partial Public Class CashrichWealthSolution
                 txtModalPremium.Text = Math.Round(iMinAnnualPremiumCA)
             End If
             Return False
-        ElseIf cmbPrmSplitOption.Text.ToUpper = "Enhanced Wealth" Then
+        ElseIf cmbPrmSplitOption.Text.ToUpper = "ENHANCED WEALTH" AndAlso Double.Parse(txtModalPremium.Text) < iMinAnnualPremiumWB Then
             If Double.Parse(txtModalPremium.Text) < iMinAnnualPremiumWB Then
                 MessageBox.Show("Modal Premium should not be less than  " & Math.Round(iMinAnnualPremiumWB), StrProductName)
                 txtModalPremium.Focus()
@@ -214,9 +215,9 @@ Partial Public Class CashrichWealthSolution
 
     Public Overrides Sub InsertProdToCombo()
         If Common.AgeProofType(AgeProof) Then
-            InsertIntoCombo(StrProductName, CInt(txtModalPremium.Text), EbiInput.PremiumPaymentFrequencyDesc, CInt(txtModalPremium.Text))
+            InsertIntoCombo(StrProductName, CInt(txtModalPremium.Text), TextBox1.Text, CInt(txtModalPremium.Text))
         Else
-            InsertIntoCombo(StrProductName, CInt(txtModalPremium.Text), EbiInput.PremiumPaymentFrequencyDesc, CInt(txtModalPremium.Text))
+            InsertIntoCombo(StrProductName, CInt(txtModalPremium.Text), TextBox1.Text, CInt(txtModalPremium.Text))
         End If
     End Sub
 

@@ -73,7 +73,7 @@ Partial Public Class CashrichWealthSolution
     Private dInitialDeathBenefit_YG As Double
     Private dInitialPremiumAmount_YG As Double
     Private strProductCode As String = "AT"
-    Private StrProductName As String = "Cashrich Retirement Solution"
+    Private StrProductName As String = "Cash Rich Wealth Solution"
     Private strPrductsubname As String
     Private iMinSpouseAge As Integer
     Private iMaxSpouseAge As Integer

@@ -276,7 +276,7 @@ Partial Public Class EarlyCashSolution
             IsNomPropAppointee = IIf(LoadRdr("NOM_AP") = "Submitted", True, False)
 
 
-            Me.cmbPODPaymentMode.SelectedIndex = ""
+            Me.cmbPODPaymentMode.SelectedIndex = Common.GetComboText(LoadRdr("MODEOFPAYMENT"), Me.cmbPODPaymentMode)
         End While
         LoadRdr.Close()
         CmdLoad.Dispose()

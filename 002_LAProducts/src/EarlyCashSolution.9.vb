@@ -89,7 +89,7 @@ Partial Public Class EarlyCashSolution
         dtFromDate = dtFromDateTime.Date
         todaysdate = dtFromDate.ToString
 
-        Dim FirstPremiumOfFirstYear As Double
+        Dim FirstPremiumOfFirstYear As Double = Val(txtPODModalPremium.Text)
 
         Dim todaysdate1 As Date
         ' Converting the date to a string and back uses the current culture both ways and yields

@@ -176,7 +176,7 @@ Partial Public Class EasyRetirement
         oleDbReader = oleDbComm.ExecuteReader()
 
         While oleDbReader.Read()
-            cmbPODPaymentMode.SelectedIndex = ""
+            cmbPODPaymentMode.SelectedIndex = Common.GetComboText(oleDbReader("MODEOFPAYMENT"), cmbPODPaymentMode)
             txtPODTotalFirstPremium.Text = oleDbReader("TOTAL_FIRST_PREMIUM")
 
             AppNo = oleDbReader("APPLICATION_FORM_NO")

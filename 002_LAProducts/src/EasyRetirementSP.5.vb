@@ -119,6 +119,8 @@ Partial Public Class EasyRetirementSP
             ' Columns read without ToString must not be NULL, because DBNull cannot convert to the
             ' target type and throws.
             txtModalPremium.Text = dr("TOTAL_FIRST_PREMIUM")
+            TxtBalancedFund.Text = dr("MAXIMISER")
+            TxtSecureFund.Text = dr("MULTIPLIER")
             AppNo = dr("APPLICATION_FORM_NO")
             cmbLAAddressProof.SelectedIndex = GetComboText(dr("ADDRESS_PROOF").ToString, cmbLAAddressProof)
             cmbLAIdentityProof.SelectedIndex = GetComboText(dr("IDENTITY_PROOF").ToString, cmbLAIdentityProof)

@@ -327,7 +327,7 @@ Partial Public Class EliteWealthII
                 ElseIf Not SumAssuredSustability() Then
                     txtPODSumAssured.Focus()
                     ValidateInputData = False
-                ElseIf Not ValidateNewFunds15(txtFRDBalance, txtFRDBalance, txtFRDGrowth, txtFRDMultiplier, txtFRDPreserver, txtFRDProtecter, txtFRDRICH, txtFRDBalance, txtFRDBalance, txtFRDBalance, txtFRDBalance, txtFRDBalance, txtMaximiserV, StrProductName, CShort(cmbPortfolio.SelectedIndex), txtFRDBalance, txtFRDBalance, txtFRDBalance, txtFRDBalance, txtFRDBalance, txtFRDBalance, txtFRDBalance, txtFRDBalance) Then
+                ElseIf Not ValidateNewFunds15(txtFRDBalance, New TextBox, txtFRDGrowth, txtFRDMultiplier, txtFRDPreserver, txtFRDProtecter, txtFRDRICH, New TextBox, New TextBox, New TextBox, New TextBox, New TextBox, txtMaximiserV, StrProductName, CShort(cmbPortfolio.SelectedIndex), txtFRDBalance, txtFRDBalance, txtFRDBalance, txtFRDBalance, txtFRDBalance, txtFRDBalance, txtFRDBalance, txtFRDBalance) Then
                     txtPODSumAssured.Focus()
                     ValidateInputData = False
                 ElseIf Not ValidateFivePayPremium() Then

@@ -834,47 +834,52 @@ Public Class ProductsGroup1Tests
                     End Sub)
     End Sub
 
-    ' The rules engine's answer for the application (what the PQS save reads back from
-    ' C:\Blaze\Advisor61\SampleGenerateQPEResponse.xml): decisions and the application number.
-    Private Shared Sub WriteRulesResponse(appNo As String)
-        Dim ds As New DataSet("root")
-        For Each t In {"finalApplicationDecision", "finalProductDecision", "ruleDecisions"}
-            Dim dt = ds.Tables.Add(t)
-            For Each c In {"products_Id", "ruleName", "decision", "comment", "requirement"}
-                dt.Columns.Add(c)
-            Next
-            dt.Rows.Add("0", "R1", "ACCEPTED", "ok", "none")
-            dt.Rows.Add("1", "R1", "ACCEPTED", "ok", "none")
-        Next
-        Dim app = ds.Tables.Add("applicant")
-        app.Columns.Add("ageProofType")
-        app.Rows.Add("Standard")
-        Dim prods = ds.Tables.Add("products")
-        prods.Columns.Add("applicationNumber")
-        prods.Columns.Add("productFPD")
-        prods.Rows.Add(appNo, "100000")
-        prods.Rows.Add(appNo, "100000")
-        IO.Directory.CreateDirectory("C:\Blaze\Advisor61")
-        ds.WriteXml("C:\Blaze\Advisor61\SampleGenerateQPEResponse.xml")
-    End Sub
-
-    ' Saves the screen's inputs to the PQS tables (InsertApplicantData), opens the product again
-    ' and reads them back (LoadDataonProduct).
-    Private Shared Sub SaveAndLoad(Of T As Product)(appNo As String, change As Action(Of Product), check As Action(Of Product, Product))
-        WriteRulesResponse(appNo)
-        Using f = Open(Of T)(40), mc As New MessageCatcher
-            change(f.P)
-            Application.DoEvents()
-            f.P.AppNo = appNo
-            f.P.InsertApplicantData("PQS", 1)
-            Assert.Empty(mc.Seen)
-            Assert.Equal("ACCEPTED", CStr(DbScalar("select Decision from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & appNo & "'")))
-            Using g = Open(Of T)(40)
-                g.P.LoadDataonProduct(appNo)
+    ' Print InstaQuote in frmProduct, with the login section filled, saves the screen under appNo
+    ' with no message; FrmMain's retrieve by that number opens it again in a new frmProduct. Neither
+    ' raises an error (one in a window's handler is caught here, not left to close every window).
+    ' check gets the saved screen's control texts by control name and the reopened screen.
+    Private Shared Sub SaveAndLoad(Of T As Product)(appNo As String, change As Action(Of Product), check As Action(Of Dictionary(Of String, String), Product))
+        Call New LAProducts.DBSQL().ExecuteNonSql({"Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & appNo & "'", "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & appNo & "'"})
+        Dim errors As New List(Of String)
+        Dim onError As Threading.ThreadExceptionEventHandler = Sub(sender, e) errors.Add(e.Exception.ToString())
+        AddHandler Application.ThreadException, onError
+        Dim before = Application.OpenForms.Cast(Of Form).ToList()
+        Try
+            Using f = Open(Of T)(40), mc As New MessageCatcher
+                change(f.P)
+                ' A woman: the reload of a man's application is frmProduct's to mend (Cash Advantage).
+                CType(Ctl(f.Frm, "cmbPDGender"), ComboBox).Text = "Female"
+                For Each box In {"txtLAApplicationNo=" & appNo, "txtLAPinCode=400001", "txtLAMICRCode=400229001", "txtLACollectedFirstPremium=10000"}
+                    Ctl(f.Frm, box.Split("="c)(0)).Text = box.Split("="c)(1)
+                Next
                 Application.DoEvents()
-                check(f.P, g.P)
+                CType(Ctl(f.Frm, "btnPrintInstaQuote"), Button).PerformClick()
+                Application.DoEvents()
+                Assert.True(Not mc.Seen.Concat(errors).Any(), String.Join(vbLf, mc.Seen.Concat(errors)))
+                Assert.Equal("ACCEPTED", CStr(DbScalar("select Decision from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & appNo & "'")))
+                Dim saved As New Dictionary(Of String, String)
+                Dim keep As Action(Of Control) = Nothing
+                keep = Sub(c)
+                           saved(c.Name) = c.Text
+                           For Each child As Control In c.Controls
+                               keep(child)
+                           Next
+                       End Sub
+                keep(f.P)
+                f.Frm.Close()
+                Ctl(f.Main, "txtApplicationNumber").Text = appNo
+                CType(Ctl(f.Main, "btnRetrieve"), Button).PerformClick()
+                Application.DoEvents()
+                Assert.True(Not errors.Any(), String.Join(vbLf, errors))
+                Dim opened = Application.OpenForms.OfType(Of frmProduct).Single(Function(x) Not before.Contains(x))
+                check(saved, CType(opened.getObject(ProductNames(GetType(T).Name)(0), "", ""), Product))
             End Using
-        End Using
+        Finally
+            RemoveHandler Application.ThreadException, onError
+            For Each frm In Application.OpenForms.Cast(Of Form).Where(Function(x) Not before.Contains(x)).ToList()
+                frm.Dispose()
+            Next
+        End Try
     End Sub
 
     <Fact>
@@ -884,7 +889,7 @@ Public Class ProductsGroup1Tests
                             Sub(p) CType(Ctl(p, "cmbPODPaymentMode"), ComboBox).Text = "Half-Yearly",
                             Sub(saved, loaded)
                                 Assert.Equal("Half-Yearly", Ctl(loaded, "cmbPODPaymentMode").Text)
-                                Assert.Equal(Ctl(saved, "txtPODSumAssured").Text, Ctl(loaded, "txtPODSumAssured").Text)
+                                Assert.Equal(saved("txtPODSumAssured"), Ctl(loaded, "txtPODSumAssured").Text)
                                 Assert.Equal("15", Ctl(loaded, "txtPolicyTerm").Text)
                             End Sub)
                     End Sub)
@@ -936,6 +941,146 @@ Public Class ProductsGroup1Tests
                             End Sub)
                     End Sub)
     End Sub
+    ' A saving screen comes back with the mode, premium and fund split it was saved with.
+    <Fact>
+    Public Sub Ace_SaveAndLoadRoundTrip()
+        OnOwnThread(Sub()
+                        SaveAndLoad(Of Ace)("60000005",
+                            Sub(p)
+                                FillFund(p)
+                                CType(Ctl(p, "cmbPODPaymentMode"), ComboBox).Text = "Half-Yearly"
+                            End Sub,
+                            Sub(saved, loaded)
+                                Assert.Equal("Half-Yearly", Ctl(loaded, "cmbPODPaymentMode").Text)
+                                Assert.Equal(saved("txtPODModalPremium"), Ctl(loaded, "txtPODModalPremium").Text)
+                                Assert.Equal(saved("txtMultiCapGrowth"), Ctl(loaded, "txtMultiCapGrowth").Text)
+                            End Sub)
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DiabetesCare_SaveAndLoadRoundTrip()
+        OnOwnThread(Sub()
+                        SaveAndLoad(Of DiabetesCare)("60000006",
+                            Sub(p) CType(Ctl(p, "cmbPODPaymentMode"), ComboBox).Text = "Half-Yearly",
+                            Sub(saved, loaded)
+                                Assert.Equal("Half-Yearly", Ctl(loaded, "cmbPODPaymentMode").Text)
+                                Assert.Equal(saved("cmbPODSumAssured"), Ctl(loaded, "cmbPODSumAssured").Text)
+                            End Sub)
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EllitePension2_SaveAndLoadRoundTrip()
+        OnOwnThread(Sub()
+                        SaveAndLoad(Of EllitePension2)("60000007",
+                            Sub(p)
+                                FillFund(p)
+                                CType(Ctl(p, "cmbPODPaymentMode"), ComboBox).Text = "Half-Yearly"
+                            End Sub,
+                            Sub(saved, loaded)
+                                Assert.Equal("Half-Yearly", Ctl(loaded, "cmbPODPaymentMode").Text)
+                                Assert.Equal(saved("txtPODModalPremium"), Ctl(loaded, "txtPODModalPremium").Text)
+                                Assert.Equal(saved("txtMultiCapGrowth"), Ctl(loaded, "txtMultiCapGrowth").Text)
+                            End Sub)
+                    End Sub)
+    End Sub
+
+    ' Early Cash Solution saves its two parts and reads back the whole premium (in the mode the
+    ' reopened screen offers: its second part limits the list to Yearly and Monthly-ECS).
+    <Fact>
+    Public Sub EarlyCashSolution_SaveAndLoadRoundTrip()
+        OnOwnThread(Sub()
+                        SaveAndLoad(Of EarlyCashSolution)("60000008",
+                            Sub(p) Ctl(p, "txtPODModalPremium").Text = "60000",
+                            Sub(saved, loaded)
+                                Assert.Equal("Yearly", Ctl(loaded, "cmbPODPaymentMode").Text)
+                                Assert.Equal("60000", Ctl(loaded, "txtPODModalPremium").Text)
+                            End Sub)
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AssuredSavingInsurancePlan_SaveAndLoadRoundTrip()
+        OnOwnThread(Sub()
+                        SaveAndLoad(Of AssuredSavingInsurancePlan)("60000009",
+                            Sub(p) Ctl(p, "txtPODModalPremium").Text = "20000",
+                            Sub(saved, loaded)
+                                Assert.Equal("20000", Ctl(loaded, "txtPODModalPremium").Text)
+                                Assert.Equal(saved("txtPODAnnualPremium"), Ctl(loaded, "txtPODAnnualPremium").Text)
+                            End Sub)
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AnmolBachat_SaveAndLoadRoundTrip()
+        OnOwnThread(Sub()
+                        SaveAndLoad(Of AnmolBachat)("60000010",
+                            Sub(p) Ctl(p, "txtPODModalPremium").Text = "12000",
+                            Sub(saved, loaded)
+                                Assert.Equal("12000", Ctl(loaded, "txtPODModalPremium").Text)
+                                Assert.Equal(saved("txtPODAnnualPremium"), Ctl(loaded, "txtPODAnnualPremium").Text)
+                            End Sub)
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EasyRetirement_SaveAndLoadRoundTrip()
+        OnOwnThread(Sub()
+                        SaveAndLoad(Of EasyRetirement)("60000011",
+                            Sub(p)
+                                FillFund(p)
+                                CType(Ctl(p, "cmbPODPaymentMode"), ComboBox).Text = "Half-Yearly"
+                            End Sub,
+                            Sub(saved, loaded)
+                                Assert.Equal("Half-Yearly", Ctl(loaded, "cmbPODPaymentMode").Text)
+                                Assert.Equal(saved("txtPODTotalFirstPremium"), Ctl(loaded, "txtPODTotalFirstPremium").Text)
+                            End Sub)
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EasyRetirementSP_SaveAndLoadRoundTrip()
+        OnOwnThread(Sub()
+                        SaveAndLoad(Of EasyRetirementSP)("60000012",
+                            Sub(p)
+                                Ctl(p, "TxtBalancedFund").Text = "60"
+                                Ctl(p, "TxtSecureFund").Text = "40"
+                            End Sub,
+                            Sub(saved, loaded)
+                                Assert.Equal("60", Ctl(loaded, "TxtBalancedFund").Text)
+                                Assert.Equal("40", Ctl(loaded, "TxtSecureFund").Text)
+                                Assert.Equal(saved("txtModalPremium"), Ctl(loaded, "txtModalPremium").Text)
+                            End Sub)
+                    End Sub)
+    End Sub
+
+    ' Elite Wealth II counts a share in the Balanced fund once.
+    <Fact>
+    Public Sub EliteWealthII_AcceptsHalfInTheBalancedFund()
+        OnOwnThread(Sub()
+                        Using f = Open(Of EliteWealthII)(40), mc As New MessageCatcher
+                            For Each fund In {"txtFRDGrowth=0", "txtFRDBalance=50", "txtFRDProtecter=50"}
+                                Ctl(f.P, fund.Split("="c)(0)).Text = fund.Split("="c)(1)
+                            Next
+                            Assert.True(f.P.ValidateInputData(), String.Join(vbLf, mc.Seen))
+                        End Using
+                    End Sub)
+    End Sub
+
+    ' Cash Rich Wealth Solution's Enhanced Cash option (the default) asks at least 96000.
+    <Fact>
+    Public Sub CashrichWealthSolution_RefusesAPremiumBelowTheEnhancedCashMinimum()
+        OnOwnThread(Sub()
+                        Using f = Open(Of CashrichWealthSolution)(40), mc As New MessageCatcher
+                            FillFund(f.P)
+                            Ctl(f.P, "txtModalPremium").Text = "10000"
+                            Assert.False(f.P.ValidateInputData())
+                            Assert.Contains(mc.Seen, Function(m) m.EndsWith("|Modal Premium should not be less than  96000"))
+                        End Using
+                    End Sub)
+    End Sub
+
     ' Ace's top-up button opens frmTopUpNew with a year list for each top-up running over the term.
     <Fact>
     Public Sub Ace_TopUpScreenOpensWithThePolicyYears()
