@@ -12,7 +12,8 @@ Friend Module SaveProductRows
     ''' Writes one product row of p. For ProdSeq 1 the customer row is written first, and for PQS
     ''' the earlier rows of the application are cleared before it. QPE rows use form number "1".
     ''' With PQS and a rules-engine result in dsDecision, the decisions of this product
-    ''' (products row ProdSeq - 1) are written to the customer, product and PQS_BRE_DETAILS rows.
+    ''' (products row ProdSeq - 1) are written to the customer, product and PQS_BRE_DETAILS rows,
+    ''' with its total first premium.
     ''' </summary>
     Friend Sub SaveProductRow(ByVal p As Product, ByVal strConnection As String, ByVal QPEorPQS As String, ByVal ProdSeq As Integer, _
                               ByVal strCode As String, ByVal strName As String, ByVal strMode As String, ByVal SA As Double, _
@@ -61,6 +62,8 @@ Friend Module SaveProductRows
                         End If
                     Next
                 End If
+                RunSql(con, "Insert into PQS_BRE_DETAILS (APPLICATION_NO,RuleName,Decision,Comment,Requirement) values(?,'','ACCEPTED','Total First Premium',?)", _
+                    appNumber, dsDecision.Tables("products").Rows(ProdSeq - 1)("productFPD"))
             End If
         Finally
             con.Close()
@@ -154,7 +157,7 @@ Friend Module SaveProductRows
     ''' </summary>
     Friend Function ReadDecisions(ByVal QPEorPQS As String, ByVal dsQPE As DataSet, ByVal strFile As String) As DataSet
         If QPEorPQS = "QPE" Then Return dsQPE
-        If Not IO.File.Exists(strFile) Then Return Nothing
+        If Dir(strFile) = "" Then Return Nothing
         Dim ds As New DataSet
         ds.ReadXml(strFile)
         Return ds
