@@ -242,14 +242,15 @@ Public Class FrmMain
                 frmProduct.objfMain = Me
                 ' Length - 2 stops at appCount - 1 and skips the spare slot. With appCount = 3
                 ' this loads indexes 0 to 2.
+                ' A solution saved as several rows under one name (its component plans) is loaded once.
                 For appCtr1 = 0 To strProduct.Length - 2
-                    frmProduct.LoadProduct(strProduct(appCtr1), strProdSeq(appCtr1), False, strPQSApp(appCtr1))
+                    If appCtr1 = 0 OrElse strProduct(appCtr1) <> strProduct(appCtr1 - 1) Then frmProduct.LoadProduct(strProduct(appCtr1), strProdSeq(appCtr1), False, strPQSApp(appCtr1))
                 Next
                 frmProduct.strApplicationNoToLoad = txtApplicationNumber.Text
                 frmProduct.Show()
                 ' This runs after Show, once for each loaded product, in PROD_SEQUENCE order.
                 For appCtr1 = 0 To strProduct.Length - 2
-                    frmProduct.UpdateProductList(strProduct(appCtr1))
+                    If appCtr1 = 0 OrElse strProduct(appCtr1) <> strProduct(appCtr1 - 1) Then frmProduct.UpdateProductList(strProduct(appCtr1))
                 Next
 
                 Me.Hide()

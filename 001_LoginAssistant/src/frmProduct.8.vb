@@ -211,7 +211,7 @@ Partial Public Class frmProduct
             Case "iCare II" : objProduct = ProductScreen(icare2) : strReport = "iCareII"
             Case "iCare II-attachment" : objProduct = ProductScreen(icare2A) : strReport = "iCareII"
             Case "iProtect" : objProduct = ProductScreen(iProtect) : strReport = "iProtect"
-            Case "Income Plan" : objProduct = ProductScreen(IPLN) : strReport = "IP"
+            Case "Income Plan", "OBTERO Income Plan Immediate ", "OBTERO Income Plan Future " : strName = "Income Plan" : objProduct = ProductScreen(IPLN) : strReport = "IP"
             Case "Guaranteed Income Plan" : objProduct = ProductScreen(GIPLN) : strReport = "GIP"
             Case "Diabetes Care", "Diabetes Care Plus" : strName = "Diabetes Care" : objProduct = ProductScreen(DC) : strReport = "DC"
             Case "Diabetes Assure" : objProduct = ProductScreen(DC_Assure) : strReport = "DC_Assure"
@@ -233,12 +233,12 @@ Partial Public Class frmProduct
             Case "Crorepati Solution" : objProduct = ProductScreen(CRP)
             Case "Systematic Retirement Solution" : objProduct = ProductScreen(SystematicRetirementSolutionI)
             Case "Systematic Retirement Solution II" : objProduct = ProductScreen(SystematicRetirementSolutionII)
-            Case "Systematic Income Solution" : objProduct = ProductScreen(MultipleWealthBuilder)
-            Case "Tax Free Income Solution" : objProduct = ProductScreen(TaxFreeIncomeSolution)
+            Case "Systematic Income Solution", "Systematic Income Solution II", "Systematic Income Solution III", "Systematic Income Solution IV" : strName = "Systematic Income Solution" : objProduct = ProductScreen(MultipleWealthBuilder)
+            Case "Tax Free Income Solution", "Tax Free Income Solution II", "Tax Free Income Solution III", "Tax Free Income Solution IV" : strName = "Tax Free Income Solution" : objProduct = ProductScreen(TaxFreeIncomeSolution)
             Case "Lakhpati Solution" : objProduct = ProductScreen(GSIPLakhpati)
             Case "Elite Retirement Solution" : objProduct = ProductScreen(EliteWealthRetirement)
             Case "Elite Retirement Solution II" : objProduct = ProductScreen(EliteRetirementSolutionII)
-            Case "Shubh Vivah Solution" : objProduct = ProductScreen(ShubhVivahSolution)
+            Case "Shubh Vivah Solution", "Shubh Vivah Solution (10 Years)", "Shubh Vivah Solution (15 Years)", "Shubh Vivah Solution (20 Years)" : strName = "Shubh Vivah Solution" : objProduct = ProductScreen(ShubhVivahSolution)
             Case "Premium Guarantee Retirement Solution" : objProduct = ProductScreen(ShubhRetirementSolution)
             Case "Cash Rich Wealth Solution" : objProduct = ProductScreen(CashRichWealthSolution)
             Case "Cash Rich Retirement Solution", "Cashrich Retirement Solution" : strName = "Cash Rich Retirement Solution" : objProduct = ProductScreen(CashrichRetirementSolution)
@@ -247,15 +247,15 @@ Partial Public Class frmProduct
             Case "Income Forever Solution" : objProduct = ProductScreen(incomeforever2)
             Case "Installment Based Savings Solution" : objProduct = ProductScreen(IBS)
             Case "Money Back Solution" : objProduct = ProductScreen(MoneyBackSolution)
-            Case "Family Income Solution Aggressive" : objProduct = ProductScreen(FamilyIncomeSolutionAggressive)
-            Case "Family Income Solution Moderate" : objProduct = ProductScreen(FamilyIncomeSolutionModerate)
-            Case "Family Income Solution Conservative" : objProduct = ProductScreen(FamilyIncomeSolutionConservative)
-            Case "Family Income Solution II - Aggressive" : objProduct = ProductScreen(FISIIA)
-            Case "Family Income Solution II - Conservative" : objProduct = ProductScreen(FISIIC)
-            Case "Grand Parent Gifting Solution - Aggressive" : objProduct = ProductScreen(GPGSA)
-            Case "Grand Parent Gifting Solution - Moderate" : objProduct = ProductScreen(GPGSM)
-            Case "Grand Parent Gifting Solution - Conservative" : objProduct = ProductScreen(GPGSC)
-            Case "Wealth Protection Solution Conservative"
+            Case "Family Income Solution Aggressive", "Family Income Solution – Aggressive" : strName = "Family Income Solution Aggressive" : objProduct = ProductScreen(FamilyIncomeSolutionAggressive)
+            Case "Family Income Solution Moderate", "Family Income Solution – Moderate" : strName = "Family Income Solution Moderate" : objProduct = ProductScreen(FamilyIncomeSolutionModerate)
+            Case "Family Income Solution Conservative", "Family Income Solution - Conservative" : strName = "Family Income Solution Conservative" : objProduct = ProductScreen(FamilyIncomeSolutionConservative)
+            Case "Family Income Solution II - Aggressive", "Family Income Solution II – Aggressive" : strName = "Family Income Solution II - Aggressive" : objProduct = ProductScreen(FISIIA)
+            Case "Family Income Solution II - Conservative", "Family Income Solution II – Conservative" : strName = "Family Income Solution II - Conservative" : objProduct = ProductScreen(FISIIC)
+            Case "Grand Parent Gifting Solution - Aggressive", "Grand Parent Gifting Solution – Aggressive" : strName = "Grand Parent Gifting Solution - Aggressive" : objProduct = ProductScreen(GPGSA)
+            Case "Grand Parent Gifting Solution - Moderate", "Grand Parent Gifting Solution – Moderate" : strName = "Grand Parent Gifting Solution - Moderate" : objProduct = ProductScreen(GPGSM)
+            Case "Grand Parent Gifting Solution - Conservative", "Grand Parent Gifting Solution – Conservative" : strName = "Grand Parent Gifting Solution - Conservative" : objProduct = ProductScreen(GPGSC)
+            Case "Wealth Protection Solution Conservative", "Wealth Protection Solution - Conservative" : strName = "Wealth Protection Solution Conservative"
                 If WealthProtectionSolutionConservative Is Nothing OrElse WealthProtectionSolutionConservative.IsDisposed Then WealthProtectionSolutionConservative = New LAProducts.GrandParentSolutionConservative
                 objProduct = WealthProtectionSolutionConservative
             Case Else
@@ -482,6 +482,8 @@ Partial Public Class frmProduct
         If strProductName = "Pinnacle II" Then strProductName = "PinnacleII"
         If strProductName = "LifeStage Wealth II" Then strProductName = "LifeStage WealthII"
         If strProductName = "Systematic Retirement Solution" Then strProductName = "Systematic Retirement Solution"
+        ' So is the screen's own title that a saved application carries (getObject takes them all).
+        getObject(strProductName, "", strProductName)
 
         cmd.CommandText = "UPDATE Product SET ProductAlreadyLoaded = True WHERE ProductName=?"
         cmd.CommandType = CommandType.Text

@@ -97,14 +97,14 @@ Partial Public Class InstallmentBasedSolution
     Private IncomeFundPer As Integer
     Private MoneyMarketPer As Integer
 
-    Private strProductCode As String
+    Private strProductCode As String = "AT"
     Private strProduct1Code As String
     Private strProduct2Code As String
     ''' <summary>
     ''' ReadOnly fields can be set only here or in a constructor. Without an initializer they stay
     ''' Nothing unless a constructor assigns them.
     ''' </summary>
-    Private ReadOnly StrProductName As String
+    Private ReadOnly StrProductName As String = "Installment Based Savings Solution"
     Private ReadOnly strComboProductName1 As String
     Private ReadOnly strComboProductName2 As String
 

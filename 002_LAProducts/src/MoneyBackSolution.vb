@@ -95,7 +95,7 @@ Partial Public Class MoneyBackSolution
 #End Region
 
     Private strProductCode As String = "AT"
-    Private StrProductName As String = "Premium Guarantee Retirement Solution"
+    Private StrProductName As String = "Money Back Solution"
     Private strPrductsubname As String
     Private iMinSpouseAge As Integer
     Private iMaxSpouseAge As Integer

@@ -46,7 +46,7 @@ Partial Public Class RetirementIncomeSolutionIV
     ''' validation message box.
     ''' </summary>
     Dim strProductCode As String = "AT"
-    Dim StrProductName As String = "Premium Guarantee Retirement Solution"
+    Dim StrProductName As String = "Retirement Income Solution IV"
     Dim strPrductsubname As String
     Dim iMinSpouseAge As Integer
     Dim iMaxSpouseAge As Integer

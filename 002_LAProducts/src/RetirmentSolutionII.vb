@@ -11,7 +11,7 @@ Partial Public Class RetirmentSolutionII
     ''' <summary>
     ''' Used as the caption of every validation message box on this screen.
     ''' </summary>
-    Private ReadOnly StrProductName As String = "SnP"
+    Private ReadOnly StrProductName As String = "Retirement Income Solution II"
     Public SUM_Assured As Double
     Public objFrmProduct As Object
     Dim blnShowDeleteButton As Boolean

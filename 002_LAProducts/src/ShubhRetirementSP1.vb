@@ -13,7 +13,7 @@ Partial Public Class ShubhRetirementSP1
 #Region "Variable"
 
     Private strProductCode As String = "U95"
-    Private StrProductName As String = "Shubh Retirement SP"
+    Private StrProductName As String = "Shubh Retirement SP1"
 
     Private strPrductsubname As String
 

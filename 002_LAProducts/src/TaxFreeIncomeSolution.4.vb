@@ -232,7 +232,7 @@ Partial Public Class TaxFreeIncomeSolution
         ' Uses the same offsets as WriteProductData. Offsets 20 to 35 give (35 - 20) / 5 + 1 = 4
         ' policies.
         Common.ProdCount = (iNoOfProducts - iBaseProdEndAge) / 5 + 1
-        Dim strPOScheme As String = "Systematic Income Solution"
+        Dim strPOScheme As String = "Tax Free Income Solution"
         ' Any count other than 2 or 3, including 1, takes the " IV" name.
         If Common.ProdCount = 2 Then
             strPOScheme = strPOScheme + " II"

@@ -48,7 +48,7 @@ Partial Public Class YoungGenius
     ''' <summary>
     ''' This name is the caption of every validation message in Validate_LA.
     ''' </summary>
-    Private StrProductName As String = "Premium Guarantee Retirement Solution"
+    Private StrProductName As String = "Young Genius"
     Private strPrductsubname As String
     Private iMinSpouseAge, iMaxSpouseAge As Integer
     Public objFrmProduct As Object

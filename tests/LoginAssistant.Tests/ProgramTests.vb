@@ -564,6 +564,78 @@ Public Class ProgramTests
                     End Sub)
     End Sub
 
+    ' A product picked as FrmMain picks it, the proposer (40 today), the login section and the one
+    ' entry the product asks for filled, then Print InstaQuote (the quotation closed).
+    Private Shared Function PrintInstaQuote(main As FrmMain, productName As String, prodType As String, box As String, entry As String, appNo As String) As frmProduct
+        Dim db As New LAProducts.DBSQL()
+        db.ExecuteNonSql({"Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & appNo & "'", "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & appNo & "'", ""})
+        Dim frm = OpenProduct(main, productName, prodType)
+        Ctl(Of TextBox)(frm, "txtPDFirstName").Text = "MEERA"
+        Ctl(Of TextBox)(frm, "txtPDLastName").Text = "RAO"
+        Ctl(Of ComboBox)(frm, "cmbPDDay").SelectedIndex = Date.Today.Day - 1
+        Ctl(Of ComboBox)(frm, "cmbPDMonth").SelectedIndex = Date.Today.Month - 1
+        Dim year = Ctl(Of ComboBox)(frm, "cmbPDYear")
+        year.SelectedIndex = year.Items.IndexOf(Date.Today.Year - 40)
+        If box <> "" Then Ctl(Of TextBox)(frm, box).Text = entry
+        FillLoginSection(frm, appNo)
+        Ctl(Of Button)(frm, "btnPrintInstaQuote").PerformClick()
+        Application.DoEvents()
+        For Each report In Application.OpenForms.OfType(Of CRV)().ToList()
+            report.Close()
+        Next
+        Return frm
+    End Function
+
+    ' Saved by Print InstaQuote and retrieved by its number, the product comes back on its own
+    ' screen, once: no Delete button on the only product, first in the Product table.
+    <Theory>
+    <InlineData("Family Income Solution Aggressive", "combo", GetType(FamilyIncomeSolutionAggressive), "txtFRDGrowth", "100")>
+    <InlineData("Family Income Solution Moderate", "combo", GetType(FamilyIncomeSolutionModerate), "", "")>
+    <InlineData("Family Income Solution Conservative", "combo", GetType(FamilyIncomeSolutionConservative), "", "")>
+    <InlineData("Family Income Solution II - Aggressive", "combo", GetType(FamilyIncomeSolution2Aggressive), "txtFRDGrowth", "100")>
+    <InlineData("Family Income Solution II - Conservative", "combo", GetType(FamilyIncomeSolution2Conservative), "", "")>
+    <InlineData("Grand Parent Gifting Solution - Aggressive", "combo", GetType(GrandParentGiftingSolutionAggressive), "txtFRDGrowth", "100")>
+    <InlineData("Grand Parent Gifting Solution - Moderate", "combo", GetType(GrandParentGiftingSolutionModerate), "txtFRDGrowth", "100")>
+    <InlineData("Grand Parent Gifting Solution - Conservative", "combo", GetType(GrandParentGiftingSolutionConservative), "", "")>
+    <InlineData("Wealth Protection Solution Conservative", "combo", GetType(GrandParentSolutionConservative), "", "")>
+    <InlineData("Income Plan", "products", GetType(IncomePlan), "", "")>
+    <InlineData("Systematic Income Solution", "combo", GetType(MultipleWealthBuilder), "", "")>
+    <InlineData("Shubh Vivah Solution", "combo", GetType(ShubhVivahSolution), "txtChildName", "RAHUL")>
+    <InlineData("Money Back Solution", "combo", GetType(MoneyBackSolution), "", "")>
+    <InlineData("Young Genius", "combo", GetType(YoungGenius), "", "")>
+    <InlineData("Systematic Retirement Solution II", "combo", GetType(SystematicRetirementSolutionII), "", "")>
+    <InlineData("Tax Free Income Solution", "combo", GetType(TaxFreeIncomeSolution), "", "")>
+    <InlineData("Retirement Income Solution II", "combo", GetType(RetirmentSolutionII), "", "")>
+    <InlineData("Retirement Income Solution IV", "combo", GetType(RetirementIncomeSolutionIV), "txtPODModalPremium", "50000")>
+    <InlineData("Installment Based Savings Solution", "combo", GetType(InstallmentBasedSolution), "txtFRDBalance", "100")>
+    <InlineData("Income Forever Solution", "combo", GetType(IncomeForever), "", "")>
+    <InlineData("Cash Rich Retirement Solution", "combo", GetType(CashrichRetirementSolution), "TxtBalancedFund", "100")>
+    Public Sub PrintInstaQuote_SavedProductOpensAgainOnItsOwnScreenOnce(productName As String, prodType As String, screen As Type, box As String, entry As String)
+        OnOwnThread(Sub(Boxes)
+            Dim main = OpenMain()
+            PrintInstaQuote(main, productName, prodType, box, entry, "20150613").Close()
+            Ctl(Of TextBox)(main, "txtApplicationNumber").Text = "20150613"
+            Dim before = Forms()
+            Ctl(Of Button)(main, "btnRetrieve").PerformClick()
+            Application.DoEvents()
+            Dim product = Assert.Single(NewWindow(Of frmProduct)(before).Controls.OfType(Of Product)())
+            Assert.IsType(screen, product)
+            Assert.False(product.Controls.Find("btnDelete", True)(0).Visible)
+            Assert.Equal(1, CInt(Scalar("select ProductSequence from Product where ProductName = '" & productName & "' and ProductAlreadyLoaded = True")))
+                    End Sub)
+    End Sub
+
+    ' The rules engine's answer is saved with both plans of Young Genius: the decision columns and
+    ' each plan's total first premium in PQS_BRE_DETAILS.
+    <Fact>
+    Public Sub PrintInstaQuote_YoungGeniusSavesTheRulesEngineDecision()
+        OnOwnThread(Sub(Boxes)
+            PrintInstaQuote(OpenMain(), "Young Genius", "combo", "", "", "20150614")
+            Assert.Equal("ACCEPTED", CStr(Scalar("select Decision from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='20150614'")))
+            Assert.Equal(2, CInt(Scalar("select count(*) from PQS_BRE_DETAILS where Comment='Total First Premium' and APPLICATION_NO in (select APPLICATION_NUMBER from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='20150614' and Decision='ACCEPTED')")))
+                    End Sub)
+    End Sub
+
 
     <Fact>
     Public Sub ComboEBI_ComputesEveryLoadedProductAndShowsTheCombinedIllustration()
