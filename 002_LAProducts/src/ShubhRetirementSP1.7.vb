@@ -97,7 +97,7 @@ Partial Public Class ShubhRetirementSP1
                 & "1,'" & SqlText(AppNo) & "','" & SqlText(cmbAnnuityOption.Text) & "'," _
                 & PODSAge & ",'" & SqlText(cmbCategory.Text) & "','" & SqlText(cmbCategory.Text) _
                 & "',0,0," & ToInt64(0) & "," & ProdSeq & ",'" & SqlText(AppNo) & "','" & SqlText(strProductCode) _
-                & "','" & "Shubh Retirement SP1" & "'," & ToDouble(cmbPolicyTerm.Text) & "," & ToDouble(txtModalPremium.Text) & "," & ToDouble(txtModalPremium.Text) & ",'" & "Yearly" & "'," & 0 & "," & ToDouble(txtModalPremium.Text) _
+                & "','" & SqlText(StrProductName) & "'," & ToDouble(cmbPolicyTerm.Text) & "," & ToDouble(txtModalPremium.Text) & "," & ToDouble(txtModalPremium.Text) & ",'" & "Yearly" & "'," & 0 & "," & ToDouble(txtModalPremium.Text) _
                 & ",'" & "Single Premium" & "'" _
                 & "," & ToDouble(cmbPolicyTerm.Text) & _
                 ",'" & SqlText(cmbPolicyTerm.Text) & "'"
