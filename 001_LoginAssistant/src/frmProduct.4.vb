@@ -77,6 +77,9 @@ Partial Public Class frmProduct
             Next
             ' Day and month are selected before the year. The age below is parsed from the
             ' combined text of all three.
+            ' As in a new load, the date reaches the products only with the handler calls below,
+            ' after their gender and the other details.
+            blnLoadDateFirstTime = False
             cmbPDDay.SelectedIndex = GetComboText(cmbPDDay.Tag.ToString, cmbPDDay)
             cmbPDMonth.SelectedIndex = GetComboText(cmbPDMonth.Tag.ToString, cmbPDMonth)
             cmbPDYear.SelectedIndex = GetComboText(cmbPDYear.Tag.ToString, cmbPDYear)

@@ -293,6 +293,9 @@ Partial Public Class frmProduct
         getObject(strProductName, "", strTableName)
         ctrlProduct.Name = strTableName
         ctrlProduct.strApplicationNumber_ForLoad = strAppNo
+        ' The product holds the number box's text (empty until a number is typed), as its change
+        ' handler hands it on.
+        ctrlProduct.AppNo = txtLAApplicationNo.Text
         ' Only products added to the first one can be deleted; the first one holds the base
         ' payment mode.
         ctrlTemp.ShowDeleteButton = (ProductSeq <> 1)
@@ -347,7 +350,9 @@ Partial Public Class frmProduct
         ElseIf blnNewData Then
             ' A product added to the window takes the proposer's details shown on it, through the
             ' same handlers the load of a saved application calls; the iCare II attachment goes
-            ' with its base product and is not listed on its own.
+            ' with its base product and is not listed on its own. As at the window's load, the
+            ' products run no checks until they hold every detail (the caller's CallUpfront runs them).
+            SetLoadComplete(False)
             txtPDFirstName_TextChanged(Me, EventArgs.Empty)
             txtPDLastName_TextChanged(Me, EventArgs.Empty)
             cmbPDGender_SelectedIndexChanged(Me, EventArgs.Empty)
@@ -357,6 +362,7 @@ Partial Public Class frmProduct
             txtPDCurrentAge_TextChanged(Me, EventArgs.Empty)
             chkPDServiceTax_CheckedChanged(Me, EventArgs.Empty)
             chkPDDistanceMarket_CheckedChanged(Me, EventArgs.Empty)
+            SetLoadComplete(True)
             If Not ctrlProduct Is icare2A Then UpdateProductList(strTableName)
         End If
         GPBelow.Location = New Point(6, intTop)

@@ -660,4 +660,87 @@ Public Class ProgramTests
                     End Sub)
     End Sub
 
+    ' Saved for a man (the gender list's first entry, which no index change hands on), the
+    ' application opens again with his details in the window and in both products, and their values.
+    <Fact>
+    Public Sub SavedApplicationOfAMan_OpensAgainWithHisDetailsAndTheProductValues()
+        OnOwnThread(Sub(Boxes)
+            Dim main = OpenMain()
+            Dim frm = OpenProduct(main, "Cash Advantage")
+            AddProduct(frm, "LoanProtect")
+            Ctl(Of ComboBox)(frm, "cmbPDMaritalStatus").SelectedIndex = 1
+            Ctl(Of ComboBox)(frm, "cmbPDAgeProof").SelectedIndex = 3
+            Ctl(Of ComboBox)(frm, "cmbPDDay").SelectedIndex = 14
+            Ctl(Of ComboBox)(frm, "cmbPDMonth").SelectedIndex = 5
+            Dim year = Ctl(Of ComboBox)(frm, "cmbPDYear")
+            year.SelectedIndex = year.Items.IndexOf(Date.Today.Year - 40)
+            Ctl(Of TextBox)(frm.getObject("Cash Advantage", "", ""), "txtPODModalPremium").Text = "40000"
+            Ctl(Of TextBox)(frm.getObject("LoanProtect", "", ""), "txtOutstandLoanAmt").Text = "600000"
+            FillLoginSection(frm, "12345678")
+            Ctl(Of Button)(frm, "btnPrintInstaQuote").PerformClick()
+            Application.DoEvents()
+            Assert.Equal(2, CInt(Scalar("select count(*) from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO = '12345678'")))
+            frm.Close()
+            Ctl(Of TextBox)(main, "txtApplicationNumber").Text = "12345678"
+            Dim before = Forms()
+            Ctl(Of Button)(main, "btnRetrieve").PerformClick()
+            Application.DoEvents()
+            frm = NewWindow(Of frmProduct)(before)
+            Assert.Equal(CStr(Date.Today.Year - 40), Ctl(Of ComboBox)(frm, "cmbPDYear").Text)
+            Assert.Equal("6", Ctl(Of ComboBox)(frm, "cmbPDMonth").Text)
+            For Each p As Product In {frm.getObject("Cash Advantage", "", ""), frm.getObject("LoanProtect", "", "")}
+                Assert.Equal("Male", p.Gender)
+                Assert.Equal("Married", p.MaritalStatus)
+                Assert.Equal(Ctl(Of ComboBox)(frm, "cmbPDAgeProof").Items(3), p.AgeProof)
+                Assert.Equal(New Date(Date.Today.Year - 40, 6, 15), CDate(p.DateOfBirth))
+            Next
+            Assert.Equal("400000", Ctl(Of TextBox)(frm.getObject("Cash Advantage", "", ""), "txtPODSumAssured").Text)
+            Assert.Equal("600000", Ctl(Of TextBox)(frm.getObject("LoanProtect", "", ""), "txtOutstandLoanAmt").Text)
+            Assert.Empty(OwnErrors())
+                    End Sub)
+    End Sub
+
+    ' Products added for a proposer of 30 raise no message and hold his details.
+    <Fact>
+    Public Sub AddedProducts_TakeTheProposerWithoutAMessage()
+        OnOwnThread(Sub(Boxes)
+            Dim main = OpenMain()
+            Dim frm = OpenProduct(main, "Cash Advantage")
+            Ctl(Of ComboBox)(frm, "cmbPDMaritalStatus").SelectedIndex = 1
+            Ctl(Of ComboBox)(frm, "cmbPDDay").SelectedIndex = Date.Today.Day - 1
+            Ctl(Of ComboBox)(frm, "cmbPDMonth").SelectedIndex = Date.Today.Month - 1
+            Dim year = Ctl(Of ComboBox)(frm, "cmbPDYear")
+            year.SelectedIndex = year.Items.IndexOf(Date.Today.Year - 30)
+            Application.DoEvents()
+            Boxes.Texts.Clear()
+            For Each name In {"Cash Bak", "Save N Protect", "Future Secure"}
+                AddProduct(frm, name)
+                Dim p As Product = frm.getObject(name, "", "")
+                Assert.Equal(30, CInt(p.Age))
+                Assert.Equal("Male", p.Gender)
+                Assert.Equal("Married", p.MaritalStatus)
+            Next
+            Assert.Empty(Boxes.Texts)
+            Assert.Empty(OwnErrors())
+                    End Sub)
+    End Sub
+
+    ' A product's own quotation on a new window, before any application number is typed.
+    <Theory>
+    <InlineData("Cash Bak")>
+    <InlineData("iProtect")>
+    <InlineData("Health Protector")>
+    Public Sub GenerateQPE_WorksBeforeAnApplicationNumberIsTyped(productName As String)
+        OnOwnThread(Sub(Boxes)
+            Dim main = OpenMain()
+            Dim frm = OpenProduct(main, productName)
+            Boxes.Texts.Clear()
+            Dim before = Forms()
+            CType(Ctl(Of Control)(frm.getObject(productName, "", ""), "btnGenerateQPE"), Button).PerformClick()
+            Application.DoEvents()
+            Assert.NotNull(NewWindow(Of CRV)(before))
+            Assert.Empty(Boxes.Texts)
+                    End Sub)
+    End Sub
+
 End Class
