@@ -181,7 +181,7 @@ Partial Public Class GuaranteedWealthProtector
                                    "," & txtPODAnnualPremium.Text & _
                                    ",'" & EscapeSqlText(cmbPODPaymentMode.Text) & "'" & _
                                     "," & txtSA.Text & "," & txtPODTotalFirstPremium.Text & _
-                                   ",'" & EscapeSqlText(cmbPODECSCity.Text) & "'," & txtPPTerm.Text & ",'" & EscapeSqlText(txtPPTerm.Text) & "'"
+                                   ",'" & EscapeSqlText(cmbPODECSCity.Text) & "'," & IIf(txtPPTerm.Text.ToUpper = "SINGLE PREMIUM", 1, 5) & ",'" & EscapeSqlText(txtPPTerm.Text) & "'"
 
 
         ElseIf QPEorPQS = "PQS" Then
@@ -240,7 +240,7 @@ Partial Public Class GuaranteedWealthProtector
                                    "," & txtPODAnnualPremium.Text & _
                                    ",'" & EscapeSqlText(cmbPODPaymentMode.Text) & "'" & _
                                     "," & txtSA.Text & "," & txtPODTotalFirstPremium.Text & _
-                                   ",'" & EscapeSqlText(cmbPODECSCity.Text) & "'" & "," & txtPPTerm.Text & ",'" & EscapeSqlText(txtPPTerm.Text) & "'"
+                                   ",'" & EscapeSqlText(cmbPODECSCity.Text) & "'" & "," & IIf(txtPPTerm.Text.ToUpper = "SINGLE PREMIUM", 1, 5) & ",'" & EscapeSqlText(txtPPTerm.Text) & "'"
         End If
 
         strInsertDataSQL(1) += "," & 0

@@ -47,7 +47,8 @@ Partial Public Class HomeProtect
             ' the proof and PAN columns go through ToString.
             txtPODSumAssured.Text = objDR.Item("BASEPLANSUMASSURED")
 
-            cmbPODTermofIllustration.SelectedIndex = Common.GetComboText(objDR.Item("PRODUCTTERM"), cmbPODTermofIllustration)
+            ' An "LT" term is saved as the loan tenure it follows (PRODUCTTYPE).
+            cmbPODTermofIllustration.SelectedIndex = Common.GetComboText(IIf(objDR.Item("PRODUCTTERM").ToString = objDR.Item("PRODUCTTYPE").ToString, "LT", objDR.Item("PRODUCTTERM")), cmbPODTermofIllustration)
             'Assign From SAR
             txtFRDRiderSumAssured1.Text = objDR.Item("T_AMOUNTOFCOVER")
             txtFRDRiderCoverageTerm1.Text = objDR.Item("T_COVERAGETERM")

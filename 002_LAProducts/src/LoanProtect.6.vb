@@ -166,9 +166,9 @@ Partial Public Class LoanProtect
                                  & SqlLiteral(strSalesChannel) & "'"
 
         ElseIf QPEorPQS = "PQS" Then
-            ' The values are listed only up to PRODUCTTYPE. The nine columns from ADDRESS_PROOF to
-            ' SALESCHANNEL are added below in this same order, so any column change has to be made
-            ' in both places.
+            ' The values are listed only up to PREMIUM_TYPE (the cover type). The nine columns from
+            ' ADDRESS_PROOF to SALESCHANNEL are added below in this same order, so any column change
+            ' has to be made in both places.
             strInsertDataSQL(1) = "insert into PQS_LA_PRODUCT_DETAILS (" & _
                                  "state" & "," & _
                                  "APPLICATION_FORM_NO" & "," & _
@@ -201,7 +201,7 @@ Partial Public Class LoanProtect
                                  "INTERESTAMOUNT" & "," & _
                                  "TOTAL_FIRST_PREMIUM" & "," & _
                                  "ECSCITY_UI" & "," & _
-                                 "PRODUCTTYPE" & "," & _
+                                 "PRODUCTTYPE" & "," & "PREMIUM_TYPE" & "," & _
                                  "ADDRESS_PROOF" & "," & _
                                  "IDENTITY_PROOF" & "," & _
                                  "PIN_CODE" & "," & _
@@ -244,7 +244,7 @@ Partial Public Class LoanProtect
                                  & dInterestAmount & "," _
                                  & dTotalFirstPremium & ",'" _
                                  & SqlLiteral(cmbPODECSCity.Text) & "','" _
-                                 & SqlLiteral(txtLoanTenure.Text) & "'"
+                                 & SqlLiteral(txtLoanTenure.Text) & "','" & SqlLiteral(cmbDeathBenefit.Text) & "'"
 
 
         End If

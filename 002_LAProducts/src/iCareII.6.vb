@@ -23,6 +23,8 @@ Partial Public Class iCareII
         ' Every matching row is applied in turn, so with several rows the last one wins.
         While objOLEDR.Read()
 
+            ' The pay option (saved as MODEOFPAYMENT) sets the terms offered, so it comes first.
+            cmbPayOption.SelectedIndex = Common.GetComboText(CStr(objOLEDR("MODEOFPAYMENT")), cmbPayOption)
             '' Select Term of Illustration
             cmbPODTermofIllustration.SelectedIndex = Common.GetComboText(CStr(objOLEDR("PRODUCTTERM")), cmbPODTermofIllustration)
 

@@ -21,6 +21,13 @@ Partial Public Class LoanProtect
         ' matches, the controls keep their current values.
         Do While rs.Read()
             txtPODSumAssured.Text = rs("BASEPLANSUMASSURED")
+            ' Loan type and pay option come from the product code the save writes (T34 and T35
+            ' mortgage, T34 and T36 one pay). They and the loan tenure set the terms offered, so
+            ' they come before the term.
+            cmbLoantype.SelectedIndex = IIf(rs("PRODUCT_CODE") = "T34" Or rs("PRODUCT_CODE") = "T35", 0, 1)
+            cmbPayOption.SelectedIndex = IIf(rs("PRODUCT_CODE") = "T34" Or rs("PRODUCT_CODE") = "T36", 0, 1)
+            cmbDeathBenefit.SelectedIndex = GetComboText(rs("PREMIUM_TYPE").ToString, CType(cmbDeathBenefit, ComboBox))
+            txtLoanTenure.Text = rs("PRODUCTTYPE")
             cmbPODTermofIllustration.SelectedIndex = GetComboText(rs("PRODUCTTERM"), CType(cmbPODTermofIllustration, ComboBox))
             txtFRDRiderSumAssured1.Text = rs("T_AMOUNTOFCOVER")
             txtFRDRiderCoverageTerm1.Text = rs("T_COVERAGETERM")
@@ -40,7 +47,6 @@ Partial Public Class LoanProtect
             IsHtWtSubmitted = IIf(rs("HT_WT") = "Submitted", True, False)
             IsNomPropAppointee = IIf(rs("NOM_AP") = "Submitted", True, False)
             txtOutstandLoanAmt.Text = rs("T_AMOUNTOFCOVER")
-            txtLoanTenure.Text = rs("PRODUCTTYPE")
             ' PAN holds either "PAN" or "FORM60/61", so at most one flag is set. Any other value
             ' leaves both flags False.
             IsPan = IIf(rs("PAN").ToString().Trim().ToUpper() = "PAN", True, False)

@@ -756,6 +756,44 @@ Public Class ProductsGroup2Tests
         Return fresh
     End Function
 
+    ' Print InstaQuote as the user clicks it in frmProduct, with the login section filled, then
+    ' FrmMain's retrieve by that number. Returns the screen of the frmProduct the retrieve opened.
+    Private Shared Function PrintAndRetrieve(Of T As Product)(f As Session, ByRef opened As frmProduct, p As T) As T
+        DbScalar("delete from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='12345678'")
+        DbScalar("delete from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='12345678'")
+        Using mc As New MessageCatcher
+            Ctl(f.Frm, "txtLAApplicationNo").Text = "12345678"
+            Ctl(f.Frm, "txtLAPinCode").Text = "400001"
+            Ctl(f.Frm, "txtLAMICRCode").Text = "400002003"
+            Ctl(f.Frm, "txtLACollectedFirstPremium").Text = "50000"
+            CType(Ctl(f.Frm, "btnPrintInstaQuote"), Button).PerformClick()
+            Application.DoEvents()
+            Assert.Empty(mc.Seen)
+        End Using
+        Assert.Equal(1, CInt(DbScalar("select count(*) from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='12345678'")))
+        For Each r In Application.OpenForms.OfType(Of CRV)().ToList()
+            r.Close()
+        Next
+        Using New MessageCatcher
+            f.Frm.Close()
+        End Using
+        Dim before = Application.OpenForms.Cast(Of Form)().ToList()
+        ' The screens check the proposer as they load (their messages are not checked here); an
+        ' error in a load reaches Application.ThreadException.
+        Dim errors As New List(Of Exception)
+        Dim onError As Threading.ThreadExceptionEventHandler = Sub(o, e) errors.Add(e.Exception)
+        AddHandler Application.ThreadException, onError
+        Using New MessageCatcher
+            Ctl(f.Main, "txtApplicationNumber").Text = "12345678"
+            CType(Ctl(f.Main, "btnRetrieve"), Button).PerformClick()
+            Application.DoEvents()
+        End Using
+        RemoveHandler Application.ThreadException, onError
+        Assert.Empty(errors)
+        opened = Application.OpenForms.OfType(Of frmProduct)().Single(Function(x) Not before.Contains(x))
+        Return CType(opened.getObject(ProductNames(GetType(T).Name)(0), "", ""), T)
+    End Function
+
     ' The login section as SaveAndReload gave it, read back by the fresh screen.
     Private Shared Sub LoginSectionBack(again As Product)
         Assert.Equal("400002003", CStr(again.MicrCode))
@@ -848,21 +886,21 @@ Public Class ProductsGroup2Tests
         OnOwnThread(Sub()
             Dim p As HomeProtect = Nothing
             Dim f = Host(p, 30)
-            Dim s2 As Session = Nothing
+            Dim opened As frmProduct = Nothing
             Try
-                ' Term 10 for a 12-year loan of 200000 with cover 150000.
-                Enter(p, "txtLoanTenure", "12")
-                Enter(p, "cmbPODTermofIllustration", "10")
+                ' The term of the 20-year loan (LT) for a loan of 200000 with cover 150000.
+                Enter(p, "txtLoanTenure", "20")
+                Enter(p, "cmbPODTermofIllustration", "LT")
                 Enter(p, "txtOutstandLoanAmt", "200000")
                 Enter(p, "txtPODSumAssured", "150000")
                 Leave(p, "txtPODSumAssured")
-                Dim again = SaveAndReload(p, 30, s2)
-                Assert.Equal("10", CType(Ctl(again, "cmbPODTermofIllustration"), ComboBox).Text)
-                Assert.Equal("12", Ctl(again, "txtLoanTenure").Text)
+                Dim again = PrintAndRetrieve(f, opened, p)
+                Assert.Equal("LT", CType(Ctl(again, "cmbPODTermofIllustration"), ComboBox).Text)
+                Assert.Equal("20", Ctl(again, "txtLoanTenure").Text)
                 ' No column keeps the loan amount; it comes back as the saved cover.
                 Assert.Equal("150000", Ctl(again, "txtOutstandLoanAmt").Text)
             Finally
-                If s2 IsNot Nothing Then s2.Dispose()
+                If opened IsNot Nothing Then opened.Dispose()
                 f.Dispose()
             End Try
         End Sub)
@@ -1243,15 +1281,16 @@ Public Class ProductsGroup2Tests
         OnOwnThread(Sub()
             Dim p As GuaranteedWealthProtector = Nothing
             Dim f = Host(p, 30)
-            Dim s2 As Session = Nothing
+            Dim opened As frmProduct = Nothing
             Try
-                Enter(p, "cmbPODPaymentMode", "Half-Yearly")
+                ' One Pay: the payment term is "Single Premium".
+                Enter(p, "cmbPremPayOption", "One Pay")
                 Dim first = Ctl(p, "txtPODTotalFirstPremium").Text
-                Dim again = SaveAndReload(p, 30, s2)
-                Assert.Equal("Half-Yearly", Ctl(again, "cmbPODPaymentMode").Text)
+                Dim again = PrintAndRetrieve(f, opened, p)
                 Assert.Equal(first, Ctl(again, "txtPODTotalFirstPremium").Text)
+                Assert.Equal("400002003", CStr(again.MicrCode))
             Finally
-                If s2 IsNot Nothing Then s2.Dispose()
+                If opened IsNot Nothing Then opened.Dispose()
                 f.Dispose()
             End Try
         End Sub)

@@ -178,6 +178,39 @@ Public Class ProductsGroup3Tests
         Return s
     End Function
 
+    ' Print InstaQuote as the user clicks it in frmProduct, with the login section filled, then
+    ' FrmMain's retrieve by that number; the frmProduct it opened is `opened`. Errors in the
+    ' screens' loads reach Application.ThreadException; the checks their loads run on the proposer
+    ' show messages that are not looked at here.
+    Private Shared Function PrintAndRetrieve(s As Session, ByRef opened As frmProduct) As Product
+        DbScalar("delete from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='12345678'")
+        DbScalar("delete from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='12345678'")
+        Assert.Empty(Shown(Sub()
+                               Ctl(s.Frm, "txtLAApplicationNo").Text = "12345678"
+                               Ctl(s.Frm, "txtLAPinCode").Text = "400001"
+                               Ctl(s.Frm, "txtLAMICRCode").Text = "400002003"
+                               Ctl(s.Frm, "txtLACollectedFirstPremium").Text = "50000"
+                               CType(Ctl(s.Frm, "btnPrintInstaQuote"), Button).PerformClick()
+                           End Sub))
+        Assert.True(CInt(DbScalar("select count(*) from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='12345678'")) > 0)
+        For Each f In Application.OpenForms.OfType(Of CRV)().ToList()
+            f.Close()
+        Next
+        Shown(Sub() s.Frm.Close())
+        Dim errors As New List(Of Exception)
+        Dim onError As Threading.ThreadExceptionEventHandler = Sub(o, e) errors.Add(e.Exception)
+        Dim before = Application.OpenForms.Cast(Of Form)().ToList()
+        AddHandler Application.ThreadException, onError
+        Shown(Sub()
+                  Ctl(s.Main, "txtApplicationNumber").Text = "12345678"
+                  CType(Ctl(s.Main, "btnRetrieve"), Button).PerformClick()
+              End Sub)
+        RemoveHandler Application.ThreadException, onError
+        Assert.Empty(errors)
+        opened = Application.OpenForms.OfType(Of frmProduct)().Single(Function(f) Not before.Contains(f))
+        Return CType(opened.getObject(ProductNames(s.P.GetType().Name)(0), "", ""), Product)
+    End Function
+
     <Fact>
     Public Sub iAssure_SumAssuredAndIllustration()
         Run(Of iAssure)(30, Sub(p)
@@ -508,12 +541,13 @@ Public Class ProductsGroup3Tests
                                End Sub)
     End Sub
 
-    ' A saved application comes back: the input changed from its default before saving (a value
-    ' the fresh screen does not show by itself) is on the screen loaded by application number.
+    ' A saved application comes back: the inputs (control, value, ...) changed from their defaults
+    ' before saving (values the fresh screen does not show by itself) are on the screen loaded by
+    ' application number. LoanProtect's row is here: through FrmMain's retrieve its load reads the
+    ' proposer's gender before frmProduct has handed it over.
     <Theory>
     <InlineData("iAssure", 30, "cmbPODTerm", "10")>
     <InlineData("iAssure", 30, "txtPODTotalFirstPremium", "60000")>
-    <InlineData("iCareII", 30, "txtPODSumAssured", "500000")>
     <InlineData("iCareIIAttachment", 30, "txtPODSumAssured", "1000000")>
     <InlineData("ImmediateAnnuity", 55, "txtPODPurchasePrice", "300000")>
     <InlineData("IncomePlan", 30, "cmbPayoutTerm", "10")>
@@ -527,17 +561,46 @@ Public Class ProductsGroup3Tests
     <InlineData("LifeStageRPPension", 30, "cmbPODVestingAge", "50")>
     <InlineData("LifestageWealthII", 30, "cmbTerm", "15")>
     <InlineData("LifeTimePremier", 30, "cmbPODTermofIllustration", "15")>
-    <InlineData("LoanProtect", 30, "txtOutstandLoanAmt", "600000")>
+    <InlineData("LoanProtect", 30, "txtOutstandLoanAmt", "600000", "cmbLoantype", "Auto Loan", "cmbPayOption", "Five Pay", "cmbDeathBenefit", "Reducing Cover", "txtLoanTenure", "20", "cmbPODTermofIllustration", "15")>
     <InlineData("IncomeForever", 30, "txtPODModalPremium", "60000")>
-    Public Sub SavedApplicationLoadsBack(className As String, age As Integer, input As String, value As String)
+    Public Sub SavedApplicationLoadsBack(className As String, age As Integer, ParamArray inputs() As String)
         OnOwnThread(Sub()
                         Using s = Host(className, age)
-                            Enter(s.P, input, value)
-                            Assert.Equal(value, Ctl(s.P, input).Text)
+                            For i = 0 To inputs.Length - 1 Step 2
+                                Enter(s.P, inputs(i), inputs(i + 1))
+                                Assert.Equal(inputs(i + 1), Ctl(s.P, inputs(i)).Text)
+                            Next
                             Dim again As Product = Nothing
                             Using SaveAndReload(s.P, again)
-                                Assert.Equal(value, Ctl(again, input).Text)
+                                For i = 0 To inputs.Length - 1 Step 2
+                                    Assert.Equal(inputs(i) & "=" & inputs(i + 1), inputs(i) & "=" & Ctl(again, inputs(i)).Text)
+                                Next
                             End Using
+                        End Using
+                    End Sub)
+    End Sub
+
+    ' A saved application opens again as the user does it: Print InstaQuote in frmProduct, then
+    ' FrmMain's retrieve by its number. The inputs (control, value, control, value...) changed
+    ' before printing are on the screen the retrieve opened.
+    <Theory>
+    <InlineData("iCareII", 30, "txtPODSumAssured", "500000", "cmbPayOption", "Regular Pay", "cmbPODTermofIllustration", "20")>
+    Public Sub PrintedApplicationOpensAgain(className As String, age As Integer, ParamArray inputs() As String)
+        OnOwnThread(Sub()
+                        Using s = Host(className, age)
+                            For i = 0 To inputs.Length - 1 Step 2
+                                Enter(s.P, inputs(i), inputs(i + 1))
+                            Next
+                            Dim opened As frmProduct = Nothing
+                            Dim again = PrintAndRetrieve(s, opened)
+                            Try
+                                For i = 0 To inputs.Length - 1 Step 2
+                                    Assert.Equal(inputs(i) & "=" & inputs(i + 1), inputs(i) & "=" & Ctl(again, inputs(i)).Text)
+                                Next
+                                Assert.Equal("400002003", CStr(again.MicrCode))
+                            Finally
+                                opened.Dispose()
+                            End Try
                         End Using
                     End Sub)
     End Sub
