@@ -202,9 +202,9 @@ Partial Public Class LoanProtect
                 strPPT = CStr(IIf(iPPT = 1, "N", "O")) & Convert.ToInt32(cmbPODTermofIllustration.Text).ToString("00") & CStr(IIf(Gender = "Male", "M", "F")) & CStr(IIf(cmbDeathBenefit.Text.ToLower = "fixed cover", "F", "R"))
             End If
             If counterY <= iPPT Then
-                ' Table rates are per unit of sum assured, so the rate is multiplied back up.
+                ' Table rates are per 1000 of sum assured, as in CalcModalPremium.
                 ' Premium is charged only within the payment term and is 0 after it.
-                premium = getPremium(strPPT, iTerm, iPPT, CDbl(Age), dbSumAsr, Gender) * dbSumAsr
+                premium = getPremium(strPPT, iTerm, iPPT, CDbl(Age), dbSumAsr, Gender) * dbSumAsr / 1000
             Else
                 premium = 0.0
             End If

@@ -343,6 +343,8 @@ Public Class ProductsGroup3Tests
                                     Dim rate = CDbl(DbScalar("select [30] from lpPremRate where key = 'L05MF1'"))
                                     Assert.Equal(Math.Round(rate * 500), CDbl(Ctl(p, "txtPremInst").Text))
                                     Assert.True(ValidThenIllustrate(p, "LP") > 0)
+                                    ' The illustration's premium column (C8) is the premium on screen.
+                                    Assert.Equal(CDbl(Ctl(p, "txtPremInst").Text), CDbl(DbScalar("select C8 from LP where C1 = '1'")))
                                 End Sub)
     End Sub
 
