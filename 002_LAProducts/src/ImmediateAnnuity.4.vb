@@ -277,6 +277,8 @@ Partial Public Class ImmediateAnnuity
             dAnnuityAmount = CInt(AnnuityMaster.calculateAnnuity(sngPurchasePrice, 0, cmbPODPeriodicity.Text, 0, xParameter, iAnnuity, iAnnuityGuarentee))
         Else
             dPurchaseAmount = CInt(AnnuityMaster.calculateAnnuity(0, sngAnnuity, cmbPODPeriodicity.Text, 0, xParameter, iAnnuity, iAnnuityGuarentee))
+            ' The annuity asked for is the one the illustration and the saved rows carry.
+            dAnnuityAmount = CInt(sngAnnuity)
         End If
         Return True
     End Function

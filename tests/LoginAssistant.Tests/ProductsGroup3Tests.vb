@@ -237,6 +237,21 @@ Public Class ProductsGroup3Tests
     End Sub
 
     <Fact>
+    Public Sub ImmediateAnnuity_PurchasePriceFromAnnuity()
+        Run(Of ImmediateAnnuity)(55, Sub(p)
+                                         ' Calculate Purchase Price: an annuity of 20000 a year costs 20000 / 1000 times the
+                                         ' price of 1000 a year; the illustration row carries both.
+                                         Dim price = CDbl(DbScalar("select LTI_Yearly_12_2 from IARate where age = 55"))
+                                         Shown(Sub() CType(Ctl(p, "RdAnnuity"), RadioButton).Checked = True)
+                                         Enter(p, "txtPODAnnuityAmount", "20000")
+                                         Assert.Equal(20 * price, CDbl(Ctl(p, "txtPODPurchasePrice").Text), 0)
+                                         Assert.Equal(1, ValidThenIllustrate(p, "IA"))
+                                         Assert.Equal(Ctl(p, "txtPODPurchasePrice").Text, CStr(DbScalar("select C7 from IA")))
+                                         Assert.Equal("20000", CStr(DbScalar("select C8 from IA")))
+                                     End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ImmediateAnnuity_RefusesAgeBelowMinimum()
         Run(Of ImmediateAnnuity)(35, Sub(p) Refused(p, "Age should be between 40 and 100"))
     End Sub
