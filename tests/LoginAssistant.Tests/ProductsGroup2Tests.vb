@@ -330,6 +330,9 @@ Public Class ProductsGroup2Tests
                 ValidAndEbi(p)
                 Assert.Equal(70, CInt(DbScalar("select count(*) from HS")))
                 Assert.Equal("10000", CStr(DbScalar("select c3 from HS where c1='1'")))
+                ' The Lifecycle split at age 30 (LSRP_LCBPS, in percent) is shown and checks again.
+                Assert.Equal("70", Ctl(p, "txtFRDGrowth").Text)
+                ValidAndEbi(p)
             Finally
                 f.Dispose()
             End Try
@@ -358,6 +361,9 @@ Public Class ProductsGroup2Tests
             Try
                 ValidAndEbi(p)
                 Assert.Equal(70, CInt(DbScalar("select count(*) from HSFS")))
+                ' The Lifecycle split at age 30 (LSRP_LCBPS, in percent) is shown and checks again.
+                Assert.Equal("70", Ctl(p, "txtFRDGrowth").Text)
+                ValidAndEbi(p)
             Finally
                 f.Dispose()
             End Try
