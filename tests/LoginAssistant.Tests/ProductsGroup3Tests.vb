@@ -438,6 +438,9 @@ Public Class ProductsGroup3Tests
     <Fact>
     Public Sub LifeLinkWealthSP_SumAssuredAndIllustration()
         Run(Of LifeLinkWealthSP)(30, Sub(p)
+                                         ' The default single premium of 40000 is allowed (LLW_MinAP): leaving the box keeps it.
+                                         Enter(p, "txtPODSinglePremium", "40000")
+                                         Assert.Equal("40000", Ctl(p, "txtPODSinglePremium").Text)
                                          ' 125% of the single premium of 40000.
                                          Assert.Equal("50000", Ctl(p, "txtPODSA").Text)
                                          Assert.Equal(20, ValidThenIllustrate(p, "LLW"))
