@@ -468,7 +468,11 @@ Public Class ProductsGroup3Tests
 
     <Fact>
     Public Sub LifeStageRPPension_Illustration()
-        Run(Of LifeStageRPPension)(30, Sub(p) Assert.True(ValidThenIllustrate(p, "LSP") > 0))
+        Run(Of LifeStageRPPension)(30, Sub(p)
+                                           Assert.True(ValidThenIllustrate(p, "LSP") > 0)
+                                           ' The 6% scenario (yield in C23) grows less than the 10% one (C24).
+                                           Assert.True(CDbl(DbScalar("select C23 from LSP")) < CDbl(DbScalar("select C24 from LSP")))
+                                       End Sub)
     End Sub
 
     <Fact>
