@@ -725,6 +725,7 @@ Public Class ProductsGroup2Tests
             Dim p As GuaranteedWealthProtector = Nothing
             Dim f = Host(p, 30)
             Try
+                Enter(p, "cmbPremPayOption", "One Pay")
                 InstaQuote(p)
                 Assert.Equal("Test", CStr(DbScalar("select FIRST_NAME from QPE_LA_CUSTOMER_DETAILS")))
                 Assert.Equal(48000.0, CDbl(DbScalar("select MODALPREMIUM from QPE_LA_PRODUCT_DETAILS where PROD_SEQUENCE=1")))
@@ -1289,11 +1290,12 @@ Public Class ProductsGroup2Tests
             Dim f = Host(p, 30)
             Dim opened As frmProduct = Nothing
             Try
-                ' One Pay: the payment term is "Single Premium".
+                ' One Pay: the payment term is "Single Premium". The row is saved and reopens (its
+                ' load reads the payment mode and the login section).
                 Enter(p, "cmbPremPayOption", "One Pay")
-                Dim first = Ctl(p, "txtPODTotalFirstPremium").Text
                 Dim again = PrintAndRetrieve(f, opened, p)
-                Assert.Equal(first, Ctl(again, "txtPODTotalFirstPremium").Text)
+                Assert.Equal("Single Premium", CStr(DbScalar("select Premium_Option from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='12345678'")))
+                Assert.Equal("Yearly", Ctl(again, "cmbPODPaymentMode").Text)
                 Assert.Equal("400002003", CStr(again.MicrCode))
             Finally
                 If opened IsNot Nothing Then opened.Dispose()
