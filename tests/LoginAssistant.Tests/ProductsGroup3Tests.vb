@@ -178,6 +178,39 @@ Public Class ProductsGroup3Tests
         Return s
     End Function
 
+    ' Print InstaQuote as the user clicks it in frmProduct, with the login section filled, then
+    ' FrmMain's retrieve by that number; the frmProduct it opened is `opened`. Errors in the
+    ' screens' loads reach Application.ThreadException; the checks their loads run on the proposer
+    ' show messages that are not looked at here.
+    Private Shared Function PrintAndRetrieve(s As Session, ByRef opened As frmProduct) As Product
+        DbScalar("delete from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='12345678'")
+        DbScalar("delete from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='12345678'")
+        Assert.Empty(Shown(Sub()
+                               Ctl(s.Frm, "txtLAApplicationNo").Text = "12345678"
+                               Ctl(s.Frm, "txtLAPinCode").Text = "400001"
+                               Ctl(s.Frm, "txtLAMICRCode").Text = "400002003"
+                               Ctl(s.Frm, "txtLACollectedFirstPremium").Text = "50000"
+                               CType(Ctl(s.Frm, "btnPrintInstaQuote"), Button).PerformClick()
+                           End Sub))
+        Assert.True(CInt(DbScalar("select count(*) from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='12345678'")) > 0)
+        For Each f In Application.OpenForms.OfType(Of CRV)().ToList()
+            f.Close()
+        Next
+        Shown(Sub() s.Frm.Close())
+        Dim errors As New List(Of Exception)
+        Dim onError As Threading.ThreadExceptionEventHandler = Sub(o, e) errors.Add(e.Exception)
+        Dim before = Application.OpenForms.Cast(Of Form)().ToList()
+        AddHandler Application.ThreadException, onError
+        Shown(Sub()
+                  Ctl(s.Main, "txtApplicationNumber").Text = "12345678"
+                  CType(Ctl(s.Main, "btnRetrieve"), Button).PerformClick()
+              End Sub)
+        RemoveHandler Application.ThreadException, onError
+        Assert.Empty(errors)
+        opened = Application.OpenForms.OfType(Of frmProduct)().Single(Function(f) Not before.Contains(f))
+        Return CType(opened.getObject(ProductNames(s.P.GetType().Name)(0), "", ""), Product)
+    End Function
+
     <Fact>
     Public Sub iAssure_SumAssuredAndIllustration()
         Run(Of iAssure)(30, Sub(p)
@@ -200,6 +233,21 @@ Public Class ProductsGroup3Tests
                                          Dim price = CDbl(DbScalar("select LTI_Yearly_12_2 from IARate where age = 55"))
                                          Assert.Equal(Math.Round(200000 / price * 1000), CDbl(Ctl(p, "txtPODAnnuityAmount").Text), 0)
                                          Assert.Equal(1, ValidThenIllustrate(p, "IA"))
+                                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ImmediateAnnuity_PurchasePriceFromAnnuity()
+        Run(Of ImmediateAnnuity)(55, Sub(p)
+                                         ' Calculate Purchase Price: an annuity of 20000 a year costs 20000 / 1000 times the
+                                         ' price of 1000 a year; the illustration row carries both.
+                                         Dim price = CDbl(DbScalar("select LTI_Yearly_12_2 from IARate where age = 55"))
+                                         Shown(Sub() CType(Ctl(p, "RdAnnuity"), RadioButton).Checked = True)
+                                         Enter(p, "txtPODAnnuityAmount", "20000")
+                                         Assert.Equal(20 * price, CDbl(Ctl(p, "txtPODPurchasePrice").Text), 0)
+                                         Assert.Equal(1, ValidThenIllustrate(p, "IA"))
+                                         Assert.Equal(Ctl(p, "txtPODPurchasePrice").Text, CStr(DbScalar("select C7 from IA")))
+                                         Assert.Equal("20000", CStr(DbScalar("select C8 from IA")))
                                      End Sub)
     End Sub
 
@@ -310,6 +358,8 @@ Public Class ProductsGroup3Tests
                                     Dim rate = CDbl(DbScalar("select [30] from lpPremRate where key = 'L05MF1'"))
                                     Assert.Equal(Math.Round(rate * 500), CDbl(Ctl(p, "txtPremInst").Text))
                                     Assert.True(ValidThenIllustrate(p, "LP") > 0)
+                                    ' The illustration's premium column (C8) is the premium on screen.
+                                    Assert.Equal(CDbl(Ctl(p, "txtPremInst").Text), CDbl(DbScalar("select C8 from LP where C1 = '1'")))
                                 End Sub)
     End Sub
 
@@ -388,6 +438,9 @@ Public Class ProductsGroup3Tests
     <Fact>
     Public Sub LifeLinkWealthSP_SumAssuredAndIllustration()
         Run(Of LifeLinkWealthSP)(30, Sub(p)
+                                         ' The default single premium of 40000 is allowed (LLW_MinAP): leaving the box keeps it.
+                                         Enter(p, "txtPODSinglePremium", "40000")
+                                         Assert.Equal("40000", Ctl(p, "txtPODSinglePremium").Text)
                                          ' 125% of the single premium of 40000.
                                          Assert.Equal("50000", Ctl(p, "txtPODSA").Text)
                                          Assert.Equal(20, ValidThenIllustrate(p, "LLW"))
@@ -415,7 +468,11 @@ Public Class ProductsGroup3Tests
 
     <Fact>
     Public Sub LifeStageRPPension_Illustration()
-        Run(Of LifeStageRPPension)(30, Sub(p) Assert.True(ValidThenIllustrate(p, "LSP") > 0))
+        Run(Of LifeStageRPPension)(30, Sub(p)
+                                           Assert.True(ValidThenIllustrate(p, "LSP") > 0)
+                                           ' The 6% scenario (yield in C23) grows less than the 10% one (C24).
+                                           Assert.True(CDbl(DbScalar("select C23 from LSP")) < CDbl(DbScalar("select C24 from LSP")))
+                                       End Sub)
     End Sub
 
     <Fact>
@@ -508,12 +565,13 @@ Public Class ProductsGroup3Tests
                                End Sub)
     End Sub
 
-    ' A saved application comes back: the input changed from its default before saving (a value
-    ' the fresh screen does not show by itself) is on the screen loaded by application number.
+    ' A saved application comes back: the inputs (control, value, ...) changed from their defaults
+    ' before saving (values the fresh screen does not show by itself) are on the screen loaded by
+    ' application number. LoanProtect's row is here: through FrmMain's retrieve its load reads the
+    ' proposer's gender before frmProduct has handed it over.
     <Theory>
     <InlineData("iAssure", 30, "cmbPODTerm", "10")>
     <InlineData("iAssure", 30, "txtPODTotalFirstPremium", "60000")>
-    <InlineData("iCareII", 30, "txtPODSumAssured", "500000")>
     <InlineData("iCareIIAttachment", 30, "txtPODSumAssured", "1000000")>
     <InlineData("ImmediateAnnuity", 55, "txtPODPurchasePrice", "300000")>
     <InlineData("IncomePlan", 30, "cmbPayoutTerm", "10")>
@@ -527,17 +585,46 @@ Public Class ProductsGroup3Tests
     <InlineData("LifeStageRPPension", 30, "cmbPODVestingAge", "50")>
     <InlineData("LifestageWealthII", 30, "cmbTerm", "15")>
     <InlineData("LifeTimePremier", 30, "cmbPODTermofIllustration", "15")>
-    <InlineData("LoanProtect", 30, "txtOutstandLoanAmt", "600000")>
+    <InlineData("LoanProtect", 30, "txtOutstandLoanAmt", "600000", "cmbLoantype", "Auto Loan", "cmbPayOption", "Five Pay", "cmbDeathBenefit", "Reducing Cover", "txtLoanTenure", "20", "cmbPODTermofIllustration", "15")>
     <InlineData("IncomeForever", 30, "txtPODModalPremium", "60000")>
-    Public Sub SavedApplicationLoadsBack(className As String, age As Integer, input As String, value As String)
+    Public Sub SavedApplicationLoadsBack(className As String, age As Integer, ParamArray inputs() As String)
         OnOwnThread(Sub()
                         Using s = Host(className, age)
-                            Enter(s.P, input, value)
-                            Assert.Equal(value, Ctl(s.P, input).Text)
+                            For i = 0 To inputs.Length - 1 Step 2
+                                Enter(s.P, inputs(i), inputs(i + 1))
+                                Assert.Equal(inputs(i + 1), Ctl(s.P, inputs(i)).Text)
+                            Next
                             Dim again As Product = Nothing
                             Using SaveAndReload(s.P, again)
-                                Assert.Equal(value, Ctl(again, input).Text)
+                                For i = 0 To inputs.Length - 1 Step 2
+                                    Assert.Equal(inputs(i) & "=" & inputs(i + 1), inputs(i) & "=" & Ctl(again, inputs(i)).Text)
+                                Next
                             End Using
+                        End Using
+                    End Sub)
+    End Sub
+
+    ' A saved application opens again as the user does it: Print InstaQuote in frmProduct, then
+    ' FrmMain's retrieve by its number. The inputs (control, value, control, value...) changed
+    ' before printing are on the screen the retrieve opened.
+    <Theory>
+    <InlineData("iCareII", 30, "txtPODSumAssured", "500000", "cmbPayOption", "Regular Pay", "cmbPODTermofIllustration", "20")>
+    Public Sub PrintedApplicationOpensAgain(className As String, age As Integer, ParamArray inputs() As String)
+        OnOwnThread(Sub()
+                        Using s = Host(className, age)
+                            For i = 0 To inputs.Length - 1 Step 2
+                                Enter(s.P, inputs(i), inputs(i + 1))
+                            Next
+                            Dim opened As frmProduct = Nothing
+                            Dim again = PrintAndRetrieve(s, opened)
+                            Try
+                                For i = 0 To inputs.Length - 1 Step 2
+                                    Assert.Equal(inputs(i) & "=" & inputs(i + 1), inputs(i) & "=" & Ctl(again, inputs(i)).Text)
+                                Next
+                                Assert.Equal("400002003", CStr(again.MicrCode))
+                            Finally
+                                opened.Dispose()
+                            End Try
                         End Using
                     End Sub)
     End Sub
