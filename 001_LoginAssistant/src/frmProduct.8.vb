@@ -296,6 +296,9 @@ Partial Public Class frmProduct
         ' The product holds the number box's text (empty until a number is typed), as its change
         ' handler hands it on.
         ctrlProduct.AppNo = txtLAApplicationNo.Text
+        ' A saved product loads its values as soon as it is shown, before the window's load hands
+        ' on the proposer; the gender FrmMain put on the window goes with it.
+        If CStr(Me.Tag) = "Edit" Then ctrlProduct.Gender = cmbPDGender.Text
         ' Only products added to the first one can be deleted; the first one holds the base
         ' payment mode.
         ctrlTemp.ShowDeleteButton = (ProductSeq <> 1)

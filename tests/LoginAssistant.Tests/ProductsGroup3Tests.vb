@@ -393,21 +393,6 @@ Public Class ProductsGroup3Tests
     End Sub
 
     <Fact>
-    Public Sub MoneyBackSolution_SavedAndLoadedBack()
-        Run(Of MoneyBackSolution)(30, Sub(p)
-                                          p.AppNo = "90000001"
-                                          p.InsertApplicantData("PQS")
-                                          ' Two plans of the combo: the unit-linked one and the traditional one.
-                                          Assert.Equal(2, CInt(DbScalar("select count(*) from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO = '90000001'")))
-                                          Assert.Equal(1, CInt(DbScalar("select count(*) from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO = '90000001'")))
-                                          Ctl(p, "txtPODModalPremium").Text = "1"
-                                          p.LoadDataonProduct("90000001")
-                                          Assert.Equal("90000", Ctl(p, "txtPODModalPremium").Text)
-                                          Assert.Equal("Yearly", Ctl(p, "cmbPODPaymentMode").Text)
-                                      End Sub)
-    End Sub
-
-    <Fact>
     Public Sub IncomePlan_PremiumFromIncome()
         Run(Of IncomePlan)(30, Sub(p)
                                    ' Future plan, 5 x single premium cover, policy term 10, yearly income 100000 (band 3):
@@ -585,7 +570,6 @@ Public Class ProductsGroup3Tests
     <InlineData("LifeStageRPPension", 30, "cmbPODVestingAge", "50")>
     <InlineData("LifestageWealthII", 30, "cmbTerm", "15")>
     <InlineData("LifeTimePremier", 30, "cmbPODTermofIllustration", "15")>
-    <InlineData("LoanProtect", 30, "txtOutstandLoanAmt", "600000", "cmbLoantype", "Auto Loan", "cmbPayOption", "Five Pay", "cmbDeathBenefit", "Reducing Cover", "txtLoanTenure", "20", "cmbPODTermofIllustration", "15")>
     <InlineData("IncomeForever", 30, "txtPODModalPremium", "60000")>
     Public Sub SavedApplicationLoadsBack(className As String, age As Integer, ParamArray inputs() As String)
         OnOwnThread(Sub()
@@ -609,6 +593,8 @@ Public Class ProductsGroup3Tests
     ' before printing are on the screen the retrieve opened.
     <Theory>
     <InlineData("iCareII", 30, "txtPODSumAssured", "500000", "cmbPayOption", "Regular Pay", "cmbPODTermofIllustration", "20")>
+    <InlineData("MoneyBackSolution", 30, "txtPODModalPremium", "100000")>
+    <InlineData("LoanProtect", 30, "txtOutstandLoanAmt", "600000", "cmbLoantype", "Auto Loan", "cmbPayOption", "Five Pay", "cmbDeathBenefit", "Reducing Cover", "txtLoanTenure", "20", "cmbPODTermofIllustration", "15")>
     Public Sub PrintedApplicationOpensAgain(className As String, age As Integer, ParamArray inputs() As String)
         OnOwnThread(Sub()
                         Using s = Host(className, age)
