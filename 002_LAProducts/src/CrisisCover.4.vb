@@ -123,9 +123,9 @@ Partial Public Class CrisisCover
                 cmbPODTermofIllustration.Items.Add(i)
             Next
         End If
-        If Not (strPrevTerms = "") Or Not (strPrevTerms = "Select") Then
+        If Not (strPrevTerms = "") And Not (strPrevTerms = "Select") Then
             cmbPODTermofIllustration.SelectedIndex = Common.GetComboText((strPrevTerms), cmbPODTermofIllustration)
-        Else
+        ElseIf cmbPODTermofIllustration.Items.Count > 0 Then
             cmbPODTermofIllustration.SelectedIndex = 0
         End If
     End Sub

@@ -49,12 +49,12 @@ Partial Public Class LoanProtect
         txtPODSumAssured.Text = 500000
         txtPODSumAssured.ReadOnly = False 'Base Product sum assured
         txtOutstandLoanAmt.Text = 500000
+        ' The tenure comes before the lists: the death benefit's change validates it.
+        txtLoanTenure.Text = 5
         cmbLoantype.SelectedIndex = 0
         cmbPODTermofIllustration.SelectedIndex = 0 'Term for Base Product
         cmbDeathBenefit.SelectedIndex = 0
         cmbPayOption.SelectedIndex = 0
-
-        txtLoanTenure.Text = 5
 
         If blnSetData = True Then
             UpdateLASection()

@@ -457,7 +457,7 @@ Partial Public Class ShubhLife
         Me.txtModalPremium.Name = "txtModalPremium"
         Me.txtModalPremium.Size = New System.Drawing.Size(144, 20)
         Me.txtModalPremium.TabIndex = 121
-        Me.txtModalPremium.Text = "0"
+        Me.txtModalPremium.Text = "48000"
         '
         'Label7
         '

@@ -19,7 +19,7 @@ Partial Public Class SmartKidSuper
     ''' The result here is "UA8SP1".
     ''' </summary>
     Private strSubName As String = strProductCode & "SP1"
-    Private afterLoad As Int16 = 1
+    Private afterLoad As Int16 = 0
     Public objFrmProduct As Object
     Private blnShowDeleteButton As Boolean
     Dim objParameterToRead As EBIParameters

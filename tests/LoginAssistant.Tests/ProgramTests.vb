@@ -785,9 +785,16 @@ Public Class ProgramTests
                     End Sub)
     End Sub
 
-    ' Products added for a proposer of 30 raise no message and hold his details.
-    <Fact>
-    Public Sub AddedProducts_TakeTheProposerWithoutAMessage()
+    ' Products added for a proposer of 30 or 40 raise no message and hold his details (a window
+    ' takes three besides the first).
+    <Theory>
+    <InlineData(30, "Cash Bak|Save N Protect|Future Secure")>
+    <InlineData(30, "Smart Life|Crisis Cover|Shubh Life")>
+    <InlineData(30, "LoanProtect")>
+    <InlineData(40, "Cash Bak|Save N Protect|Future Secure")>
+    <InlineData(40, "Smart Life|Crisis Cover|Shubh Life")>
+    <InlineData(40, "LoanProtect")>
+    Public Sub AddedProducts_TakeTheProposerWithoutAMessage(age As Integer, names As String)
         OnOwnThread(Sub(Boxes)
             Dim main = OpenMain()
             Dim frm = OpenProduct(main, "Cash Advantage")
@@ -795,13 +802,13 @@ Public Class ProgramTests
             Ctl(Of ComboBox)(frm, "cmbPDDay").SelectedIndex = Date.Today.Day - 1
             Ctl(Of ComboBox)(frm, "cmbPDMonth").SelectedIndex = Date.Today.Month - 1
             Dim year = Ctl(Of ComboBox)(frm, "cmbPDYear")
-            year.SelectedIndex = year.Items.IndexOf(Date.Today.Year - 30)
+            year.SelectedIndex = year.Items.IndexOf(Date.Today.Year - age)
             Application.DoEvents()
             Boxes.Texts.Clear()
-            For Each name In {"Cash Bak", "Save N Protect", "Future Secure"}
+            For Each name In names.Split("|"c)
                 AddProduct(frm, name)
                 Dim p As Product = frm.getObject(name, "", "")
-                Assert.Equal(30, CInt(p.Age))
+                Assert.Equal(age, CInt(p.Age))
                 Assert.Equal("Male", p.Gender)
                 Assert.Equal("Married", p.MaritalStatus)
             Next
