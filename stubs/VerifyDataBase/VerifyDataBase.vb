@@ -8,8 +8,6 @@
 ' MONO_IOMAP=all, started from the program folder, Mono finds VerifyDataBase.exe in the program folder and
 ' runs it in "<program folder>/%Program Files%/LoginAssistant", where a copy of it lies too
 ' (VerifyDataBase.targets places both); the databases are then two folders up.
-Imports System.IO
-Imports Mono.Data.Sqlite
 
 Module VerifyDataBase
 
