@@ -658,8 +658,8 @@ Partial Public Class HSFutureSecure
         ' this mode. The values are only stored in every row. Conversion to Integer rounds each
         ' percentage to a whole number.
         If cmbPODPortfolioStratergy.Text = "Lifecycle Based" Then
-            iGuaranteedGrowthRate = objEBIParameter.getValueLookUp("LSRP_LCBPS", 1, iStartYear)
-            iGuaranteedBalanced = objEBIParameter.getValueLookUp("LSRP_LCBPS", 2, iStartYear)
+            iGuaranteedGrowthRate = objEBIParameter.getValueLookUp("LSRP_LCBPS", 1, iStartYear) * 100
+            iGuaranteedBalanced = objEBIParameter.getValueLookUp("LSRP_LCBPS", 2, iStartYear) * 100
 
             txtFRDGrowth.Text = iGuaranteedGrowthRate.ToString()
             txtFRDBalance.Text = 0

@@ -497,8 +497,8 @@ Partial Public Class HealthSaver
         If cmbPODPortfolioStratergy.Text = "Lifecycle Based" Then
             Dim lcbgrowth As Integer
             Dim lcbprotector As Integer
-            lcbgrowth = (objEBI.getValueLookUp("LSRP_LCBPS", 1, intCustomerAge))
-            lcbprotector = (objEBI.getValueLookUp("LSRP_LCBPS", 2, intCustomerAge))
+            lcbgrowth = (objEBI.getValueLookUp("LSRP_LCBPS", 1, intCustomerAge) * 100)
+            lcbprotector = (objEBI.getValueLookUp("LSRP_LCBPS", 2, intCustomerAge) * 100)
             txtFRDGrowth.Text = lcbgrowth.ToString
             txtFRDBalance.Text = 0
             txtFRDProtecter.Text = lcbprotector.ToString

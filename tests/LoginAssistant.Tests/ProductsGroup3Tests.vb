@@ -457,7 +457,18 @@ Public Class ProductsGroup3Tests
                                            Assert.True(ValidThenIllustrate(p, "LSP") > 0)
                                            ' The 6% scenario (yield in C23) grows less than the 10% one (C24).
                                            Assert.True(CDbl(DbScalar("select C23 from LSP")) < CDbl(DbScalar("select C24 from LSP")))
+                                           ' The fund split it reports (C19 to C22) is in percent and adds up to 100.
+                                           Assert.Equal(100.0, CDbl(DbScalar("select C19 + C20 + C21 + C22 from LSP")))
                                        End Sub)
+    End Sub
+
+    ' Life Stage Assure's illustration reports its life-cycle fund split (C10 to C13) in percent.
+    <Fact>
+    Public Sub LifeStageAssure_IllustrationReportsTheSplitInPercent()
+        Run(Of LifeStageAssure)(30, Sub(p)
+                                        Assert.True(ValidThenIllustrate(p, "LSA") > 0)
+                                        Assert.Equal(100.0, CDbl(DbScalar("select C10 + C11 + C12 + C13 from LSA")))
+                                    End Sub)
     End Sub
 
     <Fact>
