@@ -570,8 +570,6 @@ Public Class ProductsGroup3Tests
     <InlineData("iAssure", 30, "txtPODTotalFirstPremium", "60000")>
     <InlineData("iCareIIAttachment", 30, "txtPODSumAssured", "1000000")>
     <InlineData("ImmediateAnnuity", 55, "txtPODPurchasePrice", "300000")>
-    <InlineData("IncomePlan", 30, "cmbPayoutTerm", "10")>
-    <InlineData("IncomePlan", 30, "txtRegularIncome", "120000")>
     <InlineData("iProtect", 30, "cmbPODTermofIllustration", "15")>
     <InlineData("LifeGuard", 30, "cmbPODTermofIllustration", "10")>
     <InlineData("LifeLinkPensionSP", 45, "txtPODModalPremium", "300000")>
@@ -605,6 +603,7 @@ Public Class ProductsGroup3Tests
     <Theory>
     <InlineData("iCareII", 30, "txtPODSumAssured", "500000", "cmbPayOption", "Regular Pay", "cmbPODTermofIllustration", "20")>
     <InlineData("MoneyBackSolution", 30, "txtPODModalPremium", "100000")>
+    <InlineData("IncomePlan", 30, "cmbPayoutTerm", "10", "txtRegularIncome", "120000")>
     <InlineData("LoanProtect", 30, "txtOutstandLoanAmt", "600000", "cmbLoantype", "Auto Loan", "cmbPayOption", "Five Pay", "cmbDeathBenefit", "Reducing Cover", "txtLoanTenure", "20", "cmbPODTermofIllustration", "15")>
     Public Sub PrintedApplicationOpensAgain(className As String, age As Integer, ParamArray inputs() As String)
         OnOwnThread(Sub()
