@@ -71,7 +71,7 @@ Partial Public Class FamilyIncomeSolutionAggressive
         End If
         If QPEorPQS = "QPE" Or ProdSeq = 1 Then
             ExecuteParamSql("insert into " & QPEorPQS & "_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values(?,?,?,?,?,?,?,?,?,?)", _
-                            strFormNo, Date.Today, FirstName, LastName, DateOfBirth, Gender, Age, AgeProof, MaritalStatus, IIf(Staff, "Yes", "No"))
+                            strFormNo, Date.Today, FirstName, "" & LastName, DateOfBirth, Gender, Age, AgeProof, MaritalStatus, IIf(Staff, "Yes", "No"))
         End If
         ExecuteParamSql("insert into " & QPEorPQS & "_LA_PRODUCT_DETAILS (APPLICATION_FORM_NO,T_ADBR_PREMIUM,T_ABR_PREMIUM,T_CIR_PREMIUM,LSRP_PORTFOLIO,PROD_SEQUENCE,APPLICATION_NUMBER,PRODUCT_CODE,PROD_NAME,MODEOFPAYMENT,TOTAL_FIRST_PREMIUM,ANNUALPREMIUM,MODALPREMIUM,MAXIMISER,BALANCER,PROTECTOR,PRESERVER,MULTIPLIER,RICH,FLEXIBAL,PAYMENTTERM,PRODUCTTERM,BASEPLANSUMASSURED,SalesChannel,ECSCITY_UI,ECSCITY_NAME) values(?,0,0,0,'Fixed',?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)", _
                         strFormNo, ProdSeq, IIf(QPEorPQS = "PQS", AppNo, "APP1"), strProductCode, StrProductName, cmbPaymentMode.Text, Val(txtModalPremium.Text), Val(txtAnnualPremium.Text), Val(txtModalPremium.Text), _

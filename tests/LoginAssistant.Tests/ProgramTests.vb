@@ -584,7 +584,6 @@ Public Class ProgramTests
         db.ExecuteNonSql({"Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & appNo & "'", "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & appNo & "'", ""})
         Dim frm = OpenProduct(main, productName, prodType)
         Ctl(Of TextBox)(frm, "txtPDFirstName").Text = "MEERA"
-        Ctl(Of TextBox)(frm, "txtPDLastName").Text = "RAO"
         Ctl(Of ComboBox)(frm, "cmbPDDay").SelectedIndex = Date.Today.Day - 1
         Ctl(Of ComboBox)(frm, "cmbPDMonth").SelectedIndex = Date.Today.Month - 1
         Dim year = Ctl(Of ComboBox)(frm, "cmbPDYear")
