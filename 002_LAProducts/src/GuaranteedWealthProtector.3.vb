@@ -64,8 +64,10 @@ Partial Public Class GuaranteedWealthProtector
         objParameterToRead = Nothing
         LoadComplete = True
 
-        ' This is the first real calculation, made once the limits above are set.
-        getSumAssured()
+        ' This is the first real calculation, made once the limits above are set. Its checks need
+        ' the proposer's age, which an added product gets only after this load; the window's
+        ' CallUpfront calculates and checks an added product once it holds it.
+        If Not blnShowDeleteButton Then getSumAssured()
         If objFrmProduct.Tag.ToString = "Edit" Then
             LoadDataonProduct(strApplicationNumber_ForLoad)
         End If

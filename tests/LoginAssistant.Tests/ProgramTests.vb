@@ -790,10 +790,10 @@ Public Class ProgramTests
     <Theory>
     <InlineData(30, "Cash Bak|Save N Protect|Future Secure")>
     <InlineData(30, "Smart Life|Crisis Cover|Shubh Life")>
-    <InlineData(30, "LoanProtect")>
+    <InlineData(30, "LoanProtect|Guaranteed Wealth Protector")>
     <InlineData(40, "Cash Bak|Save N Protect|Future Secure")>
     <InlineData(40, "Smart Life|Crisis Cover|Shubh Life")>
-    <InlineData(40, "LoanProtect")>
+    <InlineData(40, "LoanProtect|Guaranteed Wealth Protector")>
     Public Sub AddedProducts_TakeTheProposerWithoutAMessage(age As Integer, names As String)
         OnOwnThread(Sub(Boxes)
             Dim main = OpenMain()
