@@ -8,14 +8,29 @@ dotnet build LoginAssistant.sln -nologo -v q
 cd tests/LoginAssistant.Tests/bin/Debug/net48
 runner="$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 rc=0
-rm -f results-*.xml
+rm -f results-*.xml log-*.txt
+# Mono's libgdiplus can die natively (a double free in GdipDeleteFont under load), and its crash
+# reporter may then hang: a process that reports a native crash is ended, and a class whose process
+# died without writing its results runs once more.
+run_class() {
+  MONO_IOMAP=all xvfb-run -a timeout -k 10 900 mono "$runner" LoginAssistant.Tests.dll -parallel none \
+    -class "AssistantTests.$1" -xml "results-$1.xml" > "log-$1.txt" 2>&1 &
+  local pid=$!
+  while kill -0 $pid 2>/dev/null; do
+    if grep -q "Native Crash Reporting" "log-$1.txt"; then
+      sleep 10
+      pkill -9 -f "^mono .*results-$1.xml" || true
+    fi
+    sleep 2
+  done
+  local status=0
+  wait $pid || status=$?
+  cat "log-$1.txt"
+  return $status
+}
 for cls in $(grep -ho "^Public Class [A-Za-z0-9]*Tests" ../../../*.vb | awk '{print $3}' | sort); do
-  # Mono's libgdiplus can die natively (a double free in GdipDeleteFont under load), and its crash
-  # reporter may then hang: the timeout ends mono itself, and a class whose process died without
-  # writing its results runs once more.
   for try in 1 2; do
-    MONO_IOMAP=all xvfb-run -a timeout -k 10 900 mono "$runner" LoginAssistant.Tests.dll -parallel none \
-      -class "AssistantTests.$cls" -xml "results-$cls.xml" && break
+    run_class "$cls" && break
     [ -f "results-$cls.xml" ] && { rc=1; break; }
     [ $try = 2 ] && rc=1 || echo "$cls: the test process died without results; running it again"
   done
