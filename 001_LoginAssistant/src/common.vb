@@ -4,8 +4,8 @@ Module Common
             ' Backspace falls through and returns the default False.
             Case 8
             Case Else
-                ' True for any key outside the digit and symbol set; code 22 also gives True.
-                If InStr("0123456789.'~`!@#$%^&*()_+-={}[]:;'<>?|,./\""""", Chr(KeyAscii)) = 0 Or KeyAscii = 22 Then
+                ' True for a digit or symbol, the keys a name refuses; code 22 (Ctrl+V) also gives True.
+                If InStr("0123456789.'~`!@#$%^&*()_+-={}[]:;'<>?|,./\""""", Chr(KeyAscii)) <> 0 Or KeyAscii = 22 Then
                     onlystring = True
                 End If
         End Select

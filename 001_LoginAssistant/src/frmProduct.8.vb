@@ -381,7 +381,8 @@ Partial Public Class frmProduct
         While i <= Me.Controls.Count - 1
             objProduct = CType(getObject(Me.Controls.Item(i).Name, "", strProdType), LAProducts.Product)
             If Not objProduct Is Nothing Then
-                objProduct.LoadDataonProduct(GetApplicationNumber(strProdType))
+                ' The number FrmMain's retrieve handed on, whichever name the product was saved under.
+                objProduct.LoadDataonProduct(objProduct.strApplicationNumber_ForLoad)
             End If
             i += 1
         End While
