@@ -510,6 +510,31 @@ Public Class ProgramTests
                     End Sub)
     End Sub
 
+    ' Keys typed into the proposer's name boxes: letters and spaces go in, a digit is refused.
+    <Fact>
+    Public Sub NameBoxes_TakeTypedLettersAndRefuseDigits()
+        OnOwnThread(Sub(Boxes)
+            Dim main = OpenMain()
+            Dim frm = OpenProduct(main, "Cash Advantage")
+            Try
+                For Each box In {"txtPDFirstName", "txtPDLastName"}
+                    Dim name = Ctl(Of TextBox)(frm, box)
+                    name.Text = ""
+                    ' Each key as the keyboard hands it to the box: a WM_CHAR message.
+                    For Each key In "RAVI 7KUMAR"
+                        Dim m = Message.Create(name.Handle, &H102, New IntPtr(AscW(key)), IntPtr.Zero)
+                        GetType(TextBox).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(name, {m})
+                    Next
+                    Application.DoEvents()
+                    Assert.Equal("RAVI KUMAR", name.Text)
+                Next
+            Finally
+                frm.Close()
+                main.Close()
+            End Try
+                    End Sub)
+    End Sub
+
     <Fact>
     Public Sub Retrieve_ChecksTheNumberLengthAndSaysWhenNothingIsSaved()
         OnOwnThread(Sub(Boxes)
