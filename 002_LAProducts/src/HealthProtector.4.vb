@@ -167,6 +167,15 @@ Partial Public Class HealthProtector
     End Sub
 
     ''' <summary>
+    ''' The frequency list is the screen's own (Yearly only), so it is kept; the selection is mapped
+    ''' onto the base product's mode through SetPayModeIndex.
+    ''' </summary>
+    Public Sub UpdateMode()
+        Dim iIndex As Short = cmbPremFreq.SelectedIndex
+        cmbPremFreq.SelectedIndex = SetPayModeIndex(iIndex)
+    End Sub
+
+    ''' <summary>
     ''' Fills the premium, tax and first-premium boxes and fields for the selected frequency.
     ''' WriteProductData later reads these fields, so it must run after this has completed with
     ''' LoadComplete set.

@@ -205,6 +205,15 @@ Partial Public Class iProtect
     End Sub
 
     ''' <summary>
+    ''' The frequency list is the screen's own (Yearly only), so it is kept; the selection is mapped
+    ''' onto the base product's mode through SetPayModeIndex.
+    ''' </summary>
+    Public Sub UpdateMode()
+        Dim iIndex As Short = cmbPremFreq.SelectedIndex
+        cmbPremFreq.SelectedIndex = SetPayModeIndex(iIndex)
+    End Sub
+
+    ''' <summary>
     ''' Handles premium cal.
     ''' </summary>
     ''' <remarks></remarks>

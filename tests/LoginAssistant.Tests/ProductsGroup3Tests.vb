@@ -43,7 +43,8 @@ Public Class ProductsGroup3Tests
         {"IncomeForever", {"Income Forever Solution", "combo"}},
         {"InstallmentBasedSolution", {"Installment Based Savings Solution", "combo"}},
         {"MoneyBackSolution", {"Money Back Solution", "combo"}},
-        {"MultipleWealthBuilder", {"Systematic Income Solution", "combo"}}
+        {"MultipleWealthBuilder", {"Systematic Income Solution", "combo"}},
+        {"CashAdvantage", {"Cash Advantage", "products"}}
     }
 
     ' A product screen opened as FrmMain's product list ("products") or iSolutions list ("combo")
@@ -714,6 +715,39 @@ Public Class ProductsGroup3Tests
                                   End Sub)
                             Assert.True(PdfWritten(p))
                             p.ClearLADetails()
+                        End Using
+                    End Sub)
+    End Sub
+
+    ' Cash Advantage first, then the product added; its payment mode changed and left (Validated
+    ' calls frmProduct's UpdatePayMode) reaches the added product, which keeps its own Yearly list.
+    <Theory>
+    <InlineData("iProtect")>
+    <InlineData("Health Protector")>
+    Public Sub AddedProductFollowsTheBasePayMode(productName As String)
+        OnOwnThread(Sub()
+                        Using s = Host("CashAdvantage", 30)
+                            Shown(Sub()
+                                      Dim list = CType(Ctl(s.Frm, "cmbProduct"), ComboBox)
+                                      list.SelectedIndex = list.Items.IndexOf(productName)
+                                      CType(Ctl(s.Frm, "btnAddProduct"), Button).PerformClick()
+                                  End Sub)
+                            Dim errors As New List(Of Exception)
+                            Dim onError As Threading.ThreadExceptionEventHandler = Sub(o, e) errors.Add(e.Exception)
+                            AddHandler Application.ThreadException, onError
+                            Dim seen = Shown(Sub()
+                                                 Dim mode = Ctl(s.P, "cmbPODPaymentMode")
+                                                 mode.Focus()
+                                                 mode.Text = "Half-Yearly"
+                                                 Ctl(s.Frm, "txtPDFirstName").Focus()
+                                             End Sub)
+                            RemoveHandler Application.ThreadException, onError
+                            Assert.Empty(errors)
+                            Assert.Empty(seen)
+                            Assert.Equal("Half-Yearly", CStr(Product.BaseProdPaymentMode))
+                            Dim freq = CType(Ctl(CType(s.Frm.getObject(productName, "", ""), Control), "cmbPremFreq"), ComboBox)
+                            Assert.Equal({"Yearly"}, freq.Items.Cast(Of Object)().Select(Function(o) CStr(o)))
+                            Assert.Equal("Yearly", freq.Text)
                         End Using
                     End Sub)
     End Sub
