@@ -297,8 +297,13 @@ Partial Public Class frmProduct
         ' handler hands it on.
         ctrlProduct.AppNo = txtLAApplicationNo.Text
         ' A saved product loads its values as soon as it is shown, before the window's load hands
-        ' on the proposer; the gender FrmMain put on the window goes with it.
-        If CStr(Me.Tag) = "Edit" Then ctrlProduct.Gender = cmbPDGender.Text
+        ' on the proposer; the gender FrmMain put on the window goes with it. The date of birth and
+        ' age can reach a product only after its own load, so the products run no checks until the
+        ' window's load has handed on the whole proposer.
+        If CStr(Me.Tag) = "Edit" Then
+            ctrlProduct.LoadEXE = False
+            ctrlProduct.Gender = cmbPDGender.Text
+        End If
         ' Only products added to the first one can be deleted; the first one holds the base
         ' payment mode.
         ctrlTemp.ShowDeleteButton = (ProductSeq <> 1)

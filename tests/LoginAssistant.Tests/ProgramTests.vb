@@ -637,6 +637,29 @@ Public Class ProgramTests
                     End Sub)
     End Sub
 
+    ' Saved with good input and retrieved by its number, the product shows its saved value and
+    ' raises none of its own checks (only the window's date check runs while it loads).
+    <Theory>
+    <InlineData("Crorepati Solution", "combo", "", "", "cmbPODTermofIllustration")>
+    <InlineData("LoanProtect", "products", "txtOutstandLoanAmt", "600000", "txtOutstandLoanAmt")>
+    Public Sub PrintInstaQuote_SavedProductOpensAgainWithoutItsChecks(productName As String, prodType As String, box As String, entry As String, shown As String)
+        OnOwnThread(Sub(Boxes)
+            Dim main = OpenMain()
+            Dim frm = PrintInstaQuote(main, productName, prodType, box, entry, "20150615")
+            Dim saved = Ctl(Of Control)(frm, shown).Text
+            frm.Close()
+            Boxes.Texts.Clear()
+            Ctl(Of TextBox)(main, "txtApplicationNumber").Text = "20150615"
+            Dim before = Forms()
+            Ctl(Of Button)(main, "btnRetrieve").PerformClick()
+            Application.DoEvents()
+            Assert.Empty(Boxes.Texts.Where(Function(t) t <> "Invalid Birth Date"))
+            Dim opened = NewWindow(Of frmProduct)(before)
+            Assert.Equal(saved, Ctl(Of Control)(opened, shown).Text)
+            Assert.Equal(40, CInt(CType(opened.getObject(productName, "", ""), Product).Age))
+                    End Sub)
+    End Sub
+
     ' The rules engine's answer is saved with both plans of Young Genius: the decision columns and
     ' each plan's total first premium in PQS_BRE_DETAILS.
     <Fact>
