@@ -836,27 +836,15 @@ Public Class ProductsGroup1Tests
 
     ' Print InstaQuote in frmProduct, with the login section filled, saves the screen under appNo
     ' with no message; FrmMain's retrieve by that number opens it again in a new frmProduct. Neither
-    ' raises an error (one in a window's handler is caught here, not left to close every window).
-    ' check gets the saved screen's control texts by control name and the reopened screen.
+    ' raises an error (ScreenTestSupport's PrintAndRetrieve). check gets the saved screen's control
+    ' texts by control name (kept as frmProduct closes after printing) and the reopened screen.
     Private Shared Sub SaveAndLoad(Of T As Product)(appNo As String, change As Action(Of Product), check As Action(Of Dictionary(Of String, String), Product))
-        Call New LAProducts.DBSQL().ExecuteNonSql({"Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & appNo & "'", "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & appNo & "'"})
-        Dim errors As New List(Of String)
-        Dim onError As Threading.ThreadExceptionEventHandler = Sub(sender, e) errors.Add(e.Exception.ToString())
-        AddHandler Application.ThreadException, onError
         Dim before = Application.OpenForms.Cast(Of Form).ToList()
         Try
             Using f = Open(Of T)(40), mc As New MessageCatcher
                 change(f.P)
                 ' A woman: the reload of a man's application is frmProduct's to mend (Cash Advantage).
                 CType(Ctl(f.Frm, "cmbPDGender"), ComboBox).Text = "Female"
-                For Each box In {"txtLAApplicationNo=" & appNo, "txtLAPinCode=400001", "txtLAMICRCode=400229001", "txtLACollectedFirstPremium=10000"}
-                    Ctl(f.Frm, box.Split("="c)(0)).Text = box.Split("="c)(1)
-                Next
-                Application.DoEvents()
-                CType(Ctl(f.Frm, "btnPrintInstaQuote"), Button).PerformClick()
-                Application.DoEvents()
-                Assert.True(Not mc.Seen.Concat(errors).Any(), String.Join(vbLf, mc.Seen.Concat(errors)))
-                Assert.Equal("ACCEPTED", CStr(DbScalar("select Decision from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & appNo & "'")))
                 Dim saved As New Dictionary(Of String, String)
                 Dim keep As Action(Of Control) = Nothing
                 keep = Sub(c)
@@ -865,17 +853,13 @@ Public Class ProductsGroup1Tests
                                keep(child)
                            Next
                        End Sub
-                keep(f.P)
-                f.Frm.Close()
-                Ctl(f.Main, "txtApplicationNumber").Text = appNo
-                CType(Ctl(f.Main, "btnRetrieve"), Button).PerformClick()
-                Application.DoEvents()
-                Assert.True(Not errors.Any(), String.Join(vbLf, errors))
-                Dim opened = Application.OpenForms.OfType(Of frmProduct).Single(Function(x) Not before.Contains(x))
-                check(saved, CType(opened.getObject(ProductNames(GetType(T).Name)(0), "", ""), Product))
+                AddHandler f.Frm.FormClosing, Sub() keep(f.P)
+                Dim r = PrintAndRetrieve(f.Frm, appNo)
+                Assert.Equal("", String.Join(vbLf, r.Printed.Concat(r.Errors.Select(Function(e) e.ToString()))))
+                Assert.Equal("ACCEPTED", CStr(DbScalar("select Decision from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & appNo & "'")))
+                check(saved, CType(r.Frm.getObject(ProductNames(GetType(T).Name)(0), "", ""), Product))
             End Using
         Finally
-            RemoveHandler Application.ThreadException, onError
             For Each frm In Application.OpenForms.Cast(Of Form).Where(Function(x) Not before.Contains(x)).ToList()
                 frm.Dispose()
             Next

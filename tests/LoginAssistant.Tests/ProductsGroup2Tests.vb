@@ -763,41 +763,14 @@ Public Class ProductsGroup2Tests
         Return fresh
     End Function
 
-    ' Print InstaQuote as the user clicks it in frmProduct, with the login section filled, then
-    ' FrmMain's retrieve by that number. Returns the screen of the frmProduct the retrieve opened.
+    ' ScreenTestSupport's PrintAndRetrieve: no message while printing, one saved row and no error.
+    ' Returns the screen of the frmProduct the retrieve opened.
     Private Shared Function PrintAndRetrieve(Of T As Product)(f As Session, ByRef opened As frmProduct, p As T) As T
-        DbScalar("delete from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='12345678'")
-        DbScalar("delete from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='12345678'")
-        Using mc As New MessageCatcher
-            Ctl(f.Frm, "txtLAApplicationNo").Text = "12345678"
-            Ctl(f.Frm, "txtLAPinCode").Text = "400001"
-            Ctl(f.Frm, "txtLAMICRCode").Text = "400002003"
-            Ctl(f.Frm, "txtLACollectedFirstPremium").Text = "50000"
-            CType(Ctl(f.Frm, "btnPrintInstaQuote"), Button).PerformClick()
-            Application.DoEvents()
-            Assert.Empty(mc.Seen)
-        End Using
+        Dim r = ScreenTestSupport.PrintAndRetrieve(f.Frm, "12345678")
+        opened = r.Frm
+        Assert.Empty(r.Printed)
         Assert.Equal(1, CInt(DbScalar("select count(*) from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='12345678'")))
-        For Each r In Application.OpenForms.OfType(Of CRV)().ToList()
-            r.Close()
-        Next
-        Using New MessageCatcher
-            f.Frm.Close()
-        End Using
-        Dim before = Application.OpenForms.Cast(Of Form)().ToList()
-        ' The screens check the proposer as they load (their messages are not checked here); an
-        ' error in a load reaches Application.ThreadException.
-        Dim errors As New List(Of Exception)
-        Dim onError As Threading.ThreadExceptionEventHandler = Sub(o, e) errors.Add(e.Exception)
-        AddHandler Application.ThreadException, onError
-        Using New MessageCatcher
-            Ctl(f.Main, "txtApplicationNumber").Text = "12345678"
-            CType(Ctl(f.Main, "btnRetrieve"), Button).PerformClick()
-            Application.DoEvents()
-        End Using
-        RemoveHandler Application.ThreadException, onError
-        Assert.Empty(errors)
-        opened = Application.OpenForms.OfType(Of frmProduct)().Single(Function(x) Not before.Contains(x))
+        Assert.Empty(r.Errors)
         Return CType(opened.getObject(ProductNames(GetType(T).Name)(0), "", ""), T)
     End Function
 

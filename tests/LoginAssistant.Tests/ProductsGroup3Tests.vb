@@ -178,36 +178,15 @@ Public Class ProductsGroup3Tests
         Return s
     End Function
 
-    ' Print InstaQuote as the user clicks it in frmProduct, with the login section filled, then
-    ' FrmMain's retrieve by that number; the frmProduct it opened is `opened`. Errors in the
-    ' screens' loads reach Application.ThreadException; the checks their loads run on the proposer
-    ' show messages that are not looked at here.
+    ' ScreenTestSupport's PrintAndRetrieve: no message while printing, the rows saved and no error
+    ' in the screens' loads (the checks they run on the proposer show messages not looked at here).
+    ' Returns the screen of the frmProduct the retrieve opened (`opened`).
     Private Shared Function PrintAndRetrieve(s As Session, ByRef opened As frmProduct) As Product
-        DbScalar("delete from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='12345678'")
-        DbScalar("delete from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='12345678'")
-        Assert.Empty(Shown(Sub()
-                               Ctl(s.Frm, "txtLAApplicationNo").Text = "12345678"
-                               Ctl(s.Frm, "txtLAPinCode").Text = "400001"
-                               Ctl(s.Frm, "txtLAMICRCode").Text = "400002003"
-                               Ctl(s.Frm, "txtLACollectedFirstPremium").Text = "50000"
-                               CType(Ctl(s.Frm, "btnPrintInstaQuote"), Button).PerformClick()
-                           End Sub))
+        Dim r = ScreenTestSupport.PrintAndRetrieve(s.Frm, "12345678")
+        opened = r.Frm
+        Assert.Empty(r.Printed)
         Assert.True(CInt(DbScalar("select count(*) from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='12345678'")) > 0)
-        For Each f In Application.OpenForms.OfType(Of CRV)().ToList()
-            f.Close()
-        Next
-        Shown(Sub() s.Frm.Close())
-        Dim errors As New List(Of Exception)
-        Dim onError As Threading.ThreadExceptionEventHandler = Sub(o, e) errors.Add(e.Exception)
-        Dim before = Application.OpenForms.Cast(Of Form)().ToList()
-        AddHandler Application.ThreadException, onError
-        Shown(Sub()
-                  Ctl(s.Main, "txtApplicationNumber").Text = "12345678"
-                  CType(Ctl(s.Main, "btnRetrieve"), Button).PerformClick()
-              End Sub)
-        RemoveHandler Application.ThreadException, onError
-        Assert.Empty(errors)
-        opened = Application.OpenForms.OfType(Of frmProduct)().Single(Function(f) Not before.Contains(f))
+        Assert.Empty(r.Errors)
         Return CType(opened.getObject(ProductNames(s.P.GetType().Name)(0), "", ""), Product)
     End Function
 

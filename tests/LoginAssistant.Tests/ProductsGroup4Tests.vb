@@ -462,29 +462,15 @@ Public Class ProductsGroup4Tests
                     GetType(Control).GetMethod("OnValidated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {EventArgs.Empty})
                     Application.DoEvents()
                 Next
-                Ctl(Of TextBox)(frm, "txtLAApplicationNo").Text = "40404041"
-                Ctl(Of TextBox)(frm, "txtLAPinCode").Text = "400001"
-                Ctl(Of TextBox)(frm, "txtLAMICRCode").Text = "400229001"
-                Ctl(Of TextBox)(frm, "txtLACollectedFirstPremium").Text = "10000"
-                Application.DoEvents()
                 Dim saved = checks.Split(";"c).Select(Function(b) Ctl(Of Control)(p, b).Text).ToList()
                 boxes.Texts.Clear()
-                Ctl(Of Button)(frm, "btnPrintInstaQuote").PerformClick()
-                Application.DoEvents()
-                For Each f In Application.OpenForms.OfType(Of CRV)().ToList()
-                    f.Close()
-                Next
-                Assert.DoesNotContain(boxes.Texts, Function(t) t.Contains("SQLite") Or t.Contains("Exception"))
+                Dim r = PrintAndRetrieve(frm, "40404041")
+                opened = r.Frm
+                Assert.DoesNotContain(boxes.Texts.Concat(r.Printed).Concat(r.Reopening), Function(t) t.Contains("SQLite") Or t.Contains("Exception"))
                 Assert.Equal(1, CInt(Scalar("select count(*) from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO = '40404041'")))
-                frm.Close()
-                Ctl(Of TextBox)(main, "txtApplicationNumber").Text = "40404041"
-                Ctl(Of Button)(main, "btnRetrieve").PerformClick()
-                Application.DoEvents()
-                opened = Application.OpenForms.OfType(Of frmProduct)().Single()
                 Dim again = Prod(opened, name)
                 Assert.Equal(saved, checks.Split(";"c).Select(Function(b) Ctl(Of Control)(again, b).Text).ToList())
                 Assert.Equal("400001", again.PinCode)
-                Assert.DoesNotContain(boxes.Texts, Function(t) t.Contains("SQLite") Or t.Contains("Exception"))
             Finally
                 If opened IsNot Nothing Then opened.Close()
                 Shut(frm)

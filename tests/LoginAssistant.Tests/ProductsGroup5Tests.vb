@@ -359,28 +359,16 @@ Public Class ProductsGroup5Tests
                 For Each entry In entries.Split(";"c)
                     SetText(p, entry.Split("="c)(0), entry.Split("="c)(1))
                 Next
-                For Each box In {"txtLAApplicationNo=55500014", "txtLAPinCode=400001", "txtLAMICRCode=400229001", "txtLACollectedFirstPremium=10000"}
-                    SetText(frm, box.Split("="c)(0), box.Split("="c)(1))
-                Next
                 Dim saved = checks.Split(";"c).Select(Function(b) Ctl(Of Control)(p, b).Text).ToList()
-                Ctl(Of Button)(frm, "btnPrintInstaQuote").PerformClick()
-                Application.DoEvents()
-                For Each f In Application.OpenForms.OfType(Of CRV)().ToList()
-                    f.Close()
-                Next
-                Assert.Equal(1, CInt(Scalar("select count(*) from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='55500014'")))
-                frm.Close()
-                SetText(frm.objfMain, "txtApplicationNumber", "55500014")
-                Ctl(Of Button)(frm.objfMain, "btnRetrieve").PerformClick()
-                Application.DoEvents()
-                Dim opened = Application.OpenForms.OfType(Of frmProduct)().Single()
+                Dim r = PrintAndRetrieve(frm, "55500014")
                 Try
-                    Dim again = CType(opened.getObject(productName, "", ""), Product)
+                    Assert.Equal(1, CInt(Scalar("select count(*) from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='55500014'")))
+                    Dim again = CType(r.Frm.getObject(productName, "", ""), Product)
                     Assert.Equal(saved, checks.Split(";"c).Select(Function(b) Ctl(Of Control)(again, b).Text).ToList())
                     Assert.Equal("400001", again.PinCode)
-                    Assert.DoesNotContain(boxes.Texts, Function(t) t.Contains("SQLite") Or t.Contains("Exception"))
+                    Assert.DoesNotContain(boxes.Texts.Concat(r.Printed).Concat(r.Reopening), Function(t) t.Contains("SQLite") Or t.Contains("Exception"))
                 Finally
-                    opened.Close()
+                    If r.Frm IsNot Nothing Then r.Frm.Close()
                 End Try
             End Sub)
     End Sub

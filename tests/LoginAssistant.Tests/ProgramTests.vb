@@ -577,11 +577,10 @@ Public Class ProgramTests
                     End Sub)
     End Sub
 
-    ' A product picked as FrmMain picks it, the proposer (40 today), the login section and the one
-    ' entry the product asks for filled, then Print InstaQuote (the quotation closed).
+    ' A product picked as FrmMain picks it, the proposer (40 today) and the one entry the product
+    ' asks for filled, then printed by Print InstaQuote and retrieved by its number
+    ' (ScreenTestSupport's PrintAndRetrieve). Returns the frmProduct the retrieve opened.
     Private Shared Function PrintInstaQuote(main As FrmMain, productName As String, prodType As String, box As String, entry As String, appNo As String) As frmProduct
-        Dim db As New LAProducts.DBSQL()
-        db.ExecuteNonSql({"Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & appNo & "'", "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & appNo & "'", ""})
         Dim frm = OpenProduct(main, productName, prodType)
         Ctl(Of TextBox)(frm, "txtPDFirstName").Text = "MEERA"
         Ctl(Of ComboBox)(frm, "cmbPDDay").SelectedIndex = Date.Today.Day - 1
@@ -589,13 +588,7 @@ Public Class ProgramTests
         Dim year = Ctl(Of ComboBox)(frm, "cmbPDYear")
         year.SelectedIndex = year.Items.IndexOf(Date.Today.Year - 40)
         If box <> "" Then Ctl(Of TextBox)(frm, box).Text = entry
-        FillLoginSection(frm, appNo)
-        Ctl(Of Button)(frm, "btnPrintInstaQuote").PerformClick()
-        Application.DoEvents()
-        For Each report In Application.OpenForms.OfType(Of CRV)().ToList()
-            report.Close()
-        Next
-        Return frm
+        Return PrintAndRetrieve(frm, appNo).Frm
     End Function
 
     ' Saved by Print InstaQuote and retrieved by its number, the product comes back on its own
@@ -624,13 +617,7 @@ Public Class ProgramTests
     <InlineData("Cash Rich Retirement Solution", "combo", GetType(CashrichRetirementSolution), "TxtBalancedFund", "100")>
     Public Sub PrintInstaQuote_SavedProductOpensAgainOnItsOwnScreenOnce(productName As String, prodType As String, screen As Type, box As String, entry As String)
         OnOwnThread(Sub(Boxes)
-            Dim main = OpenMain()
-            PrintInstaQuote(main, productName, prodType, box, entry, "20150613").Close()
-            Ctl(Of TextBox)(main, "txtApplicationNumber").Text = "20150613"
-            Dim before = Forms()
-            Ctl(Of Button)(main, "btnRetrieve").PerformClick()
-            Application.DoEvents()
-            Dim product = Assert.Single(NewWindow(Of frmProduct)(before).Controls.OfType(Of Product)())
+            Dim product = Assert.Single(PrintInstaQuote(OpenMain(), productName, prodType, box, entry, "20150613").Controls.OfType(Of Product)())
             Assert.IsType(screen, product)
             Assert.False(product.Controls.Find("btnDelete", True)(0).Visible)
             Assert.Equal(1, CInt(Scalar("select ProductSequence from Product where ProductName = '" & productName & "' and ProductAlreadyLoaded = True")))

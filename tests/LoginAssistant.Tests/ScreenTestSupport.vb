@@ -1,3 +1,6 @@
+Imports LAProducts
+Imports LoginAssistant
+
 ' What the product-screen tests share: each test on a thread of its own, message boxes caught,
 ' controls found by name and single values read from TALMERO.MDB.
 Friend Module ScreenTestSupport
@@ -28,7 +31,52 @@ Friend Module ScreenTestSupport
     Friend Function DbScalar(sql As String) As Object
         Return New LAProducts.DBSQL().ExecuteSQLQuery(sql, LAProducts.DBSQL.ReturnType.Scaler)
     End Function
+
+    ' Print InstaQuote in frm with its login section filled (application number appNo), the
+    ' quotation and frm closed, then FrmMain's retrieve by appNo, as the user does them. Errors in
+    ' the windows' handlers reach Application.ThreadException and are kept, not left to close every
+    ' window; message boxes are closed and kept.
+    Friend Function PrintAndRetrieve(frm As frmProduct, appNo As String) As Reopened
+        Call New LAProducts.DBSQL().ExecuteNonSql({"Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & appNo & "'", "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & appNo & "'"})
+        Dim r As New Reopened
+        Dim onError As Threading.ThreadExceptionEventHandler = Sub(o, e) r.Errors.Add(e.Exception)
+        AddHandler Application.ThreadException, onError
+        Try
+            Using mc As New MessageCatcher
+                For Each box In {"txtLAApplicationNo=" & appNo, "txtLAPinCode=400001", "txtLAMICRCode=400002003", "txtLACollectedFirstPremium=10000"}
+                    Ctl(frm, box.Split("="c)(0)).Text = box.Split("="c)(1)
+                Next
+                Application.DoEvents()
+                CType(Ctl(frm, "btnPrintInstaQuote"), Button).PerformClick()
+                Application.DoEvents()
+                r.Printed = mc.Seen
+            End Using
+            Using mc As New MessageCatcher
+                For Each report In Application.OpenForms.OfType(Of CRV)().ToList()
+                    report.Close()
+                Next
+                frm.Close()
+                Dim before = Application.OpenForms.Cast(Of Form)().ToList()
+                Ctl(frm.objfMain, "txtApplicationNumber").Text = appNo
+                CType(Ctl(frm.objfMain, "btnRetrieve"), Button).PerformClick()
+                Application.DoEvents()
+                r.Reopening = mc.Seen
+                r.Frm = Application.OpenForms.OfType(Of frmProduct)().SingleOrDefault(Function(x) Not before.Contains(x))
+            End Using
+        Finally
+            RemoveHandler Application.ThreadException, onError
+        End Try
+        Return r
+    End Function
 End Module
+
+' What PrintAndRetrieve saw: the messages ("caption|text") shown while printing and while closing
+' and reopening, the errors raised in the windows' handlers, and the frmProduct the retrieve opened.
+Friend Class Reopened
+    Public Printed, Reopening As List(Of String)
+    Public ReadOnly Errors As New List(Of Exception)
+    Public Frm As frmProduct
+End Class
 
 ' Closes every message box shown while it is alive and keeps "caption|text" of each.
 Friend Class MessageCatcher
