@@ -578,9 +578,8 @@ Public Class ProgramTests
     End Sub
 
     ' A product picked as FrmMain picks it, the proposer (40 today) and the one entry the product
-    ' asks for filled, then printed by Print InstaQuote and retrieved by its number
-    ' (ScreenTestSupport's PrintAndRetrieve). Returns the frmProduct the retrieve opened.
-    Private Shared Function PrintInstaQuote(main As FrmMain, productName As String, prodType As String, box As String, entry As String, appNo As String) As frmProduct
+    ' asks for filled.
+    Private Shared Function OpenFilled(main As FrmMain, productName As String, prodType As String, box As String, entry As String) As frmProduct
         Dim frm = OpenProduct(main, productName, prodType)
         Ctl(Of TextBox)(frm, "txtPDFirstName").Text = "MEERA"
         Ctl(Of ComboBox)(frm, "cmbPDDay").SelectedIndex = Date.Today.Day - 1
@@ -588,7 +587,13 @@ Public Class ProgramTests
         Dim year = Ctl(Of ComboBox)(frm, "cmbPDYear")
         year.SelectedIndex = year.Items.IndexOf(Date.Today.Year - 40)
         If box <> "" Then Ctl(Of TextBox)(frm, box).Text = entry
-        Return PrintAndRetrieve(frm, appNo).Frm
+        Return frm
+    End Function
+
+    ' That product printed by Print InstaQuote and retrieved by its number (ScreenTestSupport's
+    ' PrintAndRetrieve). Returns the frmProduct the retrieve opened.
+    Private Shared Function PrintInstaQuote(main As FrmMain, productName As String, prodType As String, box As String, entry As String, appNo As String) As frmProduct
+        Return PrintAndRetrieve(OpenFilled(main, productName, prodType, box, entry), appNo).Frm
     End Function
 
     ' Saved by Print InstaQuote and retrieved by its number, the product comes back on its own
@@ -635,6 +640,33 @@ Public Class ProgramTests
                     End Sub)
     End Sub
 
+
+    ' These products save under their screen's title, not the Product table's name; retrieved,
+    ' each loads the row FrmMain's retrieve hands it: its application number, the login section
+    ' and, saved Half-Yearly, the pay mode (modeBox). The Family Income, Grand Parent Gifting and
+    ' Wealth Protection loads set Yearly whatever was saved, so their mode is not checked ("").
+    <Theory>
+    <InlineData("Family Income Solution Aggressive", "txtFRDGrowth", "100", "")>
+    <InlineData("Family Income Solution Moderate", "", "", "")>
+    <InlineData("Family Income Solution Conservative", "", "", "")>
+    <InlineData("Family Income Solution II - Aggressive", "txtFRDGrowth", "100", "")>
+    <InlineData("Family Income Solution II - Conservative", "", "", "")>
+    <InlineData("Grand Parent Gifting Solution - Aggressive", "txtFRDGrowth", "100", "")>
+    <InlineData("Grand Parent Gifting Solution - Moderate", "txtFRDGrowth", "100", "")>
+    <InlineData("Grand Parent Gifting Solution - Conservative", "", "", "")>
+    <InlineData("Wealth Protection Solution Conservative", "", "", "")>
+    <InlineData("Systematic Income Solution", "", "", "cmbPODPaymentMode")>
+    <InlineData("Tax Free Income Solution", "", "", "cmbPODPaymentMode")>
+    Public Sub PrintInstaQuote_ProductSavedUnderItsTitleReopensWithItsSavedRow(productName As String, box As String, entry As String, modeBox As String)
+        OnOwnThread(Sub(Boxes)
+            Dim frm = OpenFilled(OpenMain(), productName, "combo", box, entry)
+            If modeBox <> "" Then Ctl(Of ComboBox)(frm, modeBox).Text = "Half-Yearly"
+            Dim p As Product = PrintAndRetrieve(frm, "20150615").Frm.getObject(productName, "", "")
+            If modeBox <> "" Then Assert.Equal("Half-Yearly", Ctl(Of ComboBox)(p, modeBox).Text)
+            Assert.Equal("20150615", CStr(p.AppNo))
+            Assert.Equal("400002003", CStr(p.MicrCode))
+                    End Sub)
+    End Sub
 
     <Fact>
     Public Sub ComboEBI_ComputesEveryLoadedProductAndShowsTheCombinedIllustration()
