@@ -602,11 +602,9 @@ Public Class ProgramTests
                     End Sub)
     End Sub
 
-    ' A product picked as FrmMain picks it, the proposer (40 today), the login section and the one
-    ' entry the product asks for filled, then Print InstaQuote (the quotation closed).
-    Private Shared Function PrintInstaQuote(main As FrmMain, productName As String, prodType As String, box As String, entry As String, appNo As String) As frmProduct
-        Dim db As New LAProducts.DBSQL()
-        db.ExecuteNonSql({"Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & appNo & "'", "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & appNo & "'", ""})
+    ' A product picked as FrmMain picks it, the proposer (40 today) and the one entry the product
+    ' asks for filled.
+    Private Shared Function OpenFilled(main As FrmMain, productName As String, prodType As String, box As String, entry As String) As frmProduct
         Dim frm = OpenProduct(main, productName, prodType)
         Ctl(Of TextBox)(frm, "txtPDFirstName").Text = "MEERA"
         Ctl(Of ComboBox)(frm, "cmbPDDay").SelectedIndex = Date.Today.Day - 1
@@ -614,13 +612,13 @@ Public Class ProgramTests
         Dim year = Ctl(Of ComboBox)(frm, "cmbPDYear")
         year.SelectedIndex = year.Items.IndexOf(Date.Today.Year - 40)
         If box <> "" Then Ctl(Of TextBox)(frm, box).Text = entry
-        FillLoginSection(frm, appNo)
-        Ctl(Of Button)(frm, "btnPrintInstaQuote").PerformClick()
-        Application.DoEvents()
-        For Each report In Application.OpenForms.OfType(Of CRV)().ToList()
-            report.Close()
-        Next
         Return frm
+    End Function
+
+    ' That product printed by Print InstaQuote and retrieved by its number (ScreenTestSupport's
+    ' PrintAndRetrieve). Returns the frmProduct the retrieve opened.
+    Private Shared Function PrintInstaQuote(main As FrmMain, productName As String, prodType As String, box As String, entry As String, appNo As String) As frmProduct
+        Return PrintAndRetrieve(OpenFilled(main, productName, prodType, box, entry), appNo).Frm
     End Function
 
     ' Saved by Print InstaQuote and retrieved by its number, the product comes back on its own
@@ -649,13 +647,7 @@ Public Class ProgramTests
     <InlineData("Cash Rich Retirement Solution", "combo", GetType(CashrichRetirementSolution), "TxtBalancedFund", "100")>
     Public Sub PrintInstaQuote_SavedProductOpensAgainOnItsOwnScreenOnce(productName As String, prodType As String, screen As Type, box As String, entry As String)
         OnOwnThread(Sub(Boxes)
-            Dim main = OpenMain()
-            PrintInstaQuote(main, productName, prodType, box, entry, "20150613").Close()
-            Ctl(Of TextBox)(main, "txtApplicationNumber").Text = "20150613"
-            Dim before = Forms()
-            Ctl(Of Button)(main, "btnRetrieve").PerformClick()
-            Application.DoEvents()
-            Dim product = Assert.Single(NewWindow(Of frmProduct)(before).Controls.OfType(Of Product)())
+            Dim product = Assert.Single(PrintInstaQuote(OpenMain(), productName, prodType, box, entry, "20150613").Controls.OfType(Of Product)())
             Assert.IsType(screen, product)
             Assert.False(product.Controls.Find("btnDelete", True)(0).Visible)
             Assert.Equal(1, CInt(Scalar("select ProductSequence from Product where ProductName = '" & productName & "' and ProductAlreadyLoaded = True")))
@@ -696,6 +688,33 @@ Public Class ProgramTests
                     End Sub)
     End Sub
 
+
+    ' These products save under their screen's title, not the Product table's name; retrieved,
+    ' each loads the row FrmMain's retrieve hands it: its application number, the login section
+    ' and, saved Half-Yearly, the pay mode (modeBox). The Family Income, Grand Parent Gifting and
+    ' Wealth Protection loads set Yearly whatever was saved, so their mode is not checked ("").
+    <Theory>
+    <InlineData("Family Income Solution Aggressive", "txtFRDGrowth", "100", "")>
+    <InlineData("Family Income Solution Moderate", "", "", "")>
+    <InlineData("Family Income Solution Conservative", "", "", "")>
+    <InlineData("Family Income Solution II - Aggressive", "txtFRDGrowth", "100", "")>
+    <InlineData("Family Income Solution II - Conservative", "", "", "")>
+    <InlineData("Grand Parent Gifting Solution - Aggressive", "txtFRDGrowth", "100", "")>
+    <InlineData("Grand Parent Gifting Solution - Moderate", "txtFRDGrowth", "100", "")>
+    <InlineData("Grand Parent Gifting Solution - Conservative", "", "", "")>
+    <InlineData("Wealth Protection Solution Conservative", "", "", "")>
+    <InlineData("Systematic Income Solution", "", "", "cmbPODPaymentMode")>
+    <InlineData("Tax Free Income Solution", "", "", "cmbPODPaymentMode")>
+    Public Sub PrintInstaQuote_ProductSavedUnderItsTitleReopensWithItsSavedRow(productName As String, box As String, entry As String, modeBox As String)
+        OnOwnThread(Sub(Boxes)
+            Dim frm = OpenFilled(OpenMain(), productName, "combo", box, entry)
+            If modeBox <> "" Then Ctl(Of ComboBox)(frm, modeBox).Text = "Half-Yearly"
+            Dim p As Product = PrintAndRetrieve(frm, "20150615").Frm.getObject(productName, "", "")
+            If modeBox <> "" Then Assert.Equal("Half-Yearly", Ctl(Of ComboBox)(p, modeBox).Text)
+            Assert.Equal("20150615", CStr(p.AppNo))
+            Assert.Equal("400002003", CStr(p.MicrCode))
+                    End Sub)
+    End Sub
 
     <Fact>
     Public Sub ComboEBI_ComputesEveryLoadedProductAndShowsTheCombinedIllustration()
