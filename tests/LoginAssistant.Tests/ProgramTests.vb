@@ -661,19 +661,12 @@ Public Class ProgramTests
     <InlineData("LoanProtect", "products", "txtOutstandLoanAmt", "600000", "txtOutstandLoanAmt")>
     Public Sub PrintInstaQuote_SavedProductOpensAgainWithoutItsChecks(productName As String, prodType As String, box As String, entry As String, shown As String)
         OnOwnThread(Sub(Boxes)
-            Dim main = OpenMain()
-            Dim frm = PrintInstaQuote(main, productName, prodType, box, entry, "20150615")
+            Dim frm = OpenFilled(OpenMain(), productName, prodType, box, entry)
             Dim saved = Ctl(Of Control)(frm, shown).Text
-            frm.Close()
-            Boxes.Texts.Clear()
-            Ctl(Of TextBox)(main, "txtApplicationNumber").Text = "20150615"
-            Dim before = Forms()
-            Ctl(Of Button)(main, "btnRetrieve").PerformClick()
-            Application.DoEvents()
-            Assert.Empty(Boxes.Texts.Where(Function(t) t <> "Invalid Birth Date"))
-            Dim opened = NewWindow(Of frmProduct)(before)
-            Assert.Equal(saved, Ctl(Of Control)(opened, shown).Text)
-            Assert.Equal(40, CInt(CType(opened.getObject(productName, "", ""), Product).Age))
+            Dim again = PrintAndRetrieve(frm, "20150615")
+            Assert.Empty(again.Reopening.Where(Function(t) Not t.EndsWith("|Invalid Birth Date")))
+            Assert.Equal(saved, Ctl(Of Control)(again.Frm, shown).Text)
+            Assert.Equal(40, CInt(CType(again.Frm.getObject(productName, "", ""), Product).Age))
                     End Sub)
     End Sub
 
