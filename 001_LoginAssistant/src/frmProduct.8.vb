@@ -365,6 +365,10 @@ Partial Public Class frmProduct
             txtPDCurrentAge_TextChanged(Me, EventArgs.Empty)
             chkPDServiceTax_CheckedChanged(Me, EventArgs.Empty)
             chkPDDistanceMarket_CheckedChanged(Me, EventArgs.Empty)
+            ' It takes the login section's proofs too, as the first one takes them at the window's load.
+            ctrlProduct.AddressPhotoProof = cmbLAAddressProof.Text
+            ctrlProduct.IdentityProof = cmbLAIdentityProof.Text
+            ctrlProduct.IncomeProof = cmbLAIncomeProof.Text
             SetLoadComplete(True)
             If Not ctrlProduct Is icare2A Then UpdateProductList(strTableName)
         End If

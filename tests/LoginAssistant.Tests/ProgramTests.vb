@@ -834,4 +834,28 @@ Public Class ProgramTests
                     End Sub)
     End Sub
 
+    ' A product added to Cash Advantage holds the window's login section: its own quotation writes
+    ' its rows and shows the report.
+    <Theory>
+    <InlineData("Cash Bak")>
+    <InlineData("Health Protector")>
+    <InlineData("iProtect")>
+    <InlineData("LifeStage WealthII")>
+    Public Sub AddedProduct_GenerateQPE_WritesItsRowsAndShowsTheReport(productName As String)
+        OnOwnThread(Sub(Boxes)
+            Dim main = OpenMain()
+            Dim frm = OpenProduct(main, "Cash Advantage")
+            FillLoginSection(frm, "20150615")
+            AddProduct(frm, productName)
+            Boxes.Texts.Clear()
+            Dim before = Forms()
+            CType(Ctl(Of Control)(frm.getObject(productName, "", ""), "btnGenerateQPE"), Button).PerformClick()
+            Application.DoEvents()
+            Assert.Equal(1, CInt(Scalar("select count(*) from QPE_LA_PRODUCT_DETAILS")))
+            Assert.Equal(1, CInt(Scalar("select count(*) from QPE_LA_CUSTOMER_DETAILS")))
+            Assert.NotNull(NewWindow(Of CRV)(before))
+            Assert.Empty(Boxes.Texts)
+                    End Sub)
+    End Sub
+
 End Class
