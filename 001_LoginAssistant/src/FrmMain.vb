@@ -246,7 +246,6 @@ Public Class FrmMain
                 For appCtr1 = 0 To strProduct.Length - 2
                     If appCtr1 = 0 OrElse strProduct(appCtr1) <> strProduct(appCtr1 - 1) Then frmProduct.LoadProduct(strProduct(appCtr1), strProdSeq(appCtr1), False, strPQSApp(appCtr1))
                 Next
-                frmProduct.strApplicationNoToLoad = txtApplicationNumber.Text
                 frmProduct.Show()
                 ' This runs after Show, once for each loaded product, in PROD_SEQUENCE order.
                 For appCtr1 = 0 To strProduct.Length - 2

@@ -384,11 +384,10 @@ Partial Public Class frmProduct
         '**Function: Re-Load, Re-Calculate data in case user comes from Step 4
         Dim i As Integer
         Dim objProduct As LAProducts.Product
-        Dim strProdType As Object
 
         i = 0
         While i <= Me.Controls.Count - 1
-            objProduct = CType(getObject(Me.Controls.Item(i).Name, "", strProdType), LAProducts.Product)
+            objProduct = CType(getObject(Me.Controls.Item(i).Name, "", ""), LAProducts.Product)
             If Not objProduct Is Nothing Then
                 ' The number FrmMain's retrieve handed on, whichever name the product was saved under.
                 objProduct.LoadDataonProduct(objProduct.strApplicationNumber_ForLoad)
@@ -587,28 +586,6 @@ Partial Public Class frmProduct
         Loop
         Return ext
 
-    End Function
-
-    ''' <summary>
-    ''' Returns the application number saved for this product under the current form number. Cancer
-    ''' Care and Diabetes Care also match rows saved under their "Plus" names.
-    ''' </summary>
-    Private Function GetApplicationNumber(ByVal strProdName As String) As String
-        Dim cmd As New OleDbCommand
-        Dim strOtherProdName As String = strProdName
-
-        If strProdName = "Cancer Care" Then strOtherProdName = "Cancer Care Plus"
-        If strProdName = "Diabetes Care" Then strOtherProdName = "Diabetes Care Plus"
-        cmd.CommandText = "Select APPLICATION_NUMBER from PQS_LA_PRODUCT_DETAILS WHERE PQS_LA_PRODUCT_DETAILS.APPLICATION_FORM_NO=? and PROD_NAME in (?, ?)"
-        cmd.CommandType = CommandType.Text
-        ' OLE DB parameters bind by position, so these must stay in the order of the ? marks.
-        cmd.Parameters.AddWithValue("@ApplicationFormNo", If(strApplicationNoToLoad, ""))
-        cmd.Parameters.AddWithValue("@ProdName", If(strProdName, ""))
-        cmd.Parameters.AddWithValue("@OtherProdName", If(strOtherProdName, ""))
-
-        cmd.Connection = Me.cn
-
-        Return CStr(cmd.ExecuteScalar)
     End Function
 
     Private Sub cmbPDYear_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbPDYear.SelectedIndexChanged

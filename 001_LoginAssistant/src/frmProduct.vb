@@ -166,7 +166,6 @@ Partial Public Class frmProduct
     Private intTabIndex As Integer
     Private strDatabasepath As String
     Private blnLoadDateFirstTime As Boolean
-    Public strApplicationNoToLoad As String
 #End Region
     Private defaultDOBYear As Integer
     Private defaultDOBMonth As Integer
