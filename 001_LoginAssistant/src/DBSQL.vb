@@ -44,22 +44,26 @@ Public Class DBSQL
     ''' </summary>
     Public Function ExecuteNonSql(ByVal strsql As String()) As Boolean
         Try
+            trans = Nothing
             CreateConnection()
             trans = conn.BeginTransaction
             Dim i As Integer
-            For i = 0 To strsql.GetUpperBound(0) - 1
-                sqlCmd = New OleDbCommand(strsql(i), conn, trans)
-                sqlCmd.ExecuteNonQuery()
+            For i = 0 To strsql.GetUpperBound(0)
+                ' Callers leave the last slot empty (Dim s(n) holds n + 1); empty slots are skipped.
+                If strsql(i) <> "" Then
+                    sqlCmd = New OleDbCommand(strsql(i), conn, trans)
+                    sqlCmd.ExecuteNonQuery()
+                End If
             Next
             trans.Commit()
             Return True
         Catch sqlex As OleDb.OleDbException
-            trans.Rollback()
+            If trans IsNot Nothing Then trans.Rollback()
             MessageBox.Show(sqlex.Message)
             Return False
         Finally
             CloseConnection()
-            sqlCmd.Dispose()
+            If sqlCmd IsNot Nothing Then sqlCmd.Dispose()
         End Try
     End Function
 
@@ -94,7 +98,7 @@ Public Class DBSQL
             Return Nothing
         Finally
             CloseConnection()
-            sqlCmd.Dispose()
+            If sqlCmd IsNot Nothing Then sqlCmd.Dispose()
         End Try
     End Function
     ''' <summary>
@@ -113,7 +117,7 @@ Public Class DBSQL
             sqlCmd.CommandText = sStoredProcedureName
             sqlCmd.CommandTimeout = 0
             Dim i As Integer
-            For i = 0 To sParameter.GetUpperBound(0) - 1
+            For i = 0 To sParameter.GetUpperBound(0)
                 sqlCmd.Parameters.Add(sParameter(i))
             Next
             If sReturnType = CommandReturnType.DATASET Then
