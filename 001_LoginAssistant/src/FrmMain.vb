@@ -133,6 +133,10 @@ Public Class FrmMain
             cmbProduct.SelectedIndex = 0
         Catch oleerror As OleDbException
             MessageBox.Show(oleerror.Message, strMsgBoxHeaderInfo)
+        Finally
+            If dm_dataReader IsNot Nothing AndAlso Not dm_dataReader.IsClosed Then dm_dataReader.Close()
+            If dataReader IsNot Nothing AndAlso Not dataReader.IsClosed Then dataReader.Close()
+            myConnection.Close()
         End Try
 
     End Sub
@@ -258,6 +262,10 @@ Public Class FrmMain
             End If
         Catch oleerror As OleDbException
             MessageBox.Show(oleerror.Message, strMsgBoxHeaderInfo)
+        Finally
+            If dt_Reader IsNot Nothing AndAlso Not dt_Reader.IsClosed Then dt_Reader.Close()
+            If dt_Reader1 IsNot Nothing AndAlso Not dt_Reader1.IsClosed Then dt_Reader1.Close()
+            myConnection2.Close()
         End Try
     End Sub
 
