@@ -29,7 +29,7 @@ Public Class Logger
 
         'Assing path to write logs
         Dim dirName As String
-        dirName = "%Program Files%\" + "LoginAssistant" + "\"
+        dirName = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) + "\" + "LoginAssistant" + "\"
         dirInfo = New DirectoryInfo(dirName)
         ' The folder is created on first use, so logging needs write access where it resolves.
         If Not dirInfo.Exists() Then
@@ -70,7 +70,7 @@ Public Class Logger
 
         'Assing path to write logs
         Dim dirName As String
-        dirName = "%Program Files%\" + "LoginAssistant" + "\"
+        dirName = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) + "\" + "LoginAssistant" + "\"
         dirInfo = New DirectoryInfo(dirName)
         If Not dirInfo.Exists() Then
             dirInfo.Create()
@@ -116,7 +116,7 @@ Public Class Logger
             dirNameBlaze = "C:\Blaze\"
 
             Dim dirNamePF As String
-            dirNamePF = "%Program Files%\" + "LoginAssistant" + "\"
+            dirNamePF = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) + "\" + "LoginAssistant" + "\"
 
             dirInfoBlaze = New DirectoryInfo(dirNameBlaze)
             dirInfoPF = New DirectoryInfo(dirNamePF)
@@ -141,12 +141,12 @@ Public Class Logger
             Dim strWriterBlaze As New StreamWriter(dirNameBlaze + "LA.txt", True)
             'Write start info
             strWriterBlaze.Write(sBuilder.ToString())
+            strWriterBlaze.Close()
 
             Dim strWriterPF As New StreamWriter(dirNamePF + "LA.txt", True)
             'Write start info
             strWriterPF.Write(sBuilder.ToString())
             'close FileStream and StreamWriter object
-            strWriterBlaze.Close()
             strWriterPF.Close()
             Return True
         Catch ex As Exception
