@@ -337,7 +337,7 @@ Partial Public Class frmProduct
         Me.cmbPDGender.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbPDGender.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmbPDGender.Items.AddRange(New Object() {"Male", "Female"})
-        Me.cmbPDGender.Location = New System.Drawing.Point(561, 21)
+        Me.cmbPDGender.Location = New System.Drawing.Point(610, 21)
         Me.cmbPDGender.Name = "cmbPDGender"
         Me.cmbPDGender.Size = New System.Drawing.Size(63, 21)
         Me.cmbPDGender.TabIndex = 5
