@@ -83,7 +83,7 @@ Partial Public Class frmProduct
             cmbPDDay.SelectedIndex = GetComboText(cmbPDDay.Tag.ToString, cmbPDDay)
             cmbPDMonth.SelectedIndex = GetComboText(cmbPDMonth.Tag.ToString, cmbPDMonth)
             cmbPDYear.SelectedIndex = GetComboText(cmbPDYear.Tag.ToString, cmbPDYear)
-            txtPDCurrentAge.Text = ageCalculation(DateTime.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & cmbPDYear.Text)).ToString
+            txtPDCurrentAge.Text = ageCalculation(DateTime.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & cmbPDYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
             cmbPDGender.SelectedIndex = GetComboText(cmbPDGender.Text, cmbPDGender)
             cmbPDMaritalStatus.SelectedIndex = GetComboText(cmbPDMaritalStatus.Text, cmbPDMaritalStatus)
             cmbPDAgeProof.SelectedIndex = GetComboText(cmbPDAgeProof.Text, cmbPDAgeProof)
