@@ -132,9 +132,9 @@ Partial Public Class frmProduct
                 Exit Sub
             Else
                 If checkACBeligibility() = True Then
-                    txtPDCurrentAge.Text = ageCalculation_IA(DateTime.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & cmbPDYear.Text)).ToString
+                    txtPDCurrentAge.Text = ageCalculation_IA(DateTime.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & cmbPDYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 Else
-                    txtPDCurrentAge.Text = ageCalculation(DateTime.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & cmbPDYear.Text)).ToString
+                    txtPDCurrentAge.Text = ageCalculation(DateTime.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & cmbPDYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 End If
             End If
             Dim objTempProductObject As New Object
@@ -144,7 +144,7 @@ Partial Public Class frmProduct
                 If objTempProductObject Is Nothing Then
                     Count = Count + 1
                 Else
-                    objTempProductObject.DateOfBirth = DateTime.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & cmbPDYear.Text)
+                    objTempProductObject.DateOfBirth = DateTime.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & cmbPDYear.Text, System.Globalization.CultureInfo.InvariantCulture)
                     ' IIf evaluates both arguments. An empty age box stores 0; any other text is
                     ' converted on the late-bound assignment.
                     objTempProductObject.Age = IIf(txtPDCurrentAge.Text = "", 0, txtPDCurrentAge.Text)
