@@ -20,7 +20,7 @@ Public Class genSavingSuraksha
 
     End Sub
 
-    Dim excel_app As New Excel.ApplicationClass
+    Dim excel_app As Excel.ApplicationClass
     Dim workbook As Excel.Workbook
     Dim stopCheck As Boolean
 
@@ -30,7 +30,14 @@ Public Class genSavingSuraksha
 
         '-----------------------------SAVING SURAKSHA-----------------------------------------
 
-        workbook = excel_app.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory.ToString + "\Saving_Suraksha_JAN15_NEW.xls")
+        stopCheck = False
+        excel_app = New Excel.ApplicationClass
+        Try
+            workbook = excel_app.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory.ToString + "\Saving_Suraksha_JAN15_NEW.xls")
+        Catch ex As Exception
+            excel_app.Quit()
+            Throw
+        End Try
         ' If the sheet is missing this is Nothing, so the first read throws and the outer
         ' Catch ends the loop before the workbook is closed.
         Dim sheet As Excel.Worksheet = FindSheet(workbook, sheet_name)
@@ -43,6 +50,7 @@ Public Class genSavingSuraksha
 
             ' stopCheck is checked once per row, before that row is read.
             For u = 1 To 143963
+                System.Windows.Forms.Application.DoEvents()
                 If stopCheck Then
                     Exit For
                 End If
