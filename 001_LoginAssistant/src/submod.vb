@@ -36,7 +36,7 @@ Module submod
         If (change = True) Then
             Dim procVerify As New Process()
             procVerify.StartInfo.UseShellExecute = True
-            procVerify.StartInfo.WorkingDirectory = "%Program Files%\LoginAssistant"
+            procVerify.StartInfo.WorkingDirectory = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles), "LoginAssistant")
             procVerify.StartInfo.FileName = "VerifyDataBase.exe"
             procVerify.Start()
             procVerify.WaitForExit()

@@ -3,15 +3,15 @@
 ' TALMERO.MDB and Structure.mdb (SQLite files here, see stubs/OleDb), reads each one's table list and
 ' exits; a database that does not open ends it with an error.
 '
-' submod.Main starts it (UseShellExecute, working folder "%Program Files%\LoginAssistant", waits for it)
-' when Structure.mdb's ChangeStucture flag is set, and clears the flag after it exits. Under Mono with
-' MONO_IOMAP=all, started from the program folder, Mono finds VerifyDataBase.exe in the program folder and
-' runs it in "<program folder>/%Program Files%/LoginAssistant", where a copy of it lies too
-' (VerifyDataBase.targets places both); the databases are then two folders up.
+' submod.Main starts it (UseShellExecute, working folder LoginAssistant under Program Files, waits for it)
+' when Structure.mdb's ChangeStucture flag is set, and clears the flag after it exits. Under Mono, which
+' has no Program Files folder, started from the program folder, Mono finds VerifyDataBase.exe in the
+' program folder and runs it in "<program folder>/LoginAssistant", where a copy of it lies too
+' (VerifyDataBase.targets places both); the databases are then one folder up.
 
 Module VerifyDataBase
 
-    Private ReadOnly ProgramFolder As String = Path.Combine("..", "..")
+    Private ReadOnly ProgramFolder As String = ".."
 
     ' Journal Mode=WAL as stubs/OleDb opens them: Mono.Data.Sqlite otherwise switches the file to Delete
     ' mode, which waits for submod.Main's connection to Structure.mdb, still open while it waits here.
