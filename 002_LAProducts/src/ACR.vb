@@ -253,17 +253,12 @@ Public Class ACR
     ''' Replaces the stored report: any existing row for AppNo is deleted and a new one is inserted.
     ''' </summary>
     Private Sub submitButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles submitButton.Click
-        ' The array has two elements, but only the first is filled before each ExecuteNonSql call.
+        ' The array has two elements. The second is filled only when an existing row is replaced.
         Dim strSQL(1) As String
         ' Stops without saving when a check has failed. The form stays open, with focus on the
         ' failing field.
         If ValidateInputs() Then
             Exit Sub
-        End If
-        ' True only when ACR_Load found an existing row for this application.
-        If ApplicationNumberExit Then
-            strSQL(0) = "Delete from PQS_MA where APPLICATION_FORM_NO = '" & SqlText(AppNo) & "'"
-            objDB.ExecuteNonSql(strSQL)
         End If
         ' The insert has no column list, so the order of the values must match the column order of
         ' PQS_MA.
@@ -284,6 +279,11 @@ Public Class ACR
         ' In this column order the salaried income sits after AnyOtherRisk and is written as a
         ' quoted string.
         strSQL(0) = strSQL(0) & SqlText(anyotherriskTextBox.Text) & "','" & SqlText(incomedetailsSalariedTextBox.Text) & "','" & SqlText(otherremarksTextBox.Text) & "'," & IIf(NotApplicableCheckBox.Checked, True, False) & ")"
+        ' True only when ACR_Load found an existing row for this application.
+        If ApplicationNumberExit Then
+            strSQL(1) = strSQL(0)
+            strSQL(0) = "Delete from PQS_MA where APPLICATION_FORM_NO = '" & SqlText(AppNo) & "'"
+        End If
         objDB.ExecuteNonSql(strSQL)
         ' Setting DialogResult closes the modal form and reports a successful save to the caller.
         Me.DialogResult = DialogResult.Yes
