@@ -169,7 +169,7 @@ Partial Public Class Ace
         For intTermDecr = intMinTerm To intMaxTerm
             cmbPODTermofIllustration.Items.Add(intTermDecr)
         Next
-        If (mem_var <> "") Or (mem_var <> "Select") Then
+        If (mem_var <> "") And (mem_var <> "Select") Then
             cmbPODTermofIllustration.SelectedIndex = Common.GetComboText(mem_var, cmbPODTermofIllustration)
         Else
             cmbPODTermofIllustration.SelectedIndex = 0
