@@ -14,6 +14,7 @@ Partial Public Class Ace : Inherits Product
         Dim objDataReader As OleDbDataReader
         SQLConnection.ConnectionString = ConnectionString
         SQLConnection.Open()
+        Try
         SQLCommand.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OLE DB binds parameters by position to the "?" placeholder, so the name here is ignored.
         ' A Nothing application number is sent as an empty string.
@@ -85,9 +86,11 @@ Partial Public Class Ace : Inherits Product
             IsNomPropAppointee = IIf(objDataReader.Item("NOM_AP") = "Submitted", True, False)
 
         End While
-        objDataReader.Close()
-        SQLCommand.Dispose()
-        SQLConnection.Close()
+        Finally
+            If objDataReader IsNot Nothing Then objDataReader.Close()
+            SQLCommand.Dispose()
+            SQLConnection.Close()
+        End Try
     End Sub
 
 #End Region
@@ -112,7 +115,7 @@ Partial Public Class Ace : Inherits Product
         ChangeInLASection()
     End Sub
 
-    Private Sub cmbLAIncomeProof_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbLAIncomeProof_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbLAIncomeProof.SelectedIndexChanged
         ChangeInLASection()
     End Sub
 
@@ -150,6 +153,7 @@ Partial Public Class Ace : Inherits Product
         cmbLAIncomeProof.SelectedIndex = intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = strPINCode
