@@ -109,7 +109,7 @@ Partial Public Class AssetBuilderSolution
             drproduct("singlePremium") = ""
             drproduct("comboSeqNo") = ComboSeqNo
             drproduct("productTerm") = productTerm
-            drproduct("productMaturityAge") = productTerm
+            drproduct("productMaturityAge") = Age + productTerm
             drproduct("productVestingAge") = ""
             drproduct("modalPremium") = Math.Round(Val(txtPODModalPremium.Text) / 2)
             drproduct("totalPremium") = Math.Round(Val(txtPODModalPremium.Text) / 2)
@@ -205,6 +205,7 @@ Partial Public Class AssetBuilderSolution
         Dim Command As OleDbCommand = New OleDbCommand
 
         Connection.ConnectionString = ConnectionString
+        Try
         Connection.Open()
         Command.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OleDb binds "?" placeholders by position, so the parameter name has no effect. A Nothing
@@ -233,9 +234,11 @@ Partial Public Class AssetBuilderSolution
             IsNomPropAppointee = IIf(dr("NOM_AP") = "Submitted", True, False)
             cmbPODPaymentMode.SelectedIndex = Common.GetComboText(dr("MODEOFPAYMENT").ToString, cmbPODPaymentMode)
         Loop
-        dr.Close()
+        Finally
+        If dr IsNot Nothing Then dr.Close()
         Command.Dispose()
         Connection.Close()
+        End Try
 
     End Sub
 
