@@ -213,7 +213,7 @@ Partial Public Class HealthSaver
                         dblRGFFV2 = dblS * dblQ / (dblT + (dblPA - dblS))
                     End If
 
-                    dblRGFFV1 = 0.015 * (dblQ + IIf(intPolicyCount = 1, dblPA, 0) - dblRGFFV2) * 1.06 * dblFMCGrowth
+                    dblRGFFV1 = 0.015 * (dblQ + IIf(intPolicyCount = 1, dblPA, 0) - dblRGFFV2) * 1.06 * dblFMC
                 End If
 
                 ' With the guaranteed fund in year 1, the whole premium goes to that fund, so the
