@@ -57,7 +57,7 @@ Partial Public Class IncomeForever
             spousesAge = (Age + 20) - survivingSpouseAge
 
         Else
-            spousesAge = ((-1 * Age) + 20) - survivingSpouseAge
+            spousesAge = ((-1 * Age) - 20) + survivingSpouseAge
 
         End If
         yearstouse = 0
