@@ -65,7 +65,7 @@ Partial Public Class frmWirhDrawal
         ElseIf GetRequiredPercentageCombo(Integer.Parse(btnICBAdd.Tag)).Text = "" OrElse Integer.Parse(GetRequiredPercentageCombo(Integer.Parse(btnICBAdd.Tag)).Text) = 0 Then
             MessageBox.Show("Please select the Withdrawl Percentage")
             GetRequiredPercentageCombo(Integer.Parse(btnICBAdd.Tag)).Focus()
-        ElseIf Integer.Parse(btnICBAdd.Tag) >= 6 And Integer.Parse(GetRequiredWithDrawalCombo(Integer.Parse(btnICBAdd.Tag)).Text) = intTerm Then
+        ElseIf Integer.Parse(btnICBAdd.Tag) >= 30 OrElse (Integer.Parse(btnICBAdd.Tag) >= 6 And Integer.Parse(GetRequiredWithDrawalCombo(Integer.Parse(btnICBAdd.Tag)).Text) = intTerm) Then
             btnICBAdd.Enabled = False
         Else
             ' Clear the next row's year list before refilling it, so that clicking Add again after
