@@ -120,7 +120,6 @@ Partial Public Class frmWirhDrawal
             ' second loop uses as its upper bound.
             If Me.GetRequiredWithDrawalCombo(intCount).Visible = True Then
                 intCounter = intCount
-                sng = Me.GetRequiredPercentageCombo(intCount).Text
                 If Me.GetRequiredWithDrawalCombo(intCount).Text = "" Then
                     MessageBox.Show("Please select the Withdrawl Year")
                     GetRequiredWithDrawalCombo(intCount).Focus()
@@ -131,6 +130,7 @@ Partial Public Class frmWirhDrawal
                     GetRequiredPercentageCombo(intCount).Focus()
                     Exit Sub
                 End If
+                sng = Me.GetRequiredPercentageCombo(intCount).Text
             End If
         Next
         ' Runs from row 6 up to the last visible row, so it assumes the visible rows are a
@@ -170,7 +170,7 @@ Partial Public Class frmWirhDrawal
             Me.GetRequiredPLG_WithDrawalCombo(CInt(btnPLGAdd.Tag)).Focus()
             Exit Sub
         End If
-        If GetRequiredPLG_GrowthTextBox(CInt(btnPLGAdd.Tag)).Text = "" And GetRequiredPLG_BalanceTextBox(CInt(btnPLGAdd.Tag)).Text = "" And GetRequiredPLG_ProtecterTextBox(CInt(btnPLGAdd.Tag)).Text = "" And GetRequiredPLG_PreserverTextBox(CInt(btnPLGAdd.Tag)).Text = "" Then
+        If Val(GetRequiredPLG_GrowthTextBox(CInt(btnPLGAdd.Tag)).Text) = 0 And Val(GetRequiredPLG_BalanceTextBox(CInt(btnPLGAdd.Tag)).Text) = 0 And Val(GetRequiredPLG_ProtecterTextBox(CInt(btnPLGAdd.Tag)).Text) = 0 And Val(GetRequiredPLG_PreserverTextBox(CInt(btnPLGAdd.Tag)).Text) = 0 Then
             MessageBox.Show("Please Enter a sum of 100%")
             GetRequiredPLG_GrowthTextBox(CInt(btnPLGAdd.Tag)).Focus()
             Exit Sub
