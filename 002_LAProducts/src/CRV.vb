@@ -701,6 +701,7 @@ Public Class CRV
             secondform.Close()
 
         End If
+        secondform.Dispose()
 
     End Sub
 
