@@ -11,6 +11,7 @@ Partial Public Class CashAdvantage
         Dim Rs As OleDbDataReader
         Conn.ConnectionString = ConnectionString
         Conn.Open()
+        Try
         Cmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' A Nothing application number is sent as an empty string instead of a null parameter.
         Cmd.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, ""))
@@ -45,9 +46,11 @@ Partial Public Class CashAdvantage
             IsHtWtSubmitted = IIf(Rs("HT_WT") = "Submitted", True, False)
             IsNomPropAppointee = IIf(Rs("NOM_AP") = "Submitted", True, False)
         Loop
-        Rs.Close()
+        Finally
+        If Rs IsNot Nothing Then Rs.Close()
         Cmd.Dispose()
         Conn.Close()
+        End Try
     End Sub
     Public Overrides Sub EBI_Generate()
         InsertProdToCombo()
