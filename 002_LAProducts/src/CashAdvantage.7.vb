@@ -327,7 +327,7 @@ Partial Public Class CashAdvantage
                 nextYearNo = ExcelRound1((mth + 1) / 12)
                 attainedAge = ratingAge + yearNo
                 ' Indexing (0) throws if the rate table has no row for the age.
-                annualRate = CDbl(dsLICValues.Tables(0).Select("Age=" & Age)(0)("rate"))
+                annualRate = CDbl(dsLICValues.Tables(0).Select("Age=" & attainedAge)(0)("rate"))
 
                 If yearNo = 1 Then
                     ' This converts the annual rate to a monthly one, 1 − (1 − q)^(1/12). Year 1
