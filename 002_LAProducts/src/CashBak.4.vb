@@ -133,9 +133,9 @@ Partial Public Class CashBak
 				cmbPODPCDay.Focus()
 				Exit Sub
 			Else
-				' The string is built as month/day/year and parsed with the current culture
-				' settings.
-				Age = GetAgeCalcBD(DateTime.Parse(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text).ToString())
+				' The date is built from the numeric year, month and day, independent of the
+				' current culture settings.
+				Age = GetAgeCalcBD(New DateTime(Integer.Parse(cmbPODPCYear.Text), Integer.Parse(cmbPODPCMonth.Text), Integer.Parse(cmbPODPCDay.Text)).ToString())
 			End If
 		End If
 	End Sub
@@ -182,7 +182,7 @@ Partial Public Class CashBak
 		Call TermChange()
 		txtFRDRiderCoverageTerm1.Text = iTerm.ToString
 		
-		If ((iAge > i20MaxAge) And (iAge < i20MinAge) And (iTerm = 20)) Or (((iAge > i15MaxAge) And (iAge < i15MinAge) And (iTerm = 15))) Then
+		If (((iAge > i20MaxAge) Or (iAge < i20MinAge)) And (iTerm = 20)) Or (((iAge > i15MaxAge) Or (iAge < i15MinAge)) And (iTerm = 15)) Then
 			txtFRDRiderCoverageAge1.Text = "Overaged"
 		Else
 			txtFRDRiderCoverageAge1.Text = (CInt(iTerm) + Age).ToString
@@ -191,10 +191,10 @@ Partial Public Class CashBak
 	
 	''' <summary>
 	''' Term 15 maps to code A01 and term 20 to A02. Any other text leaves iTerm and the code as
-	''' they were, and nothing changes before load completes or while LoadEXE is False.
+	''' they were, and nothing changes while no term is selected.
 	''' </summary>
 	Private Sub TermChange()
-		If LoadComplete And LoadEXE Then
+		If cmbPODTermofIllustration.SelectedIndex <> -1 Then
 			If Integer.Parse(cmbPODTermofIllustration.Text) = 15 Then
 				iTerm = 15
 				lblInfo.Text = "OBTERO Talnerix CashBak(A01)"
@@ -314,19 +314,19 @@ Partial Public Class CashBak
 		
 		Select Case sender.Name
 			Case "txtFRDRiderSumAssured2"
-				If Not chkFRDRider2.Checked And Integer.Parse(txtFRDRiderSumAssured2.Text) = 0 And Age >= intRiderFlush2MinAge And
+				If Not chkFRDRider2.Checked AndAlso Integer.Parse(txtFRDRiderSumAssured2.Text) = 0 And Age >= intRiderFlush2MinAge And
 					Age <= intRiderFlush2MaxAge Then
 					Call PopulateUpfront()
 				End If
 				
 			Case "txtFRDRiderSumAssured3"
-				If Not chkFRDRider3.Checked And Integer.Parse(txtFRDRiderSumAssured3.Text) = 0 And Age >= intRiderFlush2MinAge And
+				If Not chkFRDRider3.Checked AndAlso Integer.Parse(txtFRDRiderSumAssured3.Text) = 0 And Age >= intRiderFlush2MinAge And
 					Age <= intRiderFlush2MaxAge Then
 					Call PopulateUpfront()
 				End If
 				
 			Case "txtFRDRiderSumAssured4"
-				If Not chkFRDRider4.Checked And Integer.Parse(txtFRDRiderSumAssured4.Text) = 0 And Age >= intRiderFlush2MinAge And
+				If Not chkFRDRider4.Checked AndAlso Integer.Parse(txtFRDRiderSumAssured4.Text) = 0 And Age >= intRiderFlush2MinAge And
 					Age <= intRiderFlush2MaxAge Then
 					Call PopulateUpfront()
 				End If
