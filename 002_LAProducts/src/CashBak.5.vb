@@ -41,7 +41,7 @@ Partial Public Class CashBak
         ' Integer.Parse at the volume-discount lookup needs whole-number text within Int32 range.
         ' Passing IsNumeric alone is not enough, because text such as "1000.5" passes IsNumeric
         ' and then throws.
-        If txtPODSumAssured.Text <> "" And IsNumeric(txtPODSumAssured.Text) = True Then
+        If txtPODSumAssured.Text <> "" And IsNumeric(txtPODSumAssured.Text) = True AndAlso Integer.TryParse(txtPODSumAssured.Text, Nothing) Then
             txtFRDRiderSumAssured1.Text = txtPODSumAssured.Text
             ' Age at maturity (iAge + iTerm) must not exceed iCeasingAge. For example, entry age
             ' 50 on term 15 reaches 65. The message shows the entry-age limits for the chosen
@@ -52,7 +52,7 @@ Partial Public Class CashBak
             ElseIf (iAge + iTerm) > iCeasingAge And iTerm = 20 Then
                 MessageBox.Show("Age has to be between " & objParameterToRead.getValueForSArray("CB20_MinApplicantAge", 0) & " and " & objParameterToRead.getValueForSArray("CB20_MaxApplicantAge", 0), StrProductName)
                 Return False
-            ElseIf (iAge > i20MaxAge) And (iAge < i20MinAge) And iTerm = 20 Or (iAge > i15MaxAge) And (iAge < i15MinAge) And iTerm = 15 Then
+            ElseIf ((iAge > i20MaxAge) Or (iAge < i20MinAge)) And iTerm = 20 Or ((iAge > i15MaxAge) Or (iAge < i15MinAge)) And iTerm = 15 Then
                 CalcModalPremium = False
                 MessageBox.Show("Overaged", StrProductName)
                 Exit Function
@@ -173,13 +173,12 @@ Partial Public Class CashBak
 
 
                 ' Rider premium is SA/1000 times the rider rate, times the staff discount for
-                ' staff, times the modal adjust factor. Only the exact text "0" skips pricing and
-                ' leaves the reset 0. A blank or non-numeric rider sum assured makes Double.Parse
-                ' throw.
+                ' staff, times the modal adjust factor. The text "0", a blank or a non-numeric
+                ' rider sum assured skips pricing and leaves the reset 0.
                 If chkFRDRider2.Checked = True Then
                     txtFRDRiderCoverageTerm2.Text = iTerm - iRidTrm
                     txtFRDRiderCoverageAge2.Text = (iTerm + iAge - iRidTrm)
-                    If txtFRDRiderSumAssured2.Text <> "0" Then
+                    If txtFRDRiderSumAssured2.Text <> "0" AndAlso Double.TryParse(txtFRDRiderSumAssured2.Text, Nothing) Then
                         If Staff = True Then
                             If iTerm = CDbl("15") Then
                                 dADBR_PremAmt = Math.Round(((Double.Parse(txtFRDRiderSumAssured2.Text) / 1000) * (objParameterToRead.getValueForSArray("CB_ADBR", 0) * dStaffDiscount15 * dModal_Adjust_Factor)), 2)
@@ -196,7 +195,7 @@ Partial Public Class CashBak
                     txtFRDRiderCoverageTerm3.Text = iTerm - iRidTrm
                     txtFRDRiderCoverageAge3.Text = (iTerm + iAge - iRidTrm)
 
-                    If txtFRDRiderSumAssured3.Text <> "0" Then
+                    If txtFRDRiderSumAssured3.Text <> "0" AndAlso Double.TryParse(txtFRDRiderSumAssured3.Text, Nothing) Then
 
                         If Staff = True Then
 
@@ -215,7 +214,7 @@ Partial Public Class CashBak
                 If chkFRDRider4.Checked = True Then
                     txtFRDRiderCoverageTerm4.Text = iTerm - iRidTrm
                     txtFRDRiderCoverageAge4.Text = (iTerm + iAge - iRidTrm)
-                    If txtFRDRiderSumAssured4.Text <> "0" Then
+                    If txtFRDRiderSumAssured4.Text <> "0" AndAlso Double.TryParse(txtFRDRiderSumAssured4.Text, Nothing) Then
                         Dim iStaffDisc As Double
                         If Staff = True Then
                             If iTerm = CDbl("15") Then
