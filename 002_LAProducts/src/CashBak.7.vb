@@ -231,7 +231,8 @@ Partial Public Class CashBak
                         & "RuleName = '" & SqlText(dstLocal.Tables("finalApplicationDecision").Rows(0)("ruleName")) _
                         & "', Decision = '" & SqlText(dstLocal.Tables("finalApplicationDecision").Rows(0)("decision")) _
                         & "', Comment ='" & SqlText(dstLocal.Tables("finalApplicationDecision").Rows(0)("comment")) _
-                        & "', Requirement = '" & SqlText(dstLocal.Tables("finalApplicationDecision").Rows(0)("requirement")) & "'"
+                        & "', Requirement = '" & SqlText(dstLocal.Tables("finalApplicationDecision").Rows(0)("requirement")) & "'" _
+                        & " Where APPLICATION_FORM_NO = '" & SqlText(AppNo) & "'"
         End If
 
         Dim strPan As String
