@@ -274,8 +274,8 @@ Partial Public Class CashrichRetirementSolution
                     EbiOutputCA(year - 1).EstimatedAccumulatedBonusScene1 = (interest_rate_earlier) * (survivalBenefit + EbiOutputCA(year - 2).EstimatedAccumulatedBonusScene1) + EbiOutputCA(year - 2).EstimatedAccumulatedBonusScene1
                     EbiOutputCA(year - 1).EstimatedAccumulatedBonusScene2 = (interest_rate_prem) * (survivalBenefit + EbiOutputCA(year - 2).EstimatedAccumulatedBonusScene2) + EbiOutputCA(year - 2).EstimatedAccumulatedBonusScene2
                 End If
-                maxAccumulatedBonusScene1 = Math.Max(maxAccumulatedBonusScene1, EbiOutputCA(year - 1).EstimatedAccumulatedBonusScene2)
-                maxAccumulatedBonusScene2 = Math.Max(maxAccumulatedBonusScene2, EbiOutputCA(year - 1).EstimatedAccumulatedBonusScene1)
+                maxAccumulatedBonusScene1 = Math.Max(maxAccumulatedBonusScene1, EbiOutputCA(year - 1).EstimatedAccumulatedBonusScene1)
+                maxAccumulatedBonusScene2 = Math.Max(maxAccumulatedBonusScene2, EbiOutputCA(year - 1).EstimatedAccumulatedBonusScene2)
                 If year = EbiInput.Term Then
                     Dim terminalBonusScene1 As Double, terminalBonusScene2 As Double
                     ' The terminal bonus comes from element 0 of each projection and is shown only
@@ -345,12 +345,12 @@ Partial Public Class CashrichRetirementSolution
 
             ' Index 19 is the final year only because this projection is run with policyTerm 20;
             ' any other term would read the wrong year or go out of range.
-            EbiOutputCA(0).TotalMaturityBenefit1 = Math.Round(EbiOutputCA(19).EstimatedTerminalBonus1 + maxAccumulatedBonusScene2 + survivalBenefit)
-            EbiOutputCA(0).TotalMaturityBenefit2 = Math.Round(EbiOutputCA(19).EstimatedTerminalBonus2 + maxAccumulatedBonusScene1 + survivalBenefit)
+            EbiOutputCA(0).TotalMaturityBenefit1 = Math.Round(EbiOutputCA(19).EstimatedTerminalBonus1 + maxAccumulatedBonusScene1 + survivalBenefit)
+            EbiOutputCA(0).TotalMaturityBenefit2 = Math.Round(EbiOutputCA(19).EstimatedTerminalBonus2 + maxAccumulatedBonusScene2 + survivalBenefit)
 
-            EbiOutputCA(0).wealthBoosterYearly_Scene1 = Math.Round(EbiOutputCA(19).EstimatedTerminalBonus1 + maxAccumulatedBonusScene2 + survivalBenefit)
+            EbiOutputCA(0).wealthBoosterYearly_Scene1 = Math.Round(EbiOutputCA(19).EstimatedTerminalBonus1 + maxAccumulatedBonusScene1 + survivalBenefit)
 
-            EbiOutputCA(0).wealthBoosterYearly_Scene2 = Math.Round(EbiOutputCA(19).EstimatedTerminalBonus2 + maxAccumulatedBonusScene1 + survivalBenefit)
+            EbiOutputCA(0).wealthBoosterYearly_Scene2 = Math.Round(EbiOutputCA(19).EstimatedTerminalBonus2 + maxAccumulatedBonusScene2 + survivalBenefit)
 
             Dim dr As DataRow
             ' One BenefitDetails row per policy year, addressed by position, so the table must be
@@ -394,8 +394,8 @@ Partial Public Class CashrichRetirementSolution
                     .Rows(year - 1).Item("EduCess2_1") = 0
                     .Rows(year - 1).Item("PremiumInstallment_1") = Math.Round(objOutputCA.TotalFirstPremium)
                     .Rows(year - 1).Item("PremiumInstallment2_1") = Math.Round(objOutputCA.TotalPremium)
-                    .Rows(year - 1).Item("EstimatedTotalMaturityBenefit10_1") = Math.Round(EbiOutputCA(EbiInput.Term - 1).EstimatedTerminalBonus2 + maxAccumulatedBonusScene1 + survivalBenefit)
-                    .Rows(year - 1).Item("EstimatedTotalMaturityBenefit6_1") = Math.Round(EbiOutputCA(EbiInput.Term - 1).EstimatedTerminalBonus1 + maxAccumulatedBonusScene2 + survivalBenefit)
+                    .Rows(year - 1).Item("EstimatedTotalMaturityBenefit10_1") = Math.Round(EbiOutputCA(EbiInput.Term - 1).EstimatedTerminalBonus1 + maxAccumulatedBonusScene1 + survivalBenefit)
+                    .Rows(year - 1).Item("EstimatedTotalMaturityBenefit6_1") = Math.Round(EbiOutputCA(EbiInput.Term - 1).EstimatedTerminalBonus2 + maxAccumulatedBonusScene2 + survivalBenefit)
 
                 End With
             Next
