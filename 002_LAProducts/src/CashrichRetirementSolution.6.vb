@@ -136,14 +136,14 @@ Partial Public Class CashrichRetirementSolution
                 EbiOutputER(term - 1).SecuredFund = 0.0
                 EbiOutputER(term - 1).BalancedFund = 0.0
                 ' TopUp was set to 0 just above and the year's top-up is read only later, so
-                ' SAOption is 0 when computed here and is not recomputed.
+                ' SAOption is 0 here and is recomputed when the top-up is read.
                 EbiOutputER(term - 1).SAOption = EbiOutputER(term - 1).TopUp * 0.02
 
                 Dim fundBM, fundRCC As Double
 
                 ' BalancedFund and SecuredFund were just set to 0, so both splits start each
-                ' year at 0. A top-up entry below replaces fundBM with its own percentage
-                ' divided by 100.
+                ' year at 0. A top-up entry below replaces fundBM and fundRCC with its own
+                ' percentages divided by 100.
                 fundBM = EbiOutputER(term - 1).BalancedFund / 100
                 fundRCC = EbiOutputER(term - 1).SecuredFund / 100
 
@@ -256,11 +256,13 @@ Partial Public Class CashrichRetirementSolution
                             If TopupSum < 2000 Then MessageBox.Show("Topup Amount cannot be less than 2000", "")
 
                             EbiOutputER(term - 1).TopUp = TopupSum
+                            EbiOutputER(term - 1).SAOption = EbiOutputER(term - 1).TopUp * 0.02
                             ' totalAPA is the running total of all top-ups so far and feeds
                             ' the guaranteed death benefit.
                             totalAPA = totalAPA + EbiOutputER(term - 1).TopUp
                             fundBM = Convert.ToDouble(tpup(3)) / 100
                             topupfund2_per = Convert.ToDouble(tpup(5)) / 100
+                            fundRCC = topupfund2_per
                         Else
                             TopupSum = 0.0
                             EbiOutputER(term - 1).TopUp = 0.0
@@ -513,7 +515,7 @@ Partial Public Class CashrichRetirementSolution
                     ' The second RCC scenario 2 term is turned into units at this month's
                     ' final NAV, while the admin part uses the opening NAV.
                     EBIARRAYMO_ER(2, term - 1, J).UnitsDeductedScene2 = EBIARRAYMO_ER(0, term - 1, J).PolicyAdminCharge * (1 + tmpTaxRatePC * serviceTaxApplicable) * EBIARRAYMO_ER(2, term - 1, J).OpeningFVScene2 / EBIARRAYMO_ER(0, term - 1, J).BmTotalFVatMonthBeginScene2 / EBIARRAYMO_ER(2, term - 1, J).OpeningNAV2 + (EBIARRAYMO_ER(2, term - 1, J).OpeningFVScene2 - EBIARRAYMO_ER(0, term - 1, J).PolicyAdminCharge * (1 + tmpTaxRatePC * serviceTaxApplicable) * EBIARRAYMO_ER(2, term - 1, J).OpeningFVScene2 / EBIARRAYMO_ER(0, term - 1, J).BmTotalFVatMonthBeginScene2) * (1 + mf_inv_rate_bm_q_m) * ULIPGuaranteedCharge2 * (1 + tmpTaxRatePC * serviceTaxApplicable) / EBIARRAYMO_ER(2, term - 1, J).FinalNAVScene2
-                    EBIARRAYMO_ER(2, term - 1, J).UnitsDeductedYield1 = EBIARRAYMO_ER(2, term - 1, J).AbsoluteChargesYield1 / EBIARRAYMO_ER(1, term - 1, J).OpeningNAVYield1
+                    EBIARRAYMO_ER(2, term - 1, J).UnitsDeductedYield1 = EBIARRAYMO_ER(2, term - 1, J).AbsoluteChargesYield1 / EBIARRAYMO_ER(2, term - 1, J).OpeningNAVYield1
 
 
                     EBIARRAYMO_ER(1, term - 1, J).FinalUnits1 = EBIARRAYMO_ER(1, term - 1, J).OpeningUnitsScene1 - EBIARRAYMO_ER(1, term - 1, J).UnitsDeductedScene1
@@ -830,7 +832,7 @@ Partial Public Class CashrichRetirementSolution
                 ' equals Age - SpouseAge.
                 MortalityAdjustedYear1 = (Age + 20) - i2
             Else
-                MortalityAdjustedYear1 = (-1 * Age + 20) - i2
+                MortalityAdjustedYear1 = -1 * ((Age + 20) - i2)
             End If
 
             Dim ClientxPremiumPaymentTerm1 As Long = 0
