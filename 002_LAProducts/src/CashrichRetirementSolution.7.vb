@@ -58,7 +58,7 @@ Partial Public Class CashrichRetirementSolution
             ' This works out to Age minus SpouseAge.
             intParentAge = (Age + 20) - intChildAge
         Else
-            intParentAge = ((-1 * Age) + 20) - intChildAge
+            intParentAge = ((-1 * Age) - 20) + intChildAge
         End If
         byPayDur = 0
         ' The age gap maps to a band: 0 or less, 1-5, 6-10, or over 10.
