@@ -239,13 +239,14 @@ Partial Public Class CashrichRetirementSolution
         Dim LAPenOptConnection As New System.Data.OleDb.OleDbConnection
         Dim LAPenOptCommand As New System.Data.OleDb.OleDbCommand
         LAPenOptConnection.ConnectionString = ConnectionString
+        Dim LAPenOptDataReader As OleDbDataReader = Nothing
+        Try
         LAPenOptConnection.Open()
 
         LAPenOptCommand.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OleDb binds the ? marker by position, not by name. Nothing is sent as an empty string.
         LAPenOptCommand.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, ""))
         LAPenOptCommand.Connection = LAPenOptConnection
-        Dim LAPenOptDataReader As OleDbDataReader
         LAPenOptDataReader = LAPenOptCommand.ExecuteReader()
         ' If several rows match, the last one read wins. If none match, every field keeps its
         ' value.
@@ -264,9 +265,11 @@ Partial Public Class CashrichRetirementSolution
             IsNomPropAppointee = IIf(LAPenOptDataReader.Item("NOM_AP") = "Submitted", True, False)
             txtPODModalPremium.Text = LAPenOptDataReader.Item("TOTAL_FIRST_PREMIUM")
         End While
-        LAPenOptDataReader.Close()
+        Finally
+        If LAPenOptDataReader IsNot Nothing Then LAPenOptDataReader.Close()
         LAPenOptCommand.Dispose()
         LAPenOptConnection.Close()
+        End Try
 
     End Sub
 
