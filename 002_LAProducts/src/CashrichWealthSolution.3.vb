@@ -181,10 +181,10 @@ Partial Public Class CashrichWealthSolution
             End If
 
             If EBIInput.Gender.ToUpper = "MALE" Then
-                intBirthAge = Me.Age
+                intBirthAge = EBIInput.Age
             Else
-                ' Non-male lives are taken two years younger. This uses Me.Age, not EBIInput.Age.
-                intBirthAge = Me.Age - 2
+                ' Non-male lives are taken two years younger. This uses EBIInput.Age.
+                intBirthAge = EBIInput.Age - 2
             End If
 
             ' Picks the row of the rate table. For saMultiple 10, PPT 5 starts at row 0 for age 3,
