@@ -36,7 +36,7 @@ Partial Public Class CashrichWealthSolution
             ' With baseAge = SpouseAge + 20, this reduces to Age minus SpouseAge.
             years = Age + 20 - baseAge
         Else
-            years = -1 * Age + 20 - baseAge
+            years = -1 * (Age + 20 - baseAge)
         End If
         edcRate = 0
         ' Bands the age gap as zero or less, up to 5, up to 10, or above 10.
