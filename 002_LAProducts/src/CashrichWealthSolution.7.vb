@@ -114,8 +114,8 @@ Partial Public Class CashrichWealthSolution
             drProduct("singlePremium") = ""
             drProduct("comboSeqNo") = ComboSeqNo
             drProduct("productTerm") = productTerm
-            ' Unlike the base-row branch, Age is not added to the term here.
-            drProduct("productMaturityAge") = productTerm
+            ' As in the base-row branch, Age is added to the term here.
+            drProduct("productMaturityAge") = Age + productTerm
             drProduct("productVestingAge") = ""
             drProduct("modalPremium") = Math.Round(Val(txtModalPremium.Text) / 2, 0)
             drProduct("totalPremium") = Math.Round(Val(txtModalPremium.Text) / 2, 0)
@@ -199,6 +199,8 @@ Partial Public Class CashrichWealthSolution
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim con As New OleDb.OleDbConnection()
         Dim cmd As New OleDb.OleDbCommand()
+        Dim dr As OleDb.OleDbDataReader = Nothing
+        Try
         con.ConnectionString = ConnectionString
         con.Open()
         cmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
@@ -206,7 +208,7 @@ Partial Public Class CashrichWealthSolution
         ' number is sent as an empty string.
         cmd.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, ""))
         cmd.Connection = con
-        Dim dr As OleDb.OleDbDataReader = cmd.ExecuteReader()
+        dr = cmd.ExecuteReader()
 
         ' If several rows match, the last one wins. If none match, the controls and fields keep
         ' their current values.
@@ -234,9 +236,11 @@ Partial Public Class CashrichWealthSolution
             IsHtWtSubmitted = IIf(dr("HT_WT") = "Submitted", True, False)
             IsNomPropAppointee = IIf(dr("NOM_AP") = "Submitted", True, False)
         End While
-        dr.Close()
-        cmd.Dispose()
-        con.Close()
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            cmd.Dispose()
+            con.Close()
+        End Try
     End Sub
 
     Public Overrides Sub InsertApplicantData(ByVal QPEorPQS As String, Optional ByVal ProdSeq As Integer = 1)
