@@ -257,7 +257,7 @@ Partial Public Class CrisisCover
             ' A zero arrear is False, so no tax, cess or interest arrear is charged.
             If (dPremiumArrear) Then
                 If (UCase(Me.cmbPODPaymentMode.Text) <> "HALF-YEARLY") Then
-                    dSTEduCessArrear = Math.Round(dServiceTax + dEduCess) * Common.BackDatedMonth(cmbPODPCDay.Text, Me.cmbPODPCMonth.Text, Me.cmbPODPCYear.Text)
+                    dSTEduCessArrear = Math.Round(dServiceTax + dEduCess) * Common.BackDatedMonth(cmbPODPCDay.Text, cmbPODPCMonth.SelectedIndex + 1, Me.cmbPODPCYear.Text)
                     dInterestAmount = Common.InterestAmt(CInt(dPremiumArrear), Me.cmbPODPCDay.Text, cmbPODPCMonth.SelectedIndex + 1, Me.cmbPODPCYear.Text)
                 Else
                     ' Half-yearly charges tax and cess once, whatever the number of back-dated
