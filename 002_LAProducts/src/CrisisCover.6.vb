@@ -21,9 +21,9 @@ Partial Public Class CrisisCover
 
         If QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
-                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where Right([APPLICATION_NO]," & AppNo.Length & ")='" & AppNo & "'"
+                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & Replace(AppNo, "'", "''") & "'"
+                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & Replace(AppNo, "'", "''") & "'"
+                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where Right([APPLICATION_NO]," & AppNo.Length & ")='" & Replace(AppNo, "'", "''") & "'"
 
                 objDB.ExecuteNonSql(strDeleteExitingData)
             End If
@@ -40,9 +40,9 @@ Partial Public Class CrisisCover
         ElseIf QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
                 If Staff Then
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & AppNo & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strProposerNRI & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strProposerNRI & "')"
                 Else
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & AppNo & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strProposerNRI & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strProposerNRI & "')"
                 End If
             Else
                 strInsertDataSQL(0) = ""
@@ -102,8 +102,8 @@ Partial Public Class CrisisCover
                               "H_SERVICE_TAX_80D,H_EDUCESS_80D,POLICY_COMMENCE_DATE," & _
                               "COLLECTEDPRODUCTFPD,MODEOFPAYMENTFPD,ECSCITY_UI, " & _
                                "ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT," & _
-                               "INCOME_PROOF,EBI_PROOF,NOM_AP) values(" & 1 & ",'" & AppNo & _
-                              "'," & ProdSeq & ",'" & AppNo & "','" & "T16" & "','" & _
+                               "INCOME_PROOF,EBI_PROOF,NOM_AP) values(" & 1 & ",'" & Replace(AppNo, "'", "''") & _
+                              "'," & ProdSeq & ",'" & Replace(AppNo, "'", "''") & "','" & "T16" & "','" & _
                               "Crisis Cover" & "','" & Me.cmbPODPaymentMode.Text & "'," & _
                               Me.txtPODSumAssured.Text & "," & _
                               Me.cmbPODTermofIllustration.Text & "," & _
@@ -170,7 +170,7 @@ Partial Public Class CrisisCover
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsRuleBre.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "', Decision = '" & dsRuleBre.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', Comment ='" & dsRuleBre.Tables("finalApplicationDecision").Rows(0).Item("comment") & "', Requirement = '" & dsRuleBre.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsRuleBre.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "', Decision = '" & dsRuleBre.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', Comment ='" & Replace(dsRuleBre.Tables("finalApplicationDecision").Rows(0).Item("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(dsRuleBre.Tables("finalApplicationDecision").Rows(0).Item("requirement").ToString(), "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
 
         End If
 
@@ -187,7 +187,7 @@ Partial Public Class CrisisCover
                 strPanFormStatus = ""
             End If
 
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPanFormStatus & "',RuleName = '" & dsRuleBre.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "', Decision = '" & dsRuleBre.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', Comment ='" & dsRuleBre.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "', Requirement = '" & dsRuleBre.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "', APPLICATION_NUMBER='" & dsRuleBre.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPanFormStatus & "',RuleName = '" & dsRuleBre.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "', Decision = '" & dsRuleBre.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', Comment ='" & Replace(dsRuleBre.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(dsRuleBre.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement").ToString(), "'", "''") & "', APPLICATION_NUMBER='" & dsRuleBre.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "' and PROD_SEQUENCE = " & ProdSeq
 
         End If
 
@@ -200,7 +200,7 @@ Partial Public Class CrisisCover
 
             ElseIf QPEorPQS = "PQS" Then
                 If dsRuleBre.Tables("ruleDecisions").Rows(intRuleCtr).Item("products_Id") = ProdSeq - 1 Then
-                    strInsertBreStaticData(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsRuleBre.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & dsRuleBre.Tables("ruleDecisions").Rows(intRuleCtr).Item("ruleName") & "','" & dsRuleBre.Tables("ruleDecisions").Rows(intRuleCtr).Item("decision") & "','" & dsRuleBre.Tables("ruleDecisions").Rows(intRuleCtr).Item("comment") & "','" & dsRuleBre.Tables("ruleDecisions").Rows(intRuleCtr).Item("requirement") & "')"
+                    strInsertBreStaticData(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsRuleBre.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & dsRuleBre.Tables("ruleDecisions").Rows(intRuleCtr).Item("ruleName") & "','" & dsRuleBre.Tables("ruleDecisions").Rows(intRuleCtr).Item("decision") & "','" & Replace(dsRuleBre.Tables("ruleDecisions").Rows(intRuleCtr).Item("comment").ToString(), "'", "''") & "','" & Replace(dsRuleBre.Tables("ruleDecisions").Rows(intRuleCtr).Item("requirement").ToString(), "'", "''") & "')"
                 Else
                     strInsertBreStaticData(0) = ""
                 End If
