@@ -10,12 +10,13 @@ Partial Public Class CrisisCover
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim cmdInputGet As OleDbCommand
         Dim cnGet As New OleDbConnection
-        Dim rdrInputData As OleDbDataReader
+        Dim rdrInputData As OleDbDataReader = Nothing
         Dim strQuery As String
 
         cmdInputGet = New OleDbCommand
         cnGet.ConnectionString = ConnectionString
         cnGet.Open()
+        Try
 
         strQuery = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         cmdInputGet.CommandText = strQuery
@@ -70,9 +71,11 @@ Partial Public Class CrisisCover
             End If
 
         Loop
-        rdrInputData.Close()
-        cmdInputGet.Dispose()
-        cnGet.Close()
+        Finally
+            If rdrInputData IsNot Nothing Then rdrInputData.Close()
+            cmdInputGet.Dispose()
+            cnGet.Close()
+        End Try
 
     End Sub
 
@@ -141,6 +144,7 @@ Partial Public Class CrisisCover
         cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
 
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
@@ -233,7 +237,7 @@ Partial Public Class CrisisCover
             ' The first payment option (index 0) with a first premium of 45000 or more, e.g.
             ' exactly 45000, enables the tax-ID choices; 44999.99 or any other option disables
             ' them and clears both flags. Double.Parse throws if TotalFPD is not numeric.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
             Else
