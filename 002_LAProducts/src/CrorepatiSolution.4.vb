@@ -85,7 +85,7 @@ Partial Public Class CrorepatiSolution
         strComp(3) = "/"
         strComp(4) = Now.Year.ToString
 
-        DateToInsert = CDate(strComp(0) & strComp(1) & strComp(2) & strComp(3) & strComp(4))
+        DateToInsert = New Date(Now.Year, Now.Month, Now.Day)
         '****End
         ''''''Modify Premium to be inserted for Agetype Change
         If dsInsertData.Tables("applicant").Rows(0).Item("ageProofType") = "Standard" Then
@@ -106,6 +106,7 @@ Partial Public Class CrorepatiSolution
         End If
 
         If QPEorPQS = "QPE" Then
+            strInsertDataSQL(1) = ""
         ElseIf QPEorPQS = "PQS" Then
             ' The values list is left open here. The document columns appended below must follow
             ' the column order named in this insert. The coverage-till-age is Age + term, e.g. 30
@@ -145,7 +146,7 @@ Partial Public Class CrorepatiSolution
         End If
 
         ' Closes the values list opened by the product insert.
-        strInsertDataSQL(1) &= ")"
+        If QPEorPQS = "PQS" Then strInsertDataSQL(1) &= ")"
 
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
