@@ -21,10 +21,11 @@ Partial Public Class CrorepatiSolution
     ''' Fills the product and proof controls for one saved application.
     ''' </summary>
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
-        Dim dtrCrorPati As System.Data.OleDb.OleDbDataReader
+        Dim dtrCrorPati As System.Data.OleDb.OleDbDataReader = Nothing
         Dim ConCrorPati As New System.Data.OleDb.OleDbConnection
         Dim cmdCrorPati As New System.Data.OleDb.OleDbCommand
         ConCrorPati.ConnectionString = ConnectionString
+        Try
         ConCrorPati.Open()
         cmdCrorPati.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' A Nothing application number is sent as an empty string, so the query finds no rows. OLE
@@ -60,9 +61,11 @@ Partial Public Class CrorepatiSolution
             IsHtWtSubmitted = IIf(dtrCrorPati("HT_WT") = "Submitted", True, False)
             IsNomPropAppointee = IIf(dtrCrorPati("NOM_AP") = "Submitted", True, False)
         Loop
-        dtrCrorPati.Close()
-        cmdCrorPati.Dispose()
-        ConCrorPati.Close()
+        Finally
+            If dtrCrorPati IsNot Nothing Then dtrCrorPati.Close()
+            cmdCrorPati.Dispose()
+            ConCrorPati.Close()
+        End Try
     End Sub
 
 #End Region
