@@ -17,8 +17,7 @@ Partial Public Class CrorepatiSolution
         Dim strAppPath As String = System.AppDomain.CurrentDomain.SetupInformation.ApplicationBase
         Dim strImagePath As String
         ' These reads run before the Try block. A missing table, a missing row 0, or an Age that
-        ' is not an integer raises straight to the caller instead of being absorbed by the
-        ' handlers at the end.
+        ' is not an integer raises straight to the caller before the document is opened.
         Dim strGender As String = dsSNP.Tables("PremiumSummary").Rows(0).Item("Gender").ToString
         Dim iAge As Integer = Convert.ToInt32(dsSNP.Tables("PremiumSummary").Rows(0).Item("Age").ToString)
         Dim strClientName As String = dsSNP.Tables("EBIResponse").Rows(0).Item("FirstName").ToString & " " & dsSNP.Tables("EBIResponse").Rows(0).Item("LastName").ToString
@@ -39,7 +38,7 @@ Partial Public Class CrorepatiSolution
         ' The file name carries the current time down to seconds. Two runs within the same second
         ' resolve to the same path, and the later run replaces the earlier file. The PDFs folder
         ' is not created here and has to exist already.
-        Dim strPDFPath As String = strAppPath & "/PDFs/" & "Crore_" & DateTime.Now.ToString("ddmmyyyyhhMMss") & ".pdf"
+        Dim strPDFPath As String = strAppPath & "/PDFs/" & "Crore_" & DateTime.Now.ToString("ddMMyyyyHHmmss") & ".pdf"
         Dim cb As PdfContentByte
         Dim cell As PdfPCell
         Dim ctModel As ColumnText
@@ -428,7 +427,7 @@ Partial Public Class CrorepatiSolution
 
             cell = New PdfPCell(New Phrase(New Chunk("Year", fSmallTextData)))
             cell.HorizontalAlignment = ALIGN_CENTER
-            cell.VerticalAlignment = ALIGN_CENTER
+            cell.VerticalAlignment = ALIGN_MIDDLE
             ' Year, Age and Annual Premium have no bottom border, and the blank cells in the next
             ' row have no top border. Together they look like cells spanning both header rows
             ' without using a row span.
@@ -437,7 +436,7 @@ Partial Public Class CrorepatiSolution
 
             cell = New PdfPCell(New Phrase(New Chunk("Age", fSmallTextData)))
             cell.HorizontalAlignment = ALIGN_CENTER
-            cell.VerticalAlignment = ALIGN_CENTER
+            cell.VerticalAlignment = ALIGN_MIDDLE
             cell.BorderWidthBottom = 0
             table.AddCell(cell)
 
@@ -460,19 +459,19 @@ Partial Public Class CrorepatiSolution
 
             cell = New PdfPCell(New Phrase(New Chunk("", fSmallTextData)))
             cell.HorizontalAlignment = ALIGN_CENTER
-            cell.VerticalAlignment = ALIGN_CENTER
+            cell.VerticalAlignment = ALIGN_MIDDLE
             cell.BorderWidthTop = 0
             table.AddCell(cell)
 
             cell = New PdfPCell(New Phrase(New Chunk("", fSmallTextData)))
             cell.HorizontalAlignment = ALIGN_CENTER
-            cell.VerticalAlignment = ALIGN_CENTER
+            cell.VerticalAlignment = ALIGN_MIDDLE
             cell.BorderWidthTop = 0
             table.AddCell(cell)
 
             cell = New PdfPCell(New Phrase(New Chunk("", fSmallTextData)))
             cell.HorizontalAlignment = ALIGN_CENTER
-            cell.VerticalAlignment = ALIGN_CENTER
+            cell.VerticalAlignment = ALIGN_MIDDLE
             cell.BorderWidthTop = 0
             table.AddCell(cell)
 
@@ -522,13 +521,13 @@ Partial Public Class CrorepatiSolution
 
                 cell = New PdfPCell(New Phrase(New Chunk(dsSNP.Tables("InvestmentReturn").Rows(i - 1).Item("Age").ToString, fSmallTextData)))
                 cell.HorizontalAlignment = ALIGN_CENTER
-                cell.VerticalAlignment = ALIGN_CENTER
+                cell.VerticalAlignment = ALIGN_MIDDLE
                 cell.BorderWidthTop = 0
                 table.AddCell(cell)
 
                 cell = New PdfPCell(New Phrase(New Chunk(dsSNP.Tables("InvestmentReturn").Rows(i - 1).Item("AnnualPremium").ToString, fSmallTextData)))
                 cell.HorizontalAlignment = ALIGN_CENTER
-                cell.VerticalAlignment = ALIGN_CENTER
+                cell.VerticalAlignment = ALIGN_MIDDLE
                 cell.BorderWidthTop = 0
                 table.AddCell(cell)
 
@@ -1005,13 +1004,14 @@ Partial Public Class CrorepatiSolution
             cell.Colspan = 2
             table.AddCell(cell)
 
-            cell = New PdfPCell(New Phrase(New Chunk("Agency", fSmallTextData)))
+            cell = New PdfPCell(New Phrase(New Chunk(" " + strSalesChannel, fSmallTextData)))
             cell.PaddingLeft = 5
             cell.HorizontalAlignment = ALIGN_CENTER
             cell.BorderWidth = 0
             table.AddCell(cell)
 
             cell = New PdfPCell(New Phrase(New Chunk("", fSmallTextData)))
+            cell.Colspan = 2
             cell.PaddingLeft = 2
             cell.HorizontalAlignment = ALIGN_CENTER
             cell.BorderWidth = 0
@@ -1219,8 +1219,8 @@ Partial Public Class CrorepatiSolution
                 TableBIndex.AddCell(cell)
             Next
 
-            table.SpacingBefore = 15.0F
-            table.SpacingAfter = 5.0F
+            TableBIndex.SpacingBefore = 15.0F
+            TableBIndex.SpacingAfter = 5.0F
 
             document.Add(TableBIndex)
 
@@ -1688,14 +1688,13 @@ Partial Public Class CrorepatiSolution
             document.Add(TablePlan)
 
 
-        Catch e As DocumentException
-        Catch e As System.IO.IOException
         Catch ex As Exception
+            MessageBox.Show(ex.Message, StrProductName)
+            strPDFPath = ""
         Finally
             ' This runs whether or not an earlier step failed. Closing writes the end of the PDF
-            ' and releases the file. Errors raised inside the Try are absorbed by the handlers
-            ' above, so the path below is returned in those cases too. The file then holds only
-            ' the content added before the failure.
+            ' and releases the file. A failure inside the Try is shown and an empty path is
+            ' returned, so the caller opens no incomplete PDF.
             document.Close()
         End Try
         Return strPDFPath
