@@ -21,7 +21,7 @@ Public Class DBSQL
         Try
             CreateConnection()
             trans = conn.BeginTransaction()
-            For i = 0 To strsql.GetUpperBound(0) - 1 Step 1
+            For i = 0 To strsql.GetUpperBound(0) Step 1
                 If strsql(i) <> "" Then
                     sqlCmd = New OleDbCommand(strsql(i), conn, trans)
                     sqlCmd.ExecuteNonQuery()
@@ -30,7 +30,7 @@ Public Class DBSQL
             trans.Commit()
             ExecuteNonSql = True
         Catch sqlEx As OleDbException
-            trans.Rollback()
+            If trans IsNot Nothing AndAlso trans.Connection IsNot Nothing Then trans.Rollback()
             ExecuteNonSql = False
             WriteString("ExecuteNonSql : " & sqlEx.Message)
             MessageBox.Show(sqlEx.Message)
@@ -88,7 +88,7 @@ Public Class DBSQL
             sqlCmd.CommandType = CommandType.StoredProcedure
             sqlCmd.CommandText = sStoredProcedureName
             sqlCmd.CommandTimeout = 0
-            For i = 0 To sParameter.GetUpperBound(0) - 1 Step 1
+            For i = 0 To sParameter.GetUpperBound(0) Step 1
                 sqlCmd.Parameters.Add(sParameter.GetValue(i))
             Next i
             If sReturnType = CommandReturnType.DATASET Then
@@ -108,6 +108,7 @@ Public Class DBSQL
                 Return sqlCmd.ExecuteScalar
             End If
         Catch ex As Exception
+            WriteString("ExecuteStoredProcedure : " & ex.Message)
             Return Nothing
         Finally
             sqlCmd.Dispose()
