@@ -71,7 +71,7 @@ Partial Public Class DiabetesActive
             dr("annualPremium") = ""
             dr("annualPremiumEquivalent") = ""
             dr("multiplyingFactor") = ""
-            dr("productFPD") = ""
+            dr("productFPD") = IIf(Common.AgeProofType(CStr(AgeProof)), dTotalFirstPremXRT, dTotalFirstPremWOXRT)
             dr("productAmountRequired") = ""
             dr("singlePremium") = ""
             dr("modeOfPaymentFrequency") = ""
