@@ -15,11 +15,11 @@ Partial Public Class DiabetesActive
         If QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
                 'Delete from Applicant
-                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
+                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & VB.Replace(AppNo, "'", "''") & "'"
                 'Delete from Product
-                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
+                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & VB.Replace(AppNo, "'", "''") & "'"
                 'Delete from Rule Details
-                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where Right([APPLICATION_NO]," & AppNo.Length & ")='" & AppNo & "'"
+                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where Right([APPLICATION_NO]," & AppNo.Length & ")='" & VB.Replace(AppNo, "'", "''") & "'"
                 objDB.ExecuteNonSql(strDeleteExitingData)
             End If
         End If
@@ -30,11 +30,11 @@ Partial Public Class DiabetesActive
             If Staff Then
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS " & _
                         "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) " & _
-                        "values('" & 1 & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes')"
+                        "values('" & 1 & "','" & Date.Today & "','" & VB.Replace(FirstName, "'", "''") & "','" & VB.Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes')"
             Else
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS " & _
                                         "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) " & _
-                                        "values('" & 1 & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No')"
+                                        "values('" & 1 & "','" & Date.Today & "','" & VB.Replace(FirstName, "'", "''") & "','" & VB.Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No')"
             End If
         Else
             If QPEorPQS = "PQS" Then
@@ -42,11 +42,11 @@ Partial Public Class DiabetesActive
                     If Staff Then
                         strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS " & _
                               "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) " & _
-                              "values('" & AppNo & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes')"
+                              "values('" & VB.Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & VB.Replace(FirstName, "'", "''") & "','" & VB.Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes')"
                     Else
                         strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS " & _
                                                 "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) " & _
-                                                "values('" & AppNo & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No')"
+                                                "values('" & VB.Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & VB.Replace(FirstName, "'", "''") & "','" & VB.Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No')"
                     End If
                 End If
             End If
@@ -72,7 +72,7 @@ Partial Public Class DiabetesActive
                   "(APPLICATION_FORM_NO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, BASEPLANSUMASSURED, PRODUCTTERM, " & _
                   "CRITICALILLNESSCOVER, BASEPREMIUM, SERVICETAX, EDUCESS, DIABETESENHANCEDBENEFITRIDERPREMIUM,DIABETESBENEFITRIDERPREMIUM, REDUCEDPREMIUMLEVEL1, REDUCEDPREMIUMLEVEL2, " & _
                   "HIGHERPREMIUMLEVEL2, HIGHERPREMIUMLEVEL,H_DIABETIS_ENCD_BNFT_RIDER,COLLECTEDPRODUCTFPD,MODEOFPAYMENTFPD,ECSCITY_UI, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP) " & _
-                  "values('" & AppNo & "'," & ProdSeq & ",'APPNO','" & strProductCode & "','" & strProductName & "','" & cmbPODPaymentMode.Text & "'," & cmbPODSumAssured.Text & "" & _
+                  "values('" & VB.Replace(AppNo, "'", "''") & "'," & ProdSeq & ",'APPNO','" & strProductCode & "','" & strProductName & "','" & cmbPODPaymentMode.Text & "'," & cmbPODSumAssured.Text & "" & _
                   "," & cmbPODTermofIllustration.Text & "," & cmbPODSumAssured.Text & "," & dBasePremium1 & "," & dServiceTax & "," & dEduCess & "," & dBasePremium3 & "" & _
                   "," & dBasePremium2 & "," & dReducedPrem1 & "," & dReducedPrem2 & "," & HigherPremiumLevel2 & "," & HigherPremiumLevel1 & ",'" & chkDEBRider.Checked & "','" & TotalFPD & "','" & PayModeFPD & "','" & IIf(cmbPODPaymentMode.Text = "Monthly-ECS", cmbPODECSCity.Text, "") & "'"
             End If
@@ -120,9 +120,9 @@ Partial Public Class DiabetesActive
             If QPEorPQS = "PQS" Then
                 strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & QPEorPQSDs.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & _
                  QPEorPQSDs.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & _
-                 QPEorPQSDs.Tables("finalApplicationDecision").Rows(0)("comment") & "', Requirement = '" & _
-                 QPEorPQSDs.Tables("finalApplicationDecision").Rows(0)("requirement") & "', AGE_PROOF_TYPE = '" & _
-                 QPEorPQSDs.Tables("applicant").Rows(0)("ageProofType") & "'"
+                 VB.Replace(QPEorPQSDs.Tables("finalApplicationDecision").Rows(0)("comment").ToString(), "'", "''") & "', Requirement = '" & _
+                 VB.Replace(QPEorPQSDs.Tables("finalApplicationDecision").Rows(0)("requirement").ToString(), "'", "''") & "', AGE_PROOF_TYPE = '" & _
+                 QPEorPQSDs.Tables("applicant").Rows(0)("ageProofType") & "' Where APPLICATION_FORM_NO = '" & VB.Replace(AppNo, "'", "''") & "'"
             End If
         End If
 
@@ -130,17 +130,17 @@ Partial Public Class DiabetesActive
 
         '= = Update ART Rule and Decision and PremiumData Starts = ='
         If QPEorPQS = "QPE" Then
-            strInsertDataSQL(3) = "Update QPE_LA_PRODUCT_DETAILS set TOTALPREMIUM = '" & QPEorPQSDs.Tables("products").Rows(0)("productFPD") & "', PRODUCTFPD = '" & _
-                QPEorPQSDs.Tables("products").Rows(0)("productFPD") & "', NONSTDAGEPROOFEXTRA = '" & dNSAPCharges & "'"
+            strInsertDataSQL(3) = "Update QPE_LA_PRODUCT_DETAILS set TOTALPREMIUM = '" & QPEorPQSDs.Tables("products").Rows(ProdSeq - 1)("productFPD") & "', PRODUCTFPD = '" & _
+                QPEorPQSDs.Tables("products").Rows(ProdSeq - 1)("productFPD") & "', NONSTDAGEPROOFEXTRA = '" & dNSAPCharges & "' Where PROD_SEQUENCE = " & ProdSeq
         Else
             If QPEorPQS = "PQS" Then
                 strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set RuleName = '" & QPEorPQSDs.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "', Decision = '" & _
                     QPEorPQSDs.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "', Comment ='" & _
-                    QPEorPQSDs.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") & "', Requirement = '" & _
-                    QPEorPQSDs.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & "', APPLICATION_NUMBER='" & _
+                    VB.Replace(QPEorPQSDs.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment").ToString(), "'", "''") & "', Requirement = '" & _
+                    VB.Replace(QPEorPQSDs.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement").ToString(), "'", "''") & "', APPLICATION_NUMBER='" & _
                     QPEorPQSDs.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "', TOTALPREMIUM = '" & _
                     QPEorPQSDs.Tables("products").Rows(ProdSeq - 1)("totalPremium") & "', PRODUCTFPD = '" & _
-                    QPEorPQSDs.Tables("products").Rows(ProdSeq - 1)("productFPD") & "', NONSTDAGEPROOFEXTRA = '" & dNSAPCharges & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+                    QPEorPQSDs.Tables("products").Rows(ProdSeq - 1)("productFPD") & "', NONSTDAGEPROOFEXTRA = '" & dNSAPCharges & "' Where APPLICATION_FORM_NO = '" & VB.Replace(AppNo, "'", "''") & "' and PROD_SEQUENCE = " & ProdSeq
             End If
         End If
         '= = Update ART Rule and Decision and PremiumData Ends = ='
@@ -159,8 +159,8 @@ Partial Public Class DiabetesActive
                             QPEorPQSDs.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','" & _
                             QPEorPQSDs.Tables("ruleDecisions").Rows(i)("ruleName") & "','" & _
                             QPEorPQSDs.Tables("ruleDecisions").Rows(i)("decision") & "','" & _
-                            QPEorPQSDs.Tables("ruleDecisions").Rows(i)("comment") & "','" & _
-                            QPEorPQSDs.Tables("ruleDecisions").Rows(i)("requirement") & "')"
+                            VB.Replace(QPEorPQSDs.Tables("ruleDecisions").Rows(i)("comment").ToString(), "'", "''") & "','" & _
+                            VB.Replace(QPEorPQSDs.Tables("ruleDecisions").Rows(i)("requirement").ToString(), "'", "''") & "')"
                     Else
                         insertRuleDecisionPQS(0) = ""
                     End If
