@@ -19,6 +19,7 @@ Partial Public Class DiabetesActive
         objOleDbCommandGET = New OleDbCommand()
         OleDbConnectionGET.ConnectionString = ConnectionString
         OleDbConnectionGET.Open()
+        Try
         ' OleDb binds ? markers by position, not by name. Nothing is sent as an empty string
         ' rather than as DBNull.
         objOleDbCommandGET.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
@@ -53,9 +54,11 @@ Partial Public Class DiabetesActive
                 cmbPODECSCity.SelectedIndex = GetComboText(OleDbReaderGET.Item("ECSCITY_UI").ToString, cmbPODECSCity)
             End If
         End While
-        OleDbReaderGET.Close()
+        Finally
+        If OleDbReaderGET IsNot Nothing Then OleDbReaderGET.Close()
         objOleDbCommandGET.Dispose()
         OleDbConnectionGET.Close()
+        End Try
     End Sub
     Private Sub ChangeInLASection()
         ' The local details are set before the form pushes them to every plan, so the other plans
@@ -135,6 +138,7 @@ Partial Public Class DiabetesActive
         cmbLAIncomeProof.SelectedIndex = intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
 
