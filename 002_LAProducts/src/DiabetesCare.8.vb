@@ -16,6 +16,7 @@ Partial Public Class DiabetesCare
         Dim strDatabasepath As String = dbUtility.getDbPath()
         objCon.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strDatabasepath & ";Persist Security Info=False"
         objCon.Open()
+        Try
 
         objCmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OLE DB binds parameters by position, so the "?" here takes this value whatever name it
@@ -62,9 +63,11 @@ Partial Public Class DiabetesCare
                 cmbPODECSCity.SelectedIndex = Common.GetComboText(dsda("ECSCITY_UI").ToString(), cmbPODECSCity)
             End If
         End While
-        dsda.Close()
+        Finally
+        If dsda IsNot Nothing Then dsda.Close()
         objCmd.Dispose()
         objCon.Close()
+        End Try
     End Sub
 
     Private Sub ChangeInLASection()
@@ -140,6 +143,7 @@ Partial Public Class DiabetesCare
         cmbLAIncomeProof.SelectedIndex = Common.intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = Common.blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = Common.strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = Common.strPINCode
