@@ -384,10 +384,11 @@ Public Class EBIInputParameters
 
     ''' <summary>
     ''' The getter converts the stored text back to a Date. A slot set through this property
-    ''' round-trips, but a slot never set holds Nothing, and its read depends on that conversion.
+    ''' round-trips, but a slot never set holds Nothing and reads as the default Date value.
     ''' </summary>
     Public Property ChildDOB(ByVal i As Byte) As Date
         Get
+            If dtHSChildDOB(i) Is Nothing Then Return Nothing
             ' Converts the stored text to Date using the current culture.
             ChildDOB = dtHSChildDOB(i)
         End Get
