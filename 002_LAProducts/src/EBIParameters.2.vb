@@ -291,7 +291,11 @@ Partial Public Class EBIParameters
 
         Next i
 
-        getValueRangeLookUp = getValueForDArray(sParam, i, iPickUpCOl)
+        If i > iUboundRow Then
+            getValueRangeLookUp = 0
+        Else
+            getValueRangeLookUp = getValueForDArray(sParam, i, iPickUpCOl)
+        End If
 
     End Function
 
@@ -326,6 +330,8 @@ Partial Public Class EBIParameters
                     strValue = StrProcDecode(dPointer) & strValue
 
                 Next j
+
+                Exit For
 
             End If
 
@@ -722,7 +728,7 @@ Partial Public Class EBIParameters
         iFlag = False
 
         ' A year found in SKUL_BonusYears gets the flat rate in element 0.
-        For j = 0 To getUBoundRow("LFTP_BonusYears")
+        For j = 0 To getUBoundRow("SKUL_BonusYears")
             If i = getValueForSArray("SKUL_BonusYears", j) Then
                 iFlag = True
             End If
