@@ -526,9 +526,9 @@ Partial Public Class EBIParameters
                     End If
 
                     'Modified on 06/05/2009
-                    b = b + ProjectionLoop
-                    ' b grows by the policy year number each month: 1 per month in year 1, 2 per
-                    ' month in year 2. (b - 1) / (12 / Frequency) is cut to its whole part at the
+                    b = b + 1
+                    ' b counts the projection months so far, including this one.
+                    ' (b - 1) / (12 / Frequency) is cut to its whole part at the
                     ' "." in its text, and the death benefit is BasePremium times that whole part
                     ' plus one. With Frequency 4 and b = 5, 4 / 3 gives 1, so the benefit is 2
                     ' premiums. The cut relies on "." being the decimal separator in the current
