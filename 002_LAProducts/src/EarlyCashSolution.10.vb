@@ -73,6 +73,7 @@ Partial Public Class EarlyCashSolution : Inherits Product
 
 
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
 
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
@@ -157,7 +158,7 @@ Partial Public Class EarlyCashSolution : Inherits Product
             ' total first premium is at least 45000. Otherwise all three are disabled and their
             ' flags cleared, so no declaration is left standing. An empty TotalFPD leaves
             ' everything as it is.
-            If (cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000) Then
+            If (cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000) Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
@@ -279,7 +280,7 @@ Partial Public Class EarlyCashSolution : Inherits Product
     End Sub
 
     Protected Overrides Sub OnHandleDestroyed(ByVal e As EventArgs)
-
+        MyBase.OnHandleDestroyed(e)
     End Sub
 
     Class itsEvents : Inherits PdfPageEventHelper
@@ -346,6 +347,7 @@ Partial Public Class EarlyCashSolution : Inherits Product
             cb.Stroke()
         End Sub
         Public Sub CellLayout1(ByVal cell As iTextSharp.text.pdf.PdfPCell, ByVal position As iTextSharp.text.Rectangle, ByVal canvases() As iTextSharp.text.pdf.PdfContentByte) Implements iTextSharp.text.pdf.IPdfPCellEvent.CellLayout
+            CellLayout(cell, position, canvases)
         End Sub
     End Class 'RoundRect
 
