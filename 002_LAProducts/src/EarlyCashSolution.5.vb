@@ -194,10 +194,10 @@ Partial Public Class EarlyCashSolution
             End If
 
             If (EBIInput.Gender.ToUpper = "MALE") Then
-                cs_mort = Age
+                cs_mort = EBIInput.Age
             Else
                 ' Female lives are rated two years younger.
-                cs_mort = Age - 2
+                cs_mort = EBIInput.Age - 2
             End If
             ' cs_mort_scaler is the row used in CADV_ImpGMBRateTab. Each SAOption and term
             ' block starts at a fixed row and runs by age from a minimum age: 3, 1 and 0 for
