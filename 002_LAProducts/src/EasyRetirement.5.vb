@@ -77,7 +77,7 @@ Partial Public Class EasyRetirement
         Dim YScene1 As Double
         Dim YScene2 As Double
 
-        ' Any exception from here on lands in the empty Catch, so no message is shown. This
+        ' Any exception from here on lands in the Catch, which shows the exception message. This
         ' includes non-numeric text boxes and an IRR with no sign change. ER rows already inserted
         ' stay, and the remaining years are not written.
         Try
@@ -238,8 +238,8 @@ Partial Public Class EasyRetirement
                             If TopUpAmount < 2000 Then
                                 MessageBox.Show("Topup Amount cannot be less than 2000", "")
                             End If
+                            TSumAssured = TSumAssured - OutputParams(term - 1).TopUp + TopUpAmount
                             OutputParams(term - 1).TopUp = TopUpAmount
-                            TSumAssured = TSumAssured + OutputParams(term - 1).TopUp
 
                             balancer = Convert.ToDouble(tp.Item(3)) / 100
                             ProtectorTopUp = Convert.ToDouble(tp.Item(5)) / 100
@@ -509,13 +509,13 @@ Partial Public Class EasyRetirement
                     monthlyParams(1, term - 1, SA).UnitsDeductedScene2 = monthlyParams(0, term - 1, SA).PolicyAdminCharge * (1 + taxRateFactor * serviceTax) * monthlyParams(1, term - 1, SA).OpeningFVScene2 / monthlyParams(0, term - 1, SA).BmTotalFVatMonthBeginScene2 / monthlyParams(1, term - 1, SA).OpeningNAV2
                     monthlyParams(1, term - 1, SA).UnitsDeductedYield1 = monthlyParams(1, term - 1, SA).AbsoluteChargesYield1 / monthlyParams(1, term - 1, SA).OpeningNAVYield1
 
-                    monthlyParams(2, term - 1, SA).UnitsDeductedScene1 = monthlyParams(0, term - 1, SA).PolicyAdminCharge * (1 + taxRateFactor) * serviceTax * monthlyParams(2, term - 1, SA).OpeningFVScene1 / monthlyParams(0, term - 1, SA).BmTotalFVatMonthBeginScene1 / monthlyParams(2, term - 1, SA).OpeningNAV1
+                    monthlyParams(2, term - 1, SA).UnitsDeductedScene1 = monthlyParams(0, term - 1, SA).PolicyAdminCharge * (1 + taxRateFactor * serviceTax) * monthlyParams(2, term - 1, SA).OpeningFVScene1 / monthlyParams(0, term - 1, SA).BmTotalFVatMonthBeginScene1 / monthlyParams(2, term - 1, SA).OpeningNAV1
 
                     ' The admin part is turned into units at the opening NAV, and the guarantee
                     ' part at this month's final NAV.
-                    monthlyParams(2, term - 1, SA).UnitsDeductedScene2 = monthlyParams(0, term - 1, SA).PolicyAdminCharge * (1 + taxRateFactor) * serviceTax * monthlyParams(2, term - 1, SA).OpeningFVScene2 / monthlyParams(0, term - 1, SA).BmTotalFVatMonthBeginScene2 / monthlyParams(2, term - 1, SA).OpeningNAV2 + (monthlyParams(2, term - 1, SA).OpeningFVScene2 - monthlyParams(0, term - 1, SA).PolicyAdminCharge * (1 + taxRateFactor * serviceTax) * monthlyParams(2, term - 1, SA).OpeningFVScene2 / monthlyParams(0, term - 1, SA).BmTotalFVatMonthBeginScene2) * (1 + MonthlyGrowth4) * GCRate2 * (1 + taxRateFactor * serviceTax) / monthlyParams(2, term - 1, SA).FinalNAVScene2
+                    monthlyParams(2, term - 1, SA).UnitsDeductedScene2 = monthlyParams(0, term - 1, SA).PolicyAdminCharge * (1 + taxRateFactor * serviceTax) * monthlyParams(2, term - 1, SA).OpeningFVScene2 / monthlyParams(0, term - 1, SA).BmTotalFVatMonthBeginScene2 / monthlyParams(2, term - 1, SA).OpeningNAV2 + (monthlyParams(2, term - 1, SA).OpeningFVScene2 - monthlyParams(0, term - 1, SA).PolicyAdminCharge * (1 + taxRateFactor * serviceTax) * monthlyParams(2, term - 1, SA).OpeningFVScene2 / monthlyParams(0, term - 1, SA).BmTotalFVatMonthBeginScene2) * (1 + MonthlyGrowth4) * GCRate2 * (1 + taxRateFactor * serviceTax) / monthlyParams(2, term - 1, SA).FinalNAVScene2
 
-                    monthlyParams(2, term - 1, SA).UnitsDeductedYield1 = monthlyParams(2, term - 1, SA).AbsoluteChargesYield1 / monthlyParams(1, term - 1, SA).OpeningNAVYield1
+                    monthlyParams(2, term - 1, SA).UnitsDeductedYield1 = monthlyParams(2, term - 1, SA).AbsoluteChargesYield1 / monthlyParams(2, term - 1, SA).OpeningNAVYield1
 
                     ' Final units have no floor, so charges larger than the fund leave a negative
                     ' count. The surrender value is floored at 0 later.
@@ -863,7 +863,7 @@ Partial Public Class EasyRetirement
                 ' here is the class member, not EbiInput.Age.
                 LQREG6 = Age + Convert.ToInt64(cmbPolicyTerm.Text) - QREG2
             Else
-                LQREG6 = (-1) * Age + Convert.ToInt64(cmbPolicyTerm.Text) - QREG2
+                LQREG6 = (-1) * (Age + Convert.ToInt64(cmbPolicyTerm.Text) - QREG2)
             End If
 
             Dim QREG7 As Long = 0
@@ -1070,7 +1070,7 @@ Partial Public Class EasyRetirement
 
                 strSQL(0) &= OutputParams(term - 1).FundManagementChargeScene2 & "','" & OutputParams(term - 1).GuranteedChargeScene2 & "','" & OutputParams(term - 1).LoyaltyAdditionScene2 & "','" & OutputParams(term - 1).Final_FV2 & "','" & OutputParams(term - 1).GCScene2 & "','" & OutputParams(term - 1).SurrenderValueScene2 & "','"
 
-                strSQL(0) &= OutputParams(term - 1).GuaranteedDeathBenefitScene2 & "','" & OutputParams(term - 1).DeathBenefitScene2 & "','" & OutputParams(term - 1).TotalFMCScene2 & "','" & Replace(EbiInput.FirstName, "'", "''") & "','"
+                strSQL(0) &= OutputParams(term - 1).GuaranteedDeathBenefitScene2 & "','" & OutputParams(term - 1).DeathBenefitScene2 & "','" & OutputParams(term - 1).TotalFMCScene2 & "','" & Replace(EbiInput.FirstName, "'", "''") & " " & Replace(EbiInput.LastName, "'", "''") & "','"
 
                 strSQL(0) &= EbiInput.Term & "','" & EbiInput.PremiumPaymentTerm & "','" & EbiInput.ModalPremium & "','"
 
@@ -1086,6 +1086,7 @@ Partial Public Class EasyRetirement
                 objDB.ExecuteNonSql(strSQL)
             Next
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "")
         End Try
     End Sub
 
