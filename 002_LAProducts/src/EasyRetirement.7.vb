@@ -29,10 +29,9 @@ Partial Public Class EasyRetirement
                 ' not by AppNo, so they are matched on their last AppNo.Length characters. For
                 ' AppNo "12345" the test is Right([APPLICATION_NO],5)='12345'.
                 strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where Right([APPLICATION_NO]," & AppNo.Length & ")='" & SqlText(AppNo) & "'"
-                ' The deletes run at once, before the inserts below are built. A conversion error
-                ' further down, such as an empty fund box, leaves the form with no saved rows.
+                ' The deletes run only after the inserts below are built. A conversion error
+                ' further down, such as an empty fund box, leaves the saved rows in place.
                 ' Only the first product clears the form, and later sequences add to it.
-                objDB.ExecuteNonSql(strDeleteExitingData)
             End If
         End If
 
@@ -327,7 +326,7 @@ Partial Public Class EasyRetirement
         ElseIf QPEorPQS = "PQS" Then
             ' Slots 2 and 3 update rows that slots 0 and 1 insert, so they must stay after them in
             ' the array. Only the first finalApplicationDecision row is read.
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set " & "RuleName = '" & SqlText(dsDecisions.Tables("finalApplicationDecision").Rows(0).Item("ruleName")) & "', " & "Decision = '" & SqlText(dsDecisions.Tables("finalApplicationDecision").Rows(0).Item("decision")) & "', " & "Comment ='" & SqlText(dsDecisions.Tables("finalApplicationDecision").Rows(0).Item("comment")) & "', " & "Requirement = '" & SqlText(dsDecisions.Tables("finalApplicationDecision").Rows(0).Item("requirement")) & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set " & "RuleName = '" & SqlText(dsDecisions.Tables("finalApplicationDecision").Rows(0).Item("ruleName")) & "', " & "Decision = '" & SqlText(dsDecisions.Tables("finalApplicationDecision").Rows(0).Item("decision")) & "', " & "Comment ='" & SqlText(dsDecisions.Tables("finalApplicationDecision").Rows(0).Item("comment")) & "', " & "Requirement = '" & SqlText(dsDecisions.Tables("finalApplicationDecision").Rows(0).Item("requirement")) & "'" & " Where APPLICATION_FORM_NO = '" & SqlText(AppNo) & "'"
         End If
 
         '------Insert final Product Decision----------
@@ -354,6 +353,9 @@ Partial Public Class EasyRetirement
             strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set " & "Pan='" & SqlText(strPan) & "'," & "RuleName = '" & SqlText(dsDecisions.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName")) & "', " & "Decision = '" & SqlText(dsDecisions.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision")) & "', " & "Comment ='" & SqlText(dsDecisions.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment")) & "', " & "Requirement = '" & SqlText(dsDecisions.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement")) & "', " & "APPLICATION_NUMBER='" & SqlText(dsDecisions.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber")) & "'" & " Where APPLICATION_FORM_NO = '" & SqlText(AppNo) & "' and PROD_SEQUENCE = " & ProdSeq
         End If
 
+        If QPEorPQS = "PQS" AndAlso ProdSeq = 1 Then
+            objDB.ExecuteNonSql(strDeleteExitingData)
+        End If
         objDB.ExecuteNonSql(strInsertDataSQL)
 
         Dim strRuleDecision(1) As String
