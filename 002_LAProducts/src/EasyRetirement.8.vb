@@ -46,7 +46,7 @@ Partial Public Class EasyRetirement
         cmbLAAddressProof.SelectedIndex = intAddressOrPhotoProof : cmbLAAddressProof.Enabled = False
         cmbLAIdentityProof.SelectedIndex = intIdentityProof : cmbLAIdentityProof.Enabled = False
         cmbLAIncomeProof.SelectedIndex = intIncomeProof : cmbLAIncomeProof.Enabled = False
-        IsSignedBI = blnEBIProof : MicrCode = strMICRCode : txtLAMICRCode.Enabled = False
+        IsSignedBI = blnEBIProof : chkLAEBIProofProvided.Enabled = False : MicrCode = strMICRCode : txtLAMICRCode.Enabled = False
         PinCode = strPINCode : txtLAPinCode.Enabled = False
         IsHtWtSubmitted = blnHTWT : chkLAHtWt.Enabled = False
         IsNomPropAppointee = blnNominee : chkLANomProposerAppointee.Enabled = False
@@ -213,7 +213,7 @@ Partial Public Class EasyRetirement
             ' Declarations become available only when payment mode index 0 is selected and the
             ' total first premium is at least 45000. For example, 45000 enables them and 44999
             ' does not.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
@@ -272,14 +272,14 @@ Partial Public Class EasyRetirement
         If (Not LoadComplete) Then
             Exit Sub
         End If
-        ' Days in the month are checked before Date.Parse, so an impossible date such as day 29 in
+        ' Days in the month are checked before the date is built, so an impossible date such as day 29 in
         ' February 2023 is rejected with a message. All three combos must hold numbers, or
         ' Int32.Parse throws.
         If System.DateTime.DaysInMonth(Int32.Parse(cmbPODSPYear.Text), Int32.Parse(cmbPODSPMonth.Text)) < Int32.Parse(cmbPODSPDay.Text) Then
             MessageBox.Show("The Date is not present on this month Please Select Another", StrProductName)
             cmbPODSPDay.Focus()
         Else
-            txtPODSpouseAge.Text = ageCalculation_IA(Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)).ToString()
+            txtPODSpouseAge.Text = ageCalculation_IA(New Date(Int32.Parse(cmbPODSPYear.Text), Int32.Parse(cmbPODSPMonth.Text), Int32.Parse(cmbPODSPDay.Text))).ToString()
         End If
     End Sub
 
@@ -317,6 +317,7 @@ Partial Public Class EasyRetirement
 		If IsNothing(frmtopup_EasyRet) Then
 			frmtopup_EasyRet = New frmTopUpEasyRet
 			frmtopup_EasyRet.CloseMe = False
+		End If
 			' The form takes the whole policy term and offers top-up years to five years before it.
 			' For example, a 20-year term allows years 1 to 15. An empty term text fails the conversion.
 			frmtopup_EasyRet.ProductTerm = cmbPolicyTerm.Text
@@ -325,17 +326,16 @@ Partial Public Class EasyRetirement
 			Dim iSelectedIndex As Integer
 			For i As Integer = 1 To 10
 				If frmtopup_EasyRet.GetRequiredTopUp_YearCombo(i).Items.Count > 0 Then
-					' The current selection is read before Clear and put back afterwards, so
-					' refilling the year list does not lose the user's choice.
-					iSelectedIndex = frmtopup_EasyRet.GetRequiredTopUp_YearCombo(i).SelectedIndex
+					' The chosen year is read before Clear and put back afterwards (year y at index
+					' y - 1), so refilling the year list on every open does not lose the user's choice.
+					iSelectedIndex = CInt(Val(frmtopup_EasyRet.GetRequiredTopUp_YearCombo(i).Text)) - 1
 				End If
 				frmtopup_EasyRet.GetRequiredTopUp_YearCombo(i).Items.Clear()
 				For j = 1 To Integer.Parse(cmbPolicyTerm.Text - 5)
 					frmtopup_EasyRet.GetRequiredTopUp_YearCombo(i).Items.Add(j)
 				Next
-				frmtopup_EasyRet.GetRequiredTopUp_YearCombo(i).SelectedIndex = iSelectedIndex
+				frmtopup_EasyRet.GetRequiredTopUp_YearCombo(i).SelectedIndex = Math.Min(iSelectedIndex, frmtopup_EasyRet.GetRequiredTopUp_YearCombo(i).Items.Count - 1)
 			Next
-		End If
 		frmtopup_EasyRet.ShowDialog()
 
 		' SavedSuccessfully is checked before CloseMe, so a form that was saved and then closed
@@ -345,6 +345,7 @@ Partial Public Class EasyRetirement
 		End If
 
 		If frmtopup_EasyRet.CloseMe = True Then
+			frmtopup_EasyRet.Dispose()
 			frmtopup_EasyRet = Nothing
 			btntopup.BackColor = Color.Gray
 		End If
