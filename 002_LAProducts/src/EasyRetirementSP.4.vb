@@ -388,7 +388,7 @@ Partial Public Class EasyRetirementSP
                     EBISegments(1, i - 1, j).UnitsDeductedYield1 = EBISegments(1, i - 1, j).AbsoluteChargesYield1 / EBISegments(1, i - 1, j).OpeningNAVYield1
                     EBISegments(2, i - 1, j).UnitsDeductedScene1 = EBISegments(0, i - 1, j).PolicyAdminCharge * (1 + SereviceTaxFactor * ServiceTaxFlag) * EBISegments(2, i - 1, j).OpeningFVScene1 / EBISegments(0, i - 1, j).BmTotalFVatMonthBeginScene1 / EBISegments(2, i - 1, j).OpeningNAV1
                     EBISegments(2, i - 1, j).UnitsDeductedScene2 = EBISegments(0, i - 1, j).PolicyAdminCharge * (1 + SereviceTaxFactor * ServiceTaxFlag) * EBISegments(2, i - 1, j).OpeningFVScene2 / EBISegments(0, i - 1, j).BmTotalFVatMonthBeginScene2 / EBISegments(2, i - 1, j).OpeningNAV2
-                    EBISegments(2, i - 1, j).UnitsDeductedYield1 = EBISegments(2, i - 1, j).AbsoluteChargesYield1 / EBISegments(1, i - 1, j).OpeningNAVYield1
+                    EBISegments(2, i - 1, j).UnitsDeductedYield1 = EBISegments(2, i - 1, j).AbsoluteChargesYield1 / EBISegments(2, i - 1, j).OpeningNAVYield1
 
                     EBISegments(1, i - 1, j).FinalUnits1 = EBISegments(1, i - 1, j).OpeningUnitsScene1 - EBISegments(1, i - 1, j).UnitsDeductedScene1
                     EBISegments(1, i - 1, j).FinalUnits2 = EBISegments(1, i - 1, j).OpeningUnitsScene2 - EBISegments(1, i - 1, j).UnitsDeductedScene2
@@ -662,7 +662,7 @@ Partial Public Class EasyRetirementSP
                 ' spouse's age. Age 60 with a spouse of 54 gives 6.
                 age8 = Age + Convert.ToInt64(cmbPolicyTerm.Text) - TermConvert
             Else
-                age8 = -1 * Age + Convert.ToInt64(cmbPolicyTerm.Text) - TermConvert
+                age8 = -1 * (Age + Convert.ToInt64(cmbPolicyTerm.Text) - TermConvert)
             End If
 
             ' The age gap is banded: 0 or less gives 0, 1 to 5 gives 5, 6 to 10 gives 10, and
