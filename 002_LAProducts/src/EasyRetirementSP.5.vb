@@ -86,7 +86,7 @@ Partial Public Class EasyRetirementSP
             TmpRow("comboSeqNo") = ComboSeqNo
             TmpRow("productTerm") = cmbPolicyTerm.Text
             TmpRow("productMaturityAge") = Age + Integer.Parse(cmbPolicyTerm.Text)
-            TmpRow("productVestingAge") = ""
+            TmpRow("productVestingAge") = Age + Integer.Parse(cmbPolicyTerm.Text)
             TmpRow("modalPremium") = txtModalPremium.Text
             'added for first premium deposit
             TmpRow("productFPD") = IIf(AgeProofType(AgeProof) = True, txtModalPremium.Text, txtModalPremium.Text)
@@ -103,9 +103,10 @@ Partial Public Class EasyRetirementSP
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim cn As New OleDbConnection
         Dim cmd As New OleDbCommand
-        Dim dr As OleDbDataReader
+        Dim dr As OleDbDataReader = Nothing
         cn.ConnectionString = ConnectionString
         cn.Open()
+        Try
         cmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OLE DB binds parameters by position to the "?" placeholder, so the name is not used. A
         ' Nothing application number is sent as an empty string instead.
@@ -140,9 +141,11 @@ Partial Public Class EasyRetirementSP
             IsPanDeclarationNRI = IIf(dr("PAN").ToString.Trim.ToUpper = "PAN DECLARATION (FOR NRI’S)", True, False)
 
         End While
-        dr.Close()
-        cmd.Dispose()
-        cn.Close()
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            cmd.Dispose()
+            cn.Close()
+        End Try
 
 
     End Sub
