@@ -60,6 +60,7 @@ Partial Public Class EasyRetirementSP
         cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = Common.blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
 
         MicrCode = Common.strMICRCode
         txtLAMICRCode.Enabled = False
@@ -211,7 +212,7 @@ Partial Public Class EasyRetirementSP
         If TotalFPD <> "" Then
             ' Index 0 is the one-time pay mode. When TotalFPD is empty, nothing changes and the
             ' boxes keep their last state. A value that is not numeric makes Double.Parse throw.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
 
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
@@ -302,9 +303,9 @@ Partial Public Class EasyRetirementSP
             MessageBox.Show("The Date is not present on this month Please Select Another", StrProductName)
             cmbPODSPDay.Focus()
         Else
-            ' The string is built month/day/year and Date.Parse reads it in the current culture's
-            ' order.
-            txtPODSpouseAge.Text = Common.ageCalculation_IA(Date.Parse((cmbPODSPMonth.Text + "/" + cmbPODSPDay.Text + "/" + cmbPODSPYear.Text))).ToString
+            ' The date is built from the year, month and day values directly, independent of the
+            ' current culture's order.
+            txtPODSpouseAge.Text = Common.ageCalculation_IA(New Date(Integer.Parse(cmbPODSPYear.Text), Integer.Parse(cmbPODSPMonth.Text), Integer.Parse(cmbPODSPDay.Text))).ToString
         End If
     End Sub
 
@@ -347,6 +348,7 @@ Partial Public Class EasyRetirementSP
 
             ' Since the instance is not already created, allow the instance to save the topup details checked below
             frmtopup_EasyRet.CloseMe = False   ' when the topup screen is not used, we need to set this as False
+        End If
             'The following values are set, because these values are validated in the topup screen
             frmtopup_EasyRet.ProductTerm = cmbPolicyTerm.Text    ' Set the Proposal Term                        
             frmtopup_EasyRet.AnnualPremium = txtModalPremium.Text ' Set the Annual Premium
@@ -359,7 +361,8 @@ Partial Public Class EasyRetirementSP
             For iYearNo As Integer = 1 To 10
                 ' Get the selected index
                 If frmtopup_EasyRet.GetRequiredTopUp_YearCombo(iYearNo).Items.Count > 0 Then
-                    intSelectedIndex = frmtopup_EasyRet.GetRequiredTopUp_YearCombo(iYearNo).SelectedIndex
+                    ' The year chosen before is kept: year y stands at index y - 1 of the rebuilt list.
+                    intSelectedIndex = CInt(Val(frmtopup_EasyRet.GetRequiredTopUp_YearCombo(iYearNo).Text)) - 1
                 End If
 
                 ' Clear the items
@@ -372,10 +375,8 @@ Partial Public Class EasyRetirementSP
 
                 Next
                 ' Set the selected Index
-                frmtopup_EasyRet.GetRequiredTopUp_YearCombo(iYearNo).SelectedIndex = intSelectedIndex
+                frmtopup_EasyRet.GetRequiredTopUp_YearCombo(iYearNo).SelectedIndex = Math.Min(intSelectedIndex, frmtopup_EasyRet.GetRequiredTopUp_YearCombo(iYearNo).Items.Count - 1)
             Next
-
-        End If
 
         ' Show this when the Topup Button is clicked
         frmtopup_EasyRet.ShowDialog()
@@ -388,6 +389,7 @@ Partial Public Class EasyRetirementSP
         ' Close according to Topup Form
         If frmtopup_EasyRet.CloseMe Then
 
+            frmtopup_EasyRet.Dispose()
             frmtopup_EasyRet = Nothing
 
             'Change the color of the button status
