@@ -468,7 +468,7 @@ Partial Public Class EliteAdvantage
                     unitsOut8T1 = ded8T1 / navOpen8T1
                 End If
                 units8T1 = unitsIn8T1 - unitsOut8T1
-                ded8N1 = dblPolicyAdminChr * fv8T1 / fundTot8T
+                ded8N1 = dblPolicyAdminChr * fv8N1 / fundTot8N
                 If ded8N1 = 0 Then
                     unitsOut8N1 = 0
                 Else
@@ -788,7 +788,7 @@ Partial Public Class EliteAdvantage
                     unitsOut4T1 = ded4T1 / navOpen4T1
                 End If
                 units4T1 = unitsIn4T1 - unitsOut4T1
-                ded4T2 = (dblPolicyAdminChr + mortChr4 + dblMaxUWAge + dblMatBnfRate) * (1 + TaxRate) * fv4T1 / fundTot4T
+                ded4T2 = (dblPolicyAdminChr + mortChr4 + dblMaxUWAge + dblMatBnfRate) * (1 + TaxRate) * fv4T2 / fundTot4T
                 If ded4T2 = 0 Then
                     unitsOut4T2 = 0
                 Else
@@ -898,10 +898,10 @@ Partial Public Class EliteAdvantage
                         loyal4N = addition4N + val4N1
                     ElseIf Yr = 10 Then
                         loyal4T = addition4T + val4T2
-                        loyal4N = addition4N + val4N1
+                        loyal4N = addition4N + val4N2
                     Else
                         loyal4T = addition4T
-                        loyal4N = addition4N + val4N1
+                        loyal4N = addition4N
                     End If
                 Else
                     addition4T = 0
