@@ -38,13 +38,13 @@ Partial Public Class EliteLifeII : Inherits Product
         If NoServiceTax Then strServiceTax = "Yes"
         If QPEorPQS = "QPE" Then
 
-            If Staff Then strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistmkt & "')" _
-            Else : strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistmkt & "')"
+            If Staff Then strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & EscapeSqlText(FirstName) & "','" & EscapeSqlText(LastName) & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistmkt & "')" _
+            Else : strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & EscapeSqlText(FirstName) & "','" & EscapeSqlText(LastName) & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistmkt & "')"
         Else
             If QPEorPQS = "PQS" Then
                 If ProdSeq = 1 Then
-                    If Staff Then strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & AppNo & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistmkt & "')" _
-                    Else : strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & AppNo & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistmkt & "')"
+                    If Staff Then strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & EscapeSqlText(AppNo) & "','" & Date.Today & "','" & EscapeSqlText(FirstName) & "','" & EscapeSqlText(LastName) & "',#" & DateOfBirth & "#,'" & EscapeSqlText(Gender) & "'," & Age & ",'" & EscapeSqlText(AgeProof) & "','" & EscapeSqlText(MaritalStatus) & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistmkt & "')" _
+                    Else : strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & EscapeSqlText(AppNo) & "','" & Date.Today & "','" & EscapeSqlText(FirstName) & "','" & EscapeSqlText(LastName) & "',#" & DateOfBirth & "#,'" & EscapeSqlText(Gender) & "'," & Age & ",'" & EscapeSqlText(AgeProof) & "','" & EscapeSqlText(MaritalStatus) & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistmkt & "')"
                 Else
                     strInsertDataSQL(0) = ""
                 End If
@@ -94,7 +94,7 @@ Partial Public Class EliteLifeII : Inherits Product
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set " & "RuleName = '" & xmlProductDS.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "', Decision = '" & xmlProductDS.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', Comment ='" & xmlProductDS.Tables("finalApplicationDecision").Rows(0).Item("comment") & "', Requirement = '" & xmlProductDS.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set " & "RuleName = '" & xmlProductDS.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "', Decision = '" & xmlProductDS.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', Comment ='" & EscapeSqlText(xmlProductDS.Tables("finalApplicationDecision").Rows(0).Item("comment")) & "', Requirement = '" & EscapeSqlText(xmlProductDS.Tables("finalApplicationDecision").Rows(0).Item("requirement")) & "' Where APPLICATION_FORM_NO = '" & EscapeSqlText(AppNo) & "'"
 
         End If
 
@@ -107,7 +107,7 @@ Partial Public Class EliteLifeII : Inherits Product
                 Else : If IsPanDeclarationNRI = True Then strIsPanSubmitted = ChkNRI.Text _
                 Else : strIsPanSubmitted = ""
                 strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strIsPanSubmitted & "'," _
-                                        & "RuleName = '" & xmlProductDS.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "', Decision = '" & xmlProductDS.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', Comment ='" & xmlProductDS.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "', Requirement = '" & xmlProductDS.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "', APPLICATION_NUMBER='" & xmlProductDS.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") _
+                                        & "RuleName = '" & xmlProductDS.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "', Decision = '" & xmlProductDS.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', Comment ='" & EscapeSqlText(xmlProductDS.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment")) & "', Requirement = '" & EscapeSqlText(xmlProductDS.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement")) & "', APPLICATION_NUMBER='" & xmlProductDS.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") _
                                         & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
 
             End If
@@ -123,7 +123,7 @@ Partial Public Class EliteLifeII : Inherits Product
             Else
                 If QPEorPQS = "PQS" Then
                     If xmlProductDS.Tables("ruleDecisions").Rows(uRow).Item("products_Id") = ProdSeq - 1 Then
-                        strInsertBreData(0) = "Insert into PQS_BRE_DETAILS Values ('" & xmlProductDS.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & xmlProductDS.Tables("ruleDecisions").Rows(uRow).Item("ruleName") & "','" & xmlProductDS.Tables("ruleDecisions").Rows(uRow).Item("decision") & "','" & xmlProductDS.Tables("ruleDecisions").Rows(uRow).Item("comment") & "','" & xmlProductDS.Tables("ruleDecisions").Rows(uRow).Item("requirement") & "')"
+                        strInsertBreData(0) = "Insert into PQS_BRE_DETAILS Values ('" & xmlProductDS.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & xmlProductDS.Tables("ruleDecisions").Rows(uRow).Item("ruleName") & "','" & xmlProductDS.Tables("ruleDecisions").Rows(uRow).Item("decision") & "','" & EscapeSqlText(xmlProductDS.Tables("ruleDecisions").Rows(uRow).Item("comment")) & "','" & EscapeSqlText(xmlProductDS.Tables("ruleDecisions").Rows(uRow).Item("requirement")) & "')"
 
                     Else
                         strInsertBreData(0) = ""
@@ -151,6 +151,10 @@ Partial Public Class EliteLifeII : Inherits Product
         'Dispose allocated resources
         xmlProductDS.Dispose()
     End Sub
+
+    Private Shared Function EscapeSqlText(ByVal value As Object) As String
+        Return Convert.ToString(value).Replace("'", "''")
+    End Function
     
 
 End Class
