@@ -10,6 +10,7 @@ Partial Public Class EliteLifeII
         Dim myReader As OleDbDataReader
         myConnection.ConnectionString = ConnectionString
         myConnection.Open()
+        Try
         myCommand.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OleDb binds parameters by position against the "?", so the parameter name here is not
         ' used for matching. A null application number is sent as an empty string.
@@ -17,9 +18,9 @@ Partial Public Class EliteLifeII
         myCommand.Connection = myConnection
         myReader = myCommand.ExecuteReader()
         While myReader.Read
-            ' The payment-mode combo is reset to its first entry for each row. It is not read from
-            ' the saved record.
-            Me.cmbPODPaymentMode.SelectedIndex = 0
+            ' The payment-mode combo is set from the saved record for each row. One pay saves
+            ' "One pay", which the combo lacks, so it keeps the first entry as before.
+            Me.cmbPODPaymentMode.SelectedIndex = Math.Max(0, Common.GetComboText(myReader("MODEOFPAYMENT"), cmbPODPaymentMode))
             ' The ECS city is shown and restored only for the exact value "Monthly-ECS". It is
             ' hidden for every other mode.
             If myReader("MODEOFPAYMENT") = "Monthly-ECS" Then
@@ -90,9 +91,11 @@ Partial Public Class EliteLifeII
             Me.IsForm60 = IIf(myReader("PAN").ToString().Trim.ToUpper() = "FORM60/61", True, False)
             Me.IsPanDeclarationNRI = IIf(myReader("PAN").ToString().Trim.ToUpper() = "PAN DECLARATION (FOR NRI’S)", True, False)
         End While
-        myReader.Close()
+        Finally
+        If myReader IsNot Nothing Then myReader.Close()
         myCommand.Dispose()
         myConnection.Close()
+        End Try
     End Sub
     Private Sub ChangeInLASection()
         ' blnSetData is cleared before this form's life-assured details are copied out and pushed
@@ -142,6 +145,7 @@ Partial Public Class EliteLifeII
         cmbLAIncomeProof.SelectedIndex = Common.intIncomeProof
         cmbLAIncomeProof.Enabled = False
         Me.IsSignedBI = Common.blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         Me.MicrCode = Common.strMICRCode
         txtLAMICRCode.Enabled = False
         Me.PinCode = Common.strPINCode
@@ -198,6 +202,7 @@ Partial Public Class EliteLifeII
         End If
 
         If (frmtopup_PINSUP.CloseMe = True) Then
+            frmtopup_PINSUP.Dispose()
             frmtopup_PINSUP = Nothing
             btntopup.BackColor = Color.Gray
         End If
@@ -419,7 +424,7 @@ Partial Public Class EliteLifeII
             ' mode is the first list entry and the collected amount is at least 45000. For
             ' example, 45000 enables them and 44999.99 disables them. Disabling also clears all
             ' three flags, so no choice stays recorded once the condition stops holding.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(CStr(TotalFPD)) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(CStr(TotalFPD)) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
