@@ -241,7 +241,7 @@ Partial Public Class EliteLifeII
         If LoadComplete Then
             Dim NomineeAge As Short
             Dim checkString As String
-            Dim i As Integer
+            Dim i As Decimal
             ' The first call after load returns False without checking or showing any message;
             ' only later calls run the checks.
             If afterLoad > 0 Then
@@ -269,12 +269,12 @@ Partial Public Class EliteLifeII
                 If txtFRDMaxV.Text = "" Then
                     txtFRDMaxV.Text = 0
                 End If
-                ' The sum is stored in an Integer, so fractional shares are rounded before the 100
-                ' check. For example, 50.4 + 49.4 = 99.8 is stored as 100 and passes.
-                i = Convert.ToDouble(txtFRDGrowth.Text) + Convert.ToDouble(txtFRDMultiplier.Text) + _
-                       Convert.ToDouble(txtFRDRICH.Text) + Convert.ToDouble(txtFRDBalance.Text) + _
-                       Convert.ToDouble(txtFRDProtecter.Text) + Convert.ToDouble(txtFRDPreserver.Text) + _
-                       Convert.ToDouble(txtFRDMaxV.Text)
+                ' The sum is stored in a Decimal, so fractional shares are kept for the 100
+                ' check. For example, 50.4 + 49.4 = 99.8 stays 99.8 and fails.
+                i = Convert.ToDecimal(txtFRDGrowth.Text) + Convert.ToDecimal(txtFRDMultiplier.Text) + _
+                       Convert.ToDecimal(txtFRDRICH.Text) + Convert.ToDecimal(txtFRDBalance.Text) + _
+                       Convert.ToDecimal(txtFRDProtecter.Text) + Convert.ToDecimal(txtFRDPreserver.Text) + _
+                       Convert.ToDecimal(txtFRDMaxV.Text)
                 ' These limits override the EL_MaxApplicantAge1 and EL_MaxAgeAtMaturity values
                 ' loaded on start, on every validation: One pay allows 70 at entry and 80 at
                 ' maturity, Five pay 55 and 75, and anything else 69 and 79.
@@ -422,8 +422,8 @@ Partial Public Class EliteLifeII
     End Function
 
     ''' <summary>
-    ''' A value out of range is replaced by the broken bound after the message. The second If runs
-    ''' after the first and sets the returned value again. Before load completes the result is
+    ''' A value out of range is replaced by the broken bound after the message. The minimum is
+    ''' checked only when the maximum is not exceeded. Before load completes the result is
     ''' False.
     ''' </summary>
     Public Function SumAssuredSustability() As Boolean
@@ -439,11 +439,7 @@ Partial Public Class EliteLifeII
                 SumAssuredSustability = False
                 MessageBox.Show("Sum Assured should not be greater than " & intMaxSA.ToString, StrProductName)
                 txtPODSumAssured.Text = intMaxSA
-            Else
-                SumAssuredSustability = True
-            End If
-
-            If Convert.ToDouble(txtPODSumAssured.Text) < intMinSA Then
+            ElseIf Convert.ToDouble(txtPODSumAssured.Text) < intMinSA Then
                 SumAssuredSustability = False
                 MessageBox.Show("Sum Assured should not be less than " & intMinSA.ToString, StrProductName)
                 txtPODSumAssured.Text = intMinSA
