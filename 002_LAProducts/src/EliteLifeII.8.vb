@@ -91,8 +91,8 @@ Partial Public Class EliteLifeII
         EbiInput.PremiumOption = CmbPPo.Text
         EbiInput.ServiceTaxNotApplicable = False
         EbiInput.SumAssured = Double.Parse(txtPODSumAssured.Text)
-        EbiInput.ADBRSumAssured = IIf(txtFRDRiderSA3.Text = "", 0, Convert.ToDouble(txtFRDRiderSA3.Text))
-        EbiInput.IBRSumAssured = IIf(txtIncomeSArider.Text = "", 0, Convert.ToDouble(txtIncomeSArider.Text))
+        EbiInput.ADBRSumAssured = If(txtFRDRiderSA3.Text = "", 0, Convert.ToDouble(txtFRDRiderSA3.Text))
+        EbiInput.IBRSumAssured = If(txtIncomeSArider.Text = "", 0, Convert.ToDouble(txtIncomeSArider.Text))
         ' ServiceTaxNotApplicable ends up holding NoServiceTax. When true, it sends a service tax
         ' rate of 0 into each row.
         EbiInput.ServiceTaxNotApplicable = NoServiceTax
