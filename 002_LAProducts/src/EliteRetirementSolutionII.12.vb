@@ -217,6 +217,7 @@ Partial Public Class EliteRetirementSolutionII
         cmbLAIncomeProof.Enabled = False
 
         Me.IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
 
         Me.MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
@@ -277,13 +278,13 @@ Partial Public Class EliteRetirementSolutionII
         ' Skipped during load, when the three combos may not all hold values yet.
         If Not LoadComplete Then Exit Sub
         ' This rejects days the chosen month lacks, such as 31 in a 30-day month or 29 February in
-        ' a non-leap year. CDate reads the month/day/year string in the current culture's date
-        ' order.
+        ' a non-leap year. The date is then built from the year, month and day numbers, whatever
+        ' the current culture's date order.
         If Date.DaysInMonth(cmbPODSPYear.Text, cmbPODSPMonth.Text) < CInt(cmbPODSPDay.Text) Then
             MessageBox.Show("The Date is not present on this month Please Select Another", StrProductName)
             cmbPODSPDay.Focus()
         Else
-            txtPODSpouseAge.Text = ageCalculation_IA(CDate(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)).ToString
+            txtPODSpouseAge.Text = ageCalculation_IA(New Date(CInt(cmbPODSPYear.Text), CInt(cmbPODSPMonth.Text), CInt(cmbPODSPDay.Text))).ToString
             PopulateUpfront()
         End If
     End Sub
@@ -343,7 +344,7 @@ Partial Public Class EliteRetirementSolutionII
             Else
 
                 dob1 = CDate(DateOfBirth)
-                dob = cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text
+                dob = New Date(CInt(cmbPODSPYear.Text), CInt(cmbPODSPMonth.Text), CInt(cmbPODSPDay.Text))
 
                 If individualgender = 1 Then
                     diff = getAgeDifference(dob1, dob, individualgender)
@@ -361,7 +362,7 @@ Partial Public Class EliteRetirementSolutionII
         ' Age at the end of the term, when the annuity starts.
         ANAGE1 = (Age + EbiInput_term)
         If UCase(MaritalStatus) = "MARRIED" Then
-            Adr4 = ageCalculation_IA(CDate(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)) + EbiInput_term
+            Adr4 = ageCalculation_IA(New Date(CInt(cmbPODSPYear.Text), CInt(cmbPODSPMonth.Text), CInt(cmbPODSPDay.Text))) + EbiInput_term
         Else
             Adr4 = Age + EbiInput_term - 5
         End If
@@ -457,8 +458,8 @@ Partial Public Class EliteRetirementSolutionII
     ''' <summary>
     ''' For gender 1 this gives the spouse's birth year minus the applicant's; otherwise the
     ''' reverse. The gap is adjusted by month and day only when it is not negative. Example: gender
-    ''' 1, applicant born March 1970, spouse born June 1975: 5, then +1 because March is before
-    ''' June, giving 6.
+    ''' 1, applicant born March 1970, spouse born June 1975: 5, which stands because March is before
+    ''' June.
     ''' </summary>
     Public Function getAgeDifference(ByVal appdob As Date, ByVal SpouseDOB As Date, ByVal iGender As Integer) As Integer
         Dim MonDiff, DayDiff, YearDiff As Integer
@@ -481,12 +482,12 @@ Partial Public Class EliteRetirementSolutionII
             If iAppBirthMonth > iSpouseBirthMonth Then
                 YearDiff = YearDiff - 1
             ElseIf iAppBirthMonth < iSpouseBirthMonth Then
-                YearDiff = YearDiff + 1
+                ' The later birthday falls later in the year, so the year gap stands.
             Else
                 If iAppBirthDay > iSpouseBirthDay Then
                     YearDiff = YearDiff - 1
                 ElseIf iAppBirthDay < iSpouseBirthDay Then
-                    YearDiff = YearDiff + 1
+                    ' The later birthday falls later in the month, so the year gap stands.
                 End If
             End If
         End If
@@ -638,7 +639,7 @@ Partial Public Class EliteRetirementSolutionII
         cmbFunds.Items.Clear()
         txtFundName.Text = ""
         CmbAtpFund.Items.Clear()
-        cmbPortfolio.Items.Add("Fixed")
+        If Not cmbPortfolio.Items.Contains("Fixed") Then cmbPortfolio.Items.Add("Fixed")
         CmbTransferMonth.Items.Clear()
     End Sub
     Private Sub RdbATPATS_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RdbATPATS.CheckedChanged
@@ -651,7 +652,7 @@ Partial Public Class EliteRetirementSolutionII
         CmbAtpFund.Items.Add("Opportunities Fund")
         CmbTransferMonth.Items.Add("1")
         CmbTransferMonth.Items.Add("15")
-        cmbPortfolio.Items.Add("Fixed")
+        If Not cmbPortfolio.Items.Contains("Fixed") Then cmbPortfolio.Items.Add("Fixed")
 
         txtFRDGrowth.Text = Convert.ToString(0)
         txtFRDMultiplier.Text = Convert.ToString(0)
