@@ -17,6 +17,7 @@ Partial Public Class EliteRetirementSolutionII
 
         dbConnect.ConnectionString = ConnectionString
         dbConnect.Open()
+        Try
 
         strSql = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         selectComm.CommandText = strSql
@@ -44,9 +45,11 @@ Partial Public Class EliteRetirementSolutionII
             IsNomPropAppointee = IIf(Reader("NOM_AP") = "Submitted", True, False)
             cmbPODPaymentMode.SelectedIndex = Common.GetComboText(CStr(Reader("MODEOFPAYMENT")), cmbPODPaymentMode)
         End While
-        Reader.Close()
-        selectComm.Dispose()
-        dbConnect.Close()
+        Finally
+            If Reader IsNot Nothing Then Reader.Close()
+            selectComm.Dispose()
+            dbConnect.Close()
+        End Try
     End Sub
 
     ''' <summary>
