@@ -65,9 +65,9 @@ Partial Public Class EliteRetirementSolutionII
                 intSpouseAge = Convert.ToInt64(txtPODSpouseAge.Text)
             End If
             EbiInput.SpouseAge = intSpouseAge
-            ' DateTime.Parse reads this month/day/year text under the current culture. A culture
-            ' that expects day first will misread it or throw.
-            EbiInput.SpouseBirthDate = DateTime.Parse(cmbPODSPMonth.Text + "/" + cmbPODSPDay.Text + "/" + cmbPODSPYear.Text)
+            ' DateTime.Parse reads this month/day/year text under the invariant culture, so the
+            ' machine's own date order does not change how it is read.
+            EbiInput.SpouseBirthDate = DateTime.Parse(cmbPODSPMonth.Text + "/" + cmbPODSPDay.Text + "/" + cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)
         Else
             ' When there is no spouse, an assumed spouse is used. The age and birth date move in
             ' opposite directions. For example, a female aged 40 gets a spouse aged 45, born five
