@@ -33,7 +33,7 @@ Partial Public Class EliteRetirementSolutionII
         ' The VB bound is the upper index, so this holds PS_Term records. If the term is 0, the
         ' bound is -1, the array is empty and both yearly loops are skipped.
         Dim IR_InputValues(InputValues.PS_Term - 1) As InputFiles
-        IR_InputValues(x) = New InputFiles
+        If IR_InputValues.Length > 0 Then IR_InputValues(x) = New InputFiles
         ' This reads rows 0 to PS_Term - 1 of InvestmentReturn. The table needs at least that many
         ' rows, or Rows(x) throws.
         For x = 0 To InputValues.PS_Term - 1
