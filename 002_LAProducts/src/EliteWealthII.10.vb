@@ -11,10 +11,11 @@ Partial Public Class EliteWealthII
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim objCommand As OleDbCommand
         Dim objConnect As New OleDbConnection
-        Dim objDataReader As OleDbDataReader
+        Dim objDataReader As OleDbDataReader = Nothing
         objCommand = New OleDbCommand
         objConnect.ConnectionString = ConnectionString
         objConnect.Open()
+        Try
         objCommand.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OLE DB binds "?" markers by position, not by name. A Nothing application number is sent
         ' as an empty string.
@@ -22,9 +23,9 @@ Partial Public Class EliteWealthII
         objCommand.Connection = objConnect
         objDataReader = objCommand.ExecuteReader
         While objDataReader.Read
-            ' The payment mode combo is always reset to its first item. The stored MODEOFPAYMENT
-            ' only decides whether the ECS city inputs are shown.
-            cmbPODPaymentMode.SelectedIndex = 0
+            ' The payment mode combo is set from the stored MODEOFPAYMENT, which also decides
+            ' whether the ECS city inputs are shown.
+            cmbPODPaymentMode.SelectedIndex = Common.GetComboText(objDataReader.Item("MODEOFPAYMENT").ToString(), cmbPODPaymentMode)
             If objDataReader.Item("MODEOFPAYMENT") = "Monthly-ECS" Then
                 cmbPODECSCity.Visible = True
                 lblPODECSCity.Visible = True
@@ -78,6 +79,8 @@ Partial Public Class EliteWealthII
             txtPODAnnualPremium.Text = objDataReader.Item("ANNUALPREMIUM")
             cmbSalesChannel.SelectedIndex = Common.GetComboText(objDataReader.Item("SalesChannel"), cmbSalesChannel)
 
+            'Populating the Portfolio for all the data
+            cmbPortfolio.SelectedIndex = Common.GetComboText(objDataReader.Item("LSRP_PORTFOLIO").ToString(), cmbPortfolio)
             txtFRDGrowth.Text = objDataReader.Item("MAXIMISER")
             txtFRDBalance.Text = objDataReader.Item("BALANCER")
             txtFRDProtecter.Text = objDataReader.Item("PROTECTOR")
@@ -109,17 +112,17 @@ Partial Public Class EliteWealthII
             '8.    Nom/Proposer/Appointee
             IsNomPropAppointee = IIf(objDataReader.Item("NOM_AP") = "Submitted", True, False)
 
-            'Populating the Portfolio for all the data
-            cmbPortfolio.SelectedIndex = Common.GetComboText(objDataReader.Item("LSRP_PORTFOLIO").ToString(), cmbPortfolio)
             ' The PAN column is trimmed and upper-cased before comparing, so at most one of these
             ' three flags ends up True. An unrecognised value clears all three.
             IsPan = IIf(objDataReader.Item("PAN").ToString().Trim.ToUpper = "PAN", True, False)
             IsForm60 = IIf(objDataReader.Item("PAN").ToString().Trim.ToUpper = "FORM60/61", True, False)
             IsPanDeclarationNRI = IIf(objDataReader.Item("PAN").ToString().Trim.ToUpper = "PAN DECLARATION (FOR NRI’S)", True, False)
         End While
-        objDataReader.Close()
+        Finally
+        If objDataReader IsNot Nothing Then objDataReader.Close()
         objCommand.Dispose()
         objConnect.Close()
+        End Try
     End Sub
 
 
@@ -187,6 +190,7 @@ Partial Public Class EliteWealthII
         cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = Common.blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
 
         MicrCode = Common.strMICRCode
         txtLAMICRCode.Enabled = False
@@ -256,6 +260,7 @@ Partial Public Class EliteWealthII
         ' When the form asks to close, it is dropped so the next click rebuilds it from the
         ' current term and premium.
         If frmtopup_PINSUP.CloseMe = True Then
+            frmtopup_PINSUP.Dispose()
             frmtopup_PINSUP = Nothing
             btntopup.BackColor = Color.Gray
         End If
@@ -293,8 +298,8 @@ Partial Public Class EliteWealthII
         txtMaximiserV.Visible = show
 
         ' Every call zeroes all splits, so changing the portfolio discards entered values.
-        ' LoadDataonProduct selects the portfolio after filling these boxes, so a changed
-        ' selection there replaces the loaded splits.
+        ' LoadDataonProduct selects the portfolio before filling these boxes, so the loaded
+        ' splits are kept.
         txtFRDBalance.Text = 0
         txtFRDGrowth.Text = 0
         txtFRDMultiplier.Text = 0
@@ -494,7 +499,7 @@ Partial Public Class EliteWealthII
         If TotalFPD <> "" Then
             ' The declarations are enabled only when the first pay mode is selected and the total
             ' is at least 45000. E.g. 45000 enables them; 44999.99 disables and clears all three.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
