@@ -238,7 +238,7 @@ Partial Public Class EliteWealthII
 
     Public Overrides Function ValidateInputData() As Boolean
         ' Checks all conditions on FromData at the time of clicking Save 
-        Dim count As Integer
+        Dim count As Decimal
         Dim i As String
         Dim claPpt As String
         If LoadComplete Then
@@ -254,7 +254,7 @@ Partial Public Class EliteWealthII
                 If txtFRDProtecter.Text = "" Then txtFRDProtecter.Text = 0
                 If txtFRDPreserver.Text = "" Then txtFRDPreserver.Text = 0
                 If txtMaximiserV.Text = "" Then txtMaximiserV.Text = 0
-                count = CInt(Convert.ToDouble(txtFRDGrowth.Text) + Convert.ToDouble(txtFRDMultiplier.Text) + Convert.ToDouble(txtFRDRICH.Text) + Convert.ToDouble(txtFRDBalance.Text) + Convert.ToDouble(txtFRDProtecter.Text) + Convert.ToDouble(txtFRDPreserver.Text) + Convert.ToDouble(txtMaximiserV.Text))
+                count = Convert.ToDecimal(txtFRDGrowth.Text) + Convert.ToDecimal(txtFRDMultiplier.Text) + Convert.ToDecimal(txtFRDRICH.Text) + Convert.ToDecimal(txtFRDBalance.Text) + Convert.ToDecimal(txtFRDProtecter.Text) + Convert.ToDecimal(txtFRDPreserver.Text) + Convert.ToDecimal(txtMaximiserV.Text)
                 ' These assignments overwrite the parameter-loaded limits for the rest of the
                 ' control's life. "One pay" and "Five pay" must match exactly, while single pay is
                 ' compared upper-cased. Any other option gets the same 70/80 as single pay.
@@ -401,11 +401,7 @@ Partial Public Class EliteWealthII
                 SumAssuredSustability = False
                 MessageBox.Show("Sum Assured should not be greater than " & intMaxSA.ToString, StrProductName)
                 txtPODSumAssured.Text = intMaxSA
-            Else
-                SumAssuredSustability = True
-            End If
-
-            If Convert.ToDouble(txtPODSumAssured.Text) < intMinSA Then
+            ElseIf Convert.ToDouble(txtPODSumAssured.Text) < intMinSA Then
                 SumAssuredSustability = False
                 MessageBox.Show("Sum Assured should not be less then " & intMinSA.ToString, StrProductName)
                 txtPODSumAssured.Text = intMinSA
