@@ -73,8 +73,7 @@ Partial Public Class EliteWealthII
             strSubName = ""
         End If
         ' ProductID 0 overwrites the first existing row of "products", which must already be
-        ' there. Any other ID appends a new row carrying that ID, with an empty sub-name instead
-        ' of the computed code.
+        ' there. Any other ID appends a new row carrying that ID and the computed sub-name.
         If ProductID = 0 Then
             dt.Tables("products").Rows(0)("productCode") = strProductCode
             dt.Tables("products").Rows(0)("productName") = StrProductName
@@ -104,7 +103,7 @@ Partial Public Class EliteWealthII
             dr("products_Id") = ProductID
             dr("productCode") = strProductCode
             dr("productName") = StrProductName
-            dr("productSubName") = ""
+            dr("productSubName") = strSubName
             dr("basePlanSumAssured") = txtPODSumAssured.Text
             dr("basePremium") = txtPODModalPremium.Text
             dr("totalPremiumWOXRT") = txtPODModalPremium.Text
