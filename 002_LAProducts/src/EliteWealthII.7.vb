@@ -87,8 +87,8 @@ Inherits Product
             End If
 
         End If
-        EbiInput.ADBRSumAssured = IIf(txtFRDRiderSA3.Text = "", 0, Convert.ToDouble(txtFRDRiderSA3.Text))
-        EbiInput.IBRSumAssured = IIf(txtIncomeSArider.Text = "", 0, Convert.ToDouble(txtIncomeSArider.Text))
+        EbiInput.ADBRSumAssured = If(txtFRDRiderSA3.Text = "", 0.0, Convert.ToDouble(txtFRDRiderSA3.Text))
+        EbiInput.IBRSumAssured = If(txtIncomeSArider.Text = "", 0.0, Convert.ToDouble(txtIncomeSArider.Text))
         EbiInput.SumAssured = Convert.ToDouble(txtPODSumAssured.Text)
 
         EbiInput.salesChannel = cmbSalesChannel.Text
