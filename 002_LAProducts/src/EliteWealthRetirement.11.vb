@@ -204,6 +204,7 @@ Partial Public Class EliteWealthRetirement
         cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = strPINCode
@@ -258,11 +259,14 @@ Partial Public Class EliteWealthRetirement
         End If
         ' Integer.Parse needs all three date boxes to hold numbers here. A day past the month's
         ' end, such as 31 in February, is rejected before the age is computed.
+        If cmbPODSPDay.Text = "" Or cmbPODSPMonth.Text = "" Or cmbPODSPYear.Text = "" Then
+            Exit Sub
+        End If
         If (DateTime.DaysInMonth(Integer.Parse(cmbPODSPYear.Text), Integer.Parse(cmbPODSPMonth.Text))) < Integer.Parse(cmbPODSPDay.Text) Then
             MessageBox.Show("The Date is not present on this month Please Select Another", StrProductName)
             cmbPODSPDay.Focus()
         Else
-            txtPODSpouseAge.Text = (ageCalculation_IA(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text))).ToString
+            txtPODSpouseAge.Text = (ageCalculation_IA(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture))).ToString
             PopulateUpfront()
         End If
     End Sub
@@ -302,7 +306,7 @@ Partial Public Class EliteWealthRetirement
             If Not (cmbPODSPDay.Text = "" Or cmbPODSPMonth.Text = "" Or cmbPODSPYear.Text = "") Then
                 SpouseDOB = DateOfBirth
                 PODSPAge = Date.Parse(cmbPODSPMonth.Text & "/" & _
-                cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)
+                cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)
                 ' Calculate Age difference
 
                 If FemaleHusbandageDiffer = 1 Then
@@ -325,7 +329,7 @@ Partial Public Class EliteWealthRetirement
 
         If (UCase(MaritalStatus) = "MARRIED") Then
             RevisedAge = ageCalculation_IA(Date.Parse(cmbPODSPMonth.Text & "/" & _
-            cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)) + EbiInput_term
+            cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)) + EbiInput_term
         Else
             RevisedAge = (Age + EbiInput_term) - 5
         End If
@@ -437,12 +441,12 @@ Partial Public Class EliteWealthRetirement
             If (gapMonths > applicantMonths) Then
                 ageDifference = ageDifference - 1
             ElseIf (gapMonths < applicantMonths) Then
-                ageDifference = ageDifference + 1
+                ' The later birthday falls later in the year, so the year gap stands.
             ElseIf (gapMonths = applicantMonths) Then
                 If (gapDays > applicantDays) Then
                     ageDifference = ageDifference - 1
                 ElseIf (gapDays < applicantDays) Then
-                    ageDifference = ageDifference + 1
+                    ' The later birthday falls later in the month, so the year gap stands.
                 End If
             End If
         End If
@@ -465,7 +469,7 @@ Partial Public Class EliteWealthRetirement
     ''' </summary>
     Sub Enable_PAn()
         If TotalFPD <> "" Then
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
