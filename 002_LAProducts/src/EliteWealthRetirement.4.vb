@@ -70,9 +70,10 @@ Partial Public Class EliteWealthRetirement
 
         Next
         cmbPODSPYear.SelectedIndex = 0
-        ' The date string is built month first. DateTime.Parse reads it with the current culture's
+        cmbPODSPDay.SelectedIndex = Math.Min(cmbPODSPDay.SelectedIndex, DateTime.DaysInMonth(Integer.Parse(cmbPODSPYear.Text), cmbPODSPMonth.SelectedIndex + 1) - 1)
+        ' The date string is built month first and is read month first, whatever the machine's
         ' date order.
-        txtPODSpouseAge.Text = (ageCalculation(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text))).ToString()
+        txtPODSpouseAge.Text = (ageCalculation(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture))).ToString()
         MaritalChange()
 
         txtPODTerm.Text = 10
@@ -102,7 +103,7 @@ Partial Public Class EliteWealthRetirement
             ' 30. For example, age 40 gives 50..70 and age 30 gives 45..60. Above age 65 the start
             ' passes 75, so the list stays empty and nothing is selected.
             i = Math.Max(45, Age + 10)
-            Minterm = Math.Min(75, Age + iRowsPerPage_GSIP)
+            Minterm = Math.Min(75, Age + 30)
             For i = i To Minterm
                 cmbPlannedAge.Items.Add(i)
 
