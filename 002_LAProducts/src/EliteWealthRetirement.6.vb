@@ -112,7 +112,7 @@ Partial Public Class EliteWealthRetirement
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsRule.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & dsRule.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & dsRule.Tables("finalApplicationDecision").Rows(0)("comment") & "', Requirement = '" & dsRule.Tables("finalApplicationDecision").Rows(0)("requirement") & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsRule.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & dsRule.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & Replace(dsRule.Tables("finalApplicationDecision").Rows(0)("comment") & "", "'", "''") & "', Requirement = '" & Replace(dsRule.Tables("finalApplicationDecision").Rows(0)("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & AppNo & "'"
         End If
         Dim sPanDec As String
 
@@ -128,7 +128,7 @@ Partial Public Class EliteWealthRetirement
             Else
                 sPanDec = ""
             End If
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & sPanDec & "',RuleName = '" & dsRule.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "', Decision = '" & dsRule.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "', Comment ='" & dsRule.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") & "', Requirement = '" & dsRule.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & "', APPLICATION_NUMBER='" & dsRule.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & sPanDec & "',RuleName = '" & dsRule.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "', Decision = '" & dsRule.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "', Comment ='" & Replace(dsRule.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") & "", "'", "''") & "', Requirement = '" & Replace(dsRule.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & "", "'", "''") & "', APPLICATION_NUMBER='" & dsRule.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
         End If
 
         objDB.ExecuteNonSql(strInsertDataSQL)
@@ -140,7 +140,7 @@ Partial Public Class EliteWealthRetirement
             If QPEorPQS = "QPE" Then
             ElseIf QPEorPQS = "PQS" Then
                 If dsRule.Tables("ruleDecisions").Rows(k)("products_Id") = (ProdSeq - 1) Then
-                    strapplicantProposerRulesInsertCmd(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsRule.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','" & dsRule.Tables("ruleDecisions").Rows(k)("ruleName") & "','" & dsRule.Tables("ruleDecisions").Rows(k)("decision") & "','" & dsRule.Tables("ruleDecisions").Rows(k)("comment") & "','" & dsRule.Tables("ruleDecisions").Rows(k)("requirement") & "')"
+                    strapplicantProposerRulesInsertCmd(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsRule.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','" & dsRule.Tables("ruleDecisions").Rows(k)("ruleName") & "','" & dsRule.Tables("ruleDecisions").Rows(k)("decision") & "','" & Replace(dsRule.Tables("ruleDecisions").Rows(k)("comment") & "", "'", "''") & "','" & Replace(dsRule.Tables("ruleDecisions").Rows(k)("requirement") & "", "'", "''") & "')"
                 Else
                     strapplicantProposerRulesInsertCmd(0) = ""
                 End If
