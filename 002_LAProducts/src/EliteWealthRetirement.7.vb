@@ -15,9 +15,10 @@ Partial Public Class EliteWealthRetirement : Inherits Product
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim ocn As New OleDbConnection
         Dim ocm As New OleDbCommand
-        Dim ord As OleDbDataReader
+        Dim ord As OleDbDataReader = Nothing
 
         ocn.ConnectionString = ConnectionString
+        Try
         ocn.Open()
 
         ocm.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
@@ -43,9 +44,11 @@ Partial Public Class EliteWealthRetirement : Inherits Product
             IsNomPropAppointee = IIf(ord("NOM_AP") = "Submitted", True, False)
             cmbPODPaymentMode.SelectedIndex = GetComboText(ord("MODEOFPAYMENT"), cmbPODPaymentMode)
         Loop
-        ord.Close()
+        Finally
+        If ord IsNot Nothing Then ord.Close()
         ocm.Dispose()
         ocn.Close()
+        End Try
     End Sub
 
 	Public Sub CalculateComboPremium()
