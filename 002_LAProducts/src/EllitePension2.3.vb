@@ -140,7 +140,9 @@ Partial Public Class EllitePension2
                 For i As Integer = 1 To Integer.Parse(txtPODTermOfIllustration.Text)
                     frmtopup_EP.GetRequiredTopUp_YearCombo(N).Items.Add(i)
                 Next
-                frmtopup_EP.GetRequiredTopUp_YearCombo(N).SelectedIndex = previousSel
+                If frmtopup_EP.GetRequiredTopUp_YearCombo(N).Items.Count > previousSel Then
+                    frmtopup_EP.GetRequiredTopUp_YearCombo(N).SelectedIndex = previousSel
+                End If
             Next
         End If
         frmtopup_EP.ShowDialog()
@@ -151,6 +153,7 @@ Partial Public Class EllitePension2
         ' Gray marks top-ups as cleared. The next click builds a fresh form from the current term
         ' and premium.
         If frmtopup_EP.CloseMe Then
+            frmtopup_EP.Dispose()
             frmtopup_EP = Nothing
             btnTopUp.BackColor = Color.Gray
         End If
@@ -469,7 +472,7 @@ Partial Public Class EllitePension2
 
     Public Function GetValueFromSustainabilityMatrix(ByVal iage As Integer, ByVal icol As Integer) As Integer
         Dim objEBIParam As New EBIParameters
-        GetValueFromSustainabilityMatrix = CInt(objEBIParam.getValueForDArray("PRLP_SustainabilityMatrix", CShort(Age), CShort(icol)))
+        GetValueFromSustainabilityMatrix = CInt(objEBIParam.getValueForDArray("PRLP_SustainabilityMatrix", CShort(iage), CShort(icol)))
 
     End Function
 End Class
