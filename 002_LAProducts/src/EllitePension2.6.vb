@@ -201,9 +201,10 @@ Partial Public Class EllitePension2
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim dbConnection As New OleDbConnection
         Dim dbCommand As New OleDbCommand
-        Dim objDataReader As OleDbDataReader
+        Dim objDataReader As OleDbDataReader = Nothing
         dbConnection.ConnectionString = ConnectionString
         dbConnection.Open()
+        Try
 
         ' OleDb binds "?" placeholders by position, not by the parameter name.
         dbCommand.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
@@ -267,7 +268,7 @@ Partial Public Class EllitePension2
             ElseIf objDataReader("LASTSURVIVORWROP") = "True" Then
                 optFRDAnnuityJointWoRPP.Checked = True
                 cmbFRDSpouseAge.SelectedIndex = GetComboText(objDataReader("SPOUSE_AGE"), cmbFRDSpouseAge)
-            ElseIf objDataReader("LIFEANNUITYGUARANTEEDFOR").ToString.Substring(0, 4) = "True" Then
+            ElseIf objDataReader("LIFEANNUITYGUARANTEEDFOR").ToString.StartsWith("True", StringComparison.Ordinal) Then
                 optFRDAnnuityLifeGuarented.Checked = True
                 cmbFRDAnnuityLifeGuarented.SelectedIndex = GetComboText(objDataReader("LIFEANNUITYGUARANTEEDFOR").ToString.Substring(5, objDataReader("LIFEANNUITYGUARANTEEDFOR").ToString.Length - 5), cmbFRDAnnuityLifeGuarented)
             End If
@@ -298,9 +299,11 @@ Partial Public Class EllitePension2
 
         Loop
 
-        objDataReader.Close()
-        dbCommand.Dispose()
-        dbConnection.Close()
+        Finally
+            If objDataReader IsNot Nothing Then objDataReader.Close()
+            dbCommand.Dispose()
+            dbConnection.Close()
+        End Try
     End Sub
 
 #End Region
