@@ -57,8 +57,8 @@ Partial Public Class FamilyIncomeSolution2Aggressive
             If UCase(MaritalStatus) = "MARRIED" Then
                 intSpouseAge = Convert.ToInt64(txtPODSpouseAge.Text)
                 EbiInput.SpouseAge = intSpouseAge
-                ' The text is assembled as month/day/year before parsing.
-                EbiInput.SpouseBirthDate = Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)
+                ' The date is built from its year, month and day parts.
+                EbiInput.SpouseBirthDate = New Date(Integer.Parse(cmbPODSPYear.Text), Integer.Parse(cmbPODSPMonth.Text), Integer.Parse(cmbPODSPDay.Text))
             Else
                 ' With no spouse given, a spouse is assumed five years older for a female customer
                 ' and five years younger otherwise.
@@ -393,16 +393,16 @@ Partial Public Class FamilyIncomeSolution2Aggressive
             sb_Response.Append("<EBIResponse>")
 
 
-            sb_Response.Append("<FirstName>" & EbiInput.FirstName & "</FirstName>")
-            sb_Response.Append("<LastName>" & EbiInput.LastName & "</LastName>")
+            sb_Response.Append("<FirstName>" & System.Security.SecurityElement.Escape(EbiInput.FirstName) & "</FirstName>")
+            sb_Response.Append("<LastName>" & System.Security.SecurityElement.Escape(EbiInput.LastName) & "</LastName>")
             sb_Response.Append("<DateOfBirth>" + DateOfBirth + "</DateOfBirth>")
             sb_Response.Append("<Gender>" + Gender + "</Gender>")
             sb_Response.Append("<MaritalStatus>" + MaritalStatus + "</MaritalStatus>")
             sb_Response.Append("<Staff>" & Staff.ToString() & "</Staff>")
             sb_Response.Append("<Age>" & EbiInput.Age.ToString() & "</Age>")
             sb_Response.Append("<ServiceTaxNotApplicable>" + IIf(EbiInput.ServiceTaxNotApplicable = True, "1", "0") + "</ServiceTaxNotApplicable>")
-            ' Only AgeProof is entity-replaced before being placed in the XML.
-            sb_Response.Append("<AgeProof>" & AgeProof.ToString().Replace("<", "&lt;").Replace(">", "&gt;").Replace("&", "&amp;") & "</AgeProof>")
+            ' Only FirstName, LastName and AgeProof are entity-replaced before being placed in the XML.
+            sb_Response.Append("<AgeProof>" & AgeProof.ToString().Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;") & "</AgeProof>")
 
             sb_Response.Append(sb_UlipSummary)
 
