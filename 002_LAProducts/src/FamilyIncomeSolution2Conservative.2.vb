@@ -240,9 +240,10 @@ Partial Public Class FamilyIncomeSolution2Conservative
             cmbPODSPYear.Items.Add(intLoop)
         Next
         cmbPODSPYear.SelectedIndex = 0
+        cmbPODSPDay.SelectedIndex = Math.Min(cmbPODSPDay.SelectedIndex, DateTime.DaysInMonth(Integer.Parse(cmbPODSPYear.Text), cmbPODSPMonth.SelectedIndex + 1) - 1)
         ' The spouse age is computed from the preselected month, day and year so the box is filled
         ' before any change event.
-        txtPODSpouseAge.Text = Common.ageCalculation(Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)).ToString
+        txtPODSpouseAge.Text = Common.ageCalculation(New Date(Integer.Parse(cmbPODSPYear.Text), cmbPODSPMonth.SelectedIndex + 1, cmbPODSPDay.SelectedIndex + 1)).ToString
         MaritalChange()
         txtModalPremium.Text = intMinAP
         ' Only a 10-year policy term is offered.
