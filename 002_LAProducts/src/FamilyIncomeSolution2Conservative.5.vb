@@ -21,10 +21,11 @@ Partial Public Class FamilyIncomeSolution2Conservative
         cmd.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, String.Empty))
         cmd.Connection = conn
         Dim reader As OleDbDataReader = cmd.ExecuteReader()
+        Try
         ' If several rows match, the last one read fills the form; with no rows the form is left
         ' unchanged.
         While reader.Read()
-            cmbPaymentMode.SelectedIndex = 0
+            cmbPaymentMode.SelectedIndex = Common.GetComboText(reader("MODEOFPAYMENT").ToString(), cmbPaymentMode)
             If reader("MODEOFPAYMENT") = "Monthly-ECS" Then
                 cmbPODECSCity.Visible = True
                 lblPODECSCity.Visible = True
@@ -46,9 +47,11 @@ Partial Public Class FamilyIncomeSolution2Conservative
             IsHtWtSubmitted = IIf(reader("HT_WT") = "Submitted", True, False)
             IsNomPropAppointee = IIf(reader("NOM_AP") = "Submitted", True, False)
         End While
+        Finally
         reader.Close()
         cmd.Dispose()
         conn.Close()
+        End Try
     End Sub
 
     Sub CalculateComboPremium()
