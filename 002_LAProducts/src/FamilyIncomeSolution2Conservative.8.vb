@@ -32,9 +32,9 @@ Partial Public Class FamilyIncomeSolution2Conservative
                 ' Convert.ToInt64 throws on empty or non-numeric text.
                 intSpouseAge = Convert.ToInt64(txtPODSpouseAge.Text)
                 EbiInput.SpouseAge = intSpouseAge
-                ' The date string is assembled in month/day/year order and parsed by the current
+                ' The date string is assembled in month/day/year order and parsed by the invariant
                 ' culture's rules.
-                EbiInput.SpouseBirthDate = Date.Parse(cmbPODSPMonth.Text + "/" + cmbPODSPDay.Text + "/" + cmbPODSPYear.Text)
+                EbiInput.SpouseBirthDate = Date.Parse(cmbPODSPMonth.Text + "/" + cmbPODSPDay.Text + "/" + cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)
             Else
                 ' When the insured is not married, a spouse is assumed. A female insured gets a
                 ' spouse 5 years older; any other gender value gets one 5 years younger. The birth
@@ -227,8 +227,8 @@ Partial Public Class FamilyIncomeSolution2Conservative
             Illustration2.Append(sbr)
 
             EBIResponse.Append("<EBIResponse>")
-            EBIResponse.Append("<FirstName>" + EbiInput.FirstName + "</FirstName>")
-            EBIResponse.Append("<LastName>" + EbiInput.LastName + "</LastName>")
+            EBIResponse.Append("<FirstName>" + EbiInput.FirstName.Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;") + "</FirstName>")
+            EBIResponse.Append("<LastName>" + EbiInput.LastName.Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;") + "</LastName>")
             EBIResponse.Append("<DateOfBirth>" + DateOfBirth + "</DateOfBirth>")
             EBIResponse.Append("<Gender>" + Gender + "</Gender>")
             EBIResponse.Append("<MaritalStatus>" + MaritalStatus + "</MaritalStatus>")
@@ -290,8 +290,13 @@ Partial Public Class FamilyIncomeSolution2Conservative
             ebiInput3.PensionType = 1
             objeOutputImmAnnuty6 = GenerateEBI_IA(ebiInput3)
 
-            dblImmAnnuity = objeOutputImmAnnuty10.AnnuityAmmount
-            dblImmAnnuity6 = objeOutputImmAnnuty6.AnnuityAmmount
+            If ebiInput.ModeOfIncome.ToUpper = "MONTHLY" Then
+                dblImmAnnuity = objeOutputImmAnnuty10.AnnuityAmmount * 12
+                dblImmAnnuity6 = objeOutputImmAnnuty6.AnnuityAmmount * 12
+            Else
+                dblImmAnnuity = objeOutputImmAnnuty10.AnnuityAmmount
+                dblImmAnnuity6 = objeOutputImmAnnuty6.AnnuityAmmount
+            End If
 
             sbrBI.Append("<InvestmentReturn2>")
 
