@@ -265,6 +265,11 @@ Partial Public Class FamilyIncomeSolutionAggressive
             ' added.
             Fund10 = "Highest NAV Fund C :" & EbiInput.HighNAVCPCT * 100
         End If
+        ' 05/02/2007 Open fund list
+        Fund_allocation.Append("<Fund>")
+        Fund_allocation.Append("<Name>Highest NAV Fund C</Name>")
+        Fund_allocation.Append("<Value>" & EbiInput.HighNAVCPCT * 100 & "</Value>")
+        Fund_allocation.Append("</Fund>")
 
         ' Return Guarantee Fund 5
         If EbiInput.RGF5PCT > 0 And Len(Fund1) = 0 And Len(Fund2) = 0 And Len(Fund3) = 0 And _
@@ -292,6 +297,11 @@ Partial Public Class FamilyIncomeSolutionAggressive
         ElseIf EbiInput.RGF5PCT > 0 Then
             Fund11 = "Return Guarantee Fund 5 :" & EbiInput.RGF5PCT * 100
         End If
+        ' 05/02/2007 Open fund list
+        Fund_allocation.Append("<Fund>")
+        Fund_allocation.Append("<Name>Return Guarantee Fund 5</Name>")
+        Fund_allocation.Append("<Value>" & EbiInput.RGF5PCT * 100 & "</Value>")
+        Fund_allocation.Append("</Fund>")
 
         ' Return Guarantee Fund 10
         If EbiInput.RGF10PCT > 0 And Len(Fund1) = 0 And Len(Fund2) = 0 And Len(Fund3) = 0 And _
@@ -321,6 +331,11 @@ Partial Public Class FamilyIncomeSolutionAggressive
         ElseIf EbiInput.RGF10PCT > 0 Then
             Fund12 = "Return Guarantee Fund 10 :" & EbiInput.RGF10PCT * 100
         End If
+        ' 05/02/2007 Open fund list
+        Fund_allocation.Append("<Fund>")
+        Fund_allocation.Append("<Name>Return Guarantee Fund 10</Name>")
+        Fund_allocation.Append("<Value>" & EbiInput.RGF10PCT * 100 & "</Value>")
+        Fund_allocation.Append("</Fund>")
 
         ' Maximizer
         If EbiInput.MaximizerPCT > 0 And Len(Fund1) = 0 And Len(Fund2) = 0 And Len(Fund3) = 0 And _
@@ -347,7 +362,7 @@ Partial Public Class FamilyIncomeSolutionAggressive
             Fund10 = "Maximiser V :" & EbiInput.MaximizerPCT * 100
         ElseIf EbiInput.MaximizerPCT > 0 And Len(Fund11) = 0 Then
             Fund11 = "Maximiser V :" & EbiInput.MaximizerPCT * 100
-        ElseIf EbiInput.MaximizerPCT > 0 Then
+        ElseIf EbiInput.MaximizerPCT > 0 And Len(Fund12) = 0 Then
             Fund12 = "Maximiser V :" & EbiInput.MaximizerPCT * 100
         ElseIf EbiInput.MaximizerPCT > 0 Then
             Fund13 = "Maximiser V :" & EbiInput.MaximizerPCT * 100
@@ -463,7 +478,7 @@ Partial Public Class FamilyIncomeSolutionAggressive
             Fund5_2 = "Maximiser V :" & EbiInput.MaximizerPCT2 * 100
         ElseIf EbiInput.MaximizerPCT2 > 0 And Len(Fund6_2) = 0 Then
             Fund6_2 = "Maximiser V :" & EbiInput.MaximizerPCT2 * 100
-        ElseIf EbiInput.MaximizerPCT2 > 0 Then
+        ElseIf EbiInput.MaximizerPCT2 > 0 And Len(Fund7_2) = 0 Then
             Fund7_2 = "Maximiser V :" & EbiInput.MaximizerPCT2 * 100
         ElseIf EbiInput.MaximizerPCT2 > 0 Then
             Fund8_2 = "Maximiser V :" & EbiInput.MaximizerPCT2 * 100
