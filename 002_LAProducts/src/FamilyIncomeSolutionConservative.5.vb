@@ -16,6 +16,7 @@ Partial Public Class FamilyIncomeSolutionConservative
 
         conLMS.ConnectionString = ConnectionString
         conLMS.Open()
+        Try
         cmdLMS.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OleDb matches ? placeholders by position, not by name. A Nothing application number is
         ' sent as an empty string.
@@ -25,7 +26,7 @@ Partial Public Class FamilyIncomeSolutionConservative
         ' If several rows match, the last row's values win. If none match, the form keeps its
         ' current values.
         While readerLMS.Read
-            cmbPaymentMode.SelectedIndex = 0
+            cmbPaymentMode.SelectedIndex = GetComboText(readerLMS("MODEOFPAYMENT"), cmbPaymentMode)
             If readerLMS("MODEOFPAYMENT") = "Monthly-ECS" Then
                 ' The ECS city controls are shown only for the Monthly-ECS mode.
                 cmbPODECSCity.Visible = True
@@ -49,9 +50,11 @@ Partial Public Class FamilyIncomeSolutionConservative
             IsHtWtSubmitted = IIf(readerLMS("HT_WT") = "Submitted", True, False)
             IsNomPropAppointee = IIf(readerLMS("NOM_AP") = "Submitted", True, False)
         End While
-        readerLMS.Close()
+        Finally
+        If readerLMS IsNot Nothing Then readerLMS.Close()
         cmdLMS.Dispose()
         conLMS.Close()
+        End Try
     End Sub
 
     Private Const iRowsPerPage_GSIP As Integer = 30
