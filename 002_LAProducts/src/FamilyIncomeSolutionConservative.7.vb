@@ -40,8 +40,8 @@ Partial Public Class FamilyIncomeSolutionConservative
 
     ''' <summary>
     ''' Builds the base plan input (EbiInput) and term cover input (ebiInput4), then splits premium
-    ''' and tax between them. Any exception ends the method and is discarded, so fields set before
-    ''' the failing step keep their new values.
+    ''' and tax between them. Any exception ends the method and is passed on to the caller; fields
+    ''' set before the failing step keep their new values.
     ''' </summary>
     Private Sub generateInput()
 
@@ -181,7 +181,7 @@ Partial Public Class FamilyIncomeSolutionConservative
             saMult = EbiInput.saMultiple
 
         Catch ex As Exception
-
+            Throw
         End Try
 
 
