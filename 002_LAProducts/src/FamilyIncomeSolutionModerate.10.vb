@@ -191,6 +191,7 @@ Partial Public Class FamilyIncomeSolutionModerate
         cmbLAIncomeProof.SelectedIndex = intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = strPINCode
@@ -260,7 +261,7 @@ Partial Public Class FamilyIncomeSolutionModerate
         If TotalFPD <> "" Then
             ' The declarations are enabled only for the pay mode at index 0 with a total of at
             ' least 45000.
-            If (cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000) Then
+            If (cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000) Then
                 Me.ChkPan.Enabled = True
                 Me.chkFrm60.Enabled = True
                 Me.ChkNRI.Enabled = True
