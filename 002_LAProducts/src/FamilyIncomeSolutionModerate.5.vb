@@ -17,8 +17,9 @@ Partial Public Class FamilyIncomeSolutionModerate
 
         Dim oConn As New OleDbConnection
         Dim oCmd As New OleDbCommand
-        Dim oDr As OleDbDataReader
+        Dim oDr As OleDbDataReader = Nothing
 
+        Try
         oConn.ConnectionString = ConnectionString
         oConn.Open()
 
@@ -32,9 +33,8 @@ Partial Public Class FamilyIncomeSolutionModerate
         ' Note that there will be only one Row Iteration
         Do While (oDr.Read())
 
-            ' The payment mode combo is always reset to its first entry rather than loaded from
-            ' MODEOFPAYMENT.
-            cmbPaymentMode.SelectedIndex = 0
+            ' The payment mode combo is loaded from MODEOFPAYMENT.
+            cmbPaymentMode.SelectedIndex = GetComboText(oDr("MODEOFPAYMENT"), cmbPaymentMode)
             ' The ECS city label and combo are shown only for Monthly-ECS and hidden for any other
             ' mode.
             If oDr("MODEOFPAYMENT") = "Monthly-ECS" Then
@@ -62,9 +62,11 @@ Partial Public Class FamilyIncomeSolutionModerate
             IsNomPropAppointee = IIf(oDr("NOM_AP") = "Submitted", True, False)
         Loop
 
-        oDr.Close()
-        oCmd.Dispose()
-        oConn.Close()
+        Finally
+            If oDr IsNot Nothing Then oDr.Close()
+            oCmd.Dispose()
+            oConn.Close()
+        End Try
     End Sub
 
     Public Sub CalculateComboPremium()
