@@ -26,7 +26,7 @@ Partial Public Class FamilyIncomeSolutionModerate
         Return 0
     End Function
     Private Sub generateInput()
-        ' A failed parse stops the method with no error to the caller. Fields set before it hold
+        ' A failed parse stops the method and the error passes to the caller. Fields set before it hold
         ' new values and the rest keep old ones.
         Try
             EbiInput.FirstName = FirstName
@@ -127,7 +127,7 @@ Partial Public Class FamilyIncomeSolutionModerate
             dblProduct2SumAssured = ebiInput4.DeathBenefit
             saMult = EbiInput.saMultiple
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 End Class
