@@ -56,7 +56,7 @@ Partial Public Class FamilyIncomeSolutionModerate
             If UCase(MaritalStatus) = "MARRIED" Then
                 intSpouseAge = Convert.ToInt64(txtPODSpouseAge.Text)
                 EbiInput.SpouseAge = intSpouseAge
-                EbiInput.SpouseBirthDate = Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)
+                EbiInput.SpouseBirthDate = Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)
             Else
                 ' When not married, the spouse is assumed to be 5 years older for a female and 5
                 ' years younger for a male. Age and birth date move in step: older means an
@@ -123,7 +123,7 @@ Partial Public Class FamilyIncomeSolutionModerate
             xmlPrem_Sum.Append("<AssuredBenefit>" & annualPremium & "</AssuredBenefit>")
 
             xmlPrem_Sum.Append("<PremiumPaymentTerm>" & EbiInput.PremiumPaymentTerm.ToString & "</PremiumPaymentTerm>")
-            xmlPrem_Sum.Append("<SalesChannel>" & EbiInput.salesChannel.ToString.Replace("<", "&lt;").Replace(">", "&gt;").Replace("&", "&amp;") & "</SalesChannel>")
+            xmlPrem_Sum.Append("<SalesChannel>" & EbiInput.salesChannel.ToString.Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;") & "</SalesChannel>")
             xmlPrem_Sum.Append("<PortfolioStrategy>Fixed</PortfolioStrategy>")
 
             ' The yields come from the final policy year.
@@ -195,7 +195,7 @@ Partial Public Class FamilyIncomeSolutionModerate
             xmlPrem_Sum.Append("<PremiumInstallment>" & Convert.ToString(Math.Round(ebiIcareOutput.TotalFirstPremium)) & "</PremiumInstallment>")
             xmlPrem_Sum.Append("<ServiceTax_2>" & Math.Round(ebiIcareOutput.ServiceTax_US).ToString & "</ServiceTax_2>")
             xmlPrem_Sum.Append("<EduCess_2>" & Math.Round(ebiIcareOutput.EducationCess_US).ToString & "</EduCess_2>")
-            xmlPrem_Sum.Append("<SalesChannel>" & ebiInput4.salesChannel.ToString.Replace("<", "&lt;").Replace(">", "&gt;").Replace("&", "&amp;") & "</SalesChannel>")
+            xmlPrem_Sum.Append("<SalesChannel>" & ebiInput4.salesChannel.ToString.Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;") & "</SalesChannel>")
 
             xmlPrem_Sum.Append("</PremiumSummary1>")
 
@@ -360,15 +360,15 @@ Partial Public Class FamilyIncomeSolutionModerate
             xmlRopCom.Append(xmlCombo)
 
             xmlSale.Append("<EBIResponse>")
-            xmlSale.Append("<FirstName>" & EbiInput.FirstName & "</FirstName>")
-            xmlSale.Append("<LastName>" & EbiInput.LastName & "</LastName>")
+            xmlSale.Append("<FirstName>" & System.Security.SecurityElement.Escape(EbiInput.FirstName) & "</FirstName>")
+            xmlSale.Append("<LastName>" & System.Security.SecurityElement.Escape(EbiInput.LastName) & "</LastName>")
             xmlSale.Append("<DateOfBirth>" + DateOfBirth + "</DateOfBirth>")
             xmlSale.Append("<Gender>" + Gender + "</Gender>")
             xmlSale.Append("<MaritalStatus>" + MaritalStatus + "</MaritalStatus>")
             xmlSale.Append("<Staff>" & Staff.ToString & "</Staff>")
             xmlSale.Append("<Age>" & EbiInput.Age.ToString & "</Age>")
             xmlSale.Append("<ServiceTaxNotApplicable>" + IIf(EbiInput.ServiceTaxNotApplicable, "1", "0") + "</ServiceTaxNotApplicable>")
-            xmlSale.Append("<AgeProof>" & AgeProof.ToString.Replace("<", "&lt;").Replace(">", "&gt;").Replace("&", "&amp;") & "</AgeProof>")
+            xmlSale.Append("<AgeProof>" & AgeProof.ToString.Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;") & "</AgeProof>")
             xmlSale.Append(xmlRopCom)
             ' The success code is always written here. A failure never reaches this line, because
             ' any exception goes straight to the Catch.
