@@ -13,7 +13,7 @@ Partial Public Class ForeverIncome
     ''' PremiumSummary, EBIResponse, ComboInvestmentReturn, AnnuityDetails, Annuity10 and Annuity6,
     ''' and every row of ComboInvestmentReturn and InvestmentReturn. A missing table, or an empty
     ''' one read at row 0, throws. Reads before the Try (mode, age, gender, first name, the file
-    ''' delete) throw straight to the caller. Exceptions raised inside the Try do not reach the
+    ''' delete) throw straight to the caller. Exceptions raised inside the Try are passed on to the
     ''' caller, and the Finally still closes the document.
     ''' </summary>
     Protected Sub CreatePDF(ByVal dsEBI As DataSet)
@@ -72,7 +72,7 @@ Partial Public Class ForeverIncome
         ' pdfFilePath is a class member, so it keeps this path after the method returns. The name
         ' carries a timestamp to the second, so two runs in the same second share one path, and
         ' the earlier file is deleted by the check below.
-        pdfFilePath = LocationPath & "/PDFs/GSIP_IA" + DateTime.Now.ToString("yyyyMMddhhmmss") + ".pdf"
+        pdfFilePath = LocationPath & "/PDFs/GSIP_IA" + DateTime.Now.ToString("yyyyMMddHHmmss") + ".pdf"
         fname = dsEBI.Tables("EBIResponse").Rows(0)("FirstName").ToString()
         ' Choose fonts by the size and style arguments set here; fontTbodyNormal, for instance, is
         ' 8-point bold underlined.
@@ -1663,8 +1663,11 @@ Partial Public Class ForeverIncome
             doc.Add(table2)
 
         Catch de As DocumentException
+            Throw
         Catch ioe As IOException
+            Throw
         Catch ex As Exception
+            Throw
         Finally
             ' This runs on every path out of the Try, so the writer's FileStream is released even
             ' when a step above throws.
