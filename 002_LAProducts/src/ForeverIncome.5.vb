@@ -50,7 +50,7 @@ Partial Public Class ForeverIncome
         iMaxTerm = objParameterToRead.getValueForSArray("SnPR_MaxTerm", 0)
 
         iMaxAge = objParameterToRead.getValueForSArray("SnPR_MaxApplicantAge", 0)
-        iMinAge = iRowsPerPage_GSIP
+        iMinAge = objParameterToRead.getValueForSArray("SnPR_MinApplicantAge", 0)
         intMinAP = 40000
         intMinYearAP = intMinAP
         intMinMonthAP = 42000
@@ -109,7 +109,8 @@ Partial Public Class ForeverIncome
             cmbPODSPYear.Items.Add(i)
         Next
         cmbPODSPYear.SelectedIndex = 0
-        txtPODSpouseAge.Text = Common.ageCalculation(Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)).ToString
+        cmbPODSPDay.SelectedIndex = Math.Min(cmbPODSPDay.SelectedIndex, DateTime.DaysInMonth(Integer.Parse(cmbPODSPYear.Text), cmbPODSPMonth.SelectedIndex + 1) - 1)
+        txtPODSpouseAge.Text = Common.ageCalculation(Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
 
         MaritalChange()
         iTerm = Convert.ToInt32(txtPODTerm.Text)
@@ -289,15 +290,15 @@ Partial Public Class ForeverIncome
                 ' Fires after a rider is unchecked and its sum assured reset to 0, so upfront
                 ' values drop that rider. The age test uses the applicant limits, not the rider
                 ' limits, and empty text would make Integer.Parse throw.
-                If Not chkFRDRider2.Checked And Integer.Parse(txtFRDRiderSumAssured2.Text) = 0 And Age >= iMinAge And Age <= iMaxAge Then
+                If Not chkFRDRider2.Checked AndAlso Integer.Parse(txtFRDRiderSumAssured2.Text) = 0 And Age >= iMinAge And Age <= iMaxAge Then
                     PopulateUpfront()
                 End If
             Case Is = "txtFRDRiderSumAssured3"
-                If Not chkFRDRider3.Checked And Integer.Parse(txtFRDRiderSumAssured3.Text) = 0 And Age >= iMinAge And Age <= iMaxAge Then
+                If Not chkFRDRider3.Checked AndAlso Integer.Parse(txtFRDRiderSumAssured3.Text) = 0 And Age >= iMinAge And Age <= iMaxAge Then
                     PopulateUpfront()
                 End If
             Case Is = "txtFRDRiderSumAssured4"
-                If Not chkFRDRider4.Checked And Integer.Parse(txtFRDRiderSumAssured4.Text) = 0 And Age >= iMinAge And Age <= iMaxAge Then
+                If Not chkFRDRider4.Checked AndAlso Integer.Parse(txtFRDRiderSumAssured4.Text) = 0 And Age >= iMinAge And Age <= iMaxAge Then
                     PopulateUpfront()
                 End If
         End Select
