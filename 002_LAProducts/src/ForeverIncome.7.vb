@@ -64,8 +64,8 @@ Partial Public Class ForeverIncome
             End If
         End If
 
-        ' The date string is built in month/day/year order from the three combo boxes.
-        dtPropDOB = CDate(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text)
+        ' The date is built from the year, month and day numbers of the three combo boxes.
+        dtPropDOB = New Date(Integer.Parse(cmbPODPCYear.Text), Integer.Parse(cmbPODPCMonth.Text), Integer.Parse(cmbPODPCDay.Text))
 
 
         Dim TotalPremiumFirstLoadingWOXRT As Double
@@ -117,7 +117,7 @@ Partial Public Class ForeverIncome
         ElseIf QPEorPQS = "PQS" Then
             ' Only the first finalApplicationDecision row is used.
             strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & SqlLiteral(dsSavingsInsert.Tables("finalApplicationDecision").Rows(0).Item("ruleName")) & "', Decision = '" & SqlLiteral(dsSavingsInsert.Tables("finalApplicationDecision").Rows(0).Item("decision")) & "', Comment ='" & _
-            SqlLiteral(dsSavingsInsert.Tables("finalApplicationDecision").Rows(0).Item("comment")) & "', Requirement = '" & SqlLiteral(dsSavingsInsert.Tables("finalApplicationDecision").Rows(0).Item("requirement")) & "'"
+            SqlLiteral(dsSavingsInsert.Tables("finalApplicationDecision").Rows(0).Item("comment")) & "', Requirement = '" & SqlLiteral(dsSavingsInsert.Tables("finalApplicationDecision").Rows(0).Item("requirement")) & "' Where APPLICATION_FORM_NO = '" & SqlLiteral(AppNo) & "'"
         End If
 
         If QPEorPQS = "QPE" Then
