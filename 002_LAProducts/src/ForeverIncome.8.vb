@@ -10,7 +10,8 @@ Partial Public Class ForeverIncome
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim oConn As New OleDbConnection()
         Dim oComm As New OleDbCommand()
-        Dim oDr As OleDbDataReader
+        Dim oDr As OleDbDataReader = Nothing
+        Try
         oConn.ConnectionString = ConnectionString
         oConn.Open()
         oComm.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
@@ -82,10 +83,12 @@ Partial Public Class ForeverIncome
             IsForm60 = IIf(oDr("PAN").ToString().Trim().ToUpper() = "FORM60/61", True, False)
             IsPanDeclarationNRI = IIf(oDr("PAN").ToString().Trim().ToUpper() = "PAN DECLARATION (FOR NRI’S)", True, False)
         Loop
+        Finally
         ' The reader is closed before its connection.
-        oDr.Close()
+        If oDr IsNot Nothing Then oDr.Close()
         oComm.Dispose()
         oConn.Close()
+        End Try
     End Sub
 
 #End Region
