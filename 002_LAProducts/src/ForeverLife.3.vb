@@ -38,8 +38,8 @@ Partial Public Class ForeverLife
                 MessageBox.Show("The Date is not present on this month Please Select Another", StrProductName)
                 cmbPODPCDay.Focus()
             Else
-                ' The date string is built as month/day/year before it is parsed.
-                Age = GetAgeCalcBD(Date.Parse(cmbPODPCMonth.Text + "/" + cmbPODPCDay.Text + "/" + cmbPODPCYear.Text).ToString())
+                ' The date is built from its year, month and day parts before it is formatted.
+                Age = GetAgeCalcBD(New Date(Integer.Parse(cmbPODPCYear.Text), Integer.Parse(cmbPODPCMonth.Text), Integer.Parse(cmbPODPCDay.Text)).ToString())
             End If
         End If
     End Sub
@@ -131,7 +131,7 @@ Partial Public Class ForeverLife
         cmbPODPaymentMode_SelectedIndexChanged(sender, e)
         txtFRDRiderSumAssured1.Text = txtPODSumAssured.Text
         txtFRDRiderCoverageTerm1.Text = iTerm.ToString
-        txtFRDRiderCoverageAge1.Text = iTerm.ToString
+        txtFRDRiderCoverageAge1.Text = (iTerm + iAge).ToString
         ' This is set last so that selection events raised during load skip PopulateUpfront and
         ' AnnuityChange.
         LoadComplete = True
@@ -265,7 +265,7 @@ Partial Public Class ForeverLife
                 txtFRDRiderCoverageTerm3.Text = 0
             Else
                 If iAge < 18 Or iAge > 55 Then
-                    txtFRDRiderSumAssured3.Text = "NA"
+                    txtFRDRiderCoverageAge3.Text = "NA"
                 Else
                     txtFRDRiderCoverageAge3.Text = iRiderTermforADBR3 + iAge
                 End If
