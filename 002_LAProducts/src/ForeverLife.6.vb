@@ -63,13 +63,13 @@ Partial Public Class ForeverLife
                                                         "MARITAL_STATUS," & _
                                                         "STAFF,ProposerNRI,DISTANCEMARKET" & _
                                     ") values('" & 1 & "','" & _
-                                                        FirstName & "','" & _
-                                                        LastName & "',#" & _
+                                                        Replace(FirstName, "'", "''") & "','" & _
+                                                        Replace(LastName, "'", "''") & "',#" & _
                                                         DateOfBirth & "#,'" & _
                                                         Gender & "'," & _
                                                         Age & ",'" & _
-                                                        AgeProof & "','" & _
-                                                        MaritalStatus & "','Yes','" & _
+                                                        Replace(AgeProof, "'", "''") & "','" & _
+                                                        Replace(MaritalStatus, "'", "''") & "','Yes','" & _
                                                         IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistanceMarket & "')"
             Else
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO," & _
@@ -82,13 +82,13 @@ Partial Public Class ForeverLife
                                                         "MARITAL_STATUS," & _
                                                         "STAFF,ProposerNRI,DISTANCEMARKET" & _
                                      ") values('" & 1 & "','" & _
-                                                        FirstName & "','" & _
-                                                        LastName & "',#" & _
+                                                        Replace(FirstName, "'", "''") & "','" & _
+                                                        Replace(LastName, "'", "''") & "',#" & _
                                                         DateOfBirth & "#,'" & _
                                                         Gender & "'," & _
                                                         Age & ",'" & _
-                                                        AgeProof & "','" & _
-                                                        MaritalStatus & "','No','" & _
+                                                        Replace(AgeProof, "'", "''") & "','" & _
+                                                        Replace(MaritalStatus, "'", "''") & "','No','" & _
                                                         IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistanceMarket & "')"
             End If
         ElseIf QPEorPQS = "PQS" Then
@@ -96,24 +96,24 @@ Partial Public Class ForeverLife
                 If Staff Then
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET" & _
                                             ") values('" & AppNo & "','" & Date.Today & "','" & _
-                                                            FirstName & "','" & _
-                                                            LastName & "',#" & _
+                                                            Replace(FirstName, "'", "''") & "','" & _
+                                                            Replace(LastName, "'", "''") & "',#" & _
                                                             DateOfBirth & "#,'" & _
                                                             Gender & "'," & _
                                                             Age & ",'" & _
-                                                            AgeProof & "','" & _
-                                                            MaritalStatus & "','Yes','" & _
+                                                            Replace(AgeProof, "'", "''") & "','" & _
+                                                            Replace(MaritalStatus, "'", "''") & "','Yes','" & _
                                                             IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistanceMarket & "')"
                 Else
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET" & _
                                             ") values('" & AppNo & "','" & Date.Today & "','" & _
-                                                            FirstName & "','" & _
-                                                            LastName & "',#" & _
+                                                            Replace(FirstName, "'", "''") & "','" & _
+                                                            Replace(LastName, "'", "''") & "',#" & _
                                                             DateOfBirth & "#,'" & _
                                                             Gender & "'," & _
                                                             Age & ",'" & _
-                                                            AgeProof & "','" & _
-                                                            MaritalStatus & "','No','" & _
+                                                            Replace(AgeProof, "'", "''") & "','" & _
+                                                            Replace(MaritalStatus, "'", "''") & "','No','" & _
                                                             IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistanceMarket & "')"
                 End If
             Else
@@ -121,7 +121,7 @@ Partial Public Class ForeverLife
             End If
         End If
 
-        dtCommencement = CDate(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text)
+        dtCommencement = Date.Parse(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text, System.Globalization.CultureInfo.InvariantCulture)
 
         If dsProduct.Tables("applicant").Rows(0).Item("ageProofType") = "Standard" Then
             dNSAPExtra = 0
@@ -343,7 +343,7 @@ Partial Public Class ForeverLife
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsProduct.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "', Decision = '" & dsProduct.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', Comment ='" & dsProduct.Tables("finalApplicationDecision").Rows(0).Item("comment") & "', Requirement = '" & dsProduct.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsProduct.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "', Decision = '" & dsProduct.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', Comment ='" & Replace(dsProduct.Tables("finalApplicationDecision").Rows(0).Item("comment") & "", "'", "''") & "', Requirement = '" & Replace(dsProduct.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & AppNo & "'"
         End If
 
         If QPEorPQS = "QPE" Then
@@ -356,7 +356,7 @@ Partial Public Class ForeverLife
             Else
                 strPanOrForm60 = ""
             End If
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPanOrForm60 & "',RuleName = '" & dsProduct.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "', Decision = '" & dsProduct.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', Comment ='" & dsProduct.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "', Requirement = '" & dsProduct.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "', APPLICATION_NUMBER='" & dsProduct.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPanOrForm60 & "',RuleName = '" & dsProduct.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "', Decision = '" & dsProduct.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', Comment ='" & Replace(dsProduct.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "", "'", "''") & "', Requirement = '" & Replace(dsProduct.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "", "'", "''") & "', APPLICATION_NUMBER='" & dsProduct.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
 
         End If
 
@@ -374,8 +374,8 @@ Partial Public Class ForeverLife
                                                 dsProduct.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & _
                                                 dsProduct.Tables("ruleDecisions").Rows(i).Item("ruleName") & "','" & _
                                                 dsProduct.Tables("ruleDecisions").Rows(i).Item("decision") & "','" & _
-                                                dsProduct.Tables("ruleDecisions").Rows(i).Item("comment") & "','" & _
-                                                dsProduct.Tables("ruleDecisions").Rows(i).Item("requirement") & "')"
+                                                Replace(dsProduct.Tables("ruleDecisions").Rows(i).Item("comment") & "", "'", "''") & "','" & _
+                                                Replace(dsProduct.Tables("ruleDecisions").Rows(i).Item("requirement") & "", "'", "''") & "')"
                 Else
                     strInsertRuleDetails(0) = ""
                 End If
