@@ -19,6 +19,8 @@ Partial Public Class ForeverLife  ''''''''''''''100707
 
         objDB.ConnectionString = ConnectionString
         objDB.Open()
+        Dim objDR As OleDb.OleDbDataReader = Nothing
+        Try
 
         objCmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OLE DB binds parameters by position to the "?" marker, so the name given here is not
@@ -27,7 +29,7 @@ Partial Public Class ForeverLife  ''''''''''''''100707
         objCmd.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, String.Empty))
 
         objCmd.Connection = objDB
-        Dim objDR As OleDb.OleDbDataReader = objCmd.ExecuteReader
+        objDR = objCmd.ExecuteReader
 
         ' Every matching row is read in turn, so the last row's values are the ones left on the
         ' form. With no row, the controls keep what they had.
@@ -127,9 +129,11 @@ Partial Public Class ForeverLife  ''''''''''''''100707
         IsPan = IIf(objDR("PAN").ToString().Trim().ToUpper() = "PAN", True, False) ''''02062010
         IsForm60 = IIf(objDR("PAN").ToString().Trim().ToUpper() = "FORM60/61", True, False) ''''02062010
         End While
-        objDR.Close()
-        objCmd.Dispose()
-        objDB.Close()
+        Finally
+            If objDR IsNot Nothing Then objDR.Close()
+            objCmd.Dispose()
+            objDB.Close()
+        End Try
     End Sub
 #End Region
 
@@ -197,8 +201,8 @@ Partial Public Class ForeverLife  ''''''''''''''100707
         dAnnualpre_FEL = dPremiumAmount / ModalAdjustmentFactor
 
         bIsLifeTime_FEL = False
-        bADBR_FEL = chkFRDRider1.Checked
-        bCIR_FEL = chkFRDRider3.Checked
+        bADBR_FEL = chkFRDRider2.Checked
+        bCIR_FEL = chkFRDRider4.Checked
         bWOP_FEL = False
         bWithDB_FEL = False
         ' The spouse age is parsed for every annuity option, so the combo must hold a number even
