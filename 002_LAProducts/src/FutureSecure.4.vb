@@ -248,12 +248,12 @@ Partial Public Class FutureSecure
                 txtFRDRiderCoverageAge1.Text = (iTerm + iAge)
                 If chkFRDRider1.Checked Then
                     If iAge > 65 Then
-                        txtFRDRiderCoverageTerm1.Text = "OverAged"
                         If (iAge + iTerm) < 70 Then
                             txtFRDRiderCoverageTerm1.Text = "Max Maturity"
                         Else
                             txtFRDRiderCoverageTerm1.Text = 65 - iAge
                         End If
+                        txtFRDRiderCoverageTerm1.Text = "OverAged"
                     End If
                 End If
                 If chkFRDRider2.Checked Then
@@ -269,9 +269,9 @@ Partial Public Class FutureSecure
                         txtFRDRiderCoverageTerm2.Text = "N.A at this age"
                     End If
 
-                    ' Double.Parse raises an exception on a blank or non-numeric box; unchecking
+                    ' Val reads a blank or non-numeric box as 0; unchecking
                     ' the rider resets the text to "0".
-                    If Double.Parse(Me.txtFRDRiderSumAssured2.Text) = 0 Then
+                    If Val(Me.txtFRDRiderSumAssured2.Text) = 0 Then
                         Me.txtFRDRiderCoverageAge2.Text = "0"
                     Else
                         If iAge < 18 Or iAge > 55 Then
@@ -305,7 +305,7 @@ Partial Public Class FutureSecure
                     Else
                         txtFRDRiderCoverageTerm3.Text = "N.A at this age"
                     End If
-                    If Double.Parse(Me.txtFRDRiderSumAssured3.Text) = 0 Then
+                    If Val(Me.txtFRDRiderSumAssured3.Text) = 0 Then
                         Me.txtFRDRiderCoverageAge3.Text = 0
                     Else
                         If iAge < 18 Or iAge > 55 Then
@@ -333,7 +333,7 @@ Partial Public Class FutureSecure
                     Else
                         txtFRDRiderCoverageTerm4.Text = 65 - iAge
                     End If
-                    If Double.Parse(Me.txtFRDRiderSumAssured4.Text) = 0 Then
+                    If Val(Me.txtFRDRiderSumAssured4.Text) = 0 Then
                         Me.txtFRDRiderCoverageAge4.Text = "0"
                     Else
                         If iAge < 18 Or iAge > 55 Then
