@@ -4,6 +4,7 @@ Partial Public Class FutureSecure
     '------ Declarations
 
     Private Sub txtFRDRiderSumAssured_TextChanged(sender As Object, e As EventArgs) Handles txtFRDRiderSumAssured4.TextChanged, txtFRDRiderSumAssured3.TextChanged, txtFRDRiderSumAssured2.TextChanged
+        If Equals(sender.Text, String.Empty) Then Exit Sub
         Select Case sender.Name
             Case Is = "txtFRDRiderSumAssured2"
                 ' Upfront values are rebuilt only when the rider is unchecked, its SA is zero, and
@@ -193,7 +194,7 @@ Partial Public Class FutureSecure
                 MessageBox.Show("The Date is not present on this month Please Select Another", StrProductName)
                 cmbPODPCDay.Focus()
             Else
-                Age = ageCalculation_ACBWhole(CDate(Date.Parse(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text).ToString))
+                Age = ageCalculation_ACBWhole(New Date(Integer.Parse(cmbPODPCYear.Text), Integer.Parse(cmbPODPCMonth.Text), Integer.Parse(cmbPODPCDay.Text)))
             End If
         End If
     End Sub
