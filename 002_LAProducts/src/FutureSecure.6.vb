@@ -23,11 +23,11 @@ Partial Public Class FutureSecure
         'Final Premium is sum of everything
         dFinalPremium = dFSPremDouble + dADBRPremDouble + dIBRPremDouble + dCIRPremDouble
         dLvl_varFinalPremium = dFinalPremium
-        ' Riders equal to 30% of base already fail (base 10,000 with riders 3,000). When this
+        ' Riders above 30% of base fail (base 10,000 with riders over 3,000). When this
         ' branch is taken, NSAP, tax, totals, arrear and interest are not recalculated. They keep
         ' the values from an earlier call, and the first-instalment lines after End If still read
         ' them.
-        If ((dADBRPremDouble + dIBRPremDouble + dCIRPremDouble) >= (0.3 * dFSPremDouble)) Then
+        If ((dADBRPremDouble + dIBRPremDouble + dCIRPremDouble) > (0.3 * dFSPremDouble)) Then
             MessageBox.Show("Rider Prem.>30% of Base Prem", StrProductName)
         Else
             'NSAP
@@ -308,8 +308,9 @@ Partial Public Class FutureSecure
             txtFRDRiderSumAssured4.Text = txtPODSumAssured.Text.ToString
         End If
         txtFRDRiderSumAssured1.Text = txtPODSumAssured.Text
-        ' Double.Parse throws on empty or non-numeric text.
-        If Double.Parse(txtPODSumAssured.Text) < dMinSA Then
+        ' Empty or non-numeric text is treated as below the minimum.
+        Dim dLvl_varSA As Double
+        If Not Double.TryParse(txtPODSumAssured.Text, dLvl_varSA) OrElse dLvl_varSA < dMinSA Then
             ' An out-of-range sum assured only warns and moves focus back. PopulateUpfront still
             ' runs afterwards.
             MessageBox.Show("Your Sum Assured cannot be less than Rs." + CStr(dMinSA), StrProductName)
