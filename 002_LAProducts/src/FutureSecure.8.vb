@@ -11,12 +11,13 @@ Partial Public Class FutureSecure
     ''' still runs.
     ''' </summary>
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
-        Dim objDatareaderLoad As OleDb.OleDbDataReader
+        Dim objDatareaderLoad As OleDb.OleDbDataReader = Nothing
         Dim cnnLoadData As New OleDb.OleDbConnection
         Dim cmdLoadData As New OleDb.OleDbCommand
 
         cnnLoadData.ConnectionString = ConnectionString
         cnnLoadData.Open()
+        Try
         cmdLoadData.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OleDb binds parameters by position, not by name. A Nothing application number is sent as
         ' an empty string.
@@ -102,9 +103,11 @@ Partial Public Class FutureSecure
         ' Runs after the loop so the premium reflects the loaded plan and rider fields.
         CalcPrem()
 
-        objDatareaderLoad.Close()
-        cmdLoadData.Dispose()
-        cnnLoadData.Close()
+        Finally
+            If objDatareaderLoad IsNot Nothing Then objDatareaderLoad.Close()
+            cmdLoadData.Dispose()
+            cnnLoadData.Close()
+        End Try
 
     End Sub
 
