@@ -265,15 +265,15 @@ Partial Public Class GSIP
                 ' Recalculates only for an unchecked rider whose sum is zero, as left by the reset
                 ' in CheckedChanged, and only for an applicant age within limits. Integer.Parse
                 ' throws on non-integer text.
-                If (chkFRDRider2.Checked = False) And (Integer.Parse(txtFRDRiderSumAssured2.Text)) = 0 And Age >= iMinAge And Age <= iMaxAge Then
+                If (chkFRDRider2.Checked = False) AndAlso (Integer.Parse(txtFRDRiderSumAssured2.Text)) = 0 AndAlso Age >= iMinAge AndAlso Age <= iMaxAge Then
                     PopulateUpfront()
                 End If
             Case "txtFRDRiderSumAssured3"
-                If (chkFRDRider3.Checked = False) And (Integer.Parse(txtFRDRiderSumAssured3.Text)) = 0 And Age >= iMinAge And Age <= iMaxAge Then
+                If (chkFRDRider3.Checked = False) AndAlso (Integer.Parse(txtFRDRiderSumAssured3.Text)) = 0 AndAlso Age >= iMinAge AndAlso Age <= iMaxAge Then
                     PopulateUpfront()
                 End If
             Case "txtFRDRiderSumAssured4"
-                If (chkFRDRider4.Checked = False) And (Integer.Parse(txtFRDRiderSumAssured4.Text)) = 0 And Age >= iMinAge And Age <= iMaxAge Then
+                If (chkFRDRider4.Checked = False) AndAlso (Integer.Parse(txtFRDRiderSumAssured4.Text)) = 0 AndAlso Age >= iMinAge AndAlso Age <= iMaxAge Then
                     PopulateUpfront()
                 End If
         End Select
