@@ -244,10 +244,11 @@ Partial Public Class GSIP
         ' values are copied too.
         txtFRDRiderSumAssured1.Text = txtPODSumAssured.Text
         'Check for Min si value
-        If Double.Parse(txtPODSumAssured.Text) < dSNPMinSA Then
+        Dim dSA As Double
+        If Not Double.TryParse(txtPODSumAssured.Text, dSA) OrElse dSA < dSNPMinSA Then
             MessageBox.Show("Your Sum Assured cannot be less than Rs." & dSNPMinSA, StrProductName)
             txtPODSumAssured.Focus()
-        ElseIf Double.Parse(txtPODSumAssured.Text) > dSNPMaxSA Then
+        ElseIf dSA > dSNPMaxSA Then
             MessageBox.Show("Your Sum Assured cannot be greater than Rs." & dSNPMaxSA, StrProductName)
             txtPODSumAssured.Focus()
         End If
