@@ -8,8 +8,12 @@ Partial Public Class GSIPLakhpati
 		' The rider sum assured is copied before the range check, so it mirrors even a rejected
 		' value.
 		txtFRDRiderSumAssured1.Text = txtPODSumAssured.Text
-		' Double.Parse throws on blank or non-numeric text rather than showing a message.
-		If Double.Parse(txtPODSumAssured.Text) < dSNPMinSA Then
+		' Blank or non-numeric text is reported with a message.
+		Dim dSA As Double
+		If Not Double.TryParse(txtPODSumAssured.Text, dSA) Then
+			MessageBox.Show("Please enter a valid Sum Assured", StrProductName)
+			txtPODSumAssured.Focus()
+		ElseIf dSA < dSNPMinSA Then
 			MessageBox.Show("Your Sum Assured cannot be less than Rs." & dSNPMinSA, StrProductName)
 			txtPODSumAssured.Focus()
 		ElseIf Double.Parse(txtPODSumAssured.Text) > dSNPMaxSA Then 
@@ -42,6 +46,13 @@ Partial Public Class GSIPLakhpati
 		If cmbPODPaymentMode.SelectedIndex = - 1 Then
             MessageBox.Show("Please select Mode of Payment", StrProductName, MessageBoxButtons.OK)
 			cmbPODPaymentMode.Focus()
+			Exit Function
+		End If
+
+		Dim iTerm As Integer
+		If Not Integer.TryParse(txtPODTerm.Text, iTerm) Then
+            MessageBox.Show("Please enter a valid Term", StrProductName, MessageBoxButtons.OK)
+			txtPODTerm.Focus()
 			Exit Function
 		End If
 
