@@ -8,6 +8,8 @@ Partial Public Class GSIPLakhpati
         Dim conApp As New OleDbConnection
         Dim cmdApp As New OleDbCommand
         conApp.ConnectionString = ConnectionString
+        Dim appReader As OleDbDataReader = Nothing
+        Try
         conApp.Open()
 
         cmdApp.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
@@ -15,7 +17,7 @@ Partial Public Class GSIPLakhpati
         ' position, so the parameter name is not used for matching.
         cmdApp.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, String.Empty))
         cmdApp.Connection = conApp
-        Dim appReader As OleDbDataReader = cmdApp.ExecuteReader
+        appReader = cmdApp.ExecuteReader
         ' With several rows for one application, each row overwrites the screen and the last row
         ' read wins. With no rows, the controls keep their current values.
         While appReader.Read
@@ -47,9 +49,11 @@ Partial Public Class GSIPLakhpati
             IsHtWtSubmitted = IIf(appReader("HT_WT") = "Submitted", True, False)
             IsNomPropAppointee = IIf(appReader("NOM_AP") = "Submitted", True, False)
         End While
-        appReader.Close()
-        cmdApp.Dispose()
-        conApp.Close()
+        Finally
+            If appReader IsNot Nothing Then appReader.Close()
+            cmdApp.Dispose()
+            conApp.Close()
+        End Try
     End Sub
 
     Public Overrides Sub EBI_Generate()
