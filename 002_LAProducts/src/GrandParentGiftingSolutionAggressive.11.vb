@@ -75,6 +75,7 @@ Partial Public Class GrandParentGiftingSolutionAggressive : Inherits Product
 
                         'Set page size of the destination file.
                         dcument.SetPageSize(pfrReader.GetPageSizeWithRotation(PageNumber))
+                        lRotation = pfrReader.GetPageRotation(PageNumber)
 
                         'Add a new page so that the original page is not overwritten
                         dcument.NewPage()
@@ -101,6 +102,9 @@ Partial Public Class GrandParentGiftingSolutionAggressive : Inherits Product
                     ' The next reader is opened only while files remain, so the loop never reads
                     ' past the array.
                     If iCount < nCount Then
+                        PdfWriter.FreeReader(pfrReader)
+                        pfrReader.Close()
+                        pfrReader = Nothing
                         strFileName = pdfFiles(iCount)
                         pfrReader = New PdfReader(strFileName)
                         iPageCount = pfrReader.NumberOfPages
@@ -118,6 +122,18 @@ Partial Public Class GrandParentGiftingSolutionAggressive : Inherits Product
             Return result
 
         Catch ex As Exception
+            Try
+                If dcument IsNot Nothing Then dcument.Close()
+            Catch
+            End Try
+            Try
+                If pfrReader IsNot Nothing Then pfrReader.Close()
+            Catch
+            End Try
+            Try
+                If PdfWriter IsNot Nothing AndAlso File.Exists(outputPath) Then File.Delete(outputPath)
+            Catch
+            End Try
             Throw New Exception(ex.Message)
         End Try
     End Function
@@ -140,6 +156,7 @@ Partial Public Class GrandParentGiftingSolutionAggressive : Inherits Product
                 End If
             Next indx
         End If
+        Return True
 
 
     End Function
@@ -323,6 +340,7 @@ Partial Public Class GrandParentGiftingSolutionAggressive : Inherits Product
         cmbLAIncomeProof.SelectedIndex = Common.intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = Common.blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = Common.strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = Common.strPINCode
@@ -437,7 +455,7 @@ Partial Public Class GrandParentGiftingSolutionAggressive : Inherits Product
             ' The identity proof options open only for pay mode index 0 with a total first premium
             ' of at least 45000. For example, 45000 enables them and 44999.99 does not.
             ' Double.Parse throws if TotalFPD is not numeric.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
