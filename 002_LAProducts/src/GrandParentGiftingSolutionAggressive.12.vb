@@ -1207,7 +1207,7 @@ Partial Public Class GrandParentGiftingSolutionAggressive
         Me.Controls.Add(Me.lblPODPaymentMode)
         Me.Controls.Add(Me.cmbPolicyTerm)
         Me.Controls.Add(Me.cmbPaymentMode)
-        Me.Name = "FamilyIncomeSolution2Aggressive"
+        Me.Name = "GrandParentGiftingSolutionAggressive"
         Me.Size = New System.Drawing.Size(754, 540)
         Me.PnlATPATS.ResumeLayout(False)
         Me.PnlATPATS.PerformLayout()
