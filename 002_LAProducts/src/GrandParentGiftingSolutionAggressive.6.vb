@@ -14,7 +14,7 @@ Partial Public Class GrandParentGiftingSolutionAggressive
         Dim dr As OleDbDataReader
         cn.ConnectionString = ConnectionString
         cn.Open()
-
+        Try
 
         cm.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OleDb binds parameters by position, not by name, so this must stay the only parameter,
@@ -27,7 +27,7 @@ Partial Public Class GrandParentGiftingSolutionAggressive
         ' none match, the form is left as it was.
         Do While dr.Read
 
-            cmbPaymentMode.SelectedIndex = 0
+            cmbPaymentMode.SelectedIndex = LAProducts.Common.GetComboText(dr("MODEOFPAYMENT").ToString, Me.cmbPaymentMode)
 
             ' The ECS city picker and its label are shown only for Monthly-ECS and hidden for
             ' every other mode.
@@ -58,10 +58,12 @@ Partial Public Class GrandParentGiftingSolutionAggressive
             Me.IsNomPropAppointee = IIf(dr("NOM_AP") = "Submitted", True, False)
 
         Loop
+        Finally
         ' The reader is closed before the connection is closed.
-        dr.Close()
+        If dr IsNot Nothing Then dr.Close()
         cm.Dispose()
         cn.Close()
+        End Try
 
     End Sub
 
