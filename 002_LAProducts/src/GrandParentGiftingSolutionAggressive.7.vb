@@ -217,6 +217,10 @@ Partial Public Class GrandParentGiftingSolutionAggressive
         ElseIf EbiInput.HighNAVCPCT > 0 Then
             Fund10 = "Highest NAV Fund C :" & EbiInput.HighNAVCPCT * 100
         End If
+        Fund_allocation.Append("<Fund>")
+        Fund_allocation.Append("<Name>Highest NAV Fund C</Name>")
+        Fund_allocation.Append("<Value>" + CStr(EbiInput.HighNAVCPCT * 100) + "</Value>")
+        Fund_allocation.Append("</Fund>")
         If EbiInput.RGF5PCT > 0 And Len(Fund1) = 0 And Len(Fund2) = 0 And Len(Fund3) = 0 And _
         Len(Fund4) = 0 And Len(Fund5) = 0 And Len(Fund6) = 0 And Len(Fund7) = 0 And Len(Fund8) = 0 And Len(Fund9) = 0 And Len(Fund10) = 0 Then
             Fund1 = "Return Guarantee Fund 5 :" & EbiInput.RGF5PCT * 100
@@ -241,6 +245,10 @@ Partial Public Class GrandParentGiftingSolutionAggressive
         ElseIf EbiInput.RGF5PCT > 0 Then
             Fund11 = "Return Guarantee Fund 5 :" & EbiInput.RGF5PCT * 100
         End If
+        Fund_allocation.Append("<Fund>")
+        Fund_allocation.Append("<Name>Return Guarantee Fund 5</Name>")
+        Fund_allocation.Append("<Value>" + CStr(EbiInput.RGF5PCT * 100) + "</Value>")
+        Fund_allocation.Append("</Fund>")
         If EbiInput.RGF10PCT > 0 And Len(Fund1) = 0 And Len(Fund2) = 0 And Len(Fund3) = 0 And _
      Len(Fund4) = 0 And Len(Fund5) = 0 And Len(Fund6) = 0 And Len(Fund7) = 0 And Len(Fund8) = 0 And Len(Fund9) = 0 And Len(Fund10) = 0 And Len(Fund11) = 0 Then
             Fund1 = "Return Guarantee Fund 10 :" & EbiInput.RGF10PCT * 100
@@ -267,6 +275,10 @@ Partial Public Class GrandParentGiftingSolutionAggressive
         ElseIf EbiInput.RGF10PCT > 0 Then
             Fund12 = "Return Guarantee Fund 10 :" & EbiInput.RGF10PCT * 100
         End If
+        Fund_allocation.Append("<Fund>")
+        Fund_allocation.Append("<Name>Return Guarantee Fund 10</Name>")
+        Fund_allocation.Append("<Value>" + CStr(EbiInput.RGF10PCT * 100) + "</Value>")
+        Fund_allocation.Append("</Fund>")
         If EbiInput.MaximizerPCT > 0 And Len(Fund1) = 0 And Len(Fund2) = 0 And Len(Fund3) = 0 And _
       Len(Fund4) = 0 And Len(Fund5) = 0 And Len(Fund6) = 0 And Len(Fund7) = 0 And Len(Fund8) = 0 And Len(Fund9) = 0 And Len(Fund10) = 0 And Len(Fund11) = 0 And Len(Fund12) = 0 And Len(Fund13) = 0 Then
             Fund1 = "Maximiser V :" & EbiInput.MaximizerPCT * 100
@@ -290,7 +302,7 @@ Partial Public Class GrandParentGiftingSolutionAggressive
             Fund10 = "Maximiser V :" & EbiInput.MaximizerPCT * 100
         ElseIf EbiInput.MaximizerPCT > 0 And Len(Fund11) = 0 Then
             Fund11 = "Maximiser V :" & EbiInput.MaximizerPCT * 100
-        ElseIf EbiInput.MaximizerPCT > 0 Then
+        ElseIf EbiInput.MaximizerPCT > 0 And Len(Fund12) = 0 Then
             Fund12 = "Maximiser V :" & EbiInput.MaximizerPCT * 100
         ElseIf EbiInput.MaximizerPCT > 0 Then
             Fund13 = "Maximiser V :" & EbiInput.MaximizerPCT * 100
@@ -377,7 +389,7 @@ Partial Public Class GrandParentGiftingSolutionAggressive
             Fund5_2 = "Maximiser V :" & EbiInput.MaximizerPCT2 * 100
         ElseIf EbiInput.MaximizerPCT2 > 0 And Len(Fund6_2) = 0 Then
             Fund6_2 = "Maximiser V :" & EbiInput.MaximizerPCT2 * 100
-        ElseIf EbiInput.MaximizerPCT2 > 0 Then
+        ElseIf EbiInput.MaximizerPCT2 > 0 And Len(Fund7_2) = 0 Then
             Fund7_2 = "Maximiser V :" & EbiInput.MaximizerPCT2 * 100
         ElseIf EbiInput.MaximizerPCT2 > 0 Then
             Fund8_2 = "Maximiser V :" & EbiInput.MaximizerPCT2 * 100
