@@ -599,11 +599,11 @@ Partial Public Class frmProduct
                 ' ageCalculation.
                 AcceleratedCriticalBenefitFiftyAndCratered = checkACBeligibility()
                 If AcceleratedCriticalBenefitFiftyAndCratered = True Then
-                    ' The text is built as month/day/year and read by Date.Parse in the current
-                    ' culture's date order.
-                    txtPDCurrentAge.Text = Common.ageCalculation_IA(Date.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & cmbPDYear.Text)).ToString()
+                    ' The text is built as month/day/year and read by Date.Parse in that order,
+                    ' whatever the culture.
+                    txtPDCurrentAge.Text = Common.ageCalculation_IA(Date.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & cmbPDYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString()
                 Else
-                    txtPDCurrentAge.Text = Common.ageCalculation(Date.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & cmbPDYear.Text)).ToString()
+                    txtPDCurrentAge.Text = Common.ageCalculation(Date.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & cmbPDYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString()
                 End If
                 ' A negative age means the birth date lies after today.
                 If Convert.ToInt32(txtPDCurrentAge.Text) < 0 Then
@@ -636,9 +636,9 @@ Partial Public Class frmProduct
             If CheckDOB() = True Then
                 AcceleratedCriticalBenefitFiftyAndCratered = checkACBeligibility()
                 If AcceleratedCriticalBenefitFiftyAndCratered = True Then
-                    txtPDCurrentAge.Text = Common.ageCalculation_IA(Date.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & cmbPDYear.Text)).ToString()
+                    txtPDCurrentAge.Text = Common.ageCalculation_IA(Date.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & cmbPDYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString()
                 Else
-                    txtPDCurrentAge.Text = Common.ageCalculation(Date.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & cmbPDYear.Text)).ToString()
+                    txtPDCurrentAge.Text = Common.ageCalculation(Date.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & cmbPDYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString()
                 End If
                 If Convert.ToInt32(txtPDCurrentAge.Text) < 0 Then
                     MessageBox.Show("Invalid Date, on or before " & Date.Now.ToString("dd/MM/yyyy"), "Login Assistant")
@@ -661,9 +661,9 @@ Partial Public Class frmProduct
             If CheckDOB() = True Then
                 AcceleratedCriticalBenefitFiftyAndCratered = checkACBeligibility()
                 If AcceleratedCriticalBenefitFiftyAndCratered = True Then
-                    txtPDCurrentAge.Text = Common.ageCalculation_IA(Date.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & cmbPDYear.Text)).ToString()
+                    txtPDCurrentAge.Text = Common.ageCalculation_IA(Date.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & cmbPDYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString()
                 Else
-                    txtPDCurrentAge.Text = Common.ageCalculation(Date.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & cmbPDYear.Text)).ToString()
+                    txtPDCurrentAge.Text = Common.ageCalculation(Date.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & cmbPDYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString()
                 End If
                 If Convert.ToInt32(txtPDCurrentAge.Text) < 0 Then
                     MessageBox.Show("Invalid Date, on or before " & Date.Now.ToString("dd/MM/yyyy"), "Login Assistant")
