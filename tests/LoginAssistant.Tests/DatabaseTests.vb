@@ -7,7 +7,7 @@ Public Class DatabaseTests
     ' Rule rows under an application number of these tests only (other tests empty Combo and Random).
     Private Const AppNo As String = "DBTEST0001"
 
-    ' DBSQL.ExecuteNonSql runs strsql(0) .. strsql(UBound - 1): the last slot is the spare one the
+    ' DBSQL.ExecuteNonSql runs every statement and skips empty slots, such as the spare last one the
     ' callers leave (Dim s(n) holds n + 1).
     Private Shared Function Batch(ByVal ParamArray statements As String()) As String()
         Dim s(statements.Length) As String
@@ -38,6 +38,36 @@ Public Class DatabaseTests
             ClearRules()
         End Try
         Assert.Equal(0, RuleRows())
+    End Sub
+
+    ' A single statement with no spare slot is run too.
+    <Fact>
+    Public Sub ExecuteNonSql_RunsTheLastStatementOfTheArray()
+        ClearRules()
+        Try
+            Assert.True(New DBSQL().ExecuteNonSql({"Insert into PQS_BRE_DETAILS Values ('" & AppNo & "','R1','ACCEPTED','','')"}))
+            Assert.Equal(1, RuleRows())
+        Finally
+            ClearRules()
+        End Try
+    End Sub
+
+    ' The program's own DBSQL (frmProduct's Print InstaQuote empties Combo through it with a spare
+    ' slot): every statement runs and the spare slot is skipped.
+    <Fact>
+    Public Sub ProgramDBSQL_ExecuteNonSql_RunsEveryStatementAndSkipsTheSpareSlot()
+        ClearRules()
+        Try
+            Assert.True(New LoginAssistant.DBSQL().ExecuteNonSql(Batch(
+                "Insert into PQS_BRE_DETAILS Values ('" & AppNo & "','R1','ACCEPTED','','')",
+                "Insert into PQS_BRE_DETAILS Values ('" & AppNo & "','','ACCEPTED','Total First Premium','12000')")))
+            Assert.Equal(2, RuleRows())
+            ' A single statement with no spare slot is run too.
+            Assert.True(New LoginAssistant.DBSQL().ExecuteNonSql({"Insert into PQS_BRE_DETAILS Values ('" & AppNo & "','R2','ACCEPTED','','')"}))
+            Assert.Equal(3, RuleRows())
+        Finally
+            ClearRules()
+        End Try
     End Sub
 
     <Fact>
