@@ -316,12 +316,12 @@ Partial Public Class CrorepatiSolution
         dEstimatedTotalVestingAmt_SnPR2 = EbiInput.DeathBenefit + dGACalc_SnPR + TerminalBonus2 + (dEstimatedAccumBonus_SnPR10 - dGACalc_SnPR - TerminalBonus2)
 
         ' Payments fall at the start of each period, with a 10% starting guess. If Rate throws,
-        ' the empty Catch leaves dYield6 and dYield10 at whatever they held before, since they are
-        ' fields.
+        ' the error is passed on to the caller, so no stale yields are shown.
         Try
             dYield6 = Rate(EbiInput.Term, -1 * dAnnualPremium_SnPR, 0, dEstimatedTotalVestingAmt_SnPR1, DueDate.BegOfPeriod, 0.1)
             dYield10 = Rate(EbiInput.Term, -1 * dAnnualPremium_SnPR, 0, dEstimatedTotalVestingAmt_SnPR2, DueDate.BegOfPeriod, 0.1)
         Catch ex As Exception
+            Throw
         End Try
 
         ''===================Populate to Combo=============================
@@ -578,6 +578,7 @@ Partial Public Class CrorepatiSolution
         cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = Common.blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = Common.strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = Common.strPINCode
