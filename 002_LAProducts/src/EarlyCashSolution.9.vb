@@ -158,7 +158,8 @@ Partial Public Class EarlyCashSolution
                 "RuleName = '" & SqlLiteralText(myDS.Tables("finalApplicationDecision").Rows(0).Item("ruleName")) & "', " & _
                 "Decision = '" & SqlLiteralText(myDS.Tables("finalApplicationDecision").Rows(0).Item("decision")) & "', " & _
                 "Comment ='" & SqlLiteralText(myDS.Tables("finalApplicationDecision").Rows(0).Item("comment")) & "', " & _
-                "Requirement = '" & SqlLiteralText(myDS.Tables("finalApplicationDecision").Rows(0).Item("requirement")) & "'"
+                "Requirement = '" & SqlLiteralText(myDS.Tables("finalApplicationDecision").Rows(0).Item("requirement")) & "' " & _
+                "Where APPLICATION_FORM_NO = '" & SqlLiteralText(AppNo) & "'"
         End If
 
 
