@@ -15,9 +15,9 @@ Partial Public Class EasyRetirementSP
 
         If QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
-                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where Right([APPLICATION_NO]," & AppNo.Length & ")='" & AppNo & "'"
+                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & Replace(AppNo, "'", "''") & "'"
+                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & Replace(AppNo, "'", "''") & "'"
+                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where Right([APPLICATION_NO]," & AppNo.Length & ")='" & Replace(AppNo, "'", "''") & "'"
                 objDB.ExecuteNonSql(strDeleteExitingData)
             End If
         End If
@@ -26,13 +26,13 @@ Partial Public Class EasyRetirementSP
             If Staff Then
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO," & _
                                             "FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & _
-                                            1 & "','" & FirstName & "','" & LastName & "',#" & _
+                                            1 & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & _
                                             DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & _
                                             AgeProof & "','" & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & NRIFlag & "')"
             Else
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO," & _
                                          "FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & _
-                                         1 & "','" & FirstName & "','" & LastName & "',#" & _
+                                         1 & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & _
                                          DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & _
                                          AgeProof & "','" & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & NRIFlag & "')"
             End If
@@ -42,13 +42,13 @@ Partial Public Class EasyRetirementSP
                 If Staff Then
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO," & _
                                             "APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & _
-                                            AppNo & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & _
+                                            Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & _
                                             DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & _
                                             AgeProof & "','" & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & NRIFlag & "')"
                 Else
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO," & _
                                             "APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & _
-                                            AppNo & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & _
+                                            Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & _
                                             DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & _
                                             AgeProof & "','" & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & NRIFlag & "')"
                 End If
@@ -86,10 +86,10 @@ Partial Public Class EasyRetirementSP
                                         "PROD_NAME, PRODUCTTERM, MODALPREMIUM,ANNUALPREMIUM,MODEOFPAYMENT, BASEPLANSUMASSURED, TOTAL_FIRST_PREMIUM, " & _
                                         " ECSCITY_UI,PAYMENTTERM,Premium_Option, ADBR_SA, CIR_SA, WOPR_SA, ADBR_TERM, CIR_TERM, WOPR_TERM, CHILDAGEATENTRY, CHILDAGEATMATURITY, SalesChannel,ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD,RGFTerm) " & _
                                         "values(" & 1 & ",'" & _
-                                        AppNo & "'," & Convert.ToInt16(TxtBalancedFund.Text) & "," & Convert.ToInt16(TxtSecureFund.Text) & ",'" & _
+                                        Replace(AppNo, "'", "''") & "'," & Convert.ToInt16(TxtBalancedFund.Text) & "," & Convert.ToInt16(TxtSecureFund.Text) & ",'" & _
                                         cmbAnnuityOption.Text & "'," & TPDAge & ",'" & _
                                         "" & "','" & "" & "',0,0," & Convert.ToInt64(0) & "," & ProdSeq & ",'" & _
-                                        AppNo & "','" & strProductCode & "','" & _
+                                        Replace(AppNo, "'", "''") & "','" & strProductCode & "','" & _
                                         StrProductName & "'," & cmbPolicyTerm.Text & "," & _
                                         Convert.ToDouble(txtModalPremium.Text) & "," & Convert.ToDouble(txtModalPremium.Text) & ",'" & _
                                         "Yearly" & "'," & 0 & "," & Convert.ToDouble(txtModalPremium.Text) & ",'" & _
@@ -134,7 +134,7 @@ Partial Public Class EasyRetirementSP
             strInsertDataSQL(2) = ""
         Else
             If QPEorPQS = "PQS" Then
-                strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & DsPqs.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "', Decision = '" & DsPqs.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', Comment ='" & DsPqs.Tables("finalApplicationDecision").Rows(0).Item("comment") & "', Requirement = '" & DsPqs.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "'"
+                strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & DsPqs.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "', Decision = '" & DsPqs.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', Comment ='" & Replace(DsPqs.Tables("finalApplicationDecision").Rows(0).Item("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(DsPqs.Tables("finalApplicationDecision").Rows(0).Item("requirement").ToString(), "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
             End If
         End If
 
@@ -152,7 +152,7 @@ Partial Public Class EasyRetirementSP
                 Else
                     PanType = ""
                 End If
-                strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & PanType & "',RuleName = '" & DsPqs.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "', Decision = '" & DsPqs.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', Comment ='" & DsPqs.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "', Requirement = '" & DsPqs.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "', APPLICATION_NUMBER='" & DsPqs.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+                strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & PanType & "',RuleName = '" & DsPqs.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "', Decision = '" & DsPqs.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', Comment ='" & Replace(DsPqs.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(DsPqs.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement").ToString(), "'", "''") & "', APPLICATION_NUMBER='" & DsPqs.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "' and PROD_SEQUENCE = " & ProdSeq
 
             End If
         End If
@@ -165,7 +165,7 @@ Partial Public Class EasyRetirementSP
             If QPEorPQS = "QPE" Then
             ElseIf QPEorPQS = "PQS" Then
                 If DsPqs.Tables("ruleDecisions").Rows(i).Item("products_Id") = ProdSeq - 1 Then
-                    strBREInsertSql(0) = "Insert into PQS_BRE_DETAILS Values ('" & DsPqs.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & DsPqs.Tables("ruleDecisions").Rows(i).Item("ruleName") & "','" & DsPqs.Tables("ruleDecisions").Rows(i).Item("decision") & "','" & DsPqs.Tables("ruleDecisions").Rows(i).Item("comment") & "','" & DsPqs.Tables("ruleDecisions").Rows(i).Item("requirement") & "')"
+                    strBREInsertSql(0) = "Insert into PQS_BRE_DETAILS Values ('" & DsPqs.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & DsPqs.Tables("ruleDecisions").Rows(i).Item("ruleName") & "','" & DsPqs.Tables("ruleDecisions").Rows(i).Item("decision") & "','" & Replace(DsPqs.Tables("ruleDecisions").Rows(i).Item("comment").ToString(), "'", "''") & "','" & Replace(DsPqs.Tables("ruleDecisions").Rows(i).Item("requirement").ToString(), "'", "''") & "')"
                 Else
                     strBREInsertSql(0) = ""
                 End If
