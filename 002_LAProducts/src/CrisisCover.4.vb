@@ -29,9 +29,9 @@ Partial Public Class CrisisCover
                 MessageBox.Show("The Date is not present on this month Please Select Another", StrProductName)
                 cmbPODPCDay.Focus()
             Else
-                ' The date text is built month first and parsed by Date.Parse. The result is
+                ' The date is built from its year, month and day parts. The result is
                 ' passed to GetAgeCalcBD as a string.
-                Age = GetAgeCalcBD(Date.Parse(cmbPODPCMonth.Text + "/" + cmbPODPCDay.Text + "/" + cmbPODPCYear.Text).ToString)
+                Age = GetAgeCalcBD(New Date(Integer.Parse(cmbPODPCYear.Text), Integer.Parse(cmbPODPCMonth.Text), Integer.Parse(cmbPODPCDay.Text)).ToString)
             End If
         End If
     End Sub
@@ -389,7 +389,7 @@ Partial Public Class CrisisCover
             dr("annualPremium") = ""
             dr("annualPremiumEquivalent") = ""
             dr("multiplyingFactor") = ""
-            dr("productFPD") = ""
+            dr("productFPD") = IIf(AgeProofType(AgeProof), dFinalPremium + dServiceTax + dEduCess, dFinalPremium + dServiceTax + dEduCess)
             dr("productAmountRequired") = ""
             dr("singlePremium") = ""
             dr("modeOfPaymentFrequency") = ""
