@@ -137,8 +137,7 @@ Partial Public Class EasyRetirement
 
             dr("productTerm") = cmbPolicyTerm.Text
             dr("productMaturityAge") = Age + Integer.Parse(cmbPolicyTerm.Text)
-            ' Appended rows get an empty vesting age, unlike the main row.
-            dr("productVestingAge") = ""
+            dr("productVestingAge") = Age + Integer.Parse(cmbPolicyTerm.Text)
             dr("modalPremium") = txtModalPremium.Text
             dr("productFPD") = IIf(Common.AgeProofType(AgeProof) = True, txtModalPremium.Text, txtModalPremium.Text)
 
@@ -163,9 +162,10 @@ Partial Public Class EasyRetirement
 
         Dim oleDbConn As New OleDbConnection
         Dim oleDbComm As New OleDbCommand
-        Dim oleDbReader As OleDbDataReader
+        Dim oleDbReader As OleDbDataReader = Nothing
 
         oleDbConn.ConnectionString = ConnectionString
+        Try
         oleDbConn.Open()
 
         ' OLE DB binds "?" markers by position, so the parameter name is ignored and only the
@@ -200,9 +200,11 @@ Partial Public Class EasyRetirement
             IsForm60 = IIf(oleDbReader("PAN").ToString.Trim.ToUpper = "FORM60/61", True, False)
             IsPanDeclarationNRI = IIf(oleDbReader("PAN").ToString.Trim.ToUpper = "PAN DECLARATION (FOR NRI’S)", True, False)
         End While
-        oleDbReader.Close()
-        oleDbComm.Dispose()
-        oleDbConn.Close()
+        Finally
+            If oleDbReader IsNot Nothing Then oleDbReader.Close()
+            oleDbComm.Dispose()
+            oleDbConn.Close()
+        End Try
     End Sub
 
 #End Region
