@@ -1023,6 +1023,17 @@ Public Class ProductsGroup1Tests
                     End Sub)
     End Sub
 
+    ' Saving one application leaves the rules-engine decision of another application alone.
+    <Fact>
+    Public Sub EasyRetirement_SaveKeepsOtherApplicationsDecision()
+        OnOwnThread(Sub()
+                        Call New LAProducts.DBSQL().ExecuteNonSql({"Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='600000139'", "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,Decision) values('600000139','ANIL','REFERRED')"})
+                        SaveAndLoad(Of EasyRetirement)("60000013", AddressOf FillFund, Sub(saved, loaded)
+                                                                 End Sub)
+                        Assert.Equal("REFERRED", CStr(DbScalar("select Decision from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='600000139'")))
+                    End Sub)
+    End Sub
+
     <Fact>
     Public Sub EasyRetirementSP_SaveAndLoadRoundTrip()
         OnOwnThread(Sub()
@@ -1036,6 +1047,17 @@ Public Class ProductsGroup1Tests
                                 Assert.Equal("40", Ctl(loaded, "TxtSecureFund").Text)
                                 Assert.Equal(saved("txtModalPremium"), Ctl(loaded, "txtModalPremium").Text)
                             End Sub)
+                    End Sub)
+    End Sub
+
+    ' Saving one application leaves the rules-engine decision of another application alone.
+    <Fact>
+    Public Sub EasyRetirementSP_SaveKeepsOtherApplicationsDecision()
+        OnOwnThread(Sub()
+                        Call New LAProducts.DBSQL().ExecuteNonSql({"Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='600000149'", "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,Decision) values('600000149','ANIL','REFERRED')"})
+                        SaveAndLoad(Of EasyRetirementSP)("60000014", AddressOf FillFund, Sub(saved, loaded)
+                                                                 End Sub)
+                        Assert.Equal("REFERRED", CStr(DbScalar("select Decision from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='600000149'")))
                     End Sub)
     End Sub
 
