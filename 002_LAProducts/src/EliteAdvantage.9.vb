@@ -6,10 +6,11 @@ Partial Public Class EliteAdvantage
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim cn As New OleDb.OleDbConnection
         Dim cmd As New OleDb.OleDbCommand
-        Dim dr As OleDb.OleDbDataReader
+        Dim dr As OleDb.OleDbDataReader = Nothing
 
         cn.ConnectionString = ConnectionString
         cn.Open()
+        Try
         ' OleDb binds parameters by position to the "?" placeholder, so the parameter name is not
         ' used. A Nothing application number is sent as an empty string.
         cmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
@@ -19,7 +20,7 @@ Partial Public Class EliteAdvantage
         ' Every matching row overwrites the same controls, so the last row read is what the screen
         ' shows.
         Do While dr.Read = True
-            cmbPODPaymentMode.SelectedIndex = 0
+            cmbPODPaymentMode.SelectedIndex = Math.Max(0, GetComboText(dr("MODEOFPAYMENT"), cmbPODPaymentMode))
             If dr("MODEOFPAYMENT") = "Monthly-ECS" Then
                 cmbPODECSCity.Visible = True
                 lblPODECSCity.Visible = True
@@ -121,9 +122,11 @@ Partial Public Class EliteAdvantage
             IsPanDeclarationNRI = IIf(dr("PAN").ToString.Trim.ToUpper = "PAN DECLARATION (FOR NRI’S)", True, False)
 
         Loop
-        dr.Close()
+        Finally
+        If dr IsNot Nothing Then dr.Close()
         cmd.Dispose()
         cn.Close()
+        End Try
     End Sub
     ''' <summary>
     ''' blnSetData is cleared before SetLADetails runs. The result is then pushed to every product
@@ -176,6 +179,7 @@ Partial Public Class EliteAdvantage
         cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = strPINCode
@@ -284,7 +288,7 @@ Partial Public Class EliteAdvantage
         frmtopup_PINSUP.ShowDialog()
         If frmtopup_PINSUP.SavedSuccessfully Then btntopup.BackColor = Color.White
         ' Dropping the form makes the next click rebuild it with the current term and premium.
-        If frmtopup_PINSUP.CloseMe Then frmtopup_PINSUP = Nothing : btntopup.BackColor = Color.Gray
+        If frmtopup_PINSUP.CloseMe Then frmtopup_PINSUP.Dispose() : frmtopup_PINSUP = Nothing : btntopup.BackColor = Color.Gray
     End Sub
 #End Region
 
