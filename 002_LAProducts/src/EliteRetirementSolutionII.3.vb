@@ -70,8 +70,9 @@ Partial Public Class EliteRetirementSolutionII
 
         ' Index 0 is the oldest year, so the spouse starts at the maximum allowed age.
         cmbPODSPYear.SelectedIndex = 0
-        ' The text is built in month/day/year order before parsing.
-        txtPODSpouseAge.Text = ageCalculation(Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)).ToString
+        cmbPODSPDay.SelectedIndex = Math.Min(cmbPODSPDay.SelectedIndex, DateTime.DaysInMonth(Integer.Parse(cmbPODSPYear.Text), cmbPODSPMonth.SelectedIndex + 1) - 1)
+        ' The date is built from the year, month and day numbers, whatever the culture's date order.
+        txtPODSpouseAge.Text = ageCalculation(New Date(CInt(cmbPODSPYear.Text), CInt(cmbPODSPMonth.Text), CInt(cmbPODSPDay.Text))).ToString
 
         MaritalChange()
 
