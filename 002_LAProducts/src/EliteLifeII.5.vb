@@ -66,9 +66,8 @@ Partial Public Class EliteLifeII
             dtProduct.Item("products_Id") = ProductID
             dtProduct.Item("productCode") = strProductCode
             dtProduct.Item("productName") = StrProductName
-            ' Rider rows always get an empty sub-name; the age-band code applies only to the main
-            ' row.
-            dtProduct.Item("productSubName") = ""
+            ' The appended row carries the same age-band sub-name as the main row.
+            dtProduct.Item("productSubName") = strSubName
             dtProduct.Item("basePlanSumAssured") = txtPODSumAssured.Text
             dtProduct.Item("basePremium") = txtPODModalPremium.Text
             dtProduct.Item("totalPremiumWOXRT") = txtPODModalPremium.Text
