@@ -1074,6 +1074,29 @@ Public Class ProductsGroup1Tests
                     End Sub)
     End Sub
 
+    ' Elite Wealth II comes back with the payment mode it was saved with, and its save leaves the
+    ' decision of another application as it was.
+    <Fact>
+    Public Sub EliteWealthII_SaveAndLoadKeepsTheModeAndOtherApplications()
+        OnOwnThread(Sub()
+                        Dim db As New LAProducts.DBSQL()
+                        db.ExecuteNonSql({"Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='60004402'",
+                            "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,Decision) values('60004402','ANIL','SHAH','DECLINED')"})
+                        SaveAndLoad(Of EliteWealthII)("60004401",
+                            Sub(p)
+                                For Each fund In {"txtFRDGrowth=0", "txtFRDBalance=50", "txtFRDProtecter=50"}
+                                    Ctl(p, fund.Split("="c)(0)).Text = fund.Split("="c)(1)
+                                Next
+                                CType(Ctl(p, "CmbPPo"), ComboBox).Text = "Five pay"
+                                CType(Ctl(p, "cmbPODPaymentMode"), ComboBox).Text = "Half Yearly"
+                            End Sub,
+                            Sub(saved, loaded)
+                                Assert.Equal("Half Yearly", Ctl(loaded, "cmbPODPaymentMode").Text)
+                                Assert.Equal("DECLINED", CStr(DbScalar("select Decision from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='60004402'")))
+                            End Sub)
+                    End Sub)
+    End Sub
+
     ' Cash Rich Wealth Solution's Enhanced Cash option (the default) asks at least 96000.
     <Fact>
     Public Sub CashrichWealthSolution_RefusesAPremiumBelowTheEnhancedCashMinimum()
