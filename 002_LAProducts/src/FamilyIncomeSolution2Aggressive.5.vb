@@ -343,7 +343,8 @@ Partial Public Class FamilyIncomeSolution2Aggressive
 			"RuleName = '" & EscapeSqlLiteral(dsQPEXML.Tables("finalApplicationDecision").Rows(0).Item("ruleName")) & "', " & _
 			"Decision = '" & EscapeSqlLiteral(dsQPEXML.Tables("finalApplicationDecision").Rows(0).Item("decision")) & "', " & _
 			"Comment ='" & Replace(Convert.ToString(dsQPEXML.Tables("finalApplicationDecision").Rows(0).Item("comment")), "'", "''") & "', " & _
-			"Requirement = '" & Replace(Convert.ToString(dsQPEXML.Tables("finalApplicationDecision").Rows(0).Item("requirement")), "'", "''") & "'"
+			"Requirement = '" & Replace(Convert.ToString(dsQPEXML.Tables("finalApplicationDecision").Rows(0).Item("requirement")), "'", "''") & "' " & _
+			"Where APPLICATION_FORM_NO = '" & EscapeSqlLiteral(AppNo) & "'"
 		End If
 
 		If QPEorPQS = "QPE" Then
