@@ -11,9 +11,9 @@ Partial Public Class FamilyIncomeSolution2Conservative
         Dim otherOperation() As String
         If QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
-                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where [APPLICATION_NO]='" & "CM" & AppNo & "AP0101'"
+                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & Replace(AppNo, "'", "''") & "'"
+                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & Replace(AppNo, "'", "''") & "'"
+                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where [APPLICATION_NO]='" & "CM" & Replace(AppNo, "'", "''") & "AP0101'"
                 objDB.ExecuteNonSql(strDeleteExitingData)
             End If
         End If
@@ -21,22 +21,22 @@ Partial Public Class FamilyIncomeSolution2Conservative
             If Staff Then
                 strInsertDataSQL(0) = "insert into " & QPEorPQS & "_LA_CUSTOMER_DETAILS " + _
                         "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) " & _
-                        "values('" & 1 & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & (Age) & ",'" & AgeProof & "','" & MaritalStatus & "','Yes')"
+                        "values('" & 1 & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & (Age) & ",'" & AgeProof & "','" & MaritalStatus & "','Yes')"
             Else
                 strInsertDataSQL(0) = "insert into " & QPEorPQS & "_LA_CUSTOMER_DETAILS " + _
                         "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) " & _
-                        "values('" & 1 & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & (Age) & ",'" & AgeProof & "','" & MaritalStatus & "','No')"
+                        "values('" & 1 & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & (Age) & ",'" & AgeProof & "','" & MaritalStatus & "','No')"
             End If
         ElseIf QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
                 If Staff Then
                     strInsertDataSQL(0) = "insert into " & QPEorPQS & "_LA_CUSTOMER_DETAILS " + _
                             "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) " & _
-                            "values('" & AppNo & "','" & CStr(Date.Today) & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & (Age) & ",'" & AgeProof & "','" & MaritalStatus & "','Yes')"
+                            "values('" & Replace(AppNo, "'", "''") & "','" & CStr(Date.Today) & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & (Age) & ",'" & AgeProof & "','" & MaritalStatus & "','Yes')"
                 Else
                     strInsertDataSQL(0) = "insert into " & QPEorPQS & "_LA_CUSTOMER_DETAILS " + _
                             "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) " & _
-                            "values('" & AppNo & "','" & CStr(Date.Today) & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & (Age) & ",'" & AgeProof & "','" & MaritalStatus & "','No')"
+                            "values('" & Replace(AppNo, "'", "''") & "','" & CStr(Date.Today) & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & (Age) & ",'" & AgeProof & "','" & MaritalStatus & "','No')"
                 End If
 
             Else
@@ -159,13 +159,13 @@ Partial Public Class FamilyIncomeSolution2Conservative
                 "EDUCESS" & _
                 ") " & _
                 "values(" & 1 & "," & _
-                    "'" & AppNo & "'," & _
+                    "'" & Replace(AppNo, "'", "''") & "'," & _
                     "" & 0 & "," & _
                     "" & 0 & "," & _
                     "" & CStr(0) & "," & _
                     "'" & "Fixed" & "'," & _
                     "" & ProdSeq & "," & _
-                    "'" & AppNo & "'," & _
+                    "'" & Replace(AppNo, "'", "''") & "'," & _
                     "'" & strProductCode & "'," & _
                     "'" & StrProductName & "'," & _
                     "'" & strPayModeforFPDTable & "'," & _
@@ -242,8 +242,9 @@ Partial Public Class FamilyIncomeSolution2Conservative
             strInsertDataSQL(2) = "Update " & QPEorPQS & "_LA_CUSTOMER_DETAILS set " & _
                     "RuleName = '" & ds.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "', " & _
                     "Decision = '" & ds.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', " & _
-                    "Comment ='" & ds.Tables("finalApplicationDecision").Rows(0).Item("comment") & "', " & _
-                    "Requirement = '" & ds.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "'"
+                    "Comment ='" & Replace(ds.Tables("finalApplicationDecision").Rows(0).Item("comment") & "", "'", "''") & "', " & _
+                    "Requirement = '" & Replace(ds.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "", "'", "''") & "' " & _
+                    "Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
         End If
 
         If QPEorPQS = "QPE" Then
@@ -262,10 +263,10 @@ Partial Public Class FamilyIncomeSolution2Conservative
             strInsertDataSQL(3) = "Update " + QPEorPQS + "_LA_PRODUCT_DETAILS set Pan='" & pan & "'," & _
                     "RuleName = '" & ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "', " & _
                     "Decision = '" & ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', " & _
-                    "Comment ='" & ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "', " & _
-                    "Requirement = '" & ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "', " & _
+                    "Comment ='" & Replace(ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "", "'", "''") & "', " & _
+                    "Requirement = '" & Replace(ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "", "'", "''") & "', " & _
                     "APPLICATION_NUMBER='" & ds.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "' " & _
-                    "Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+                    "Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "' and PROD_SEQUENCE = " & ProdSeq
         End If
 
         objDB.ExecuteNonSql(strInsertDataSQL)
@@ -280,8 +281,8 @@ Partial Public Class FamilyIncomeSolution2Conservative
                     "('" & ds.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & _
                     "','" & ds.Tables("ruleDecisions").Rows(i).Item("ruleName") & _
                     "','" & ds.Tables("ruleDecisions").Rows(i).Item("decision") & _
-                    "','" & ds.Tables("ruleDecisions").Rows(i).Item("comment") & _
-                    "','" & ds.Tables("ruleDecisions").Rows(i).Item("requirement") & "')"
+                    "','" & Replace(ds.Tables("ruleDecisions").Rows(i).Item("comment") & "", "'", "''") & _
+                    "','" & Replace(ds.Tables("ruleDecisions").Rows(i).Item("requirement") & "", "'", "''") & "')"
                 Else
                     operation(0) = ""
                 End If
