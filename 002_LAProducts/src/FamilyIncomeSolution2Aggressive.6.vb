@@ -6,10 +6,11 @@ Partial Public Class FamilyIncomeSolution2Aggressive
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim cnnPQS As New OleDb.OleDbConnection
         Dim cmdSelect As New OleDb.OleDbCommand
-        Dim drSelect As OleDb.OleDbDataReader
+        Dim drSelect As OleDb.OleDbDataReader = Nothing
 
         cnnPQS.ConnectionString = ConnectionString
         cnnPQS.Open()
+        Try
         cmdSelect.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OLE DB binds ? parameters by position, not name; a Nothing number is sent as an empty
         ' string.
@@ -20,7 +21,7 @@ Partial Public Class FamilyIncomeSolution2Aggressive
         ' If several rows match, the last row's values remain; with no rows, the controls keep
         ' their current state.
         While drSelect.Read
-            cmbPaymentMode.SelectedIndex = 0
+            cmbPaymentMode.SelectedIndex = GetComboText(drSelect("MODEOFPAYMENT").ToString, cmbPaymentMode)
 
             If drSelect("MODEOFPAYMENT") = "Monthly-ECS" Then
                 cmbPODECSCity.Visible = True
@@ -46,9 +47,11 @@ Partial Public Class FamilyIncomeSolution2Aggressive
             IsNomPropAppointee = IIf(drSelect("NOM_AP") = "Submitted", True, False)
         End While
 
-        drSelect.Close()
+        Finally
+        If drSelect IsNot Nothing Then drSelect.Close()
         cmdSelect.Dispose()
         cnnPQS.Close()
+        End Try
     End Sub
 
 #End Region
