@@ -14,19 +14,20 @@ Partial Public Class FamilyIncomeSolutionAggressive
         Dim nCmd As New OleDbCommand
         nCon.ConnectionString = ConnectionString
         nCon.Open()
+        Dim nReader As OleDbDataReader = Nothing
+        Try
 
         nCmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         nCmd.Parameters.AddWithValue("@APPLICATION_NUMBER", strAppNo)
         nCmd.Connection = nCon
 
-        Dim nReader As OleDbDataReader
         nReader = nCmd.ExecuteReader
 
         ' Each row overwrites the same fields, so the last row wins. With no rows, the controls
         ' and properties keep their current values.
         While nReader.Read
 
-            Me.cmbPaymentMode.SelectedIndex = 0
+            Me.cmbPaymentMode.SelectedIndex = GetComboText(nReader("MODEOFPAYMENT").ToString, Me.cmbPaymentMode)
 
             ' The ECS city controls are shown only for an exact "Monthly-ECS" match.
             If nReader("MODEOFPAYMENT") = "Monthly-ECS" Then
@@ -52,9 +53,11 @@ Partial Public Class FamilyIncomeSolutionAggressive
             IsHtWtSubmitted = IIf(nReader("HT_WT") = "Submitted", True, False)
             IsNomPropAppointee = IIf(nReader("NOM_AP") = "Submitted", True, False)
         End While
-        nReader.Close()
+        Finally
+        If nReader IsNot Nothing Then nReader.Close()
         nCmd.Dispose()
         nCon.Close()
+        End Try
     End Sub
 
     ''' <summary>
