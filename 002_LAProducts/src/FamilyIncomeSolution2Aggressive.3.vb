@@ -56,9 +56,10 @@ Partial Public Class FamilyIncomeSolution2Aggressive
             cmbPODSPYear.Items.Add(iCounter1)
         Next
         cmbPODSPYear.SelectedIndex = 0
+        cmbPODSPDay.SelectedIndex = Math.Min(cmbPODSPDay.SelectedIndex, DateTime.DaysInMonth(Integer.Parse(cmbPODSPYear.Text), cmbPODSPMonth.SelectedIndex + 1) - 1)
 
-        ' The date text is built month/day/year and parsed under the current culture.
-        txtPODSpouseAge.Text = ageCalculation(Date.Parse(cmbPODSPMonth.Text + "/" + cmbPODSPDay.Text + "/" + cmbPODSPYear.Text)).ToString
+        ' The date text is built month/day/year and parsed under the invariant culture.
+        txtPODSpouseAge.Text = ageCalculation(Date.Parse(cmbPODSPMonth.Text + "/" + cmbPODSPDay.Text + "/" + cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
 
         MaritalChange()
         If RdbFundAllc.Checked Then
