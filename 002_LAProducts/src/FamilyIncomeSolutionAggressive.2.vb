@@ -198,7 +198,8 @@ Partial Public Class FamilyIncomeSolutionAggressive
         ' The spouse's year starts at the oldest entry, while day and month start at today's
         ' values.
         cmbPODSPYear.SelectedIndex = 0
-        txtPODSpouseAge.Text = Common.ageCalculation(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)).ToString()
+        cmbPODSPDay.SelectedIndex = Math.Min(cmbPODSPDay.SelectedIndex, DateTime.DaysInMonth(Integer.Parse(cmbPODSPYear.Text), cmbPODSPMonth.SelectedIndex + 1) - 1)
+        txtPODSpouseAge.Text = Common.ageCalculation(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString()
 
         MaritalChange()
         If RdbFundAllc.Checked Then
