@@ -43,7 +43,7 @@ Partial Public Class FamilyIncomeSolutionAggressive
             Exit Sub
         Else
             ' The date string is assembled in month/day/year order.
-            txtPODSpouseAge.Text = ageCalculation_IA(Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)).ToString
+            txtPODSpouseAge.Text = ageCalculation_IA(Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
         End If
     End Sub
 
