@@ -61,8 +61,8 @@ Partial Public Class FamilyIncomeSolutionAggressive
                 intSpouseAge = Convert.ToInt64(txtPODSpouseAge.Text)
                 EbiInput.SpouseAge = intSpouseAge
                 ' The string is assembled as month/day/year and read by Date.Parse under the
-                ' current culture.
-                EbiInput.SpouseBirthDate = Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)
+                ' invariant culture.
+                EbiInput.SpouseBirthDate = Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)
             Else
                 ' When there is no married spouse, a spouse age is assumed. It is 5 years older
                 ' for a female insured, so age 30 gives 35. It is 5 years younger for any other
@@ -136,8 +136,8 @@ Partial Public Class FamilyIncomeSolutionAggressive
                                     "</PremiumPaymentTerm>")
 
             sbEBIXML_ComboUs.Append("<SalesChannel>" +
-                                    EbiInput.salesChannel.ToString().Replace("<", "&lt;").Replace(">", "&gt;").
-                                        Replace("&", "&amp;") + "</SalesChannel>")
+                                    EbiInput.salesChannel.ToString().Replace("&", "&amp;").Replace("<", "&lt;").
+                                        Replace(">", "&gt;") + "</SalesChannel>")
 
             sbEBIXML_ComboUs.Append("<PortfolioStrategy>Fixed</PortfolioStrategy>")
             ' The yields are taken only from the final year's row.
@@ -214,8 +214,8 @@ Partial Public Class FamilyIncomeSolutionAggressive
             sbEBIXML_ComboUs.Append("<ServiceTax_2>" + Math.Round(ebiIcareOutput.ServiceTax_US).ToString() + "</ServiceTax_2>")
             sbEBIXML_ComboUs.Append("<EduCess_2>" + Math.Round(ebiIcareOutput.EducationCess_US).ToString() + "</EduCess_2>")
             sbEBIXML_ComboUs.Append("<SalesChannel>" +
-                               ebiInput4.salesChannel.ToString().Replace("<", "&lt;").Replace(">", "&gt;").Replace(
-                                   "&", "&amp;") + "</SalesChannel>")
+                               ebiInput4.salesChannel.ToString().Replace("&", "&amp;").Replace("<", "&lt;").Replace(
+                                   ">", "&gt;") + "</SalesChannel>")
             sbEBIXML_ComboUs.Append("</PremiumSummary1>")
             sbEBIXML_WB.Append("<Illustration2>")
 
@@ -417,8 +417,8 @@ Partial Public Class FamilyIncomeSolutionAggressive
             '----------------------------------------------------------------------------
 
             sbEBIXML.Append("<EBIResponse>")
-            sbEBIXML.Append("<FirstName>" + EbiInput.FirstName + "</FirstName>")
-            sbEBIXML.Append("<LastName>" + EbiInput.LastName + "</LastName>")
+            sbEBIXML.Append("<FirstName>" + System.Security.SecurityElement.Escape(EbiInput.FirstName) + "</FirstName>")
+            sbEBIXML.Append("<LastName>" + System.Security.SecurityElement.Escape(EbiInput.LastName) + "</LastName>")
             sbEBIXML.Append("<DateOfBirth>" + DateOfBirth + "</DateOfBirth>")
             sbEBIXML.Append("<Gender>" + Gender + "</Gender>")
             sbEBIXML.Append("<MaritalStatus>" + MaritalStatus + "</MaritalStatus>")
@@ -427,7 +427,7 @@ Partial Public Class FamilyIncomeSolutionAggressive
             sbEBIXML.Append("<ServiceTaxNotApplicable>" + IIf(EbiInput.ServiceTaxNotApplicable, "1", "0") +
                             "</ServiceTaxNotApplicable>")
             sbEBIXML.Append("<AgeProof>" +
-                            AgeProof.ToString().Replace("<", "&lt;").Replace(">", "&gt;").Replace("&", "&amp;") +
+                            AgeProof.ToString().Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;") +
                             "</AgeProof>")
 
             ' The fragments have no common root of their own. They form one document only inside
