@@ -79,9 +79,9 @@ Partial Public Class FamilyIncomeSolutionConservative
                     ' that into a message box.
                     intSpouseAge = Convert.ToInt64(txtPODSpouseAge.Text)
                     EbiInput.SpouseAge = intSpouseAge
-                    ' Date.Parse reads this month/day/year string under the current culture. Under
-                    ' a day-first culture, day and month swap or parsing fails.
-                    EbiInput.SpouseBirthDate = Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)
+                    ' Date.Parse reads this month/day/year string under the invariant culture, so
+                    ' the machine's date order does not matter.
+                    EbiInput.SpouseBirthDate = Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)
 
 
                 Case Else
@@ -369,8 +369,8 @@ Partial Public Class FamilyIncomeSolutionConservative
             MitraCalculation.Append(combo)
 
             IRR.Append("<EBIResponse>")
-            IRR.Append("<FirstName>" & EbiInput.FirstName & "</FirstName>")
-            IRR.Append("<LastName>" & EbiInput.LastName & "</LastName>")
+            IRR.Append("<FirstName>" & System.Security.SecurityElement.Escape(EbiInput.FirstName) & "</FirstName>")
+            IRR.Append("<LastName>" & System.Security.SecurityElement.Escape(EbiInput.LastName) & "</LastName>")
             IRR.Append("<DateOfBirth>" + DateOfBirth + "</DateOfBirth>")
             IRR.Append("<Gender>" + Gender + "</Gender>")
             IRR.Append("<MaritalStatus>" + MaritalStatus + "</MaritalStatus>")
