@@ -1101,10 +1101,33 @@ Public Class ProductsGroup2Tests
             Dim f = Host(p, 40)
             Dim s2 As Session = Nothing
             Try
+                Enter(p, "cmbPaymentMode", "Half-Yearly")
                 Dim again = SaveAndReload(p, 40, s2)
                 ' These screens reload the login section only.
                 LoginSectionBack(again)
+                ' The saved payment mode comes back, not the list's first entry.
+                Assert.Equal("Half-Yearly", Ctl(again, "cmbPaymentMode").Text)
             Finally
+                If s2 IsNot Nothing Then s2.Dispose()
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FamilyIncomeSolution2Conservative_SaveLeavesOtherApplicationsAlone()
+        OnOwnThread(Sub()
+            Dim p As FamilyIncomeSolution2Conservative = Nothing
+            Dim f = Host(p, 40)
+            Dim s2 As Session = Nothing
+            DbScalar("insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO, FIRST_NAME, RuleName, Decision) values ('87654321', 'Other', 'OtherRule', 'REFERRED')")
+            Try
+                SaveAndReload(p, 40, s2)
+                ' The rule decision of this save goes to its own customer row only.
+                Assert.Equal("OtherRule", CStr(DbScalar("select RuleName from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='87654321'")))
+                Assert.Equal("REFERRED", CStr(DbScalar("select Decision from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='87654321'")))
+            Finally
+                DbScalar("delete from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='87654321'")
                 If s2 IsNot Nothing Then s2.Dispose()
                 f.Dispose()
             End Try
