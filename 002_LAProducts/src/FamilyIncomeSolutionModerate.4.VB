@@ -11,9 +11,9 @@ Partial Public Class FamilyIncomeSolutionModerate
         strPaymentMode = cmbPaymentMode.Text
         If QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
-                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'" 'FOR CUSTOMER DETAILS
-                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'" 'FOR PRODUCT DETAILS
-                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where [APPLICATION_NO]='CM" & AppNo & "AP0101'"
+                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & Replace(AppNo, "'", "''") & "'" 'FOR CUSTOMER DETAILS
+                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & Replace(AppNo, "'", "''") & "'" 'FOR PRODUCT DETAILS
+                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where [APPLICATION_NO]='CM" & Replace(AppNo, "'", "''") & "AP0101'"
                 objDB.ExecuteNonSql(strDeleteExitingData)
             End If
         End If
@@ -33,8 +33,8 @@ Partial Public Class FamilyIncomeSolutionModerate
                                   "values(" & _
                                   "'" & 1 & "'," & _
                                   "'" & Date.Today & "'," & _
-                                  "'" & FirstName & "'," & _
-                                  "'" & LastName & "'," & _
+                                  "'" & Replace(FirstName, "'", "''") & "'," & _
+                                  "'" & Replace(LastName, "'", "''") & "'," & _
                                   "#" & DateOfBirth & "#," & _
                                   "'" & Gender & "'," & _
                                   Age & "," & _
@@ -56,8 +56,8 @@ Partial Public Class FamilyIncomeSolutionModerate
                                   "values(" & _
                                   "'" & 1 & "'," & _
                                   "'" & Date.Today & "'," & _
-                                  "'" & FirstName & "'," & _
-                                  "'" & LastName & "'," & _
+                                  "'" & Replace(FirstName, "'", "''") & "'," & _
+                                  "'" & Replace(LastName, "'", "''") & "'," & _
                                   "#" & DateOfBirth & "#," & _
                                   "'" & Gender & "'," & _
                                   Age & "," & _
@@ -80,10 +80,10 @@ Partial Public Class FamilyIncomeSolutionModerate
                                   "MARITAL_STATUS," & _
                                   "STAFF) " & _
                                   "values(" & _
-                                  "'" & AppNo & "'," & _
+                                  "'" & Replace(AppNo, "'", "''") & "'," & _
                                   "'" & Date.Today & "'," & _
-                                  "'" & FirstName & "'," & _
-                                  "'" & LastName & "'," & _
+                                  "'" & Replace(FirstName, "'", "''") & "'," & _
+                                  "'" & Replace(LastName, "'", "''") & "'," & _
                                   "#" & DateOfBirth & "#," & _
                                   "'" & Gender & "'," & _
                                   Age & "," & _
@@ -103,10 +103,10 @@ Partial Public Class FamilyIncomeSolutionModerate
                                       "MARITAL_STATUS," & _
                                       "STAFF) " & _
                                       "values(" & _
-                                      "'" & AppNo & "'," & _
+                                      "'" & Replace(AppNo, "'", "''") & "'," & _
                                       "'" & Date.Today & "'," & _
-                                      "'" & FirstName & "'," & _
-                                      "'" & LastName & "'," & _
+                                      "'" & Replace(FirstName, "'", "''") & "'," & _
+                                      "'" & Replace(LastName, "'", "''") & "'," & _
                                       "#" & DateOfBirth & "#," & _
                                       "'" & Gender & "'," & _
                                       Age & "," & _
@@ -336,8 +336,8 @@ Partial Public Class FamilyIncomeSolutionModerate
         ElseIf QPEorPQS = "PQS" Then
             strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsSearch.Tables("finalApplicationDecision").Rows(0)("ruleName") & _
                                 "', Decision = '" & dsSearch.Tables("finalApplicationDecision").Rows(0)("decision") & _
-                                "', Comment ='" & dsSearch.Tables("finalApplicationDecision").Rows(0)("comment") & _
-                                "', Requirement = '" & dsSearch.Tables("finalApplicationDecision").Rows(0)("requirement") & "'"
+                                "', Comment ='" & Replace(dsSearch.Tables("finalApplicationDecision").Rows(0)("comment") & "", "'", "''") & _
+                                "', Requirement = '" & Replace(dsSearch.Tables("finalApplicationDecision").Rows(0)("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
         End If
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(3) = ""
@@ -355,10 +355,10 @@ Partial Public Class FamilyIncomeSolutionModerate
 
             strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPAN & "',RuleName = '" & dsSearch.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & _
                               "', Decision = '" & dsSearch.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & _
-                              "', Comment ='" & dsSearch.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") & _
-                              "', Requirement = '" & dsSearch.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & _
+                              "', Comment ='" & Replace(dsSearch.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") & "", "'", "''") & _
+                              "', Requirement = '" & Replace(dsSearch.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & "", "'", "''") & _
                               "', APPLICATION_NUMBER='" & dsSearch.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & _
-                           "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+                           "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "' and PROD_SEQUENCE = " & ProdSeq
         End If
         'Fetching Decision And Comment ends
 
@@ -378,8 +378,8 @@ Partial Public Class FamilyIncomeSolutionModerate
                                              dsSearch.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & _
                                              dsSearch.Tables("ruleDecisions").Rows(i).Item("ruleName") & "','" & _
                                              dsSearch.Tables("ruleDecisions").Rows(i).Item("decision") & "','" & _
-                                             dsSearch.Tables("ruleDecisions").Rows(i).Item("comment") & "','" & _
-                                             dsSearch.Tables("ruleDecisions").Rows(i).Item("requirement") & "')"
+                                             Replace(dsSearch.Tables("ruleDecisions").Rows(i).Item("comment") & "", "'", "''") & "','" & _
+                                             Replace(dsSearch.Tables("ruleDecisions").Rows(i).Item("requirement") & "", "'", "''") & "')"
                 Else
                     arrSQL(0) = ""
                 End If
