@@ -67,7 +67,7 @@ Partial Public Class FamilyIncomeSolutionModerate
             cmbPODSPDay.Focus()
         Else
             ' The date text is built in month/day/year order.
-            txtPODSpouseAge.Text = (Common.ageCalculation_IA(DateTime.Parse(cmbPODSPMonth.Text + "/" + cmbPODSPDay.Text + "/" + cmbPODSPYear.Text))).ToString
+            txtPODSpouseAge.Text = (Common.ageCalculation_IA(DateTime.Parse(cmbPODSPMonth.Text + "/" + cmbPODSPDay.Text + "/" + cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture))).ToString
         End If
     End Sub
 
