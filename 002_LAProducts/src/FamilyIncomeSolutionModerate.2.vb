@@ -262,10 +262,11 @@ Partial Public Class FamilyIncomeSolutionModerate
             cmbPODSPYear.Items.Add(iYear)
         Next iYear
         cmbPODSPYear.SelectedIndex = 0
+        cmbPODSPDay.SelectedIndex = Math.Min(cmbPODSPDay.SelectedIndex, DateTime.DaysInMonth(Integer.Parse(cmbPODSPYear.Text), cmbPODSPMonth.SelectedIndex + 1) - 1)
 
         ' The date is built as month/day/year text and parsed with DateTime.Parse, so the combo
         ' texts must form a date that parse accepts.
-        txtPODSpouseAge.Text = Common.ageCalculation(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)).ToString()
+        txtPODSpouseAge.Text = Common.ageCalculation(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString()
 
         MaritalChange()
 
