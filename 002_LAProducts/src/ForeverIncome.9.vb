@@ -192,6 +192,7 @@ Partial Public Class ForeverIncome
         cmbLAIncomeProof.SelectedIndex = Common.intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = Common.blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = Common.strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = Common.strPINCode
@@ -399,7 +400,7 @@ Partial Public Class ForeverIncome
             ' returns 0 without looking anything up.
             If Not (cmbPODSPDay.Text = "" Or cmbPODSPMonth.Text = "" Or cmbPODSPYear.Text = "") Then
                 dPADateIA = DateOfBirth
-                Dim dDateIA As DateTime = DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)
+                Dim dDateIA As DateTime = DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)
                 If gender_JC = 1 Then
                     ageDiffernece = getAgeDifference(dPADateIA, dDateIA, gender_JC)
                 Else
@@ -417,7 +418,7 @@ Partial Public Class ForeverIncome
         term = CInt(Age + EbiInput.Term)
         Dim Maturityage As Integer
         If UCase(MaritalStatus) = "MARRIED" Then
-            Maturityage = Common.ageCalculation_IA(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)) + EbiInput.Term
+            Maturityage = Common.ageCalculation_IA(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)) + EbiInput.Term
         Else
             Maturityage = Age + EbiInput.Term - 5
         End If
@@ -505,9 +506,9 @@ Partial Public Class ForeverIncome
     End Function
 
     ''' <summary>
-    ''' Returns a whole-year age difference. It is the year gap, then moved by one year when the
-    ''' months or days differ. A negative year gap is returned unadjusted. For example, applicant 15
-    ''' Mar 1980 and spouse 10 Jun 1985 with iGender 1 give 5, then 6.
+    ''' Returns a whole-year age difference. It is the year gap, less one year when the later
+    ''' birthday falls earlier in the year. A negative year gap is returned unadjusted. For example,
+    ''' applicant 15 Mar 1980 and spouse 10 Jun 1985 with iGender 1 give 5.
     ''' </summary>
     Public Function getAgeDifference(ByVal appdob As DateTime, ByVal SpouseDOB As DateTime, ByVal iGender As Integer) As Integer
         Dim MaleAgeYear As Integer
@@ -533,12 +534,12 @@ Partial Public Class ForeverIncome
             If MaleAgeYear > FemaleAgeMnth Then
                 FemaleAgeYear -= 1
             ElseIf MaleAgeYear < FemaleAgeMnth Then
-                FemaleAgeYear += 1
+                ' The later birthday falls later in the year, so the year gap stands.
             Else
                 If MaleAgeDay > FemaleAgeDay Then
                     FemaleAgeYear -= 1
                 ElseIf MaleAgeDay < FemaleAgeDay Then
-                    FemaleAgeYear += 1
+                    ' The later birthday falls later in the month, so the year gap stands.
                 End If
             End If
         End If
@@ -577,7 +578,7 @@ Partial Public Class ForeverIncome
             cmbPODSPDay.Focus()
         Else
             ' DateTime.Parse reads month/day/year under the current culture.
-            txtPODSpouseAge.Text = Common.ageCalculation_IA(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)).ToString
+            txtPODSpouseAge.Text = Common.ageCalculation_IA(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
             Me.PopulateUpfront()
         End If
     End Sub
