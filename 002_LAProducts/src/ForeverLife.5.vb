@@ -21,15 +21,15 @@ Partial Public Class ForeverLife
             Case "txtFRDRiderSumAssured2"
                 ' Re-runs the upfront calculation only once this rider is unchecked and its amount
                 ' is back to 0, and only while Age is inside the plan range.
-                If Not chkFRDRider2.Checked And Integer.Parse(txtFRDRiderSumAssured2.Text) = 0 And Age >= iMinAge And Age <= iMaxAge Then
+                If Not chkFRDRider2.Checked AndAlso Integer.Parse(txtFRDRiderSumAssured2.Text) = 0 And Age >= iMinAge And Age <= iMaxAge Then
                     PopulateUpfront()
                 End If
             Case "txtFRDRiderSumAssured3"
-                If Not chkFRDRider3.Checked And Integer.Parse(txtFRDRiderSumAssured3.Text) = 0 And Age >= iMinAge And Age <= iMaxAge Then
+                If Not chkFRDRider3.Checked AndAlso Integer.Parse(txtFRDRiderSumAssured3.Text) = 0 And Age >= iMinAge And Age <= iMaxAge Then
                     PopulateUpfront()
                 End If
             Case "txtFRDRiderSumAssured4"
-                If Not chkFRDRider4.Checked And Integer.Parse(txtFRDRiderSumAssured4.Text) = 0 And Age >= iMinAge And Age <= iMaxAge Then
+                If Not chkFRDRider4.Checked AndAlso Integer.Parse(txtFRDRiderSumAssured4.Text) = 0 And Age >= iMinAge And Age <= iMaxAge Then
                     PopulateUpfront()
                 End If
         End Select
