@@ -1169,6 +1169,26 @@ Public Class ProductsGroup2Tests
     End Sub
 
     <Fact>
+    Public Sub FamilyIncomeSolutionModerate_SaveKeepsModeAndOtherApplications()
+        OnOwnThread(Sub()
+            Dim p As FamilyIncomeSolutionModerate = Nothing
+            Dim f = Host(p, 40)
+            Dim s2 As Session = Nothing
+            DbScalar("insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO, Decision) values ('87654321', 'REFERRED')")
+            Try
+                Enter(p, "cmbPaymentMode", "Half-Yearly")
+                Dim again = SaveAndReload(p, 40, s2)
+                Assert.Equal("Half-Yearly", Ctl(again, "cmbPaymentMode").Text)
+                Assert.Equal("REFERRED", CStr(DbScalar("select Decision from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='87654321'")))
+            Finally
+                DbScalar("delete from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='87654321'")
+                If s2 IsNot Nothing Then s2.Dispose()
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub GrandParentGiftingSolutionAggressive_SavedApplicationLoadsBack()
         OnOwnThread(Sub()
             Dim p As GrandParentGiftingSolutionAggressive = Nothing
@@ -1242,6 +1262,24 @@ Public Class ProductsGroup2Tests
     End Sub
 
     <Fact>
+    Public Sub ForeverIncome_SaveLeavesOtherApplicationsDecisionAlone()
+        OnOwnThread(Sub()
+            Dim p As ForeverIncome = Nothing
+            Dim f = Host(p, 35)
+            Dim s2 As Session = Nothing
+            DbScalar("insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO, Decision) values ('87654321', 'REFERRED')")
+            Try
+                SaveAndReload(p, 35, s2)
+                Assert.Equal("REFERRED", CStr(DbScalar("select Decision from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='87654321'")))
+            Finally
+                DbScalar("delete from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='87654321'")
+                If s2 IsNot Nothing Then s2.Dispose()
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ForeverLife_SavedApplicationLoadsBack()
         OnOwnThread(Sub()
             Dim p As ForeverLife = Nothing
@@ -1254,6 +1292,24 @@ Public Class ProductsGroup2Tests
                 Assert.Equal("20", Ctl(again, "cmbPODTermofIllustration").Text)
                 Assert.Equal("Half-Yearly", Ctl(again, "cmbPODPaymentMode").Text)
             Finally
+                If s2 IsNot Nothing Then s2.Dispose()
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ForeverLife_SaveLeavesOtherApplicationsDecisionAlone()
+        OnOwnThread(Sub()
+            Dim p As ForeverLife = Nothing
+            Dim f = Host(p, 30)
+            Dim s2 As Session = Nothing
+            DbScalar("insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO, Decision) values ('87654321', 'REFERRED')")
+            Try
+                SaveAndReload(p, 30, s2)
+                Assert.Equal("REFERRED", CStr(DbScalar("select Decision from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='87654321'")))
+            Finally
+                DbScalar("delete from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='87654321'")
                 If s2 IsNot Nothing Then s2.Dispose()
                 f.Dispose()
             End Try
