@@ -53,8 +53,8 @@ Partial Public Class FutureSecure
                                 "MARITAL_STATUS," & _
                                 "STAFF,ProposerNRI,DISTANCEMARKET" & _
                                 ") " & "values('" & 1 & "','" & _
-                                FirstName & "','" & _
-                                LastName & "',#" & _
+                                Replace(FirstName, "'", "''") & "','" & _
+                                Replace(LastName, "'", "''") & "',#" & _
                                 DateOfBirth & "#,'" & _
                                 Gender & "'," & _
                                 Age & ",'" & _
@@ -74,8 +74,8 @@ Partial Public Class FutureSecure
                                 "MARITAL_STATUS," & _
                                 "STAFF,ProposerNRI,DISTANCEMARKET" & _
                                 ") " & "values('" & 1 & "','" & _
-                                FirstName & "','" & _
-                                LastName & "',#" & _
+                                Replace(FirstName, "'", "''") & "','" & _
+                                Replace(LastName, "'", "''") & "',#" & _
                                 DateOfBirth & "#,'" & _
                                 Gender & "'," & _
                                 Age & ",'" & _
@@ -101,8 +101,8 @@ Partial Public Class FutureSecure
                                     ") " & "values('" & _
                                     AppNo & "','" & _
                                     Date.Today & "','" & _
-                                    FirstName & "','" & _
-                                    LastName & "',#" & _
+                                    Replace(FirstName, "'", "''") & "','" & _
+                                    Replace(LastName, "'", "''") & "',#" & _
                                     DateOfBirth & "#,'" & _
                                     Gender & "'," & _
                                     Age & ",'" & _
@@ -125,8 +125,8 @@ Partial Public Class FutureSecure
                                     ") " & "values('" & _
                                     AppNo & "','" & _
                                     Date.Today & "','" & _
-                                    FirstName & "','" & _
-                                    LastName & "',#" & _
+                                    Replace(FirstName, "'", "''") & "','" & _
+                                    Replace(LastName, "'", "''") & "',#" & _
                                     DateOfBirth & "#,'" & _
                                     Gender & "'," & _
                                     Age & ",'" & _
@@ -140,7 +140,7 @@ Partial Public Class FutureSecure
             End If
         End If
 
-        dt = CDate(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text)
+        dt = New Date(Integer.Parse(cmbPODPCYear.Text), Integer.Parse(cmbPODPCMonth.Text), Integer.Parse(cmbPODPCDay.Text))
 
         If dsXML.Tables("applicant").Rows(0)("ageProofType") = "Standard" Then
             nsaparrear = 0
@@ -315,8 +315,8 @@ Partial Public Class FutureSecure
             strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & _
                      dsXML.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & _
                      dsXML.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & _
-                     dsXML.Tables("finalApplicationDecision").Rows(0)("comment") & "', Requirement = '" & _
-                     dsXML.Tables("finalApplicationDecision").Rows(0)("requirement") & "'"
+                     Replace(dsXML.Tables("finalApplicationDecision").Rows(0)("comment") & "", "'", "''") & "', Requirement = '" & _
+                     Replace(dsXML.Tables("finalApplicationDecision").Rows(0)("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & AppNo & "'"
         End If
 
         If QPEorPQS = "QPE" Then
@@ -334,8 +334,8 @@ Partial Public Class FutureSecure
             strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & temp & "',RuleName = '" & _
                 dsXML.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "', Decision = '" & _
                 dsXML.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "', Comment ='" & _
-                dsXML.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") & "', Requirement = '" & _
-                dsXML.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & "', APPLICATION_NUMBER='" & _
+                Replace(dsXML.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") & "", "'", "''") & "', Requirement = '" & _
+                Replace(dsXML.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & "", "'", "''") & "', APPLICATION_NUMBER='" & _
                 dsXML.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
         End If
 
@@ -350,8 +350,8 @@ Partial Public Class FutureSecure
                     dsXML.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','" & _
                     dsXML.Tables("ruleDecisions").Rows(i)("ruleName") & "','" & _
                     dsXML.Tables("ruleDecisions").Rows(i)("decision") & "','" & _
-                    dsXML.Tables("ruleDecisions").Rows(i)("comment") & "','" & _
-                    dsXML.Tables("ruleDecisions").Rows(i)("requirement") & "')"
+                    Replace(dsXML.Tables("ruleDecisions").Rows(i)("comment") & "", "'", "''") & "','" & _
+                    Replace(dsXML.Tables("ruleDecisions").Rows(i)("requirement") & "", "'", "''") & "')"
                 Else
                     strInsertRuleDecision(0) = ""
                 End If
