@@ -47,12 +47,10 @@ Partial Public Class FutureSecure
             objEBIParams_FS = New EBIParameters
 
             Dim dteCurDate As DateTime
-            Dim strCurDate As String
 
-            ' The text is month/day/year. DateTime.Parse reads it with the current culture and
-            ' throws FormatException if the three combos do not form a valid date.
-            strCurDate = cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text
-            dteCurDate = DateTime.Parse(strCurDate)
+            ' Built from the three combos, whatever the machine's date order; an impossible date
+            ' throws.
+            dteCurDate = New Date(Integer.Parse(cmbPODPCYear.Text), Integer.Parse(cmbPODPCMonth.Text), Integer.Parse(cmbPODPCDay.Text))
 
             Dim curage As Integer
             curage = Me.ageCalculation_ACBWhole(dteCurDate.ToString) 'Alternative code (ACB specific method)
@@ -333,6 +331,7 @@ Partial Public Class FutureSecure
         cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = Common.blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
 
         MicrCode = Common.strMICRCode
         txtLAMICRCode.Enabled = False
@@ -467,7 +466,7 @@ Partial Public Class FutureSecure
         If TotalFPD <> "" Then
             ' PAN, Form 60 and NRI options open only for the first pay mode with a total of 45000
             ' or more.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
