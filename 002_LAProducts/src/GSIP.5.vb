@@ -27,9 +27,9 @@ Partial Public Class GSIP
 
         If QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
-                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where Right([APPLICATION_NO]," & AppNo.Length & ")='" & AppNo & "'"
+                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & Replace(AppNo, "'", "''") & "'"
+                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & Replace(AppNo, "'", "''") & "'"
+                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where Right([APPLICATION_NO]," & AppNo.Length & ")='" & Replace(AppNo, "'", "''") & "'"
                 objDB.ExecuteNonSql(strDeleteExitingData)
             End If
         End If
@@ -38,8 +38,8 @@ Partial Public Class GSIP
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO," _
                     & "FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" _
                     & 1 & "','" _
-                    & FirstName & "','" _
-                    & LastName & "',#" _
+                    & Replace(FirstName, "'", "''") & "','" _
+                    & Replace(LastName, "'", "''") & "',#" _
                     & DateOfBirth & "#,'" _
                     & Gender & "'," _
                     & Age & ",'" _
@@ -51,8 +51,8 @@ Partial Public Class GSIP
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO" _
                     & ",FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" _
                     & 1 & "','" _
-                    & FirstName & "','" _
-                    & LastName & "',#" _
+                    & Replace(FirstName, "'", "''") & "','" _
+                    & Replace(LastName, "'", "''") & "',#" _
                     & DateOfBirth & "#,'" _
                     & Gender & "'," _
                     & Age & ",'" _
@@ -67,10 +67,10 @@ Partial Public Class GSIP
                 If Staff Then
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO," _
                         & "APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" _
-                        & AppNo & "','" _
+                        & Replace(AppNo, "'", "''") & "','" _
                         & Date.Today & "','" _
-                        & FirstName & "','" _
-                        & LastName & "',#" _
+                        & Replace(FirstName, "'", "''") & "','" _
+                        & Replace(LastName, "'", "''") & "',#" _
                         & DateOfBirth & "#,'" _
                         & Gender & "'," _
                         & Age & ",'" _
@@ -82,10 +82,10 @@ Partial Public Class GSIP
                 Else
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO," _
                         & "APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" _
-                        & AppNo & "','" _
+                        & Replace(AppNo, "'", "''") & "','" _
                         & Date.Today & "','" _
-                        & FirstName & "','" _
-                        & LastName & "',#" _
+                        & Replace(FirstName, "'", "''") & "','" _
+                        & Replace(LastName, "'", "''") & "',#" _
                         & DateOfBirth & "#,'" _
                         & Gender & "'," _
                         & Age & ",'" _
@@ -100,7 +100,7 @@ Partial Public Class GSIP
             End If
         End If
 
-        dtProposaldate = cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text
+        dtProposaldate = New Date(Integer.Parse(cmbPODPCYear.Text), Integer.Parse(cmbPODPCMonth.Text), Integer.Parse(cmbPODPCDay.Text))
 
         If dsProducts.Tables("applicant").Rows(0).Item("ageProofType") = "Standard" Then
             dServicedTax = 0.0
@@ -216,9 +216,9 @@ Partial Public Class GSIP
                 & ",STANDEDUCESSARREARS" _
                 & ", INTERESTAMOUNT" _
                 & ", TOTAL_FIRST_PREMIUM, ECSCITY_UI, SALESCHANNEL, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD) values('" _
-                & AppNo & "'," _
+                & Replace(AppNo, "'", "''") & "'," _
                 & ProdSeq & ",'" _
-                & AppNo & "','" _
+                & Replace(AppNo, "'", "''") & "','" _
                 & "E05" & "','" _
                 & "Guaranteed Savings Insurance Plan" & "','" _
                 & cmbPODPaymentMode.Text & "'," _
@@ -274,8 +274,8 @@ Partial Public Class GSIP
             strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" _
                                 & dsProducts.Tables("finalApplicationDecision").Rows(0).Item("ruleName") _
                                 & "', Decision = '" & dsProducts.Tables("finalApplicationDecision").Rows(0).Item("decision") _
-                                & "', Comment ='" & dsProducts.Tables("finalApplicationDecision").Rows(0).Item("comment") _
-                                & "', Requirement = '" & dsProducts.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "'"
+                                & "', Comment ='" & Replace(dsProducts.Tables("finalApplicationDecision").Rows(0).Item("comment") & "", "'", "''") _
+                                & "', Requirement = '" & Replace(dsProducts.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
         End If
 
         If QPEorPQS = "QPE" Then
@@ -294,10 +294,10 @@ Partial Public Class GSIP
                 & "',RuleName = '" _
                                 & dsProducts.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") _
                                 & "', Decision = '" & dsProducts.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") _
-                                & "', Comment ='" & dsProducts.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") _
-                                & "', Requirement = '" & dsProducts.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "'" _
+                                & "', Comment ='" & Replace(dsProducts.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "", "'", "''") _
+                                & "', Requirement = '" & Replace(dsProducts.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "", "'", "''") & "'" _
                                 & ", APPLICATION_NUMBER='" & dsProducts.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "'" _
-                                & " Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+                                & " Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "' and PROD_SEQUENCE = " & ProdSeq
         End If
         objDB.ExecuteNonSql(strInsertDataSQL)
 
@@ -310,8 +310,8 @@ Partial Public Class GSIP
                                             & dsProducts.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" _
                                             & dsProducts.Tables("ruleDecisions").Rows(iCount).Item("ruleName") & "','" _
                                             & dsProducts.Tables("ruleDecisions").Rows(iCount).Item("decision") & "','" _
-                                            & dsProducts.Tables("ruleDecisions").Rows(iCount).Item("comment") & "','" _
-                                            & dsProducts.Tables("ruleDecisions").Rows(iCount).Item("requirement") & "')"
+                                            & Replace(dsProducts.Tables("ruleDecisions").Rows(iCount).Item("comment") & "", "'", "''") & "','" _
+                                            & Replace(dsProducts.Tables("ruleDecisions").Rows(iCount).Item("requirement") & "", "'", "''") & "')"
                 Else
                     strInsertAppValue(0) = ""
                 End If
