@@ -310,7 +310,8 @@ Partial Public Class GrandParentGiftingSolutionAggressive
         Next
         ' Index 0 is the oldest year, so the default spouse age comes out at about 99.
         cmbPODSPYear.SelectedIndex = 0
-        txtPODSpouseAge.Text = Common.ageCalculation(Date.Parse(cmbPODSPMonth.Text + "/" + cmbPODSPDay.Text + "/" + cmbPODSPYear.Text)).ToString()
+        cmbPODSPDay.SelectedIndex = Math.Min(cmbPODSPDay.SelectedIndex, DateTime.DaysInMonth(Integer.Parse(cmbPODSPYear.Text), cmbPODSPMonth.SelectedIndex + 1) - 1)
+        txtPODSpouseAge.Text = Common.ageCalculation(New Date(Integer.Parse(cmbPODSPYear.Text), Integer.Parse(cmbPODSPMonth.Text), Integer.Parse(cmbPODSPDay.Text))).ToString()
 
         MaritalChange()
 
