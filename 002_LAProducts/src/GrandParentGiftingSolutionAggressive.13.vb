@@ -16,6 +16,7 @@ Partial Public Class GrandParentGiftingSolutionAggressive
     End Sub
 
     Private Sub txtModalPremium_TextChanged1(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtModalPremium.TextChanged
+        If txtModalPremium.Text = "" Then Exit Sub
         txtAnnualPremium.Text = Convert.ToDouble(txtModalPremium.Text) * intAPMultiplier
     End Sub
 
@@ -42,9 +43,7 @@ Partial Public Class GrandParentGiftingSolutionAggressive
             cmbPODSPDay.Focus()
             Exit Sub
         Else
-            ' DateTime.Parse uses the current culture, so this month/day/year string relies on a
-            ' culture that reads the month first.
-            txtPODSpouseAge.Text = (Common.ageCalculation_IA(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text))).ToString
+            txtPODSpouseAge.Text = (Common.ageCalculation_IA(New Date(Int32.Parse(cmbPODSPYear.Text), Int32.Parse(cmbPODSPMonth.Text), Int32.Parse(cmbPODSPDay.Text)))).ToString
         End If
     End Sub
 
