@@ -9,12 +9,13 @@ Partial Public Class GSIP
 
 
         ocn.Open()
+        Dim _reader As OleDb.OleDbDataReader = Nothing
+        Try
         ' OLE DB binds "?" by position, so the parameter name has no effect on matching.
         ocm.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' Nothing is replaced with an empty string, so the parameter always has a value.
         ocm.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, String.Empty))
         ocm.Connection = ocn
-        Dim _reader As OleDb.OleDbDataReader
         _reader = ocm.ExecuteReader
 
         ' Every matching row overwrites the same controls, so the last row read wins. With no
@@ -93,9 +94,11 @@ Partial Public Class GSIP
         ' This runs after all rows have been read and before the reader is closed.
         ValidatePremium()
 
-        _reader.Close()
-        ocm.Dispose()
-        ocn.Close()
+        Finally
+            If _reader IsNot Nothing Then _reader.Close()
+            ocm.Dispose()
+            ocn.Close()
+        End Try
 
     End Sub
     Public Overrides Sub EBI_Generate()
