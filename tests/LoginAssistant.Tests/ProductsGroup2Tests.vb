@@ -238,6 +238,21 @@ Public Class ProductsGroup2Tests
     End Sub
 
     <Fact>
+    Public Sub FutureSecure_ClearedRiderSumAssuredBecomesZero()
+        OnOwnThread(Sub()
+            Dim p As FutureSecure = Nothing
+            Dim f = Host(p, 30)
+            Try
+                ' Deleting every digit of a rider's sum assured must not throw; the box reads 0.
+                Enter(p, "txtFRDRiderSumAssured2", "")
+                Assert.Equal("0", Ctl(p, "txtFRDRiderSumAssured2").Text)
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub GIncomePlan_EbiWritesOneRowPerPolicyYear()
         OnOwnThread(Sub()
             Dim p As GIncomePlan = Nothing
@@ -1196,9 +1211,11 @@ Public Class ProductsGroup2Tests
             Dim s2 As Session = Nothing
             Try
                 Enter(p, "txtFRDGrowth", "100")
+                Enter(p, "cmbPaymentMode", "Half-Yearly")
                 Dim again = SaveAndReload(p, 40, s2)
                 ' These screens reload the login section only.
                 LoginSectionBack(again)
+                Assert.Equal("Half-Yearly", Ctl(again, "cmbPaymentMode").Text)
             Finally
                 If s2 IsNot Nothing Then s2.Dispose()
                 f.Dispose()
