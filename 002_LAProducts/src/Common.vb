@@ -332,7 +332,7 @@ Module Common
 
         ' The mode multiplier applies only when the commencement date is today. Any other date
         ' gives one premium.
-        If (dtBackDatedDate(PCDay, PCMonth, PCYear) = CType(Format(Now, "MM/dd/yyyy"), Date)) Then
+        If (dtBackDatedDate(PCDay, PCMonth, PCYear) = Today) Then
             Select Case PayMode.Trim.ToUpper
                 Case "YEARLY", "SINGLE"
                     DisplayFInstAmtwrtPremFreq = FinalPremincTax
@@ -394,7 +394,7 @@ Module Common
         End Select
 
         'Rectify for first year arrear
-        If dtBackDatedDate(PCDay, PCMonth, PCYear) = CType(Format(Now, "MM/dd/yyyy"), Date) Or BackDatedMonth(PCDay, PCMonth, PCYear) < 1 Then
+        If dtBackDatedDate(PCDay, PCMonth, PCYear) = Today Or BackDatedMonth(PCDay, PCMonth, PCYear) < 1 Then
             DisplayFInstAmtwrtPremFreqNew = DisplayFInstAmtwrtPremFreqNew
         Else
             DisplayFInstAmtwrtPremFreqNew = DisplayFInstAmtwrtPremFreqNew + Arrear
@@ -408,9 +408,7 @@ Module Common
     ''' </summary>
     Public Function dtBackDatedDate(ByVal PCDay As String, ByVal PCMonth As String, ByVal PCYear As String) As Date
         If Not PCDay = "" And Not PCMonth = "" And Not PCYear = "" Then
-            If IsDate(PCMonth & "/" & PCDay & "/" & PCYear) Then
-                dtBackDatedDate = CType(Format(PCMonth & "/" & PCDay & "/" & PCYear, ""), Date)
-            Else
+            If Not Date.TryParse(PCMonth & "/" & PCDay & "/" & PCYear, Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, dtBackDatedDate) Then
                 MsgBox("Invalid Date,Please select date")
             End If
         End If
@@ -427,7 +425,7 @@ Module Common
         If Not PCDay = "" And Not PCMonth = "" And Not PCYear = "" Then
             If bvalidBackDate(PCDay, PCMonth, PCYear) = True Then
 
-                If Not dtBackDatedDate(PCDay, PCMonth, PCYear) = CType(Format(Now, "MM/dd/yyyy"), Date) Then
+                If Not dtBackDatedDate(PCDay, PCMonth, PCYear) = Today Then
                     iBackdatedDays = (DateDiff("d", dtBackDatedDate(PCDay, PCMonth, PCYear), Now))
                     dDiffDate = Val(iBackdatedDays / 30)
                     If InStr(1, dDiffDate, ".", CompareMethod.Text) Then
@@ -481,7 +479,7 @@ Module Common
                 Return False
             End If
             ' A later date fails; today passes.
-            If dtBackDatedDate(PCDay, PCMonth, PCYear) > CType(Format(Now, "MM/dd/yyyy"), Date) Then
+            If dtBackDatedDate(PCDay, PCMonth, PCYear) > Today Then
                 MsgBox("Commencement Date should be less than Today's Date")
                 bvalidBackDate = False
             End If
