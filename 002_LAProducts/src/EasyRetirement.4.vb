@@ -70,9 +70,8 @@ Partial Public Class EasyRetirement
             cmbPODSPYear.Items.Add(i)
         Next
         cmbPODSPYear.SelectedIndex = 0
-        ' The date text is built as month/day/year, so it relies on the combos forming a date the
-        ' current culture reads in that order.
-        txtPODSpouseAge.Text = ageCalculation(Date.Parse((cmbPODSPMonth.Text + "/" + cmbPODSPDay.Text + "/" + cmbPODSPYear.Text))).ToString
+        ' The date is built from its year, month and day parts.
+        txtPODSpouseAge.Text = ageCalculation(New Date(Integer.Parse(cmbPODSPYear.Text), Integer.Parse(cmbPODSPMonth.Text), Integer.Parse(cmbPODSPDay.Text))).ToString
         MaritalChange()
 
         cmbPolicyTerm.Items.Clear()
