@@ -65,9 +65,8 @@ Partial Public Class EasyRetirementSP
             cmbPODSPYear.Items.Add(iCounter)
         Next
         cmbPODSPYear.SelectedIndex = 0
-        ' The date is built as month name/day/year from the combo texts, and Date.Parse reads it
-        ' with the current culture.
-        txtPODSpouseAge.Text = Common.ageCalculation(Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)).ToString
+        ' The date is built from the year, month and day combo texts.
+        txtPODSpouseAge.Text = Common.ageCalculation(New Date(Integer.Parse(cmbPODSPYear.Text), Integer.Parse(cmbPODSPMonth.Text), Integer.Parse(cmbPODSPDay.Text))).ToString
 
         MaritalChange()
 
