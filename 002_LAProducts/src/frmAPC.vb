@@ -73,10 +73,9 @@ Public Class frmAPC
             dt_ProdData.Rows(DueNumber)("Slno") = (DueNumber + 1)
             dt_ProdData.Rows(DueNumber)("Applicable") = 1
             ' Each instalment falls on the chosen day and month, DueNumber years after the chosen
-            ' year. The string is built month/day/year, and Date.Parse reads it with the current
-            ' culture's date order. A day that does not exist in that month or year, such as 31
-            ' with month 4, makes Date.Parse throw.
-            dt_ProdData.Rows(DueNumber)("Duedate") = Date.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & (Short.Parse(cmbPDYear.Text) + DueNumber)).ToString("dd-MMM-yyyy")
+            ' year. A day that does not exist in that month or year, such as 31 with month 4,
+            ' makes New Date throw.
+            dt_ProdData.Rows(DueNumber)("Duedate") = New Date(Short.Parse(cmbPDYear.Text) + DueNumber, Integer.Parse(cmbPDMonth.Text), Integer.Parse(cmbPDDay.Text)).ToString("dd-MMM-yyyy")
             dt_ProdData.Rows(DueNumber)("BasePremium") = Double.Parse(txtPolicyIntallment.Text)
             ' The discount is the gap between the instalment and its present value at
             ' Discount_rate. Even the first row is discounted by one full year, since the exponent
@@ -129,7 +128,7 @@ Public Class frmAPC
                 dt_IDBRData.Rows.Add(dt_IDBRData.NewRow)
                 dt_IDBRData.Rows(i)("Slno") = i + 1
                 dt_IDBRData.Rows(i)("Applicable") = 1
-                dt_IDBRData.Rows(i)("Duedate") = Date.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & (Short.Parse(cmbPDYear.Text) + i)).ToString("dd-MMM-yyyy")
+                dt_IDBRData.Rows(i)("Duedate") = New Date(Short.Parse(cmbPDYear.Text) + i, Integer.Parse(cmbPDMonth.Text), Integer.Parse(cmbPDDay.Text)).ToString("dd-MMM-yyyy")
                 dt_IDBRData.Rows(i)("BasePremium") = Double.Parse(txtPolicyIntallment_ADBR.Text)
                 dt_IDBRData.Rows(i)("Discountamount") = Double.Parse(dt_IDBRData.Rows(i)("BasePremium")) * (1 - 1 / ((1 + Discount_rate) ^ (i + 1)))
                 dt_IDBRData.Rows(i)("Finalamount") = Double.Parse(dt_IDBRData.Rows(i)("BasePremium")) - Double.Parse(dt_IDBRData.Rows(i)("Discountamount"))
@@ -157,7 +156,7 @@ Public Class frmAPC
                 dt_ABRData.Rows.Add(dt_ABRData.NewRow)
                 dt_ABRData.Rows(i)("Slno") = i + 1
                 dt_ABRData.Rows(i)("Applicable") = 1
-                dt_ABRData.Rows(i)("Duedate") = Date.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & (Short.Parse(cmbPDYear.Text) + i)).ToString("dd-MMM-yyyy")
+                dt_ABRData.Rows(i)("Duedate") = New Date(Short.Parse(cmbPDYear.Text) + i, Integer.Parse(cmbPDMonth.Text), Integer.Parse(cmbPDDay.Text)).ToString("dd-MMM-yyyy")
                 dt_ABRData.Rows(i)("BasePremium") = Double.Parse(txtPolicyIntallment_ABR.Text)
                 dt_ABRData.Rows(i)("Discountamount") = Double.Parse(dt_ABRData.Rows(i)("BasePremium")) * (1 - 1 / ((1 + Discount_rate) ^ (i + 1)))
                 dt_ABRData.Rows(i)("Finalamount") = Double.Parse(dt_ABRData.Rows(i)("BasePremium")) - Double.Parse(dt_ABRData.Rows(i)("Discountamount"))
@@ -180,7 +179,7 @@ Public Class frmAPC
                 dt_IBRData.Rows.Add(dt_IBRData.NewRow)
                 dt_IBRData.Rows(i)("Slno") = i + 1
                 dt_IBRData.Rows(i)("Applicable") = 1
-                dt_IBRData.Rows(i)("Duedate") = Date.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & (Short.Parse(cmbPDYear.Text) + i)).ToString("dd-MMM-yyyy")
+                dt_IBRData.Rows(i)("Duedate") = New Date(Short.Parse(cmbPDYear.Text) + i, Integer.Parse(cmbPDMonth.Text), Integer.Parse(cmbPDDay.Text)).ToString("dd-MMM-yyyy")
                 dt_IBRData.Rows(i)("BasePremium") = Double.Parse(txtPolicyIntallment_IBR.Text)
                 dt_IBRData.Rows(i)("Discountamount") = Double.Parse(dt_IBRData.Rows(i)("BasePremium")) * (1 - 1 / ((1 + Discount_rate) ^ (i + 1)))
                 dt_IBRData.Rows(i)("Finalamount") = Double.Parse(dt_IBRData.Rows(i)("BasePremium")) - Double.Parse(dt_IBRData.Rows(i)("Discountamount"))
@@ -204,7 +203,7 @@ Public Class frmAPC
                 dt_CIRData.Rows.Add(dt_CIRData.NewRow)
                 dt_CIRData.Rows(i)("Slno") = i + 1
                 dt_CIRData.Rows(i)("Applicable") = 1
-                dt_CIRData.Rows(i)("Duedate") = Date.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & (Short.Parse(cmbPDYear.Text) + i)).ToString("dd-MMM-yyyy")
+                dt_CIRData.Rows(i)("Duedate") = New Date(Short.Parse(cmbPDYear.Text) + i, Integer.Parse(cmbPDMonth.Text), Integer.Parse(cmbPDDay.Text)).ToString("dd-MMM-yyyy")
                 dt_CIRData.Rows(i)("BasePremium") = Double.Parse(txtPolicyIntallment_CIR.Text)
                 dt_CIRData.Rows(i)("Discountamount") = Double.Parse(dt_CIRData.Rows(i)("BasePremium")) * (1 - 1 / ((1 + Discount_rate) ^ (i + 1)))
                 dt_CIRData.Rows(i)("Finalamount") = Double.Parse(dt_CIRData.Rows(i)("BasePremium")) - Double.Parse(dt_CIRData.Rows(i)("Discountamount"))
