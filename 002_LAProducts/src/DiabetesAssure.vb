@@ -637,7 +637,7 @@ Public Class DiabetesAssure
             iNewProdRow("annualPremium") = ""
             iNewProdRow("annualPremiumEquivalent") = ""
             iNewProdRow("multiplyingFactor") = ""
-            iNewProdRow("productFPD") = ""
+            iNewProdRow("productFPD") = IIf(Common.AgeProofType(AgeProof), dTotalFirstPremXRT, dTotalFirstPremWOXRT)
             iNewProdRow("productAmountRequired") = ""
             iNewProdRow("singlePremium") = ""
             iNewProdRow("modeOfPaymentFrequency") = ""
@@ -802,9 +802,10 @@ Public Class DiabetesAssure
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim conn As New OleDbConnection
         Dim cmd As New OleDbCommand
-        Dim dr As OleDbDataReader
+        Dim dr As OleDbDataReader = Nothing
 
         conn.ConnectionString = ConnectionString
+        Try
         conn.Open()
         ' OLE DB binds ? parameters by position, so the parameter name has no effect. A Nothing
         ' application number is sent as an empty string.
@@ -839,9 +840,11 @@ Public Class DiabetesAssure
                 cmbPODECSCity.SelectedIndex = Common.GetComboText(dr("ECSCITY_UI").ToString, cmbPODECSCity)
             End If
         Loop
-        dr.Close()
-        cmd.Dispose()
-        conn.Close()
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            cmd.Dispose()
+            conn.Close()
+        End Try
     End Sub
 
     'LA Section
@@ -919,6 +922,7 @@ Public Class DiabetesAssure
         cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = Common.blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
 
         MicrCode = Common.strMICRCode
         txtLAMICRCode.Enabled = False
