@@ -339,13 +339,13 @@ Public Class Annuity
             If spouseMonth > appMonth Then
                 SpouseAge = SpouseAge - 1
             ElseIf spouseMonth < appMonth Then
-                SpouseAge = SpouseAge + 1
+                ' The later birthday falls later in the year, so the year gap stands.
             Else 'month is same
 
                 If spouseDay > appDay Then
                     SpouseAge = SpouseAge - 1
                 ElseIf spouseDay < appDay Then
-                    SpouseAge = SpouseAge + 1
+                    ' The later birthday falls later in the month, so the year gap stands.
                 End If
 
             End If
