@@ -241,7 +241,10 @@ Partial Public Class EarlyCashSolution
         Dim ConnLoad As New OleDb.OleDbConnection
         Dim CmdLoad As New OleDb.OleDbCommand
 
+        Dim LoadRdr As OleDb.OleDbDataReader = Nothing
+
         ConnLoad.ConnectionString = ConnectionString
+        Try
         ConnLoad.Open()
 
         CmdLoad.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
@@ -249,8 +252,6 @@ Partial Public Class EarlyCashSolution
         ' string so a value is always supplied.
         CmdLoad.Parameters.AddWithValue("APPLICATION_NUMBER", If(strAppNo, String.Empty))
         CmdLoad.Connection = ConnLoad
-
-        Dim LoadRdr As OleDb.OleDbDataReader
 
         LoadRdr = CmdLoad.ExecuteReader
 
@@ -278,9 +279,11 @@ Partial Public Class EarlyCashSolution
 
             Me.cmbPODPaymentMode.SelectedIndex = Common.GetComboText(LoadRdr("MODEOFPAYMENT"), Me.cmbPODPaymentMode)
         End While
-        LoadRdr.Close()
-        CmdLoad.Dispose()
-        ConnLoad.Close()
+        Finally
+            If LoadRdr IsNot Nothing Then LoadRdr.Close()
+            CmdLoad.Dispose()
+            ConnLoad.Close()
+        End Try
     End Sub
 #End Region
 
