@@ -49,7 +49,7 @@ Partial Public Class SaveNProtectMass
             End If
         End If
 
-        Dim varPODPCDate As Date = CDate(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text)
+        Dim varPODPCDate As Date = Date.Parse(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text, System.Globalization.CultureInfo.InvariantCulture)
         Dim dPODPCFirstPrem As Double
 
 
@@ -85,7 +85,7 @@ Partial Public Class SaveNProtectMass
 
         Else
             If QPEorPQS = "PQS" Then
-                strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & SqlQuote(dsApplicant.Tables("finalApplicationDecision").Rows(0)("ruleName")) & "', Decision = '" & SqlQuote(dsApplicant.Tables("finalApplicationDecision").Rows(0)("decision")) & "', Comment ='" & SqlQuote(dsApplicant.Tables("finalApplicationDecision").Rows(0)("comment")) & "', Requirement = '" & SqlQuote(dsApplicant.Tables("finalApplicationDecision").Rows(0)("requirement")) & "'"
+                strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & SqlQuote(dsApplicant.Tables("finalApplicationDecision").Rows(0)("ruleName")) & "', Decision = '" & SqlQuote(dsApplicant.Tables("finalApplicationDecision").Rows(0)("decision")) & "', Comment ='" & SqlQuote(dsApplicant.Tables("finalApplicationDecision").Rows(0)("comment")) & "', Requirement = '" & SqlQuote(dsApplicant.Tables("finalApplicationDecision").Rows(0)("requirement")) & "' Where APPLICATION_FORM_NO = '" & SqlQuote(AppNo) & "'"
 
             End If
         End If
