@@ -110,6 +110,7 @@ Partial Public Class RetirmentSolutionII : Inherits Product
         cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = Common.blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
 
         MicrCode = Common.strMICRCode
         txtLAMICRCode.Enabled = False
@@ -297,7 +298,7 @@ Partial Public Class RetirmentSolutionII : Inherits Product
             ' PAN, Form 60 and NRI are offered only for payment mode index 0 with a total first
             ' premium of at least 45000. TotalFPD must parse as a number here. An empty TotalFPD
             ' leaves the options unchanged.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
