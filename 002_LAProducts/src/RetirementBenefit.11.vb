@@ -150,6 +150,7 @@ Partial Public Class RetirementBenefit
         Me.cmbLAIncomeProof.SelectedIndex = intIncomeProof
         Me.cmbLAIncomeProof.Enabled = False
         Me.IsSignedBI = blnEBIProof
+        Me.chkLAEBIProofProvided.Enabled = False
         Me.MicrCode = strMICRCode
         Me.txtLAMICRCode.Enabled = False
         Me.PinCode = strPINCode
@@ -248,9 +249,9 @@ Partial Public Class RetirementBenefit
             cmbPODSPDay.Focus()
             Exit Sub
         End If
-        ' The date string is built month/day/year, and DateTime.Parse reads it with the current
-        ' culture's order.
-        txtPODSpouseAge.Text = ageCalculation_IA(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text))
+        ' The date string is built month/day/year, and DateTime.Parse reads it with the invariant
+        ' culture.
+        txtPODSpouseAge.Text = ageCalculation_IA(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture))
         PopulateUpfront()
     End Sub
 
@@ -302,7 +303,7 @@ Partial Public Class RetirementBenefit
                 Exit Function
             Else
                 InsuredDOB = DateOfBirth
-                PayorDOB = DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)
+                PayorDOB = DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)
 
                 If PayorSex = 1 Then
                     AgeDiff = getAgeDifference(InsuredDOB, PayorDOB, PayorSex)
@@ -316,7 +317,7 @@ Partial Public Class RetirementBenefit
         End If
         insured_age1 = Age + EbiInput_term
         If UCase(MaritalStatus) = "MARRIED" Then
-            insured_age = ageCalculation_IA(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)) + EbiInput_term
+            insured_age = ageCalculation_IA(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)) + EbiInput_term
         Else
             insured_age = Age + EbiInput_term - 5
         End If
@@ -407,9 +408,9 @@ Partial Public Class RetirementBenefit
     End Function
     ''' <summary>
     ''' The result is the spouse's birth year minus the applicant's birth year, or the reverse when
-    ''' iGender is not 1, then moved by one for month and day. Example with iGender 1, applicant
-    ''' born June 1980 and spouse born March 1984: 4, minus 1 because June is later than March,
-    ''' gives 3. A negative year difference is returned without that step.
+    ''' iGender is not 1, less one when the later birthday falls earlier in the year. Example with
+    ''' iGender 1, applicant born June 1980 and spouse born March 1984: 4, minus 1 because June is
+    ''' later than March, gives 3. A negative year difference is returned without that step.
     ''' </summary>
     Function getAgeDifference(ByVal appdob As Date, ByVal SpouseDOB As Date, ByVal iGender As Integer) As Integer
         Dim Year As Integer
@@ -437,12 +438,12 @@ Partial Public Class RetirementBenefit
             If disobMonth > spobMonth Then
                 Year = Year - 1
             ElseIf disobMonth < spobMonth Then
-                Year = Year + 1
+                ' The later birthday falls later in the year, so the year gap stands.
             Else
                 If disobDay > spobDay Then
                     Year = Year - 1
                 ElseIf disobDay < spobDay Then
-                    Year = Year + 1
+                    ' The later birthday falls later in the month, so the year gap stands.
                 End If
             End If
         End If
