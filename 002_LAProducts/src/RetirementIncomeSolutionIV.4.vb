@@ -33,9 +33,8 @@ Partial Public Class RetirementIncomeSolutionIV
         ' UCase makes the check case-insensitive. Any other status takes the unmarried defaults.
         If UCase(MaritalStatus) = "MARRIED" Then
             TI.SpouseAge = Convert.ToInt32(txtPODSpouseAge.Text)
-            ' The string is built as month/day/year. Date.Parse reads it with the current culture,
-            ' so it only parses as intended where the month comes first.
-            TI.SpouseBirthDate = Date.Parse(cmbPODSPMonth.Text + "/" + cmbPODSPDay.Text + "/" + cmbPODSPYear.Text)
+            ' The string is built as month/day/year. Date.Parse reads it with the invariant culture.
+            TI.SpouseBirthDate = Date.Parse(cmbPODSPMonth.Text + "/" + cmbPODSPDay.Text + "/" + cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)
         Else
             ' Without a spouse, the projection assumes someone born five years later, so the
             ' spouse is five years younger. This matches SpouseAge = Age - 5.
