@@ -84,6 +84,7 @@ Partial Public Class RetirementIncomeSolutionIII
 
         'Update Is Eb Proof Signed
         IsSignedBI = Common.blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
 
 
         'Update MICR Code
@@ -181,7 +182,7 @@ Partial Public Class RetirementIncomeSolutionIII
             ' Tax-ID options open only for the first pay mode (index 0) with a first premium
             ' of at least 45000. Otherwise all three choices are cleared so a stale choice is
             ' not kept. An empty TotalFPD leaves everything as it is.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
 
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
