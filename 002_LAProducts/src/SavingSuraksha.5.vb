@@ -9,10 +9,12 @@ Partial Public Class SavingSuraksha
         Dim cmdLoadData As New OleDb.OleDbCommand()
         cnLoadData.ConnectionString = ConnectionString
         cnLoadData.Open()
+        Dim drLoadData As OleDb.OleDbDataReader = Nothing
+        Try
         cmdLoadData.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         cmdLoadData.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, String.Empty))
         cmdLoadData.Connection = cnLoadData
-        Dim drLoadData As OleDb.OleDbDataReader = cmdLoadData.ExecuteReader()
+        drLoadData = cmdLoadData.ExecuteReader()
         ' The save keeps the payment term in CHILDAGEATENTRY; only limited pay has one shorter than
         ' the policy term (regular pay's follows the term). The terms reset the premium, so it comes
         ' last.
@@ -40,9 +42,11 @@ Partial Public Class SavingSuraksha
             IsForm60 = IIf(drLoadData("PAN").ToString().Trim.ToUpper = "FORM60/61", True, False)
             IsPanDeclarationNRI = IIf(drLoadData("PAN").ToString().Trim.ToUpper = "PAN DECLARATION (FOR NRI’S)", True, False)
         End While
-        drLoadData.Close()
+        Finally
+        If drLoadData IsNot Nothing Then drLoadData.Close()
         cmdLoadData.Dispose()
         cnLoadData.Close()
+        End Try
     End Sub
 
     Public Overrides Sub EBI_Generate()
@@ -213,6 +217,7 @@ Partial Public Class SavingSuraksha
         cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
 
@@ -286,7 +291,7 @@ Partial Public Class SavingSuraksha
     ''' </summary>
     Sub Enable_PAn()
         If TotalFPD <> "" Then
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(CStr(TotalFPD)) >= 45000.0 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(CStr(TotalFPD)) >= 45000.0 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
