@@ -51,6 +51,7 @@ Partial Public Class ShubhRetirementSolution
         cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
 
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
@@ -101,7 +102,7 @@ Partial Public Class ShubhRetirementSolution
         If TotalFPD <> "" Then
             ' Declarations open only for pay mode index 0 with a total of 45000 or more,
             ' inclusive. Double.Parse throws if TotalFPD holds non-numeric text.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(CStr(TotalFPD)) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(CStr(TotalFPD)) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
@@ -173,7 +174,7 @@ Partial Public Class ShubhRetirementSolution
             cmbPODSPDay.Focus()
         Else
 
-            txtPODSpouseAge.Text = ageCalculation_IA(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)).ToString
+            txtPODSpouseAge.Text = ageCalculation_IA(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
         End If
     End Sub
 
