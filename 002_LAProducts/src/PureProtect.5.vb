@@ -190,8 +190,8 @@ Partial Public Class PureProtect
                 MessageBox.Show("The Date is not present on this month Please Select Another", StrProductName)
                 cmbPODPCDay.Focus()
             Else
-                ' Date.Parse reads this month/day/year string under the current culture.
-                Age = GetAgeCalcBD(CDate(Date.Parse(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text).ToString))
+                ' Date.Parse reads this month/day/year string with the invariant culture.
+                Age = GetAgeCalcBD(CDate(Date.Parse(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text, System.Globalization.CultureInfo.InvariantCulture).ToString))
             End If
         End If
     End Sub
