@@ -71,6 +71,7 @@ Partial Public Class PureProtect : Inherits LAProducts.Product
         cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = Common.blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
 
         MicrCode = Common.strMICRCode
         txtLAMICRCode.Enabled = False
@@ -175,7 +176,7 @@ Partial Public Class PureProtect : Inherits LAProducts.Product
         If TotalFPD <> "" Then
             ' Index 0 is the first pay-mode entry. Double.Parse throws if TotalFPD is not numeric.
             ' Example: 45000 enables the three boxes and 44999 clears them.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
