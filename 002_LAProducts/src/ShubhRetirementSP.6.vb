@@ -62,6 +62,7 @@ Partial Public Class ShubhRetirementSP
 
 
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
 
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
@@ -204,7 +205,7 @@ Partial Public Class ShubhRetirementSP
             ' Declarations open only for pay mode index 0 with a total of 45000 or more. Otherwise
             ' all three flags are cleared, so no earlier declaration survives. An empty total
             ' leaves everything as it is.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(CStr(TotalFPD)) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(CStr(TotalFPD)) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
@@ -279,7 +280,7 @@ Partial Public Class ShubhRetirementSP
             cmbPODSPDay.Focus()
         Else
             'Calculate the age from the spouse date of birth
-            txtPODSpouseAge.Text = ageCalculation_IA(Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)).ToString()
+            txtPODSpouseAge.Text = ageCalculation_IA(Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString()
         End If
 
 
