@@ -79,7 +79,7 @@ Partial Public Class PureProtect : Inherits Product
         End If
 
         'Insert into database table product details
-        dtPODPCDate = CDate(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text)
+        dtPODPCDate = Date.Parse(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text, System.Globalization.CultureInfo.InvariantCulture)
 
         ' A non-standard age proof adds NSAP charges to the installment and uses the XRT first
         ' premium. For example, 10000 premium + 500 NSAP gives an installment of 10500 before
@@ -141,7 +141,7 @@ Partial Public Class PureProtect : Inherits Product
         ElseIf QPEorPQS = "PQS" Then
             ' The application decision is taken from the row at ProdSeq - 1, so
             ' finalApplicationDecision needs a row for each product sequence.
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & EscapeSqlLiteral(ds.Tables("finalApplicationDecision").Rows(ProdSeq - 1).Item("ruleName")) & "', Decision = '" & EscapeSqlLiteral(ds.Tables("finalApplicationDecision").Rows(ProdSeq - 1).Item("decision")) & "', Comment ='" & EscapeSqlLiteral(ds.Tables("finalApplicationDecision").Rows(ProdSeq - 1).Item("comment")) & "', Requirement = '" & EscapeSqlLiteral(ds.Tables("finalApplicationDecision").Rows(ProdSeq - 1).Item("requirement")) & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & EscapeSqlLiteral(ds.Tables("finalApplicationDecision").Rows(ProdSeq - 1).Item("ruleName")) & "', Decision = '" & EscapeSqlLiteral(ds.Tables("finalApplicationDecision").Rows(ProdSeq - 1).Item("decision")) & "', Comment ='" & EscapeSqlLiteral(ds.Tables("finalApplicationDecision").Rows(ProdSeq - 1).Item("comment")) & "', Requirement = '" & EscapeSqlLiteral(ds.Tables("finalApplicationDecision").Rows(ProdSeq - 1).Item("requirement")) & "' Where APPLICATION_FORM_NO = '" & EscapeSqlLiteral(AppNo) & "'"
         End If
 
 
