@@ -265,11 +265,12 @@ Partial Public Class ProtectPlus
             cmbPODSPYear.Items.Add(counter)
         Next
         cmbPODSPYear.SelectedIndex = 0
+        cmbPODSPDay.SelectedIndex = Math.Min(cmbPODSPDay.SelectedIndex, DateTime.DaysInMonth(Integer.Parse(cmbPODSPYear.Text), cmbPODSPMonth.SelectedIndex + 1) - 1)
 
-        ' DateTime.Parse reads this text with the current culture, so the combo texts must form a
-        ' date it accepts, and the selected day must exist in the selected month and year, or
+        ' DateTime.Parse reads this month/day/year text with the invariant culture, and the
+        ' selected day must exist in the selected month and year, or
         ' Parse throws.
-        txtPODSpouseAge.Text = ageCalculation(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)).ToString()
+        txtPODSpouseAge.Text = ageCalculation(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString()
         MaritalChange()
         ' The default annual premium equals the minimum allowed.
         txtAnnualPremium.Text = 2500000
