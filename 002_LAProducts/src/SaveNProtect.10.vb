@@ -147,9 +147,8 @@ Partial Public Class SaveNProtect
                 objTrado(lYear - 1).AccountValueatEndofyear10 = dPrevEstimatedAccumBonus10 * (1 + dPrem10th)
             End If
             drow = New EBIParameters
-            ' The date string is built in month/day/year order, so Date.Parse reads it as intended
-            ' only under a culture that expects that order.
-            iPolicyStartMonth = Me.ageCalculation_ACBWhole(CType(Date.Parse(Me.cmbPODPCMonth.Text & "/" & Me.cmbPODPCDay.Text & "/" & Me.cmbPODPCYear.Text).ToString(), Date))
+            ' The date string is built in month/day/year order and read with the invariant culture.
+            iPolicyStartMonth = Me.ageCalculation_ACBWhole(CType(Date.Parse(Me.cmbPODPCMonth.Text & "/" & Me.cmbPODPCDay.Text & "/" & Me.cmbPODPCYear.Text, System.Globalization.CultureInfo.InvariantCulture).ToString(), Date))
             'Terminal Bonu Code
             If lYear = EbiInput.Term Then 'changed for termbonus1
                 ' As per BRD premium amount is consider 10={10.0026} will be get for calculation .. not consider furrter part.. passing 10.. not 10.0026
@@ -392,6 +391,7 @@ Partial Public Class SaveNProtect
         cmbLAIncomeProof.SelectedIndex = Common.intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = Common.blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = Common.strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = Common.strPINCode
