@@ -41,10 +41,10 @@ Partial Public Class RetirementBenefit
         If QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
 
-                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where [APPLICATION_NO]='CM" & AppNo & "AG0201'"
-                strDeleteExitingData(3) = "Delete * from PQS_BRE_DETAILS where [APPLICATION_NO]='CM" & AppNo & "AG0202'"
+                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & Replace(AppNo, "'", "''") & "'"
+                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & Replace(AppNo, "'", "''") & "'"
+                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where [APPLICATION_NO]='CM" & Replace(AppNo, "'", "''") & "AG0201'"
+                strDeleteExitingData(3) = "Delete * from PQS_BRE_DETAILS where [APPLICATION_NO]='CM" & Replace(AppNo, "'", "''") & "AG0202'"
 
                 objDB.ExecuteNonSql(strDeleteExitingData)
 
@@ -54,17 +54,17 @@ Partial Public Class RetirementBenefit
         If QPEorPQS = "QPE" Then
 
             If Staff Then
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & 1 & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & DistMrkt & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & 1 & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & DistMrkt & "')"
             Else
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & 1 & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & DistMrkt & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & 1 & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & DistMrkt & "')"
             End If
 
         ElseIf QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
                 If Staff Then
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & AppNo & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & DistMrkt & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & DistMrkt & "')"
                 Else
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & AppNo & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & DistMrkt & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & DistMrkt & "')"
                 End If
             Else
                 strInsertDataSQL(0) = ""
@@ -76,7 +76,7 @@ Partial Public Class RetirementBenefit
             strInsertDataSQL(1) = "insert into QPE_LA_PRODUCT_DETAILS (APPLICATION_FORM_NO,T_ADBR_PREMIUM, T_ABR_PREMIUM, T_CIR_PREMIUM,LSRP_PORTFOLIO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, TOTAL_FIRST_PREMIUM,MAXIMISER, BALANCER, PROTECTOR, PRESERVER,MULTIPLIER,RICH,FLEXIBAL,NAVA,NAVB,NAVC,RGF5,RGF10, ANNUALPREMIUM, PAYMENTTERM,BASEPLANSUMASSURED, PRODUCTTERM, MODALPREMIUM, ADBR_SA, CIR_SA, WOPR_SA, ADBR_TERM, CIR_TERM, WOPR_TERM,SalesChannel,ECSCITY_UI, ECSCITY_NAME,MAXIMISER2, BALANCER2, PROTECTOR2, PRESERVER2,MULTIPLIER2,RICH2,FLEXIBAL2,MAXIMISER5,MAXIMISER52) values('" & 1 & "',0,0," & 0 & ",'" & cmbPortfolio.Text & "'," & ProdSeq & ",'APP" & 1 & "','" & strProductCode & "','Retirement Benefit Solution(II)','" & PaymentMode & "'," & PinSup_Premium & "," & txtFRDGrowth.Text & "," & txtFRDBalance.Text & "," & txtFRDProtecter.Text & "," & txtFRDPreserver.Text & "," & txtFRDMultiplier.Text & "," & txtFRDRICH.Text & "," & txtFRDFlexiBal.Text & "," & txtFRDNAVA.Text & "," & txtFRDNAVB.Text & "," & txtFRDNAVC.Text & "," & txtFRDRGFFund5.Text & "," & txtFRDRGFFund10.Text & "," & PinSup_Premium & "," & 5 & "," & PinSup_SumAssured
         ElseIf QPEorPQS = "PQS" Then
 
-            strInsertDataSQL(1) = "insert into PQS_LA_PRODUCT_DETAILS (state,APPLICATION_FORM_NO,T_ADBR_PREMIUM, T_ABR_PREMIUM, T_CIR_PREMIUM,LSRP_PORTFOLIO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, TOTAL_FIRST_PREMIUM, ANNUALPREMIUM,MAXIMISER, BALANCER, PROTECTOR, PRESERVER,MULTIPLIER,RICH,FLEXIBAL,NAVA,NAVB,NAVC,RGF5,RGF10, PAYMENTTERM,BASEPLANSUMASSURED, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD, PRODUCTTERM, MODALPREMIUM, ADBR_SA, CIR_SA, WOPR_SA, ADBR_TERM, CIR_TERM, WOPR_TERM,SalesChannel,ECSCITY_UI, ECSCITY_NAME,MAXIMISER2, BALANCER2, PROTECTOR2, PRESERVER2,MULTIPLIER2,RICH2,FLEXIBAL2,MAXIMISER5,MAXIMISER52) values(" & 1 & ",'" & AppNo & "',0,0," & 0 & ",'" & cmbPortfolio.Text & "'," & 1 & ",'" & AppNo & "','" & strProductCode & "','Retirement Benefit Solution(II)','" & PaymentMode & "'," & PinSup_Premium & "," & PinSup_Premium & "," & txtFRDGrowth.Text & "," & txtFRDBalance.Text & "," & txtFRDProtecter.Text & "," & txtFRDPreserver.Text & "," & txtFRDMultiplier.Text & "," & txtFRDRICH.Text & "," & txtFRDFlexiBal.Text & "," & txtFRDNAVA.Text & "," & txtFRDNAVB.Text & "," & txtFRDNAVC.Text & "," & txtFRDRGFFund5.Text & "," & txtFRDRGFFund10.Text & "," & 5 & "," & PinSup_SumAssured
+            strInsertDataSQL(1) = "insert into PQS_LA_PRODUCT_DETAILS (state,APPLICATION_FORM_NO,T_ADBR_PREMIUM, T_ABR_PREMIUM, T_CIR_PREMIUM,LSRP_PORTFOLIO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, TOTAL_FIRST_PREMIUM, ANNUALPREMIUM,MAXIMISER, BALANCER, PROTECTOR, PRESERVER,MULTIPLIER,RICH,FLEXIBAL,NAVA,NAVB,NAVC,RGF5,RGF10, PAYMENTTERM,BASEPLANSUMASSURED, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD, PRODUCTTERM, MODALPREMIUM, ADBR_SA, CIR_SA, WOPR_SA, ADBR_TERM, CIR_TERM, WOPR_TERM,SalesChannel,ECSCITY_UI, ECSCITY_NAME,MAXIMISER2, BALANCER2, PROTECTOR2, PRESERVER2,MULTIPLIER2,RICH2,FLEXIBAL2,MAXIMISER5,MAXIMISER52) values(" & 1 & ",'" & Replace(AppNo, "'", "''") & "',0,0," & 0 & ",'" & cmbPortfolio.Text & "'," & 1 & ",'" & Replace(AppNo, "'", "''") & "','" & strProductCode & "','Retirement Benefit Solution(II)','" & PaymentMode & "'," & PinSup_Premium & "," & PinSup_Premium & "," & txtFRDGrowth.Text & "," & txtFRDBalance.Text & "," & txtFRDProtecter.Text & "," & txtFRDPreserver.Text & "," & txtFRDMultiplier.Text & "," & txtFRDRICH.Text & "," & txtFRDFlexiBal.Text & "," & txtFRDNAVA.Text & "," & txtFRDNAVB.Text & "," & txtFRDNAVC.Text & "," & txtFRDRGFFund5.Text & "," & txtFRDRGFFund10.Text & "," & 5 & "," & PinSup_SumAssured
 
 
         End If
@@ -137,7 +137,7 @@ Partial Public Class RetirementBenefit
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("comment") & "', Requirement = '" & dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("requirement") & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & Replace(dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("comment") & "", "'", "''") & "', Requirement = '" & Replace(dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
 
         End If
 
@@ -160,9 +160,9 @@ Partial Public Class RetirementBenefit
 
             strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & ChkPanValue & "',RuleName = '" & dsBenefitRider.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "', " & _
                                    "Decision = '" & dsBenefitRider.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "', " & _
-                                   "Comment ='" & dsBenefitRider.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") & "', " & _
-                                   "Requirement = '" & dsBenefitRider.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & "', " & _
-                                   "APPLICATION_NUMBER='" & dsBenefitRider.Tables("products").Rows(ProdSeq)("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+                                   "Comment ='" & Replace(dsBenefitRider.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") & "", "'", "''") & "', " & _
+                                   "Requirement = '" & Replace(dsBenefitRider.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & "", "'", "''") & "', " & _
+                                   "APPLICATION_NUMBER='" & dsBenefitRider.Tables("products").Rows(ProdSeq)("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "' and PROD_SEQUENCE = " & ProdSeq
 
         End If
 
@@ -175,7 +175,7 @@ Partial Public Class RetirementBenefit
             ElseIf QPEorPQS = "PQS" Then
 
                 If dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("products_Id") = ProdSeq - 1 Then
-                    strInsertRuleData(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsBenefitRider.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','" & dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("ruleName") & "','" & dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("decision") & "','" & dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("comment") & "','" & dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("requirement") & "')"
+                    strInsertRuleData(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsBenefitRider.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','" & dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("ruleName") & "','" & dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("decision") & "','" & Replace(dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("comment") & "", "'", "''") & "','" & Replace(dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("requirement") & "", "'", "''") & "')"
                 Else
                     strInsertRuleData(0) = ""
                 End If
@@ -220,7 +220,7 @@ Partial Public Class RetirementBenefit
             strInsertDataSQL(1) = "insert into QPE_LA_PRODUCT_DETAILS (APPLICATION_FORM_NO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, BASEPLANSUMASSURED, PRODUCTTERM, T_AMOUNTOFCOVER, T_COVERAGETERM, CHILDAGEATENTRY, ADBR_SA, ADBR_TERM, T_ADBR_COVERAGE_TILL_AGE, ABR_SA, ABR_TERM, T_ABR_COVERAGE_TILL_AGE, CIR_SA, CIR_TERM, T_CIR_COVERAGE_TILL_AGE, POLICY_COMMENCE_DATE, BASEPREMIUM, T_ADBR_PREMIUM, T_ABR_PREMIUM, T_CIR_PREMIUM, NONSTDAGEPROOFEXTRA, T_PREMIUM_INSTALLMENT,SERVICETAX,EDUCESS,PREMIUMARREAR,STANDEDUCESSARREARS, INTERESTAMOUNT, TOTAL_FIRST_PREMIUM, ECSCITY_UI, SALESCHANNEL) values('" & 1 & "'," & ProdSeq & ",'APP" & 1 & "','E05','Retirement Benefit Solution(I)','Yearly'," & GSIP_SumAssured & "," & 15 & "," & GSIP_SumAssured & "," & 15 & "," & 7 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & ",#" & dtPolicyCommence & "#," & GSIP_Premium & "," & 0 & "," & 0 & "," & 0 & "," & dAPCharges & "," & GSIP_Premium & "," & dServiceTax & "," & dEduCess & "," & 0 & "," & 0 & "," & 0 & "," & GSIP_Premium & ",'','" & cmbSalesChannel.Text & "'"
 
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(1) = "insert into PQS_LA_PRODUCT_DETAILS (state,APPLICATION_FORM_NO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, BASEPLANSUMASSURED, PRODUCTTERM, T_AMOUNTOFCOVER, T_COVERAGETERM, CHILDAGEATENTRY, ADBR_SA, ADBR_TERM, T_ADBR_COVERAGE_TILL_AGE, ABR_SA, ABR_TERM, T_ABR_COVERAGE_TILL_AGE, CIR_SA, CIR_TERM, T_CIR_COVERAGE_TILL_AGE, POLICY_COMMENCE_DATE, BASEPREMIUM, T_ADBR_PREMIUM, T_ABR_PREMIUM, T_CIR_PREMIUM, NONSTDAGEPROOFEXTRA, T_PREMIUM_INSTALLMENT,SERVICETAX,EDUCESS,PREMIUMARREAR,STANDEDUCESSARREARS, INTERESTAMOUNT, TOTAL_FIRST_PREMIUM, ECSCITY_UI, SALESCHANNEL, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD) values(" & 1 & ",'" & AppNo & "'," & 2 & ",'" & AppNo & "','E05','Retirement Benefit Solution(I)','" & "Yearly" & "'," & GSIP_SumAssured & "," & 15 & "," & GSIP_SumAssured & "," & 15 & "," & 7 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & ",#" & dtPolicyCommence & "#," & GSIP_Premium & "," & 0 & "," & 0 & "," & 0 & "," & dAPCharges & "," & GSIP_Premium & "," & dServiceTax & "," & dEduCess & "," & 0 & "," & 0 & "," & 0 & "," & Math.Round(GSIP_Premium + dServiceTax + dEduCess) & ",'','" & cmbSalesChannel.Text & "'"
+            strInsertDataSQL(1) = "insert into PQS_LA_PRODUCT_DETAILS (state,APPLICATION_FORM_NO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, BASEPLANSUMASSURED, PRODUCTTERM, T_AMOUNTOFCOVER, T_COVERAGETERM, CHILDAGEATENTRY, ADBR_SA, ADBR_TERM, T_ADBR_COVERAGE_TILL_AGE, ABR_SA, ABR_TERM, T_ABR_COVERAGE_TILL_AGE, CIR_SA, CIR_TERM, T_CIR_COVERAGE_TILL_AGE, POLICY_COMMENCE_DATE, BASEPREMIUM, T_ADBR_PREMIUM, T_ABR_PREMIUM, T_CIR_PREMIUM, NONSTDAGEPROOFEXTRA, T_PREMIUM_INSTALLMENT,SERVICETAX,EDUCESS,PREMIUMARREAR,STANDEDUCESSARREARS, INTERESTAMOUNT, TOTAL_FIRST_PREMIUM, ECSCITY_UI, SALESCHANNEL, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD) values(" & 1 & ",'" & Replace(AppNo, "'", "''") & "'," & 2 & ",'" & Replace(AppNo, "'", "''") & "','E05','Retirement Benefit Solution(I)','" & "Yearly" & "'," & GSIP_SumAssured & "," & 15 & "," & GSIP_SumAssured & "," & 15 & "," & 7 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & ",#" & dtPolicyCommence & "#," & GSIP_Premium & "," & 0 & "," & 0 & "," & 0 & "," & dAPCharges & "," & GSIP_Premium & "," & dServiceTax & "," & dEduCess & "," & 0 & "," & 0 & "," & 0 & "," & Math.Round(GSIP_Premium + dServiceTax + dEduCess) & ",'','" & cmbSalesChannel.Text & "'"
 
         End If
 
@@ -253,7 +253,7 @@ Partial Public Class RetirementBenefit
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("comment") & "', Requirement = '" & dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("requirement") & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & Replace(dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("comment") & "", "'", "''") & "', Requirement = '" & Replace(dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
 
         End If
 
@@ -276,9 +276,9 @@ Partial Public Class RetirementBenefit
 
             strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & ChkPanValue & "',RuleName = '" & dsBenefitRider.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "', " & _
                                  "Decision = '" & dsBenefitRider.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "', " & _
-                                 "Comment ='" & dsBenefitRider.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") & "', " & _
-                                 "Requirement = '" & dsBenefitRider.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & "', " & _
-                                 "APPLICATION_NUMBER='" & dsBenefitRider.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and  PROD_SEQUENCE = " & 2
+                                 "Comment ='" & Replace(dsBenefitRider.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") & "", "'", "''") & "', " & _
+                                 "Requirement = '" & Replace(dsBenefitRider.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & "", "'", "''") & "', " & _
+                                 "APPLICATION_NUMBER='" & dsBenefitRider.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "' and  PROD_SEQUENCE = " & 2
 
         End If
 
@@ -290,7 +290,7 @@ Partial Public Class RetirementBenefit
             ElseIf QPEorPQS = "PQS" Then
 
                 If dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("products_Id") = ProdSeq - 1 Then
-                    strInsertRuleData(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsBenefitRider.Tables("products").Rows(ProdSeq)("applicationNumber") & "','" & dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("ruleName") & "','" & dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("decision") & "','" & dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("comment") & "','" & dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("requirement") & "')"
+                    strInsertRuleData(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsBenefitRider.Tables("products").Rows(ProdSeq)("applicationNumber") & "','" & dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("ruleName") & "','" & dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("decision") & "','" & Replace(dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("comment") & "", "'", "''") & "','" & Replace(dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("requirement") & "", "'", "''") & "')"
                 Else
                     strInsertRuleData(0) = ""
                 End If
