@@ -6,17 +6,18 @@ Partial Public Class ProtectPlus
         Dim objcmd As New OleDb.OleDbCommand
         objcon.ConnectionString = ConnectionString
         objcon.Open()
+        Dim objdr As OleDb.OleDbDataReader = Nothing
+        Try
         objcmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' The ? placeholder is matched by position, not by name, and a Nothing application number
         ' is sent as an empty string.
         objcmd.Parameters.AddWithValue("APPLICATION_NUMBER", If(strAppNo, ""))
         objcmd.Connection = objcon
-        Dim objdr As OleDb.OleDbDataReader
         objdr = objcmd.ExecuteReader
         ' If several rows match, the last one read wins; if none match, the form keeps its current
         ' values.
         While objdr.Read
-            cmbPaymentMode.SelectedIndex = 0
+            cmbPaymentMode.SelectedIndex = GetComboText(objdr("MODEOFPAYMENT"), cmbPaymentMode)
             ' The ECS city picker is shown only for "Monthly-ECS" and hidden for every other mode.
             If objdr("MODEOFPAYMENT") = "Monthly-ECS" Then
                 cmbPODECSCity.Visible = True
@@ -38,9 +39,11 @@ Partial Public Class ProtectPlus
             IsHtWtSubmitted = IIf(objdr("HT_WT") = "Submitted", True, False)
             IsNomPropAppointee = IIf(objdr("NOM_AP") = "Submitted", True, False)
         End While
-        objdr.Close()
+        Finally
+        If objdr IsNot Nothing Then objdr.Close()
         objcmd.Dispose()
         objcon.Close()
+        End Try
     End Sub
 
     Public Sub CalculateComboPremium()
