@@ -60,6 +60,7 @@ Partial Public Class ShubhRetirement
         cmbLAIncomeProof.SelectedIndex = intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = IIf(blnEBIProof = True, True, False)
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = strPINCode
@@ -251,7 +252,7 @@ Partial Public Class ShubhRetirement
             ' not index 0. Only index 0 with a total of 45000 or more enables the three
             ' declarations. Any other case clears all three flags. When TotalFPD is empty, the
             ' current state is left as it is.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 Me.ChkPan.Enabled = True
                 Me.chkFrm60.Enabled = True
                 Me.ChkNRI.Enabled = True
@@ -322,9 +323,9 @@ Partial Public Class ShubhRetirement
             MessageBox.Show("The Date is not present on this month Please Select Another", StrProductName)
             Me.cmbPODSPDay.Focus()
         Else
-            ' The string is built month/day/year and read by DateTime.Parse with the current
-            ' culture, so the culture's date order must match.
-            Me.txtPODSpouseAge.Text = ageCalculation_IA(DateTime.Parse(Me.cmbPODSPMonth.Text + "/" + Me.cmbPODSPDay.Text + "/" + Me.cmbPODSPYear.Text)).ToString
+            ' The string is built month/day/year and read by DateTime.Parse with the invariant
+            ' culture.
+            Me.txtPODSpouseAge.Text = ageCalculation_IA(DateTime.Parse(Me.cmbPODSPMonth.Text + "/" + Me.cmbPODSPDay.Text + "/" + Me.cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
         End If
 
     End Sub
