@@ -136,7 +136,7 @@ Partial Public Class ShubhRetirementSP1
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & SqlText(dsTmp.Tables("finalApplicationDecision").Rows(0).Item("ruleName")) & "', Decision = '" & SqlText(dsTmp.Tables("finalApplicationDecision").Rows(0).Item("decision")) & "', Comment ='" & SqlText(dsTmp.Tables("finalApplicationDecision").Rows(0).Item("comment")) & "', Requirement = '" & SqlText(dsTmp.Tables("finalApplicationDecision").Rows(0).Item("requirement")) & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & SqlText(dsTmp.Tables("finalApplicationDecision").Rows(0).Item("ruleName")) & "', Decision = '" & SqlText(dsTmp.Tables("finalApplicationDecision").Rows(0).Item("decision")) & "', Comment ='" & SqlText(dsTmp.Tables("finalApplicationDecision").Rows(0).Item("comment")) & "', Requirement = '" & SqlText(dsTmp.Tables("finalApplicationDecision").Rows(0).Item("requirement")) & "' Where APPLICATION_FORM_NO = '" & SqlText(AppNo) & "'"
         End If
 
         If QPEorPQS = "QPE" Then
