@@ -86,12 +86,12 @@ Partial Public Class SaveNProtect
             txtFRDRiderCoverageAge1.Text = iTerm + iAge
             If chkFRDRider1.Checked Then
                 If iAge > 65 Then
-                    txtFRDRiderCoverageTerm1.Text = "OverAged"
                     If iAge + iTerm < 70 Then
                         txtFRDRiderCoverageTerm1.Text = "Max Maturity"
                     Else
                         txtFRDRiderCoverageTerm1.Text = 65 - iAge
                     End If
+                    txtFRDRiderCoverageTerm1.Text = "OverAged"
                 End If
             End If
 
@@ -234,15 +234,15 @@ Partial Public Class SaveNProtect
                 ' Recalculates when an unchecked rider's sum has been reset to 0 and the age is
                 ' within the applicant range, so dropping a rider updates the premium at once.
                 ' Checked riders recalculate only on Validated.
-                If ((Not chkFRDRider2.Checked And Integer.Parse(txtFRDRiderSumAssured2.Text) = 0) And (Age >= iMinAge)) And (Age <= iMaxAge) Then
+                If ((Not chkFRDRider2.Checked AndAlso Integer.Parse(txtFRDRiderSumAssured2.Text) = 0) And (Age >= iMinAge)) And (Age <= iMaxAge) Then
                     PopulateUpfront()
                 End If
             Case "txtFRDRiderSumAssured3"
-                If ((Not chkFRDRider3.Checked And Integer.Parse(txtFRDRiderSumAssured3.Text) = 0) And (Age >= iMinAge)) And (Age <= iMaxAge) Then
+                If ((Not chkFRDRider3.Checked AndAlso Integer.Parse(txtFRDRiderSumAssured3.Text) = 0) And (Age >= iMinAge)) And (Age <= iMaxAge) Then
                     PopulateUpfront()
                 End If
             Case "txtFRDRiderSumAssured4"
-                If ((Not chkFRDRider4.Checked And Integer.Parse(txtFRDRiderSumAssured4.Text) = 0) And (Age >= iMinAge)) And (Age <= iMaxAge) Then
+                If ((Not chkFRDRider4.Checked AndAlso Integer.Parse(txtFRDRiderSumAssured4.Text) = 0) And (Age >= iMinAge)) And (Age <= iMaxAge) Then
                     PopulateUpfront()
                 End If
         End Select
@@ -375,7 +375,7 @@ Partial Public Class SaveNProtect
                 MessageBox.Show("The Date is not present on this month Please Select Another", strProductName)
                 Me.cmbPODPCDay.Focus()
             Else
-                Age = GetAgeCalcBD(Date.Parse(Me.cmbPODPCMonth.Text & "/" & Me.cmbPODPCDay.Text & "/" & Me.cmbPODPCYear.Text).ToString)
+                Age = GetAgeCalcBD(Date.Parse(Me.cmbPODPCMonth.Text & "/" & Me.cmbPODPCDay.Text & "/" & Me.cmbPODPCYear.Text, System.Globalization.CultureInfo.InvariantCulture).ToString)
             End If
         End If
     End Sub
