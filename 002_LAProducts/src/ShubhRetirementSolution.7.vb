@@ -66,7 +66,7 @@ Partial Public Class ShubhRetirementSolution
                 ' The spouse date is built in month/day/year order from the three combos before it
                 ' is parsed.
                 Dim Life2_DOBstring As String = cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text
-                Life2_FirstDOBDate = DateTime.Parse(Life2_DOBstring)
+                Life2_FirstDOBDate = DateTime.Parse(Life2_DOBstring, System.Globalization.CultureInfo.InvariantCulture)
                 If EntryAge = 1 Then
                     static_Age = getAgeDifference(Life1_FirstDOBDate, Life2_FirstDOBDate, EntryAge)
                 Else
@@ -87,7 +87,7 @@ Partial Public Class ShubhRetirementSolution
 
         If UCase(MaritalStatus) = "MARRIED" Then
 
-            Dim lif2_static_Age As Integer = ageCalculation_IA(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)) + Term
+            Dim lif2_static_Age As Integer = ageCalculation_IA(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)) + Term
             temp2 = lif2_static_Age
         Else
             ' With no spouse, the second life is taken as 5 years younger, e.g. 40 + 10 - 5 = 45.
@@ -207,9 +207,9 @@ Partial Public Class ShubhRetirementSolution
 
     ''' <summary>
     ''' With iGender 1 the applicant's birth year is subtracted from the spouse's; otherwise the
-    ''' spouse's is subtracted from the applicant's. A non-negative result is then moved by one year
-    ''' depending on month and day order. Example: applicant born 10 Mar 1980 and spouse born 10 Jun
-    ''' 1985 give 5 + 1 = 6. A negative difference is returned unchanged.
+    ''' spouse's is subtracted from the applicant's. A non-negative result is lowered by one year
+    ''' when the later birthday falls earlier in the year. Example: applicant born 10 Mar 1980 and
+    ''' spouse born 10 Jun 1985 give 5. A negative difference is returned unchanged.
     ''' </summary>
     Public Function getAgeDifference(ByVal appdob As Date, ByVal SpouseDOB As Date, ByVal iGender As Integer) As Integer
 
@@ -240,11 +240,11 @@ Partial Public Class ShubhRetirementSolution
             If (iMonthAge1 > iMonthAge2) Then
                 iYearDifference = (iYearDifference - 1)
             ElseIf (iMonthAge1 < iMonthAge2) Then
-                iYearDifference = (iYearDifference + 1)
+                ' The later birthday falls later in the year, so the year gap stands.
             ElseIf (iDayAge1 > iDayAge2) Then
                 iYearDifference = (iYearDifference - 1)
             ElseIf (iDayAge1 < iDayAge2) Then
-                iYearDifference = (iYearDifference + 1)
+                ' The later birthday falls later in the month, so the year gap stands.
 
             End If
         End If
@@ -441,13 +441,14 @@ Partial Public Class ShubhRetirementSolution
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim DBConnection As OleDbConnection
         Dim DBCommand As OleDbCommand
-        Dim DBReader As OleDbDataReader
+        Dim DBReader As OleDbDataReader = Nothing
 
         DBConnection = New OleDbConnection
         DBCommand = New OleDbCommand
 
         DBConnection.ConnectionString = ConnectionString
         DBConnection.Open()
+        Try
         ' OleDb binds ? placeholders by position, so the parameter name is ignored and the order
         ' of the added parameters must match.
         DBCommand.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
@@ -476,9 +477,11 @@ Partial Public Class ShubhRetirementSolution
             IsNomPropAppointee = IIf(DBReader("NOM_AP") = "Submitted", True, False)
         End While
 
-        DBReader.Close()
+        Finally
+        If DBReader IsNot Nothing Then DBReader.Close()
         DBCommand.Dispose()
         DBConnection.Close()
+        End Try
     End Sub
 
     ''' <summary>
