@@ -183,6 +183,7 @@ Partial Public Class ProtectPlus
         cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
 
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
@@ -257,7 +258,7 @@ Partial Public Class ProtectPlus
         If TotalFPD <> "" Then
             ' Index 0 is the cash payment mode. Below 45000, or in any other mode, the three
             ' choices are disabled and their flags are cleared.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
