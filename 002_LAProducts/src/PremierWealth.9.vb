@@ -15,9 +15,10 @@ Partial Public Class PremierWealth
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim cn As New OleDbConnection
         Dim cmd As New OleDbCommand
-        Dim objDataReader As OleDbDataReader
+        Dim objDataReader As OleDbDataReader = Nothing
         cn.ConnectionString = ConnectionString
         cn.Open()
+        Try
         cmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OLE DB binds parameters by position, so the name is ignored. A Nothing application
         ' number is sent as an empty string.
@@ -86,9 +87,11 @@ Partial Public Class PremierWealth
             IsHtWtSubmitted = IIf(objDataReader("HT_WT") = "Submitted", True, False)
             IsNomPropAppointee = IIf(objDataReader("NOM_AP") = "Submitted", True, False)
         End While
-        objDataReader.Close()
+        Finally
+        If objDataReader IsNot Nothing Then objDataReader.Close()
         cmd.Dispose()
         cn.Close()
+        End Try
     End Sub
 
     '------------------------------------------
@@ -157,6 +160,7 @@ Partial Public Class PremierWealth
         cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
 
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
@@ -181,6 +185,7 @@ Partial Public Class PremierWealth
         If IsNothing(frmtopup_PW) Then
             frmtopup_PW = New frmTopUpNew
             frmtopup_PW.CloseMe = False
+        End If
             frmtopup_PW.ProductTerm = cmbPODTermofIllustration.Text
             ' CDbl throws when the annual premium box is empty or not numeric.
             frmtopup_PW.AnnualPremium = CDbl(txtPODAnnualPremium.Text)
@@ -196,7 +201,8 @@ Partial Public Class PremierWealth
             ' for the first.
             For i = 1 To 10
                 If frmtopup_PW.GetRequiredTopUp_YearCombo(i).Items.Count > 0 Then
-                    index = frmtopup_PW.GetRequiredTopUp_YearCombo(i).SelectedIndex
+                    ' The year chosen before is kept: year y stands at index y - 1 of the rebuilt list.
+                    index = CInt(Val(frmtopup_PW.GetRequiredTopUp_YearCombo(i).Text)) - 1
                 End If
                 frmtopup_PW.GetRequiredTopUp_YearCombo(i).Items.Clear()
                 intCount = 1
@@ -205,10 +211,9 @@ Partial Public Class PremierWealth
                 For iIndex = intCount To Integer.Parse(cmbPODTermofIllustration.Text)
                     frmtopup_PW.GetRequiredTopUp_YearCombo(i).Items.Add(iIndex)
                 Next
-                frmtopup_PW.GetRequiredTopUp_YearCombo(i).SelectedIndex = index
+                frmtopup_PW.GetRequiredTopUp_YearCombo(i).SelectedIndex = Math.Min(index, frmtopup_PW.GetRequiredTopUp_YearCombo(i).Items.Count - 1)
             Next
 
-        End If
 
         ' ShowDialog blocks until the top-up form closes, so the checks below see its final state.
         frmtopup_PW.ShowDialog()
@@ -219,6 +224,7 @@ Partial Public Class PremierWealth
 
         ' A form that reports CloseMe is dropped, so the next click builds a fresh one.
         If frmtopup_PW.CloseMe = True Then
+            frmtopup_PW.Dispose()
             frmtopup_PW = Nothing
             btnTopUp.BackColor = Color.Gray
         End If
