@@ -135,7 +135,7 @@ Partial Public Class ShubhRetirementSP
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
             ' Reads row 0 of finalApplicationDecision, so that table must have at least one row.
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & QuoteSqlText(myRSTemp.Tables("finalApplicationDecision").Rows(0).Item("ruleName")) & "', Decision = '" & QuoteSqlText(myRSTemp.Tables("finalApplicationDecision").Rows(0).Item("decision")) & "', Comment ='" & QuoteSqlText(myRSTemp.Tables("finalApplicationDecision").Rows(0).Item("comment")) & "', Requirement = '" & QuoteSqlText(myRSTemp.Tables("finalApplicationDecision").Rows(0).Item("requirement")) & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & QuoteSqlText(myRSTemp.Tables("finalApplicationDecision").Rows(0).Item("ruleName")) & "', Decision = '" & QuoteSqlText(myRSTemp.Tables("finalApplicationDecision").Rows(0).Item("decision")) & "', Comment ='" & QuoteSqlText(myRSTemp.Tables("finalApplicationDecision").Rows(0).Item("comment")) & "', Requirement = '" & QuoteSqlText(myRSTemp.Tables("finalApplicationDecision").Rows(0).Item("requirement")) & "' Where APPLICATION_FORM_NO = '" & QuoteSqlText(AppNo) & "'"
         End If
 
         If QPEorPQS = "QPE" Then
