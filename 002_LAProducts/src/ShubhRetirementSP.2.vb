@@ -74,7 +74,8 @@ Partial Public Class ShubhRetirementSP
             cmbPODSPYear.Items.Add(iCount)
         Next
         cmbPODSPYear.SelectedIndex = 0
-        txtPODSpouseAge.Text = ageCalculation(Date.Parse(cmbPODSPMonth.Text + "/" + cmbPODSPDay.Text + "/" + cmbPODSPYear.Text)).ToString()
+        cmbPODSPDay.SelectedIndex = Math.Min(cmbPODSPDay.SelectedIndex, DateTime.DaysInMonth(Integer.Parse(cmbPODSPYear.Text), cmbPODSPMonth.SelectedIndex + 1) - 1)
+        txtPODSpouseAge.Text = ageCalculation(Date.Parse(cmbPODSPMonth.Text + "/" + cmbPODSPDay.Text + "/" + cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString()
         MaritalChange()
         PopulatePayModeRP(cmbLAIncomeProof, DropDownName.IncomeProof, True)
         PopulatePayModeRP(cmbLAAddressProof, DropDownName.AddressProof, True)
