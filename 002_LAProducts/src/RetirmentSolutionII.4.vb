@@ -93,8 +93,9 @@ Partial Public Class RetirmentSolutionII
             Next
         End If
         cmbPODSPYear.SelectedIndex = 0
+        cmbPODSPDay.SelectedIndex = Math.Min(cmbPODSPDay.SelectedIndex, DateTime.DaysInMonth(Integer.Parse(cmbPODSPYear.Text), cmbPODSPMonth.SelectedIndex + 1) - 1)
         ' The date text is built in month/day/year order from the three spouse combo boxes.
-        txtPODSpouseAge.Text = Common.ageCalculation((Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)))
+        txtPODSpouseAge.Text = Common.ageCalculation((Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)))
         MaritalChange()
         Set_AnnualPremium()
         RDModal.Checked = True
