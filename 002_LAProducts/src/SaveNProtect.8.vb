@@ -83,9 +83,9 @@ Partial Public Class SaveNProtect
         arrPolicyCommencementDate(3) = "/"
         arrPolicyCommencementDate(4) = cmbPODPCYear.Text
 
-        ' The text is built as month/day/year, for example "3/15/" followed by the year. CDate
-        ' parses it with the current culture.
-        dtePolicyCommencementDate = CDate(String.Concat(arrPolicyCommencementDate))
+        ' The text is built as month/day/year, for example "3/15/" followed by the year. It is
+        ' parsed with the invariant culture.
+        dtePolicyCommencementDate = Date.Parse(String.Concat(arrPolicyCommencementDate), System.Globalization.CultureInfo.InvariantCulture)
 
         Dim NSAPCharges As Double
         Dim FinalPremiumWithServiceTax As Double
@@ -149,7 +149,7 @@ Partial Public Class SaveNProtect
         ElseIf QPEorPQS = "PQS" Then
 
             ' The application-level decision comes from the first finalApplicationDecision row.
-            Me.strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & QuoteSqlText(dsDecision.Tables("finalApplicationDecision").Rows(0).Item("ruleName")) & "', Decision = '" & QuoteSqlText(dsDecision.Tables("finalApplicationDecision").Rows(0).Item("decision")) & "', Comment ='" & QuoteSqlText(dsDecision.Tables("finalApplicationDecision").Rows(0).Item("comment")) & "', Requirement = '" & QuoteSqlText(dsDecision.Tables("finalApplicationDecision").Rows(0).Item("requirement")) & "'"
+            Me.strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & QuoteSqlText(dsDecision.Tables("finalApplicationDecision").Rows(0).Item("ruleName")) & "', Decision = '" & QuoteSqlText(dsDecision.Tables("finalApplicationDecision").Rows(0).Item("decision")) & "', Comment ='" & QuoteSqlText(dsDecision.Tables("finalApplicationDecision").Rows(0).Item("comment")) & "', Requirement = '" & QuoteSqlText(dsDecision.Tables("finalApplicationDecision").Rows(0).Item("requirement")) & "' Where APPLICATION_FORM_NO = '" & QuoteSqlText(Me.AppNo) & "'"
         End If
 
         If QPEorPQS = "QPE" Then
