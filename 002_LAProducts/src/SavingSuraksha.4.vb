@@ -34,9 +34,9 @@ Partial Public Class SavingSuraksha : Inherits Product
         End If
         If QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
-                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where Right([APPLICATION_NO]," & AppNo.Length & ")='" & AppNo & "'"
+                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & Replace(AppNo, "'", "''") & "'"
+                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & Replace(AppNo, "'", "''") & "'"
+                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where Right([APPLICATION_NO]," & AppNo.Length & ")='" & Replace(AppNo, "'", "''") & "'"
                 objDB.ExecuteNonSql(strDeleteExitingData)
             End If
         End If
@@ -58,8 +58,8 @@ Partial Public Class SavingSuraksha : Inherits Product
                     & ") " _
                     & "values('" _
                     & 1 & "','" _
-                    & FirstName & "','" _
-                    & LastName & "',#" _
+                    & Replace(FirstName, "'", "''") & "','" _
+                    & Replace(LastName, "'", "''") & "',#" _
                         & DateOfBirth & "#,'" _
                         & Gender & "'," _
                         & Age & ",'" _
@@ -84,8 +84,8 @@ Partial Public Class SavingSuraksha : Inherits Product
                 & ") " _
                 & "values('" _
                 & 1 & "','" _
-                & FirstName & "','" _
-                & LastName & "',#" _
+                & Replace(FirstName, "'", "''") & "','" _
+                & Replace(LastName, "'", "''") & "',#" _
                     & DateOfBirth & "#,'" _
                     & Gender & "'," _
                     & Age & ",'" _
@@ -113,10 +113,10 @@ Partial Public Class SavingSuraksha : Inherits Product
                         & "DISTANCEMARKET" _
                         & ") " _
                         & "values('" _
-                        & AppNo & "','" _
+                        & Replace(AppNo, "'", "''") & "','" _
                         & Date.Today & "','" _
-                        & FirstName & "','" _
-                        & LastName & "',#" _
+                        & Replace(FirstName, "'", "''") & "','" _
+                        & Replace(LastName, "'", "''") & "',#" _
                             & DateOfBirth & "#,'" _
                             & Gender & "'," _
                             & Age & ",'" _
@@ -141,10 +141,10 @@ Partial Public Class SavingSuraksha : Inherits Product
                     & "DISTANCEMARKET" _
                     & ") " _
                     & "values('" _
-                    & AppNo & "','" _
+                    & Replace(AppNo, "'", "''") & "','" _
                     & Date.Today & "','" _
-                    & FirstName & "','" _
-                    & LastName & "',#" _
+                    & Replace(FirstName, "'", "''") & "','" _
+                    & Replace(LastName, "'", "''") & "',#" _
                         & DateOfBirth & "#,'" _
                         & Gender & "'," _
                         & Age & ",'" _
@@ -328,13 +328,13 @@ Partial Public Class SavingSuraksha : Inherits Product
                 & "MODEOFPAYMENTFPD" _
                 & ") " _
                 & "values('" _
-                & AppNo & "','" _
+                & Replace(AppNo, "'", "''") & "','" _
                 & txtAnnualizedPremium.Text & "','" _
                 & 0 & "','" _
                 & 0 & "','" _
                 & 0 & "'," _
                 & ProdSeq & ",'" _
-                & AppNo & "','" _
+                & Replace(AppNo, "'", "''") & "','" _
                 & "E11" & "','" _
                 & "Savings Suraksha" & "','" _
                 & cmbPremiumPaymentMode.Text & "'," _
@@ -390,9 +390,9 @@ Partial Public Class SavingSuraksha : Inherits Product
             strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS " _
                 & "set RuleName = '" & dsCAR.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "', " _
                 & "Decision = '" & dsCAR.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', " _
-                & "Comment ='" & dsCAR.Tables("finalApplicationDecision").Rows(0).Item("comment") & "', " _
-                & "Requirement = '" & dsCAR.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "'" _
-                & " Where APPLICATION_FORM_NO = '" & AppNo & "'"
+                & "Comment ='" & Replace(dsCAR.Tables("finalApplicationDecision").Rows(0).Item("comment") & "", "'", "''") & "', " _
+                & "Requirement = '" & Replace(dsCAR.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "", "'", "''") & "'" _
+                & " Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
         End If
 
 
@@ -414,10 +414,10 @@ Partial Public Class SavingSuraksha : Inherits Product
                 & "set Pan='" & Pan & "'" _
                 & ",RuleName = '" & dsCAR.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "', " _
                 & "Decision = '" & dsCAR.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', " _
-                & "Comment ='" & dsCAR.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "', " _
-                & "Requirement = '" & dsCAR.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "', " _
+                & "Comment ='" & Replace(dsCAR.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "", "'", "''") & "', " _
+                & "Requirement = '" & Replace(dsCAR.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "", "'", "''") & "', " _
                 & "APPLICATION_NUMBER='" & dsCAR.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "'" _
-                & " Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+                & " Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "' and PROD_SEQUENCE = " & ProdSeq
         End If
 
 
@@ -430,7 +430,7 @@ Partial Public Class SavingSuraksha : Inherits Product
             If QPEorPQS = "QPE" Then
             ElseIf QPEorPQS = "PQS" Then
                 If dsCAR.Tables("ruleDecisions").Rows(i).Item("products_Id") = ProdSeq - 1 Then
-                    strRuleDecision(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsCAR.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & dsCAR.Tables("ruleDecisions").Rows(i).Item("ruleName") & "','" & dsCAR.Tables("ruleDecisions").Rows(i).Item("decision") & "','" & dsCAR.Tables("ruleDecisions").Rows(i).Item("comment") & "','" & dsCAR.Tables("ruleDecisions").Rows(i).Item("requirement") & "')"
+                    strRuleDecision(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsCAR.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & dsCAR.Tables("ruleDecisions").Rows(i).Item("ruleName") & "','" & dsCAR.Tables("ruleDecisions").Rows(i).Item("decision") & "','" & Replace(dsCAR.Tables("ruleDecisions").Rows(i).Item("comment") & "", "'", "''") & "','" & Replace(dsCAR.Tables("ruleDecisions").Rows(i).Item("requirement") & "", "'", "''") & "')"
                 Else
                     strRuleDecision(0) = ""
                 End If
