@@ -6,12 +6,14 @@ Partial Public Class SaveNProtectMass
         Dim cmdLoadData As New OleDb.OleDbCommand()
         cnLoadData.ConnectionString = ConnectionString
         cnLoadData.Open()
+        Dim drLoadData As OleDbDataReader = Nothing
+        Try
         cmdLoadData.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OLE DB binds "?" placeholders by position, so the parameter name is ignored. A Nothing
         ' application number is sent as an empty string rather than DBNull.
         cmdLoadData.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, String.Empty))
         cmdLoadData.Connection = cnLoadData
-        Dim drLoadData As OleDbDataReader = cmdLoadData.ExecuteReader()
+        drLoadData = cmdLoadData.ExecuteReader()
         While drLoadData.Read()
             cmbPODPaymentMode.SelectedIndex = GetComboText(drLoadData("MODEOFPAYMENT"), cmbPODPaymentMode)
             cmbPODPCDay.SelectedIndex = GetComboText(Convert.ToDateTime(drLoadData("POLICY_COMMENCE_DATE")).Day, cmbPODPCDay)
@@ -51,9 +53,11 @@ Partial Public Class SaveNProtectMass
             IsForm60 = IIf(drLoadData("PAN").ToString().Trim.ToUpper = "FORM60/61", True, False)
             IsPanDeclarationNRI = IIf(drLoadData("PAN").ToString().Trim.ToUpper = "PAN DECLARATION (FOR NRI’S)", True, False)
         End While
-        drLoadData.Close()
+        Finally
+        If drLoadData IsNot Nothing Then drLoadData.Close()
         cmdLoadData.Dispose()
         cnLoadData.Close()
+        End Try
     End Sub
 
     Public Overrides Sub EBI_Generate()
@@ -333,6 +337,7 @@ Partial Public Class SaveNProtectMass
         cmbLAIncomeProof.SelectedIndex = intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
 
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
@@ -385,7 +390,7 @@ Partial Public Class SaveNProtectMass
         If TotalFPD <> "" Then
             ' The tax-identity choices apply only for pay mode index 0 with at least 45000
             ' collected; exactly 45000 qualifies. Otherwise all three are disabled and cleared.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
