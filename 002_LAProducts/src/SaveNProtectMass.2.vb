@@ -197,8 +197,8 @@ Partial Public Class SaveNProtectMass
                 cmbPODPCDay.Focus()
             Else
                 ' The string is built in month/day/year order, and Date.Parse reads it using the
-                ' current culture.
-                Age = GetAgeCalcBD(Date.Parse(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text).ToString)
+                ' invariant culture.
+                Age = GetAgeCalcBD(Date.Parse(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text, System.Globalization.CultureInfo.InvariantCulture).ToString)
             End If
         End If
     End Sub
