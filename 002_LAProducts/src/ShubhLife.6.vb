@@ -155,9 +155,10 @@ Partial Public Class ShubhLife
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim myOleDbConnection As New OleDbConnection()
         Dim myOleDbCommand As New OleDbCommand()
-        Dim myOleDbDataReader As OleDbDataReader
+        Dim myOleDbDataReader As OleDbDataReader = Nothing
         myOleDbConnection.ConnectionString = ConnectionString
         myOleDbConnection.Open()
+        Try
         ' OleDb binds "?" placeholders by position, not by name, so the parameter order must match
         ' the placeholders.
         myOleDbCommand.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
@@ -168,8 +169,8 @@ Partial Public Class ShubhLife
         ' If several rows match, the last row's values are the ones that remain. If none match,
         ' the controls and properties keep their earlier values.
         Do While myOleDbDataReader.Read()
-            ' The payment mode is cleared for each row and is not refilled from the database.
-            cmbPODPaymentMode.SelectedIndex = -1
+            ' The payment mode is set from the stored MODEOFPAYMENT.
+            cmbPODPaymentMode.SelectedIndex = GetComboText(myOleDbDataReader("MODEOFPAYMENT").ToString, cmbPODPaymentMode)
             txtPODTotalFirstPremium.Text = myOleDbDataReader("TOTAL_FIRST_PREMIUM")
             AppNo = myOleDbDataReader.Item("APPLICATION_FORM_NO")
             cmbLAAddressProof.SelectedIndex = GetComboText(myOleDbDataReader.Item("ADDRESS_PROOF").ToString, cmbLAAddressProof)
@@ -188,9 +189,11 @@ Partial Public Class ShubhLife
             IsForm60 = IIf(myOleDbDataReader.Item("PAN").ToString.Trim.ToUpper = "FORM60/61", True, False)
             IsPanDeclarationNRI = IIf(myOleDbDataReader.Item("PAN").ToString.Trim.ToUpper = "PAN DECLARATION (FOR NRI’S)", True, False)
         Loop
-        myOleDbDataReader.Close()
+        Finally
+        If myOleDbDataReader IsNot Nothing Then myOleDbDataReader.Close()
         myOleDbCommand.Dispose()
         myOleDbConnection.Close()
+        End Try
     End Sub
 
 #End Region
