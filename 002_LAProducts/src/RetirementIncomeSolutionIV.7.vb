@@ -80,6 +80,7 @@ Partial Public Class RetirementIncomeSolutionIV
         cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = Common.blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
 
         MicrCode = Common.strMICRCode
         txtLAMICRCode.Enabled = False
@@ -161,7 +162,7 @@ Partial Public Class RetirementIncomeSolutionIV
             ' the first entry and the total first payment is at least 45000. Otherwise the
             ' declarations are cleared so none is left set while hidden from change. An empty
             ' TotalFPD changes nothing.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
@@ -299,8 +300,8 @@ Partial Public Class RetirementIncomeSolutionIV
             cmbPODSPDay.Focus()
             Exit Sub
         End If
-        ' Date.Parse reads this month/day/year string using the current culture's date order.
-        txtPODSpouseAge.Text = Common.ageCalculation_IA(Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)).ToString()
+        ' Date.Parse reads this month/day/year string with the invariant culture.
+        txtPODSpouseAge.Text = Common.ageCalculation_IA(Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString()
     End Sub
 
     Private Sub cmbPODECSCity_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbPODECSCity.SelectedIndexChanged
