@@ -77,10 +77,11 @@ Partial Public Class RetirementBenefit
         ' If the maximum spouse age read above is below the minimum, the loop adds no items and
         ' this assignment throws.
         cmbPODSPYear.SelectedIndex = 0
+        cmbPODSPDay.SelectedIndex = Math.Min(cmbPODSPDay.SelectedIndex, DateTime.DaysInMonth(Integer.Parse(cmbPODSPYear.Text), cmbPODSPMonth.SelectedIndex + 1) - 1)
 
-        ' The date text is built month first and read by DateTime.Parse under the current culture.
+        ' The date text is built month first and read by DateTime.Parse with the invariant culture.
         ' The selected day must also exist in that month and year.
-        txtPODSpouseAge.Text = ageCalculation(DateTime.Parse(cmbPODSPMonth.Text + "/" + cmbPODSPDay.Text + "/" + cmbPODSPYear.Text)).ToString
+        txtPODSpouseAge.Text = ageCalculation(DateTime.Parse(cmbPODSPMonth.Text + "/" + cmbPODSPDay.Text + "/" + cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
 
         MaritalChange()
         iTerm = Convert.ToInt32(txtPODTerm.Text)
