@@ -28,7 +28,7 @@ Partial Public Class RetirmentSolutionII
         Dim tradinput As New TradInputParameter()
         tradinput.DateOfBirth = DateOfBirth
         If UCase(MaritalStatus) = "MARRIED" Then
-            tradinput.SpouseBirthDate = DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)
+            tradinput.SpouseBirthDate = DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)
         Else
             tradinput.SpouseBirthDate = tradinput.DateOfBirth.AddYears(-5)
         End If
@@ -72,18 +72,18 @@ Partial Public Class RetirmentSolutionII
         ' the plain year difference.
         If intAgeDiff >= 0 Then
             ' Example with iGender 1: applicant 1960-03-10 and spouse 1965-01-01 give 5, then 4
-            ' because month 3 > 1. Applicant 1960-01-10 and spouse 1965-03-01 give 6.
+            ' because month 3 > 1. Applicant 1960-01-10 and spouse 1965-03-01 give 5.
             If appBirthmonth > spouseBirthmonth Then
                 intAgeDiff = intAgeDiff - 1
             Else
                 If appBirthmonth < spouseBirthmonth Then
-                    intAgeDiff = intAgeDiff + 1
+                    ' The later birthday falls later in the year, so the year gap stands.
                 Else
                     If appBirthDay > spouseBirthDay Then
                         intAgeDiff = intAgeDiff - 1
                     Else
                         If appBirthDay < spouseBirthDay Then
-                            intAgeDiff = intAgeDiff + 1
+                            ' The later birthday falls later in the month, so the year gap stands.
                         End If
                     End If
                 End If
@@ -132,7 +132,7 @@ Partial Public Class RetirmentSolutionII
             Exit Sub
 
         End If
-        txtPODSpouseAge.Text = Common.ageCalculation_IA(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)).ToString
+        txtPODSpouseAge.Text = Common.ageCalculation_IA(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
         PopulateUpfront()
     End Sub
 
