@@ -38,9 +38,9 @@ Partial Public Class ProtectPlus
             MessageBox.Show("The Date is not present on this month Please Select Another", StrProductName)
             cmbPODSPDay.Focus()
         Else
-            ' DateTime.Parse reads this month/day/year text using the current culture, so under a
-            ' day-first culture the month and day are swapped or rejected.
-            txtPODSpouseAge.Text = ageCalculation_IA(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)).ToString()
+            ' DateTime.Parse reads this month/day/year text with the invariant culture, whatever
+            ' the machine's date order.
+            txtPODSpouseAge.Text = ageCalculation_IA(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString()
         End If
     End Sub
 
