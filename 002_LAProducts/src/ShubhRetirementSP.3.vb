@@ -372,7 +372,7 @@ Partial Public Class ShubhRetirementSP
                 ' out.
                 YearsForPensionPayment = Age + Convert.ToInt64(cmbPolicyTerm.Text) - intTerm2
             Else
-                YearsForPensionPayment = -1 * Age + Convert.ToInt64(cmbPolicyTerm.Text) - intTerm2
+                YearsForPensionPayment = -1 * Age - Convert.ToInt64(cmbPolicyTerm.Text) + intTerm2
             End If
 
             Dim x As Long = 0
