@@ -661,7 +661,7 @@ Partial Public Class ShubhRetirement
                 ' spouse's age.
                 Multi = Age + (Convert.ToInt64(cmbPolicyTerm.Text)) - (Spouse_Age_At_Maturity)
             Else
-                Multi = (-1 * Age) + (Convert.ToInt64(cmbPolicyTerm.Text)) - (Spouse_Age_At_Maturity)
+                Multi = (-1 * Age) - (Convert.ToInt64(cmbPolicyTerm.Text)) + (Spouse_Age_At_Maturity)
             End If
             Dim t1 As Long = 0
             ' The age gap is bucketed to 0, 5, 10 or 15. For example, a gap of 7 gives 10 and a
