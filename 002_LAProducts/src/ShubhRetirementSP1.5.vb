@@ -385,7 +385,7 @@ Partial Public Class ShubhRetirementSP1
                 ' For example, Age 60 and a spouse age of 55 give 60 + term - (55 + term) = 5.
                 int_POD_age = (Age + Convert.ToInt64(Me.cmbPolicyTerm.Text)) - int_att_age
             Else
-                int_POD_age = ((-1 * Age) + Convert.ToInt64(Me.cmbPolicyTerm.Text)) - int_att_age
+                int_POD_age = ((-1 * Age) - Convert.ToInt64(Me.cmbPolicyTerm.Text)) + int_att_age
             End If
 
             Dim annuity_POD_ROF As Long = 0
