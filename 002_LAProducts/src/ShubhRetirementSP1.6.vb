@@ -117,12 +117,13 @@ Partial Public Class ShubhRetirementSP1
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim dbcon As OleDbConnection
         Dim dbcmd As OleDbCommand
-        Dim dbdataread As OleDbDataReader
+        Dim dbdataread As OleDbDataReader = Nothing
 
         dbcon = New OleDb.OleDbConnection
         dbcmd = New OleDb.OleDbCommand
         dbcon.ConnectionString = ConnectionString
         dbcon.Open()
+        Try
         dbcmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OleDb binds "?" placeholders by position, not by name. A Nothing application number is
         ' sent as an empty string.
@@ -149,8 +150,10 @@ Partial Public Class ShubhRetirementSP1
             IsNomPropAppointee = IIf(dbdataread.Item("NOM_AP") = "Submitted", True, False)
         End While
         ' The reader is closed before the connection that it uses.
-        dbdataread.Close()
+        Finally
+        If dbdataread IsNot Nothing Then dbdataread.Close()
         dbcmd.Dispose()
         dbcon.Close()
+        End Try
     End Sub
 End Class
