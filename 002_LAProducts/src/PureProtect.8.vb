@@ -10,11 +10,12 @@ Partial Public Class PureProtect
         Dim strQuery As String
         Dim cnnOleDB As OleDbConnection
         Dim cmdOleDB As OleDbCommand
-        Dim drOleDB As OleDbDataReader
+        Dim drOleDB As OleDbDataReader = Nothing
         cnnOleDB = New OleDbConnection
         cmdOleDB = New OleDbCommand
         cnnOleDB.ConnectionString = ConnectionString
         cnnOleDB.Open()
+        Try
         strQuery = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         cmdOleDB.CommandText = strQuery
         ' OLE DB binds "?" placeholders by position, not by name, so this must stay the only
@@ -81,9 +82,11 @@ Partial Public Class PureProtect
             IsPanDeclarationNRI = IIf(drOleDB("PAN").ToString.Trim.ToUpper = "PAN DECLARATION (FOR NRI’S)", True, False)
 
         End While
-        drOleDB.Close()
+        Finally
+        If drOleDB IsNot Nothing Then drOleDB.Close()
         cmdOleDB.Dispose()
         cnnOleDB.Close()
+        End Try
     End Sub
 
 
