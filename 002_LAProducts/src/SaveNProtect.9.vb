@@ -12,10 +12,11 @@ Partial Public Class SaveNProtect
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim cn As New OleDbConnection
         Dim cmd As New OleDbCommand
-        Dim dr As OleDbDataReader
+        Dim dr As OleDbDataReader = Nothing
 
         cn.ConnectionString = ConnectionString
         cn.Open()
+        Try
         cmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' A missing application number is sent as an empty string.
         cmd.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, String.Empty))
@@ -84,9 +85,11 @@ Partial Public Class SaveNProtect
 
         ' This runs after the loop, so the premiums reflect the last loaded row.
         CalcPrem()
-        dr.Close()
+        Finally
+        If dr IsNot Nothing Then dr.Close()
         cmd.Dispose()
         cn.Close()
+        End Try
 
     End Sub
 
