@@ -367,7 +367,7 @@ Partial Public Class PureProtect
         If LoadComplete And (LoadEXE = True) Then
             ' Recalculates only after loading, with rider 2 unticked, a zero rider amount and an
             ' age in range.
-            If chkPODRider2.Checked = False And Int32.Parse(txtPODRiderAmountCover2.Text) = 0 And Age >= iMinAge And Age <= iMaxAge Then
+            If chkPODRider2.Checked = False AndAlso Int32.Parse(txtPODRiderAmountCover2.Text) = 0 And Age >= iMinAge And Age <= iMaxAge Then
                 PopulateUpfront()
             End If
         End If
