@@ -110,7 +110,7 @@ Partial Public Class RetirementIncomeSolutionIII
             row("singlePremium") = ""
             row("comboSeqNo") = ComboSeqNo
             row("productTerm") = productTerm
-            row("productMaturityAge") = productTerm
+            row("productMaturityAge") = Age + productTerm
             row("productVestingAge") = ""
             row("modalPremium") = Round(Convert.ToDouble(Val(txtPODModalPremium.Text)))
             row("totalPremium") = Round(Convert.ToDouble(Val(txtPODModalPremium.Text)))
@@ -126,12 +126,13 @@ Partial Public Class RetirementIncomeSolutionIII
         Dim OLEDBCmd As New System.Data.OleDb.OleDbCommand
         OLEDBConn.ConnectionString = ConnectionString
         OLEDBConn.Open()
+        Dim reader As OleDbDataReader = Nothing
+        Try
         ' OleDb binds parameters by position, so the "?" takes the first parameter added. The
         ' parameter name is not used for matching.
         OLEDBCmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         OLEDBCmd.Parameters.AddWithValue("@APPLICATION_NUMBER", strAppNo)
         OLEDBCmd.Connection = OLEDBConn
-        Dim reader As OleDbDataReader
         reader = OLEDBCmd.ExecuteReader()
         ' If several rows match, the last row's values remain. If none match, the controls and
         ' fields keep their current values.
@@ -151,9 +152,11 @@ Partial Public Class RetirementIncomeSolutionIII
             IsHtWtSubmitted = IIf(reader.Item("HT_WT") = "Submitted", True, False)
             IsNomPropAppointee = IIf(reader.Item("NOM_AP") = "Submitted", True, False)
         End While
-        reader.Close()
+        Finally
+        If reader IsNot Nothing Then reader.Close()
         OLEDBCmd.Dispose()
         OLEDBConn.Close()
+        End Try
     End Sub
     Public Overrides Sub InsertApplicantData(ByVal QPEorPQS As String, Optional ByVal ProdSeq As Integer = 1)
         ' The product count is reset before each insert.
