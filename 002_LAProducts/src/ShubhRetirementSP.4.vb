@@ -108,10 +108,11 @@ Partial Public Class ShubhRetirementSP
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim ConnLoadDataonProduct As New OleDbConnection
         Dim CmdLoadDataonProduct As New OleDbCommand
-        Dim drLoadDataonProduct As OleDbDataReader
+        Dim drLoadDataonProduct As OleDbDataReader = Nothing
 
         ConnLoadDataonProduct.ConnectionString = ConnectionString
         ConnLoadDataonProduct.Open()
+        Try
         CmdLoadDataonProduct.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OleDb binds "?" placeholders by position, not by name, so parameters must be added in
         ' the order the placeholders appear. A Nothing application number is sent as an empty
@@ -168,9 +169,11 @@ Partial Public Class ShubhRetirementSP
             IsPanDeclarationNRI = IIf(drLoadDataonProduct("PAN").ToString.Trim.ToUpper = "PAN DECLARATION (FOR NRI’S)", True, False)
         Loop
         ' The reader is closed before the connection it uses.
-        drLoadDataonProduct.Close()
+        Finally
+        If drLoadDataonProduct IsNot Nothing Then drLoadDataonProduct.Close()
         CmdLoadDataonProduct.Dispose()
         ConnLoadDataonProduct.Close()
+        End Try
     End Sub
 #End Region
 
