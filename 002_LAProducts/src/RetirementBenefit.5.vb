@@ -19,12 +19,14 @@ Partial Public Class RetirementBenefit
         Dim OleDbCmd As New OleDbCommand
         objCon.ConnectionString = ConnectionString
         objCon.Open()
+        Dim OleDbRead As OleDbDataReader = Nothing
+        Try
         ' OLE DB binds "?" by position, so the parameter name is ignored and only the order of
         ' added parameters matters.
         OleDbCmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         OleDbCmd.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, ""))
         OleDbCmd.Connection = objCon
-        Dim OleDbRead As OleDbDataReader = OleDbCmd.ExecuteReader
+        OleDbRead = OleDbCmd.ExecuteReader
         ' If several rows match, the last one wins. If none match, the controls and fields keep
         ' their current values.
         While OleDbRead.Read
@@ -43,9 +45,11 @@ Partial Public Class RetirementBenefit
             cmbPODPaymentMode.SelectedIndex = GetComboText(CType(OleDbRead.Item("MODEOFPAYMENT"), String), cmbPODPaymentMode)
         End While
         ' The reader is closed before the connection it uses.
-        OleDbRead.Close()
+        Finally
+        If OleDbRead IsNot Nothing Then OleDbRead.Close()
         OleDbCmd.Dispose()
         objCon.Close()
+        End Try
     End Sub
 
     Public Sub CalculateComboPremium()
