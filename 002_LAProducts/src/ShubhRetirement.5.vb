@@ -143,10 +143,11 @@ Partial Public Class ShubhRetirement
         Dim objConn As New OleDbConnection
         Dim strSQL As String
         Dim objCmd As New OleDbCommand
-        Dim objread As OleDbDataReader
+        Dim objread As OleDbDataReader = Nothing
 
         objConn.ConnectionString = ConnectionString
         Call objConn.Open()
+        Try
         ' OLE DB binds the ? placeholder by position, so the parameter name is not matched against
         ' the query.
         strSQL = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
@@ -212,9 +213,11 @@ Partial Public Class ShubhRetirement
             IsPanDeclarationNRI = IIf(objread("PAN").ToString.Trim.ToUpper = "PAN DECLARATION (FOR NRI’S)", True, False)
 
         End While
-        objread.Close()
+        Finally
+        If objread IsNot Nothing Then objread.Close()
         objCmd.Dispose()
         objConn.Close()
+        End Try
     End Sub
 #End Region
 
