@@ -180,9 +180,10 @@ Partial Public Class RetirementIncomeSolutionIV
 
         Dim sqlConn As New OleDbConnection
         Dim sqlComm As New OleDbCommand
-        Dim dr As OleDbDataReader
+        Dim dr As OleDbDataReader = Nothing
         sqlConn.ConnectionString = ConnectionString
         sqlConn.Open()
+        Try
         sqlComm.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OLE DB binds "?" placeholders by position, so the parameter name is not matched. A
         ' Nothing application number is sent as an empty string.
@@ -207,9 +208,11 @@ Partial Public Class RetirementIncomeSolutionIV
             IsNomPropAppointee = IIf(dr("NOM_AP") = "Submitted", True, False)
             cmbPODPaymentMode.SelectedIndex = Common.GetComboText(dr("MODEOFPAYMENT").ToString, cmbPODPaymentMode)
         Loop
-        dr.Close()
+        Finally
+        If dr IsNot Nothing Then dr.Close()
         sqlComm.Dispose()
         sqlConn.Close()
+        End Try
 
     End Sub
 
