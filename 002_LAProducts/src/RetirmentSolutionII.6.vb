@@ -27,11 +27,12 @@ Partial Public Class RetirmentSolutionII
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim objGNConn As New OleDb.OleDbConnection
         Dim objGNCmd As New OleDb.OleDbCommand
-        Dim objGNData As OleDb.OleDbDataReader
+        Dim objGNData As OleDb.OleDbDataReader = Nothing
 
 
         objGNConn.ConnectionString = ConnectionString
         objGNConn.Open()
+        Try
         objGNCmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OleDb binds "?" placeholders by position, so the parameter name is ignored and the order
         ' of Add calls must match the query.
@@ -55,9 +56,11 @@ Partial Public Class RetirmentSolutionII
             'Proposer Details
             Me.cmbPODPaymentMode.SelectedIndex = Common.GetComboText(objGNData("MODEOFPAYMENT"), Me.cmbPODPaymentMode)
         End While
-        objGNData.Close()
+        Finally
+        If objGNData IsNot Nothing Then objGNData.Close()
         objGNCmd.Dispose()
         objGNConn.Close()
+        End Try
 
     End Sub
 
