@@ -136,6 +136,7 @@ Partial Public Class GSIP
         cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = Common.blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
 
         MicrCode = Common.strMICRCode
         txtLAMICRCode.Enabled = False
@@ -358,7 +359,7 @@ Partial Public Class GSIP
         If TotalFPD <> "" Then
             ' The declarations are offered only for first-premium pay mode index 0 with a
             ' total of at least 45000. So 45000 enables them and 44999 does not.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(CStr(TotalFPD)) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(CStr(TotalFPD)) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
