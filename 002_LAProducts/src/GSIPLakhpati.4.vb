@@ -501,7 +501,7 @@ Partial Public Class GSIPLakhpati
             dr("products_Id") = ProductID
             dr("productCode") = strProductCode
             dr("productName") = strProductName
-            dr("productSubName") = ""
+            dr("productSubName") = "AQ01"
             dr("basePlanSumAssured") = txtPODSumAssured.Text
             dr("basePremium") = dFinalPremium
             dr("totalPremiumWOXRT") = dTotalPremiumWOXRT
