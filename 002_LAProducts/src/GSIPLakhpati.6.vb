@@ -28,9 +28,9 @@ Partial Public Class GSIPLakhpati
 
         If QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
-                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where [APPLICATION_NO]='CM" & AppNo & "AQ0101'"
+                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & Replace(AppNo, "'", "''") & "'"
+                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & Replace(AppNo, "'", "''") & "'"
+                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where [APPLICATION_NO]='CM" & Replace(AppNo, "'", "''") & "AQ0101'"
 
                 objDB.ExecuteNonSql(strDeleteExitingData)
             End If
@@ -50,8 +50,8 @@ Partial Public Class GSIPLakhpati
                                         ",MARITAL_STATUS" & _
                                         ",STAFF" & _
                                         ",DISTANCEMARKET" & _
-                                        ") values('" & 1 & "','" & Date.Today & "','" & FirstName & "','" & _
-                                        LastName & "',#" & DateOfBirth & "#,'" & _
+                                        ") values('" & 1 & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & _
+                                        Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & _
                                         Gender & "'," & _
                                         Age & ",'" & _
                                         AgeProof & "','" & _
@@ -70,8 +70,8 @@ Partial Public Class GSIPLakhpati
                                         ",MARITAL_STATUS" & _
                                         ",STAFF" & _
                                         ",DISTANCEMARKET" & _
-                                        ") values('" & 1 & "','" & Date.Today & "','" & FirstName & "','" & _
-                                        LastName & "',#" & DateOfBirth & "#,'" & _
+                                        ") values('" & 1 & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & _
+                                        Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & _
                                         Gender & "'," & _
                                         Age & ",'" & _
                                         AgeProof & "','" & _
@@ -93,8 +93,8 @@ Partial Public Class GSIPLakhpati
                                         ",MARITAL_STATUS" & _
                                         ",STAFF" & _
                                         ",DISTANCEMARKET" & _
-                                        ") values('" & AppNo & "','" & Date.Today & "','" & FirstName & "','" & _
-                                        LastName & "',#" & DateOfBirth & "#,'" & _
+                                        ") values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & _
+                                        Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & _
                                         Gender & "'," & _
                                         Age & ",'" & _
                                         AgeProof & "','" & _
@@ -113,8 +113,8 @@ Partial Public Class GSIPLakhpati
                                         ",MARITAL_STATUS" & _
                                         ",STAFF" & _
                                         ",DISTANCEMARKET" & _
-                                        ") values('" & AppNo & "','" & Date.Today & "','" & FirstName & "','" & _
-                                        LastName & "',#" & DateOfBirth & "#,'" & _
+                                        ") values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & _
+                                        Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & _
                                         Gender & "'," & _
                                         Age & ",'" & _
                                         AgeProof & "','" & _
@@ -129,7 +129,7 @@ Partial Public Class GSIPLakhpati
         End If
 
         strtodayDate = Date.Now
-        Dim strdatetoday As Date = Convert.ToDateTime(strtodayDate.ToString("MM/dd/yyyy"))
+        Dim strdatetoday As Date = strtodayDate.Date
 
         If dsCalculation.Tables("applicant").Rows(0)("ageProofType") = "Standard" Then
             dNSAP = 0
@@ -145,7 +145,7 @@ Partial Public Class GSIPLakhpati
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(1) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(1) = "insert into PQS_LA_PRODUCT_DETAILS (state,APPLICATION_FORM_NO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, BASEPLANSUMASSURED, PRODUCTTERM, T_AMOUNTOFCOVER, T_COVERAGETERM, CHILDAGEATENTRY, ADBR_SA, ADBR_TERM, T_ADBR_COVERAGE_TILL_AGE, ABR_SA, ABR_TERM, T_ABR_COVERAGE_TILL_AGE, CIR_SA, CIR_TERM, T_CIR_COVERAGE_TILL_AGE, POLICY_COMMENCE_DATE, BASEPREMIUM, T_ADBR_PREMIUM, T_ABR_PREMIUM, T_CIR_PREMIUM, NONSTDAGEPROOFEXTRA, T_PREMIUM_INSTALLMENT,SERVICETAX,EDUCESS,PREMIUMARREAR,STANDEDUCESSARREARS, INTERESTAMOUNT, TOTAL_FIRST_PREMIUM, ECSCITY_UI, SALESCHANNEL, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD) values(" & 1 & ",'" & AppNo & "'," & ProdSeq & ",'" & AppNo & _
+            strInsertDataSQL(1) = "insert into PQS_LA_PRODUCT_DETAILS (state,APPLICATION_FORM_NO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, BASEPLANSUMASSURED, PRODUCTTERM, T_AMOUNTOFCOVER, T_COVERAGETERM, CHILDAGEATENTRY, ADBR_SA, ADBR_TERM, T_ADBR_COVERAGE_TILL_AGE, ABR_SA, ABR_TERM, T_ABR_COVERAGE_TILL_AGE, CIR_SA, CIR_TERM, T_CIR_COVERAGE_TILL_AGE, POLICY_COMMENCE_DATE, BASEPREMIUM, T_ADBR_PREMIUM, T_ABR_PREMIUM, T_CIR_PREMIUM, NONSTDAGEPROOFEXTRA, T_PREMIUM_INSTALLMENT,SERVICETAX,EDUCESS,PREMIUMARREAR,STANDEDUCESSARREARS, INTERESTAMOUNT, TOTAL_FIRST_PREMIUM, ECSCITY_UI, SALESCHANNEL, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD) values(" & 1 & ",'" & Replace(AppNo, "'", "''") & "'," & ProdSeq & ",'" & Replace(AppNo, "'", "''") & _
                                          "','AQ','Lakhpati Solution','" & _
                                          cmbPODPaymentMode.Text & "'," & txtPODSumAssured.Text & "," & txtPODTerm.Text & "," & txtFRDRiderSumAssured1.Text & "," & txtPODTerm.Text & "," & cmbPODPPT.Text & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & ",#" & strdatetoday & "#," & txtPODModalPremium.Text & "," & dADBRPremDouble & "," & dABRPremDouble & "," & dCIRPremDouble & "," & dNSAP & "," & dFinalPrem & "," & dServiceTax & "," & dEduCess & "," & dPremiumArrear & "," & dSTEduCessArrear & "," & dInterestAmount & "," & dtotalFP & ",'" & cmbPODECSCity.Text & "','" & cmbSalesChannel.Text & "'"
         End If
@@ -171,8 +171,8 @@ Partial Public Class GSIPLakhpati
             strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set " _
                                 & "RuleName = '" & dsCalculation.Tables("finalApplicationDecision").Rows(0)("ruleName") _
                                 & "', Decision = '" & dsCalculation.Tables("finalApplicationDecision").Rows(0)("decision") _
-                                & "', Comment ='" & dsCalculation.Tables("finalApplicationDecision").Rows(0)("comment") _
-                                & "', Requirement = '" & dsCalculation.Tables("finalApplicationDecision").Rows(0)("requirement") & "'"
+                                & "', Comment ='" & Replace(dsCalculation.Tables("finalApplicationDecision").Rows(0)("comment") & "", "'", "''") _
+                                & "', Requirement = '" & Replace(dsCalculation.Tables("finalApplicationDecision").Rows(0)("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
         End If
 
         If QPEorPQS = "QPE" Then
@@ -189,9 +189,9 @@ Partial Public Class GSIPLakhpati
             End If
             strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPan & "',RuleName = '" & dsCalculation.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") _
                                 & "', Decision = '" & dsCalculation.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") _
-                                & "', Comment ='" & dsCalculation.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") _
-                                & "', Requirement = '" & dsCalculation.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & "', APPLICATION_NUMBER='" & dsCalculation.Tables("products").Rows(ProdSeq - 1)("applicationNumber") _
-                                 & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+                                & "', Comment ='" & Replace(dsCalculation.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") & "", "'", "''") _
+                                & "', Requirement = '" & Replace(dsCalculation.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & "", "'", "''") & "', APPLICATION_NUMBER='" & dsCalculation.Tables("products").Rows(ProdSeq - 1)("applicationNumber") _
+                                 & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "' and PROD_SEQUENCE = " & ProdSeq
         End If
 
         objDB.ExecuteNonSql(strInsertDataSQL)
@@ -206,8 +206,8 @@ Partial Public Class GSIPLakhpati
                     strInsertDataBRE(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsCalculation.Tables("products").Rows(ProdSeq - 1)("applicationNumber") _
                                     & "','" & dsCalculation.Tables("ruleDecisions").Rows(nDataRowCount)("ruleName") _
                                     & "','" & dsCalculation.Tables("ruleDecisions").Rows(nDataRowCount)("decision") _
-                                    & "','" & dsCalculation.Tables("ruleDecisions").Rows(nDataRowCount)("comment") _
-                                    & "','" & dsCalculation.Tables("ruleDecisions").Rows(nDataRowCount)("requirement") & "')"
+                                    & "','" & Replace(dsCalculation.Tables("ruleDecisions").Rows(nDataRowCount)("comment") & "", "'", "''") _
+                                    & "','" & Replace(dsCalculation.Tables("ruleDecisions").Rows(nDataRowCount)("requirement") & "", "'", "''") & "')"
                 Else
                     strInsertDataBRE(0) = ""
                 End If
