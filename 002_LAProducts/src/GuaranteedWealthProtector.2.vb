@@ -290,7 +290,7 @@ Partial Public Class GuaranteedWealthProtector
                                   " set RuleName = '" & EscapeSqlText(ds1.Tables("finalApplicationDecision").Rows(0).Item("ruleName")) & _
                                   "', Decision = '" & EscapeSqlText(ds1.Tables("finalApplicationDecision").Rows(0).Item("decision")) & _
                                   "', Comment ='" & EscapeSqlText(ds1.Tables("finalApplicationDecision").Rows(0).Item("comment")) & _
-                                  "', Requirement = '" & EscapeSqlText(ds1.Tables("finalApplicationDecision").Rows(0).Item("requirement")) & "'"
+                                  "', Requirement = '" & EscapeSqlText(ds1.Tables("finalApplicationDecision").Rows(0).Item("requirement")) & "' Where APPLICATION_FORM_NO = '" & EscapeSqlText(AppNo) & "'"
         End If
 
         If QPEorPQS = "QPE" Then
