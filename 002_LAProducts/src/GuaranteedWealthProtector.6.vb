@@ -120,8 +120,7 @@ Partial Public Class GuaranteedWealthProtector
             drData("comboSeqNo") = ComboSeqNo
             drData("productTerm") = 0
             drData("productMaturityAge") = Age + Integer.Parse(cmbPolicyTerm.Text)
-            ' Unlike the first row, an added product row gets an empty vesting age.
-            drData("productVestingAge") = ""
+            drData("productVestingAge") = Age + Integer.Parse(cmbPolicyTerm.Text)
             drData("modalPremium") = ExcelRound(txtPODTotalFirstPremium.Text)
 
             drData("productFPD") = IIf(AgeProofType(AgeProof), ExcelRound(dTotalFirstPremXRT), ExcelRound(dTotalFirstPremWOXRT))
@@ -136,9 +135,10 @@ Partial Public Class GuaranteedWealthProtector
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim objCon As New OleDbConnection
         Dim objCmd As New OleDbCommand
-        Dim objReader As OleDbDataReader
+        Dim objReader As OleDbDataReader = Nothing
 
         objCon.ConnectionString = ConnectionString
+        Try
         objCon.Open()
         objCmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OleDb binds parameters by position, not by name, so the order of Add calls must follow
@@ -171,8 +171,10 @@ Partial Public Class GuaranteedWealthProtector
             IsForm60 = IIf(objReader("PAN").ToString.Trim.ToUpper = "FORM60/61", True, False)
             IsPanDeclarationNRI = IIf(objReader("PAN").ToString.Trim.ToUpper = "PAN DECLARATION (FOR NRI’S)", True, False)
         Loop
-        objReader.Close()
-        objCmd.Dispose()
-        objCon.Close()
+        Finally
+            If objReader IsNot Nothing Then objReader.Close()
+            objCmd.Dispose()
+            objCon.Close()
+        End Try
     End Sub
 End Class
