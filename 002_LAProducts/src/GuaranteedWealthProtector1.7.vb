@@ -125,13 +125,15 @@ Partial Public Class GuaranteedWealthProtector1
         Dim objOleConnection As New OleDbConnection()
         Dim OleCmd As OleDbCommand = New OleDbCommand
         objOleConnection.ConnectionString = ConnectionString
+        Dim OleDataReader As OleDbDataReader = Nothing
+        Try
         objOleConnection.Open()
         OleCmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OLE DB binds "?" parameters by position, not by name. A Nothing number is passed as an
         ' empty string so the parameter always has a value.
         OleCmd.Parameters.AddWithValue("APPLICATION_NUMBER", If(strAppNo, String.Empty))
         OleCmd.Connection = objOleConnection
-        Dim OleDataReader As OleDbDataReader = OleCmd.ExecuteReader()
+        OleDataReader = OleCmd.ExecuteReader()
         While OleDataReader.Read()
             txtPODTotalFirstPremium.Text = OleDataReader("TOTAL_FIRST_PREMIUM")
             AppNo = OleDataReader("APPLICATION_FORM_NO")
@@ -153,12 +155,14 @@ Partial Public Class GuaranteedWealthProtector1
             IsPanDeclarationNRI = IIf(OleDataReader("PAN").ToString.Trim.ToUpper = "PAN DECLARATION (FOR NRI’S)", True, False)
             ' Runs once per matching row, so if several rows match, the last row read sets the
             ' form; if none match, the form keeps its values.
-            cmbPODPaymentMode.SelectedIndex = ""
+            cmbPODPaymentMode.SelectedIndex = GetComboText(CType(OleDataReader("MODEOFPAYMENT"), String), cmbPODPaymentMode)
         End While
         ' Closes the reader first, because the connection stays busy while a reader is open.
-        OleDataReader.Close()
-        OleCmd.Dispose()
-        objOleConnection.Close()
+        Finally
+            If OleDataReader IsNot Nothing Then OleDataReader.Close()
+            OleCmd.Dispose()
+            objOleConnection.Close()
+        End Try
 
     End Sub
 
