@@ -66,6 +66,7 @@ Partial Public Class GuaranteedWealthProtector1
 
 
         Me.IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
 
 
         Me.MicrCode = strMICRCode
