@@ -436,6 +436,7 @@ Partial Public Class HSFutureSecure
         cmbLAIncomeProof.SelectedIndex = intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = strPINCode
@@ -462,7 +463,7 @@ Partial Public Class HSFutureSecure
             If CheckDOB(cmbSpouseDay.Text, cmbSpouseMonth.Text, cmbSpouseYear.Text) = True Then
                 ' The date string is built month first. DateTime.Parse reads it in the current
                 ' culture's date order.
-                txtSpouseCurrentAge.Text = ageCalculation(DateTime.Parse(cmbSpouseMonth.Text + "/" + cmbSpouseDay.Text + "/" + cmbSpouseYear.Text)).ToString
+                txtSpouseCurrentAge.Text = ageCalculation(DateTime.Parse(cmbSpouseMonth.Text + "/" + cmbSpouseDay.Text + "/" + cmbSpouseYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
             End If
         End If
     End Sub
@@ -484,12 +485,12 @@ Partial Public Class HSFutureSecure
         If chkChild1.Checked = True Then
             chkChild2.Enabled = True
             If CheckDOB(cmbChild1Day.Text, cmbChild1Month.Text, cmbChild1Year.Text) = True Then
-                txtChild1CurrentAge.Text = ageCalculation(DateTime.Parse(cmbChild1Month.Text + "/" + cmbChild1Day.Text + "/" + cmbChild1Year.Text)).ToString
+                txtChild1CurrentAge.Text = ageCalculation(DateTime.Parse(cmbChild1Month.Text + "/" + cmbChild1Day.Text + "/" + cmbChild1Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 ' For a child under one year the box shows the age in months, and the visible
                 ' label marks that unit.
                 If txtChild1CurrentAge.Text = 0 Then
                     lblChild1Month.Visible = True
-                    txtChild1CurrentAge.Text = ageInMonthsCalculation(DateTime.Parse(cmbChild1Month.Text + "/" + cmbChild1Day.Text + "/" + cmbChild1Year.Text)).ToString
+                    txtChild1CurrentAge.Text = ageInMonthsCalculation(DateTime.Parse(cmbChild1Month.Text + "/" + cmbChild1Day.Text + "/" + cmbChild1Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 End If
             End If
         End If
