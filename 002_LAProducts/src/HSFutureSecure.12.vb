@@ -21,12 +21,12 @@ Partial Public Class HSFutureSecure
             If CheckDOB(cmbChild2Day.Text, cmbChild2Month.Text, cmbChild2Year.Text) Then
                 ' DateTime.Parse uses the current culture, so this month/day/year string depends
                 ' on a month-first date format.
-                txtChild2CurrentAge.Text = Common.ageCalculation(DateTime.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text)).ToString
+                txtChild2CurrentAge.Text = Common.ageCalculation(DateTime.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 If CDbl(txtChild2CurrentAge.Text) = 0 Then
                     ' The label is made visible before the month count is written, so the
                     ' validation fired by that text change reads the number as months, not years.
                     lblChild2Month.Visible = True
-                    txtChild2CurrentAge.Text = Common.ageInMonthsCalculation(DateTime.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text)).ToString
+                    txtChild2CurrentAge.Text = Common.ageInMonthsCalculation(DateTime.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 End If
             End If
         End If
@@ -46,11 +46,11 @@ Partial Public Class HSFutureSecure
 
         If chkChild3.Checked Then
             If CheckDOB(cmbChild3Day.Text, cmbChild3Month.Text, cmbChild3Year.Text) Then
-                txtChild3CurrentAge.Text = Common.ageCalculation(DateTime.Parse(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text)).ToString
+                txtChild3CurrentAge.Text = Common.ageCalculation(DateTime.Parse(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
 
                 If CDbl(txtChild3CurrentAge.Text) = 0 Then
                     lblChild3Month.Visible = True
-                    txtChild3CurrentAge.Text = Common.ageInMonthsCalculation(DateTime.Parse(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text)).ToString
+                    txtChild3CurrentAge.Text = Common.ageInMonthsCalculation(DateTime.Parse(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 End If
             End If
         End If
@@ -142,7 +142,7 @@ Partial Public Class HSFutureSecure
         ' message.
         If blnLoadDateFirstTime = True Then
             If CheckDOB(cmbSpouseDay.Text, cmbSpouseMonth.Text, cmbSpouseYear.Text) = True Then
-                txtSpouseCurrentAge.Text = Common.ageCalculation(DateTime.Parse(cmbSpouseMonth.Text & "/" & cmbSpouseDay.Text & "/" & cmbSpouseYear.Text)).ToString
+                txtSpouseCurrentAge.Text = Common.ageCalculation(DateTime.Parse(cmbSpouseMonth.Text & "/" & cmbSpouseDay.Text & "/" & cmbSpouseYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
             Else
                 ' Focus goes back to whichever date combo produced the invalid date.
                 sender.Focus()
@@ -153,11 +153,11 @@ Partial Public Class HSFutureSecure
         lblChild1Month.Visible = False
         If blnLoadDateFirstTime = True Then
             If CheckDOB(cmbChild1Day.Text, cmbChild1Month.Text, cmbChild1Year.Text) Then
-                txtChild1CurrentAge.Text = Common.ageCalculation(DateTime.Parse(cmbChild1Month.Text & "/" & cmbChild1Day.Text & "/" & cmbChild1Year.Text)).ToString
+                txtChild1CurrentAge.Text = Common.ageCalculation(DateTime.Parse(cmbChild1Month.Text & "/" & cmbChild1Day.Text & "/" & cmbChild1Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
 
                 If CDbl(txtChild1CurrentAge.Text) = 0 Then
                     lblChild1Month.Visible = True
-                    txtChild1CurrentAge.Text = Common.ageInMonthsCalculation(DateTime.Parse(cmbChild1Month.Text & "/" & cmbChild1Day.Text & "/" & cmbChild1Year.Text)).ToString
+                    txtChild1CurrentAge.Text = Common.ageInMonthsCalculation(DateTime.Parse(cmbChild1Month.Text & "/" & cmbChild1Day.Text & "/" & cmbChild1Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 End If
             Else
                 sender.Focus()
@@ -168,10 +168,10 @@ Partial Public Class HSFutureSecure
         lblChild2Month.Visible = False
         If blnLoadDateFirstTime = True Then
             If CheckDOB(cmbChild2Day.Text, cmbChild2Month.Text, cmbChild2Year.Text) Then
-                txtChild2CurrentAge.Text = Common.ageCalculation(DateTime.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text)).ToString
+                txtChild2CurrentAge.Text = Common.ageCalculation(DateTime.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 If CDbl(txtChild2CurrentAge.Text) = 0 Then
                     lblChild2Month.Visible = True
-                    txtChild2CurrentAge.Text = Common.ageInMonthsCalculation(DateTime.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text)).ToString
+                    txtChild2CurrentAge.Text = Common.ageInMonthsCalculation(DateTime.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 End If
             Else
                 sender.Focus()
@@ -182,10 +182,10 @@ Partial Public Class HSFutureSecure
         lblChild3Month.Visible = False
         If blnLoadDateFirstTime = True Then
             If CheckDOB(cmbChild3Day.Text, cmbChild3Month.Text, cmbChild3Year.Text) Then
-                txtChild3CurrentAge.Text = Common.ageCalculation(DateTime.Parse(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text)).ToString
+                txtChild3CurrentAge.Text = Common.ageCalculation(DateTime.Parse(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 If CDbl(txtChild3CurrentAge.Text) = 0 Then
                     lblChild3Month.Visible = True
-                    txtChild3CurrentAge.Text = Common.ageInMonthsCalculation(DateTime.Parse(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text)).ToString
+                    txtChild3CurrentAge.Text = Common.ageInMonthsCalculation(DateTime.Parse(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 End If
             Else
                 sender.Focus()
@@ -195,7 +195,7 @@ Partial Public Class HSFutureSecure
     Private Sub cmbSelf_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbSelfYear.SelectedIndexChanged, cmbSelfMonth.SelectedIndexChanged, cmbSelfDay.SelectedIndexChanged
         If blnLoadDateFirstTime = True Then
             If CheckDOB(cmbSelfDay.Text, cmbSelfMonth.Text, cmbSelfYear.Text) Then
-                txtSelfCurrentAge.Text = Common.ageCalculation(DateTime.Parse(cmbSelfMonth.Text & "/" & cmbSelfDay.Text & "/" & cmbSelfYear.Text)).ToString
+                txtSelfCurrentAge.Text = Common.ageCalculation(DateTime.Parse(cmbSelfMonth.Text & "/" & cmbSelfDay.Text & "/" & cmbSelfYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
             Else
                 sender.Focus()
             End If
