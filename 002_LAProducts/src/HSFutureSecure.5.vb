@@ -43,7 +43,7 @@ Partial Public Class HSFutureSecure
         cmbSelfMonth.SelectedIndex = 4
         cmbSelfYear.SelectedIndex = 26
         If CheckDOB(cmbSelfDay.Text, cmbSelfMonth.Text, cmbSelfYear.Text) Then
-            txtSelfCurrentAge.Text = ageCalculation(Date.Parse(cmbSelfMonth.Text & "/" & cmbSelfDay.Text & "/" & cmbSelfYear.Text)).ToString()
+            txtSelfCurrentAge.Text = ageCalculation(Date.Parse(cmbSelfMonth.Text & "/" & cmbSelfDay.Text & "/" & cmbSelfYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString()
             Age = txtSelfCurrentAge.Text
         End If
 
