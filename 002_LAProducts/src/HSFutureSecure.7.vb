@@ -12,11 +12,12 @@ Partial Public Class HSFutureSecure
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim objConnection As New OleDbConnection
         Dim objCommand As New System.Data.OleDb.OleDbCommand
-        Dim objReader As System.Data.OleDb.OleDbDataReader
+        Dim objReader As System.Data.OleDb.OleDbDataReader = Nothing
         Dim strPath As String = dbUtility.getDbPath
         ' The Jet 4.0 OLE DB provider exists only for 32-bit processes, so the host must run as
         ' x86.
         objConnection.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strPath & ";Persist Security Info=False"
+        Try
         objConnection.Open()
         objCommand.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' Jet binds parameters by position, so the name here is ignored and only the order of the
@@ -115,9 +116,11 @@ Partial Public Class HSFutureSecure
             Me.txtChild3CurrentAge.Text = IIf(objReader("MA_CHILD3AGE") <> 0, objReader("MA_CHILD3AGE"), "")
 
         End While
-        objReader.Close()
-        objCommand.Dispose()
-        objConnection.Close()
+        Finally
+            If objReader IsNot Nothing Then objReader.Close()
+            objCommand.Dispose()
+            objConnection.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -211,9 +214,9 @@ Partial Public Class HSFutureSecure
             row("comboSeqNo") = ComboSeqNo
             row("productTerm") = txtPODTerm.Text
             row("productMaturityAge") = Age + Integer.Parse(txtPODTerm.Text)
+            row("productVestingAge") = cmbVestingAge.Text
             ' Columns with no value for this product get empty strings rather than being left
             ' unset.
-            row("productVestingAge") = ""
             row("productFPD") = IIf(Common.AgeProofType(AgeProof) = True, txtPODAnnualPremium.Text, txtPODAnnualPremium.Text)
             row("NSAPAllowed") = ""
             row("productCategory") = ""
@@ -227,7 +230,6 @@ Partial Public Class HSFutureSecure
             row("annualPremium") = ""
             row("annualPremiumEquivalent") = ""
             row("multiplyingFactor") = ""
-            row("productFPD") = ""
             row("productAmountRequired") = ""
             row("singlePremium") = ""
             row("modeOfPaymentFrequency") = ""
