@@ -50,7 +50,7 @@ Partial Public Class HSFutureSecure
             strSpouseGender = cmbSpouseGender.Text
             ' Built as month/day/year text and converted with the current culture's date order, so
             ' a day-first culture swaps or rejects it; an impossible date throws.
-            dtSpouseDOB = cmbSpouseMonth.Text & "/" & cmbSpouseDay.Text & "/" & cmbSpouseYear.Text
+            dtSpouseDOB = New Date(Integer.Parse(cmbSpouseYear.Text), Integer.Parse(cmbSpouseMonth.Text), Integer.Parse(cmbSpouseDay.Text))
             ' Implicit string-to-Integer conversion throws on empty or non-numeric text.
             intSpouseAge = txtSpouseCurrentAge.Text
             bchkSpouse = True
@@ -60,7 +60,7 @@ Partial Public Class HSFutureSecure
         If chkChild1.Checked = True Then
             strChild1Name = txtChild1.Text
             strChild1Gender = cmbChild1Gender.Text
-            dtChild1DOB = cmbChild1Month.Text & "/" & cmbChild1Day.Text & "/" & cmbChild1Year.Text
+            dtChild1DOB = New Date(Integer.Parse(cmbChild1Year.Text), Integer.Parse(cmbChild1Month.Text), Integer.Parse(cmbChild1Day.Text))
             ' When lblChild1Month is shown, any positive value is stored as age 1 (7 becomes 1)
             ' and 0 leaves the age at 0.
             If lblChild1Month.Visible = True Then
@@ -81,7 +81,7 @@ Partial Public Class HSFutureSecure
         If chkChild2.Checked = True Then
             strChild2Name = txtChild2.Text
             strChild2Gender = cmbChild2Gender.Text
-            dtChild2DOB = cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text
+            dtChild2DOB = New Date(Integer.Parse(cmbChild2Year.Text), Integer.Parse(cmbChild2Month.Text), Integer.Parse(cmbChild2Day.Text))
             ' Same rule as child 1 for lblChild2Month.
             If lblChild2Month.Visible = True Then
                 If Integer.Parse(txtChild2CurrentAge.Text) > 0 Then
@@ -97,7 +97,7 @@ Partial Public Class HSFutureSecure
         If chkChild3.Checked = True Then
             strChild3Name = txtChild3.Text
             strChild3Gender = cmbChild3Gender.Text
-            dtChild3DOB = cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text
+            dtChild3DOB = New Date(Integer.Parse(cmbChild3Year.Text), Integer.Parse(cmbChild3Month.Text), Integer.Parse(cmbChild3Day.Text))
             ' Same rule as child 1 for lblChild3Month.
             If lblChild3Month.Visible = True Then
                 If Integer.Parse(txtChild3CurrentAge.Text) > 0 Then
