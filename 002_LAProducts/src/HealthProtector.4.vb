@@ -37,6 +37,7 @@ Partial Public Class HealthProtector
             i = i + 1
         End While
         cmbPODSPYear.SelectedIndex = 0
+        cmbPODSPDay.SelectedIndex = Math.Min(cmbPODSPDay.SelectedIndex, DateTime.DaysInMonth(Integer.Parse(cmbPODSPYear.Text), cmbPODSPMonth.SelectedIndex + 1) - 1)
 
         PopulatePayModeRP(cmbLAPayModeFPD, DropDownName.PayModeFPD, True)
         PopulatePayModeRP(cmbPODECSCity, DropDownName.ECS, True)
@@ -75,7 +76,7 @@ Partial Public Class HealthProtector
 
         ' The birth date is built as month/day/year text for Date.Parse, so the month combo must
         ' hold text that Date.Parse accepts in that position.
-        txtPODSpouseAge.Text = ageCalculation(Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)).ToString
+        txtPODSpouseAge.Text = ageCalculation(Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
         iAge_Parent = Convert.ToInt16(txtPODSpouseAge.Text)
         cmbSalesChannel.SelectedIndex = 0
         txtHolderIBR.Text = 0
