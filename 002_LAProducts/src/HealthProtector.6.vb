@@ -16,6 +16,8 @@ Partial Public Class HealthProtector
         Dim con As New OleDbConnection
         Dim cmd As New OleDbCommand
         con.ConnectionString = ConnectionString
+        Dim dr As OleDbDataReader = Nothing
+        Try
         con.Open()
         cmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OLE DB binds "?" markers by position, so the parameter name is only a label. A Nothing
@@ -23,7 +25,7 @@ Partial Public Class HealthProtector
         cmd.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, String.Empty))
         cmd.Connection = con
 
-        Dim dr As OleDbDataReader = cmd.ExecuteReader
+        dr = cmd.ExecuteReader
 
         While dr.Read()
             cmbPODTermofIllustration.SelectedIndex = GetComboText(dr("PRODUCTTERM"), cmbPODTermofIllustration)
@@ -54,9 +56,11 @@ Partial Public Class HealthProtector
             IsForm60 = IIf(dr("PAN").ToString.Trim.ToUpper = "FORM60/61", True, False)
             txtPODSumAssured.Text = dr("BASEPLANSUMASSURED")
         End While
-        dr.Close()
-        cmd.Dispose()
-        con.Close()
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            cmd.Dispose()
+            con.Close()
+        End Try
     End Sub
     ''' <summary>
     ''' The first call after loading does not validate. It only raises validateCount and returns
@@ -322,6 +326,7 @@ Partial Public Class HealthProtector
         cmbLAIncomeProof.SelectedIndex = intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = strPINCode
@@ -394,7 +399,7 @@ Partial Public Class HealthProtector
             ' PAN and Form 60 become available only for pay mode index 0 with a collected first
             ' premium of 45000 or more. Otherwise both are disabled and cleared. An empty TotalFPD
             ' leaves everything unchanged.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(CStr(TotalFPD)) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(CStr(TotalFPD)) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
             Else
@@ -540,7 +545,7 @@ Partial Public Class HealthProtector
         If LoadComplete Then
             ' The date is built as month/day/year and parsed with the current culture's date
             ' order.
-            txtPODSpouseAge.Text = ageCalculation_IA(Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)).ToString
+            txtPODSpouseAge.Text = ageCalculation_IA(Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
             iAge_Parent = Convert.ToInt16(txtPODSpouseAge.Text)
             ValidateInputData()
             AllocateUpfrontValues()
