@@ -43,7 +43,7 @@ Partial Public Class HealthSaver
 
         If CheckDOB(cmbSelfDay.Text, cmbSelfMonth.Text, cmbSelfYear.Text) Then
             ' The date string is built in month/day/year order.
-            txtSelfCurrentAge.Text = (ageCalculation(Date.Parse(cmbSelfMonth.Text & "/" & cmbSelfDay.Text & "/" & cmbSelfYear.Text)).ToString)
+            txtSelfCurrentAge.Text = (ageCalculation(Date.Parse(cmbSelfMonth.Text & "/" & cmbSelfDay.Text & "/" & cmbSelfYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString)
             Age = txtSelfCurrentAge.Text
         End If
 
