@@ -18,6 +18,8 @@ Partial Public Class HealthSaver
         Dim Conn As OleDbConnection = New OleDbConnection()
         Dim Command As OleDbCommand = New OleDbCommand()
         Conn.ConnectionString = ConnectionString
+        Dim CoverDetails As OleDbDataReader = Nothing
+        Try
         Conn.Open()
         Command.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OLE DB binds ? placeholders by position, so the parameter name is only a label. A
@@ -25,7 +27,6 @@ Partial Public Class HealthSaver
         ' to bind.
         Command.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, String.Empty))
         Command.Connection = Conn
-        Dim CoverDetails As OleDbDataReader
         CoverDetails = Command.ExecuteReader()
         While CoverDetails.Read()
             cmbPODPaymentMode.SelectedIndex = GetComboText(CoverDetails.Item("MODEOFPAYMENT").ToString(), cmbPODPaymentMode)
@@ -108,9 +109,11 @@ Partial Public Class HealthSaver
             IsForm60 = IIf(CoverDetails("PAN").ToString().Trim().ToUpper() = "FORM60/61", True, False)
             IsPanDeclarationNRI = IIf(CoverDetails("PAN").ToString().Trim().ToUpper() = "PAN DECLARATION (FOR NRI’S)", True, False)
         End While
-        CoverDetails.Close()
-        Command.Dispose()
-        Conn.Close()
+        Finally
+            If CoverDetails IsNot Nothing Then CoverDetails.Close()
+            Command.Dispose()
+            Conn.Close()
+        End Try
     End Sub
     ''' <summary>
     ''' Expects the "Application" and "applicant" tables to exist with at least one row each. Only
@@ -225,7 +228,6 @@ Partial Public Class HealthSaver
             dr("annualPremium") = ""
             dr("annualPremiumEquivalent") = ""
             dr("multiplyingFactor") = ""
-            dr("productFPD") = ""
             dr("productAmountRequired") = ""
             dr("singlePremium") = ""
             dr("modeOfPaymentFrequency") = ""
