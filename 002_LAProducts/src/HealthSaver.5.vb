@@ -26,7 +26,7 @@ Partial Public Class HealthSaver
             ' read as intended where month comes first. An empty combo or an impossible date such
             ' as 02/30/2000 throws, leaving the members above already filled and those below still
             ' cleared.
-            dtSpouseDOB = CDate(cmbSpouseMonth.Text & "/" & cmbSpouseDay.Text & "/" & cmbSpouseYear.Text)
+            dtSpouseDOB = New Date(Integer.Parse(cmbSpouseYear.Text), Integer.Parse(cmbSpouseMonth.Text), Integer.Parse(cmbSpouseDay.Text))
             ' The age is taken as typed and is not worked out from the DOB, so the two can
             ' disagree. CInt throws on empty or non-numeric text and rounds a fractional value.
             intSpouseAge = CInt(txtSpouseCurrentAge.Text)
@@ -35,14 +35,14 @@ Partial Public Class HealthSaver
         If chkChild1.Checked Then
             strChild1Name = txtChild1.Text
             strChild1Gender = cmbChild1Gender.Text
-            dtChild1DOB = CDate(cmbChild1Month.Text & "/" & cmbChild1Day.Text & "/" & cmbChild1Year.Text)
+            dtChild1DOB = New Date(Integer.Parse(cmbChild1Year.Text), Integer.Parse(cmbChild1Month.Text), Integer.Parse(cmbChild1Day.Text))
             intChild1Age = CInt(txtChild1CurrentAge.Text)
             bchkChild1 = True
         End If
         If chkChild2.Checked Then
             strChild2Name = txtChild2.Text
             strChild2Gender = cmbChild2Gender.Text
-            dtChild2DOB = CDate(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text)
+            dtChild2DOB = New Date(Integer.Parse(cmbChild2Year.Text), Integer.Parse(cmbChild2Month.Text), Integer.Parse(cmbChild2Day.Text))
             intChild2Age = CInt(txtChild2CurrentAge.Text)
             bchkChild2 = True
 
@@ -50,7 +50,7 @@ Partial Public Class HealthSaver
         If chkChild3.Checked Then
             strChild3Name = txtChild3.Text
             strChild3Gender = cmbChild3Gender.Text
-            dtChild3DOB = CDate(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text)
+            dtChild3DOB = New Date(Integer.Parse(cmbChild3Year.Text), Integer.Parse(cmbChild3Month.Text), Integer.Parse(cmbChild3Day.Text))
             intChild3Age = CInt(txtChild3CurrentAge.Text)
             bchkChild3 = True
         End If
