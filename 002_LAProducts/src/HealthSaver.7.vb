@@ -423,6 +423,7 @@ Partial Public Class HealthSaver
         cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = Common.blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
 
         MicrCode = Common.strMICRCode
         txtLAMICRCode.Enabled = False
@@ -456,7 +457,7 @@ Partial Public Class HealthSaver
         If chkSpouse.Checked = True Then
             chkChild1.Enabled = True
             If CheckDOB(cmbSpouseDay.Text, cmbSpouseMonth.Text, cmbSpouseYear.Text) = True Then
-                txtSpouseCurrentAge.Text = Common.ageCalculation(Date.Parse(cmbSpouseMonth.Text & "/" & cmbSpouseDay.Text & "/" & cmbSpouseYear.Text))
+                txtSpouseCurrentAge.Text = Common.ageCalculation(Date.Parse(cmbSpouseMonth.Text & "/" & cmbSpouseDay.Text & "/" & cmbSpouseYear.Text, System.Globalization.CultureInfo.InvariantCulture))
             End If
         End If
     End Sub
@@ -472,12 +473,12 @@ Partial Public Class HealthSaver
         If chkChild1.Checked = True Then
             chkChild2.Enabled = True
             If CheckDOB(cmbChild1Day.Text, cmbChild1Month.Text, cmbChild1Year.Text) = True Then
-                txtChild1CurrentAge.Text = Common.ageCalculation(Date.Parse(cmbChild1Month.Text & "/" & cmbChild1Day.Text & "/" & cmbChild1Year.Text))
+                txtChild1CurrentAge.Text = Common.ageCalculation(Date.Parse(cmbChild1Month.Text & "/" & cmbChild1Day.Text & "/" & cmbChild1Year.Text, System.Globalization.CultureInfo.InvariantCulture))
                 ' An age of 0 years is replaced by months, and the month label shows which unit
                 ' the field holds.
                 If CDbl(txtChild1CurrentAge.Text) = 0 Then
                     lblChild1Month.Visible = True
-                    txtChild1CurrentAge.Text = Common.ageInMonthsCalculation(Date.Parse(cmbChild1Month.Text & "/" & cmbChild1Day.Text & "/" & cmbChild1Year.Text))
+                    txtChild1CurrentAge.Text = Common.ageInMonthsCalculation(Date.Parse(cmbChild1Month.Text & "/" & cmbChild1Day.Text & "/" & cmbChild1Year.Text, System.Globalization.CultureInfo.InvariantCulture))
                 End If
             End If
         End If
@@ -498,10 +499,10 @@ Partial Public Class HealthSaver
         If chkChild2.Checked = True Then
             chkChild3.Enabled = True
             If CheckDOB(cmbChild2Day.Text, cmbChild2Month.Text, cmbChild2Year.Text) = True Then
-                txtChild2CurrentAge.Text = Common.ageCalculation(Date.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text))
+                txtChild2CurrentAge.Text = Common.ageCalculation(Date.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text, System.Globalization.CultureInfo.InvariantCulture))
                 If CDbl(txtChild2CurrentAge.Text) = 0 Then
                     lblChild2Month.Visible = True
-                    txtChild2CurrentAge.Text = Common.ageInMonthsCalculation(Date.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text))
+                    txtChild2CurrentAge.Text = Common.ageInMonthsCalculation(Date.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text, System.Globalization.CultureInfo.InvariantCulture))
                 End If
             End If
         End If
@@ -522,10 +523,10 @@ Partial Public Class HealthSaver
         lblChild3Month.Visible = False
         If chkChild3.Checked = True Then
             If CheckDOB(cmbChild3Day.Text, cmbChild3Month.Text, cmbChild3Year.Text) = True Then
-                txtChild3CurrentAge.Text = Common.ageCalculation(Date.Parse(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text))
+                txtChild3CurrentAge.Text = Common.ageCalculation(Date.Parse(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text, System.Globalization.CultureInfo.InvariantCulture))
                 If CDbl(txtChild3CurrentAge.Text) = 0 Then
                     lblChild3Month.Visible = True
-                    txtChild3CurrentAge.Text = Common.ageInMonthsCalculation(Date.Parse(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text))
+                    txtChild3CurrentAge.Text = Common.ageInMonthsCalculation(Date.Parse(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text, System.Globalization.CultureInfo.InvariantCulture))
                 End If
             End If
         End If
