@@ -9,7 +9,7 @@ Partial Public Class HealthSaver
             If CheckDOB(CInt(cmbSpouseDay.Text), CInt(cmbSpouseMonth.Text), CInt(cmbSpouseYear.Text)) = True Then
                 ' The date string is built month first, so DateTime.Parse relies on the
                 ' current culture reading it as month/day/year.
-                txtSpouseCurrentAge.Text = ageCalculation(DateTime.Parse(cmbSpouseMonth.Text & "/" & cmbSpouseDay.Text & "/" & cmbSpouseYear.Text)).ToString
+                txtSpouseCurrentAge.Text = ageCalculation(DateTime.Parse(cmbSpouseMonth.Text & "/" & cmbSpouseDay.Text & "/" & cmbSpouseYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
             Else
                 sender.Focus()
             End If
@@ -22,14 +22,14 @@ Partial Public Class HealthSaver
         Me.lblChild1Month.Visible = False
         If blnLoadDateFirstTime = True Then
             If CheckDOB(CInt(cmbChild1Day.Text), CInt(cmbChild1Month.Text), CInt(cmbChild1Year.Text)) = True Then
-                txtChild1CurrentAge.Text = ageCalculation(DateTime.Parse(cmbChild1Month.Text & "/" & cmbChild1Day.Text & "/" & cmbChild1Year.Text)).ToString
+                txtChild1CurrentAge.Text = ageCalculation(DateTime.Parse(cmbChild1Month.Text & "/" & cmbChild1Day.Text & "/" & cmbChild1Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 ' The text is compared with 0 as a number. A child under one year shows its
                 ' age in months instead, e.g. born 5 months ago gives 0 years, so the field
                 ' shows 5. The visible label is the only record of that unit, and
                 ' CheckValidAge reads it.
                 If txtChild1CurrentAge.Text = 0 Then
                     lblChild1Month.Visible = True
-                    txtChild1CurrentAge.Text = ageInMonthsCalculation(DateTime.Parse(cmbChild1Month.Text & "/" & cmbChild1Day.Text & "/" & cmbChild1Year.Text)).ToString
+                    txtChild1CurrentAge.Text = ageInMonthsCalculation(DateTime.Parse(cmbChild1Month.Text & "/" & cmbChild1Day.Text & "/" & cmbChild1Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 End If
             Else
                 sender.Focus()
@@ -41,10 +41,10 @@ Partial Public Class HealthSaver
         Me.lblChild2Month.Visible = False
         If blnLoadDateFirstTime = True Then
             If CheckDOB(CInt(cmbChild2Day.Text), CInt(cmbChild2Month.Text), CInt(cmbChild2Year.Text)) = True Then
-                txtChild2CurrentAge.Text = ageCalculation(DateTime.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text)).ToString
+                txtChild2CurrentAge.Text = ageCalculation(DateTime.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 If txtChild2CurrentAge.Text = 0 Then
                     lblChild2Month.Visible = True
-                    txtChild2CurrentAge.Text = ageInMonthsCalculation(DateTime.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text)).ToString
+                    txtChild2CurrentAge.Text = ageInMonthsCalculation(DateTime.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 End If
             Else
                 sender.Focus()
@@ -56,10 +56,10 @@ Partial Public Class HealthSaver
         Me.lblChild3Month.Visible = False
         If blnLoadDateFirstTime = True Then
             If CheckDOB(CInt(cmbChild3Day.Text), CInt(cmbChild3Month.Text), CInt(cmbChild3Year.Text)) = True Then
-                txtChild3CurrentAge.Text = ageCalculation(DateTime.Parse(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text)).ToString
+                txtChild3CurrentAge.Text = ageCalculation(DateTime.Parse(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 If txtChild3CurrentAge.Text = 0 Then
                     lblChild3Month.Visible = True
-                    txtChild3CurrentAge.Text = ageInMonthsCalculation(DateTime.Parse(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text)).ToString
+                    txtChild3CurrentAge.Text = ageInMonthsCalculation(DateTime.Parse(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 End If
             Else
                 sender.Focus()
@@ -69,7 +69,7 @@ Partial Public Class HealthSaver
     Private Sub cmbSelf_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbSelfYear.SelectedIndexChanged, cmbSelfMonth.SelectedIndexChanged, cmbSelfDay.SelectedIndexChanged
         If blnLoadDateFirstTime = True Then
             If CheckDOB(CInt(cmbSelfDay.Text), CInt(cmbSelfMonth.Text), CInt(cmbSelfYear.Text)) = True Then
-                txtSelfCurrentAge.Text = ageCalculation(DateTime.Parse(cmbSelfMonth.Text & "/" & cmbSelfDay.Text & "/" & cmbSelfYear.Text)).ToString
+                txtSelfCurrentAge.Text = ageCalculation(DateTime.Parse(cmbSelfMonth.Text & "/" & cmbSelfDay.Text & "/" & cmbSelfYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
             Else
                 sender.Focus()
             End If
@@ -180,7 +180,7 @@ Partial Public Class HealthSaver
         If TotalFPD <> "" Then
             ' Only the first pay-mode entry with a total of at least 45000 enables the
             ' declarations, e.g. 45000 enables them and 44999.99 does not.
-            If (cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000) Then
+            If (cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000) Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
