@@ -13,10 +13,11 @@ Partial Public Class HomeProtect
     ''' <param name="strAppNo">ApplicationNo of the Household</param>
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim objConn As New OleDb.OleDbConnection
-        Dim objDR As OleDb.OleDbDataReader
+        Dim objDR As OleDb.OleDbDataReader = Nothing
         Dim objCmd As New OleDb.OleDbCommand
 
         objConn.ConnectionString = ConnectionString
+        Try
         objConn.Open()
 
         'Select the Data for HomeProtect
@@ -84,9 +85,11 @@ Partial Public Class HomeProtect
             IsForm60 = IIf(objDR.Item("PAN").ToString.Trim.ToUpper = "FORM60/61", True, False)
         End While
 
-        objDR.Close()
-        objCmd.Dispose()
-        objConn.Close()
+        Finally
+            If objDR IsNot Nothing Then objDR.Close()
+            objCmd.Dispose()
+            objConn.Close()
+        End Try
     End Sub
 
     ''' <summary>
