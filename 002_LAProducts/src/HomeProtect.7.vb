@@ -26,6 +26,7 @@ Partial Public Class HomeProtect
         cmbLAIncomeProof.SelectedIndex = intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = strPINCode
@@ -136,7 +137,7 @@ Partial Public Class HomeProtect
             ' PAN and Form 60 can be chosen only when the first payment mode is at index 0 and the
             ' total is at least 45000. Otherwise both are disabled and cleared. Non-numeric text
             ' makes Double.Parse throw, and an empty total leaves everything as it is.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
             Else
