@@ -57,7 +57,7 @@ Partial Public Class HospitalCareII
         If CheckDOB(cmbSelfDay.Text, cmbSelfMonth.Text, cmbSelfYear.Text) Then
             ' The string is built month first, so Date.Parse depends on a current culture that
             ' reads month before day.
-            txtSelfCurrentAge.Text = ageCalculation(Date.Parse(cmbSelfMonth.Text & "/" & cmbSelfDay.Text & "/" & cmbSelfYear.Text)).ToString
+            txtSelfCurrentAge.Text = ageCalculation(Date.Parse(cmbSelfMonth.Text & "/" & cmbSelfDay.Text & "/" & cmbSelfYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
             Age = txtSelfCurrentAge.Text
         End If
         cmbSpouseDay.SelectedIndex = 11
