@@ -237,7 +237,7 @@ Partial Public Class HospitalCareII
             strInsertDataSQL(2) = ""
 
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & SqlText(ds.Tables("finalApplicationDecision").Rows(0).Item("ruleName")) & "', Decision = '" & SqlText(ds.Tables("finalApplicationDecision").Rows(0).Item("decision")) & "', Comment ='" & SqlText(ds.Tables("finalApplicationDecision").Rows(0).Item("comment")) & "', Requirement = '" & SqlText(ds.Tables("finalApplicationDecision").Rows(0).Item("requirement")) & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & SqlText(ds.Tables("finalApplicationDecision").Rows(0).Item("ruleName")) & "', Decision = '" & SqlText(ds.Tables("finalApplicationDecision").Rows(0).Item("decision")) & "', Comment ='" & SqlText(ds.Tables("finalApplicationDecision").Rows(0).Item("comment")) & "', Requirement = '" & SqlText(ds.Tables("finalApplicationDecision").Rows(0).Item("requirement")) & "' Where APPLICATION_FORM_NO = '" & SqlText(AppNo) & "'"
         End If
 
 
