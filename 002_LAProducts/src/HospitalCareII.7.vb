@@ -9,8 +9,9 @@ Partial Public Class HospitalCareII
     ''' parameters must match the placeholders.
     ''' </summary>
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
-        Dim con As New OleDb.OleDbConnection, cmd As New OleDb.OleDbCommand, dt As OleDb.OleDbDataReader
+        Dim con As New OleDb.OleDbConnection, cmd As New OleDb.OleDbCommand, dt As OleDb.OleDbDataReader = Nothing
         con.ConnectionString = ConnectionString
+        Try
         con.Open()
         cmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         cmd.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, ""))
@@ -98,9 +99,11 @@ Partial Public Class HospitalCareII
             IsForm60 = IIf(dt("PAN").ToString.Trim.ToUpper = "FORM60/61", True, False)
             IsPanDeclarationNRI = IIf(dt("PAN").ToString.Trim.ToUpper = "PAN DECLARATION (FOR NRI’S)", True, False)
         End While
-        dt.Close()
-        cmd.Dispose()
-        con.Close()
+        Finally
+            If dt IsNot Nothing Then dt.Close()
+            cmd.Dispose()
+            con.Close()
+        End Try
     End Sub
     ''' <summary>
     ''' Writes into row 0 of the Application and applicant tables, so each must already hold a row.
@@ -234,7 +237,6 @@ Partial Public Class HospitalCareII
             productRow("annualPremium") = ""
             productRow("annualPremiumEquivalent") = ""
             productRow("multiplyingFactor") = ""
-            productRow("productFPD") = ""
             productRow("productAmountRequired") = ""
             productRow("singlePremium") = ""
             productRow("modeOfPaymentFrequency") = ""
