@@ -328,7 +328,7 @@ Partial Public Class HospitalCareII
         If chkSpouse.Checked = True Then
             strSpouseName = txtSpouse.Text
             strSpouseGender = cmbSpouseGender.Text
-            dtSpouseDOB = cmbSpouseMonth.Text + "/" + cmbSpouseDay.Text + "/" + cmbSpouseYear.Text
+            dtSpouseDOB = New Date(Integer.Parse(cmbSpouseYear.Text), Integer.Parse(cmbSpouseMonth.Text), Integer.Parse(cmbSpouseDay.Text))
             intSpouseAge = txtSpouseCurrentAge.Text
             bchkSpouse = True
         End If
@@ -336,7 +336,7 @@ Partial Public Class HospitalCareII
         If chkChild1.Checked = True Then
             strChild1Name = txtChild1.Text
             strChild1Gender = cmbChild1Gender.Text
-            dtChild1DOB = cmbChild1Month.Text + "/" + cmbChild1Day.Text + "/" + cmbChild1Year.Text
+            dtChild1DOB = New Date(Integer.Parse(cmbChild1Year.Text), Integer.Parse(cmbChild1Month.Text), Integer.Parse(cmbChild1Day.Text))
             intChild1Age = txtChild1CurrentAge.Text
             bchkChild1 = True
         End If
@@ -344,7 +344,7 @@ Partial Public Class HospitalCareII
         If chkChild2.Checked = True Then
             strChild2Name = txtChild2.Text
             strChild2Gender = cmbChild2Gender.Text
-            dtChild2DOB = cmbChild2Month.Text + "/" + cmbChild2Day.Text + "/" + cmbChild2Year.Text
+            dtChild2DOB = New Date(Integer.Parse(cmbChild2Year.Text), Integer.Parse(cmbChild2Month.Text), Integer.Parse(cmbChild2Day.Text))
             intChild2Age = txtChild2CurrentAge.Text
             bchkChild2 = True
         End If
@@ -352,7 +352,7 @@ Partial Public Class HospitalCareII
         If chkChild3.Checked = True Then
             strChild3Name = txtChild3.Text
             strChild3Gender = cmbChild3Gender.Text
-            dtChild3DOB = cmbChild3Month.Text + "/" + cmbChild3Day.Text + "/" + cmbChild3Year.Text
+            dtChild3DOB = New Date(Integer.Parse(cmbChild3Year.Text), Integer.Parse(cmbChild3Month.Text), Integer.Parse(cmbChild3Day.Text))
             ' When lblChild3Month is visible, this text holds months rather than years, and it is
             ' stored as shown.
             intChild3Age = txtChild3CurrentAge.Text
@@ -459,6 +459,7 @@ Partial Public Class HospitalCareII
         cmbLAIncomeProof.SelectedIndex = Common.intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = Common.blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = Common.strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = Common.strPINCode
@@ -490,7 +491,7 @@ Partial Public Class HospitalCareII
             chkChild1.Enabled = True
             ' The age is filled only for a date that CheckDOB accepts; otherwise it stays empty.
             If CheckDOB(CInt(cmbSpouseDay.Text), CInt(cmbSpouseMonth.Text), CInt(cmbSpouseYear.Text)) = True Then
-                txtSpouseCurrentAge.Text = Common.ageCalculation(DateTime.Parse(cmbSpouseMonth.Text & "/" & cmbSpouseDay.Text & "/" & cmbSpouseYear.Text)).ToString()
+                txtSpouseCurrentAge.Text = Common.ageCalculation(DateTime.Parse(cmbSpouseMonth.Text & "/" & cmbSpouseDay.Text & "/" & cmbSpouseYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString()
             End If
         End If
         CalcModalPremium()
@@ -509,12 +510,12 @@ Partial Public Class HospitalCareII
         If chkChild1.Checked = True Then
             chkChild2.Enabled = True
             If CheckDOB(CInt(cmbChild1Day.Text), CInt(cmbChild1Month.Text), CInt(cmbChild1Year.Text)) = True Then
-                txtChild1CurrentAge.Text = (Common.ageCalculation(DateTime.Parse(cmbChild1Month.Text & "/" & cmbChild1Day.Text & "/" & cmbChild1Year.Text))).ToString()
+                txtChild1CurrentAge.Text = (Common.ageCalculation(DateTime.Parse(cmbChild1Month.Text & "/" & cmbChild1Day.Text & "/" & cmbChild1Year.Text, System.Globalization.CultureInfo.InvariantCulture))).ToString()
                 ' This compares text with 0 by numeric conversion. An infant under one year is
                 ' shown in months, and the label marks the unit.
                 If txtChild1CurrentAge.Text = 0 Then
                     lblChild1Month.Visible = True
-                    txtChild1CurrentAge.Text = (Common.ageInMonthsCalculation(DateTime.Parse(cmbChild1Month.Text & "/" & cmbChild1Day.Text & "/" & cmbChild1Year.Text))).ToString()
+                    txtChild1CurrentAge.Text = (Common.ageInMonthsCalculation(DateTime.Parse(cmbChild1Month.Text & "/" & cmbChild1Day.Text & "/" & cmbChild1Year.Text, System.Globalization.CultureInfo.InvariantCulture))).ToString()
                 End If
             End If
         End If
@@ -544,10 +545,10 @@ Partial Public Class HospitalCareII
             ' order.
             chkChild3.Enabled = True
             If CheckDOB(CInt(cmbChild2Day.Text), CInt(cmbChild2Month.Text), CInt(cmbChild2Year.Text)) = True Then
-                txtChild2CurrentAge.Text = Common.ageCalculation(DateTime.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text)).ToString()
+                txtChild2CurrentAge.Text = Common.ageCalculation(DateTime.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString()
                 If txtChild2CurrentAge.Text = 0 Then
                     lblChild2Month.Visible = True
-                    txtChild2CurrentAge.Text = Common.ageInMonthsCalculation(DateTime.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text)).ToString()
+                    txtChild2CurrentAge.Text = Common.ageInMonthsCalculation(DateTime.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString()
                 End If
             End If
         End If
@@ -573,10 +574,10 @@ Partial Public Class HospitalCareII
         lblChild3Month.Visible = False
         If chkChild3.Checked = True Then
             If CheckDOB(CInt(cmbChild3Day.Text), CInt(cmbChild3Month.Text), CInt(cmbChild3Year.Text)) = True Then
-                txtChild3CurrentAge.Text = Common.ageCalculation(DateTime.Parse(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text)).ToString
+                txtChild3CurrentAge.Text = Common.ageCalculation(DateTime.Parse(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 If txtChild3CurrentAge.Text = 0 Then
                     lblChild3Month.Visible = True
-                    txtChild3CurrentAge.Text = Common.ageInMonthsCalculation(DateTime.Parse(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text)).ToString
+                    txtChild3CurrentAge.Text = Common.ageInMonthsCalculation(DateTime.Parse(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 End If
             End If
         End If
