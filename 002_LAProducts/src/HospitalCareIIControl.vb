@@ -91,7 +91,7 @@ Partial Public Class HospitalCareII
             If CheckDOB(CInt(cmbSpouseDay.Text), CInt(cmbSpouseMonth.Text), CInt(cmbSpouseYear.Text)) = True Then
                 ' The string is built month first and parsed with the current culture's date
                 ' order, so it matches only where that order is month/day/year.
-                txtSpouseCurrentAge.Text = ageCalculation(Date.Parse(cmbSpouseMonth.Text & "/" & cmbSpouseDay.Text & "/" & cmbSpouseYear.Text)).ToString
+                txtSpouseCurrentAge.Text = ageCalculation(Date.Parse(cmbSpouseMonth.Text & "/" & cmbSpouseDay.Text & "/" & cmbSpouseYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 CalcModalPremium(True)
             Else
                 ' Returns focus to whichever of the three combos changed, leaving the age text as
@@ -106,7 +106,7 @@ Partial Public Class HospitalCareII
         lblChild1Month.Visible = False
         If (blnLoadDateFirstTime) Then
             If CheckDOB(CInt(cmbChild1Day.Text), CInt(cmbChild1Month.Text), CInt(cmbChild1Year.Text)) = True Then
-                txtChild1CurrentAge.Text = ageCalculation(Date.Parse(cmbChild1Month.Text & "/" & cmbChild1Day.Text & "/" & cmbChild1Year.Text)).ToString
+                txtChild1CurrentAge.Text = ageCalculation(Date.Parse(cmbChild1Month.Text & "/" & cmbChild1Day.Text & "/" & cmbChild1Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 ' A child under one year gets 0 here, so the age is replaced by whole months and
                 ' the label marks the text as months; for example, a child born five months ago
                 ' shows 5 with the label visible.
@@ -114,7 +114,7 @@ Partial Public Class HospitalCareII
                     ' The label is shown before the months value is written, so the TextChanged
                     ' check that follows already treats this age as months.
                     lblChild1Month.Visible = True
-                    txtChild1CurrentAge.Text = ageInMonthsCalculation(Date.Parse(cmbChild1Month.Text & "/" & cmbChild1Day.Text & "/" & cmbChild1Year.Text)).ToString
+                    txtChild1CurrentAge.Text = ageInMonthsCalculation(Date.Parse(cmbChild1Month.Text & "/" & cmbChild1Day.Text & "/" & cmbChild1Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 End If
             Else
                 sender.Focus()
@@ -126,10 +126,10 @@ Partial Public Class HospitalCareII
         lblChild2Month.Visible = False
         If blnLoadDateFirstTime Then
             If CheckDOB(CInt(cmbChild2Day.Text), CInt(cmbChild2Month.Text), CInt(cmbChild2Year.Text)) = True Then
-                txtChild2CurrentAge.Text = ageCalculation(Date.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text)).ToString
+                txtChild2CurrentAge.Text = ageCalculation(Date.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 If txtChild2CurrentAge.Text = 0 Then
                     lblChild2Month.Visible = True
-                    txtChild2CurrentAge.Text = ageInMonthsCalculation(Date.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text)).ToString
+                    txtChild2CurrentAge.Text = ageInMonthsCalculation(Date.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 End If
             Else
                 sender.Focus()
@@ -141,10 +141,10 @@ Partial Public Class HospitalCareII
         lblChild3Month.Visible = False
         If blnLoadDateFirstTime Then
             If CheckDOB(CInt(cmbChild3Day.Text), CInt(cmbChild3Month.Text), CInt(cmbChild3Year.Text)) = True Then
-                txtChild3CurrentAge.Text = ageCalculation(Date.Parse(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text)).ToString
+                txtChild3CurrentAge.Text = ageCalculation(Date.Parse(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 If txtChild3CurrentAge.Text = 0 Then
                     lblChild3Month.Visible = True
-                    txtChild3CurrentAge.Text = ageInMonthsCalculation(Date.Parse(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text)).ToString
+                    txtChild3CurrentAge.Text = ageInMonthsCalculation(Date.Parse(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 End If
             Else
                 sender.Focus()
@@ -156,7 +156,7 @@ Partial Public Class HospitalCareII
     Private Sub cmbSelf_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbSelfYear.SelectedIndexChanged, cmbSelfMonth.SelectedIndexChanged, cmbSelfDay.SelectedIndexChanged
         If blnLoadDateFirstTime Then
             If CheckDOB(CInt(cmbSelfDay.Text), CInt(cmbSelfMonth.Text), CInt(cmbSelfYear.Text)) = True Then
-                txtSelfCurrentAge.Text = ageCalculation(Date.Parse(cmbSelfMonth.Text & "/" & cmbSelfDay.Text & "/" & cmbSelfYear.Text)).ToString
+                txtSelfCurrentAge.Text = ageCalculation(Date.Parse(cmbSelfMonth.Text & "/" & cmbSelfDay.Text & "/" & cmbSelfYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
             Else
                 sender.Focus()
             End If
@@ -310,7 +310,7 @@ Partial Public Class HospitalCareII
         If TotalFPD <> "" Then
             ' The boxes are enabled only for the first pay-mode entry with a total of at least
             ' 45000; 45000 enables them, while 44999.99 disables them and clears all three flags.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
