@@ -14,9 +14,9 @@ Partial Public Class ImmediateAnnuity
         If QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
                 'First Time While Delete records from PQS_LA_CUSTOMER_DETAILS of applications which are saved
-                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'" 'PQS_LA_CUSTOMER_DETAILS table carries common variables for a multi product application
-                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'" 'PQS_LA_PRODUCT_DETAILS table carries product specific values
-                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where Right([APPLICATION_NO]," & AppNo.Length & ")='" & AppNo & "'" 'PQS_BRE_DETAILS table carries rules applied 
+                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & EscapeSqlText(AppNo) & "'" 'PQS_LA_CUSTOMER_DETAILS table carries common variables for a multi product application
+                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & EscapeSqlText(AppNo) & "'" 'PQS_LA_PRODUCT_DETAILS table carries product specific values
+                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where Right([APPLICATION_NO]," & AppNo.Length & ")='" & EscapeSqlText(AppNo) & "'" 'PQS_BRE_DETAILS table carries rules applied 
                 objDB.ExecuteNonSql(strDeleteExitingData)
             End If
         End If
@@ -25,16 +25,16 @@ Partial Public Class ImmediateAnnuity
         'First time build strInsertDataSQL(0) for calculation of updation of PQS_LA_CUSTOMER_DETAILS Table....
         If QPEorPQS = "QPE" Then
             If Staff Then
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS " & "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET)" & " values(" & "'" & 1 & "','" & Date.Today & "','" & FirstName & "','" & LastName & "'," & "#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strIsNRI & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS " & "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET)" & " values(" & "'" & 1 & "','" & Date.Today & "','" & EscapeSqlText(FirstName) & "','" & EscapeSqlText(LastName) & "'," & "#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strIsNRI & "')"
             Else
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS " & "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET)" & " values(" & "'" & 1 & "','" & Date.Today & "','" & FirstName & "','" & LastName & "'," & "#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strIsNRI & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS " & "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET)" & " values(" & "'" & 1 & "','" & Date.Today & "','" & EscapeSqlText(FirstName) & "','" & EscapeSqlText(LastName) & "'," & "#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strIsNRI & "')"
             End If
         ElseIf QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
                 If Staff Then
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS " & "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET)" & " values(" & "'" & AppNo & "','" & Date.Today & "','" & FirstName & "','" & LastName & "'," & "#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strIsNRI & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS " & "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET)" & " values(" & "'" & EscapeSqlText(AppNo) & "','" & Date.Today & "','" & EscapeSqlText(FirstName) & "','" & EscapeSqlText(LastName) & "'," & "#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strIsNRI & "')"
                 Else
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS " & "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET)" & " values(" & "'" & AppNo & "','" & Date.Today & "','" & FirstName & "','" & LastName & "'," & "#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strIsNRI & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS " & "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET)" & " values(" & "'" & EscapeSqlText(AppNo) & "','" & Date.Today & "','" & EscapeSqlText(FirstName) & "','" & EscapeSqlText(LastName) & "'," & "#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strIsNRI & "')"
                 End If
             Else
                 strInsertDataSQL(0) = ""
@@ -45,7 +45,7 @@ Partial Public Class ImmediateAnnuity
             'Here we prepare "Insert Queries" for Combo Product Table (QPE_LA_PRODUCT_DETAILS)...
             strInsertDataSQL(1) = "insert into QPE_LA_PRODUCT_DETAILS " & "(APPLICATION_FORM_NO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, PERIODICITY, T_SPOUSEDOB, SPOUSE_AGE, " & "PURCHASEPRICE, ANNUITYAMOUNT, LIFEANNUITYWROP, LIFEANNUITYROP, LASTSURVIVORROP, LASTSURVIVORWROP, LIFEANNUITYGUARANTEEDFOR)" & " values(" & "'" & 1 & "'," & ProdSeq & ",'" & "APP" & 1 & "','" & "I05" & "','" & "Immediate Annuity" & "','" & cmbPODPeriodicity.Text & "',#" & cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text & "#," & txtPODSpouseAge.Text & "," & txtPODPurchasePrice.Text & "," & dAnnuityAmount
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(1) = "insert into PQS_LA_PRODUCT_DETAILS " & "(state,APPLICATION_FORM_NO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, PERIODICITY, T_SPOUSEDOB, SPOUSE_AGE, " & "PURCHASEPRICE, ANNUITYAMOUNT, LIFEANNUITYWROP, LIFEANNUITYROP, LASTSURVIVORROP, LASTSURVIVORWROP, LIFEANNUITYGUARANTEEDFOR, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD)" & " values(" & 1 & ",'" & AppNo & "'," & ProdSeq & ",'" & AppNo & "','" & "I05" & "','" & "Immediate Annuity" & "','" & cmbPODPeriodicity.Text & "',#" & cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text & "#," & txtPODSpouseAge.Text & "," & txtPODPurchasePrice.Text & "," & dAnnuityAmount
+            strInsertDataSQL(1) = "insert into PQS_LA_PRODUCT_DETAILS " & "(state,APPLICATION_FORM_NO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, PERIODICITY, T_SPOUSEDOB, SPOUSE_AGE, " & "PURCHASEPRICE, ANNUITYAMOUNT, LIFEANNUITYWROP, LIFEANNUITYROP, LASTSURVIVORROP, LASTSURVIVORWROP, LIFEANNUITYGUARANTEEDFOR, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD)" & " values(" & 1 & ",'" & EscapeSqlText(AppNo) & "'," & ProdSeq & ",'" & EscapeSqlText(AppNo) & "','" & "I05" & "','" & "Immediate Annuity" & "','" & cmbPODPeriodicity.Text & "',#" & cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text & "#," & txtPODSpouseAge.Text & "," & txtPODPurchasePrice.Text & "," & dAnnuityAmount
         End If
         strInsertDataSQL(1) = strInsertDataSQL(1) & ",'" & IIf(optFRDAnnuityLifeWoRPP.Checked, "True", "False") & "'"
         strInsertDataSQL(1) = strInsertDataSQL(1) & ",'" & IIf(optFRDAnnuityLifeWRPP.Checked, "True", "False") & "'"
@@ -79,7 +79,7 @@ Partial Public Class ImmediateAnnuity
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsInsertData.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & dsInsertData.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & dsInsertData.Tables("finalApplicationDecision").Rows(0)("comment") & "', Requirement = '" & dsInsertData.Tables("finalApplicationDecision").Rows(0)("requirement") & "' Where APPLICATION_FORM_NO = '" & AppNo & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsInsertData.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & dsInsertData.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & EscapeSqlText(dsInsertData.Tables("finalApplicationDecision").Rows(0)("comment").ToString()) & "', Requirement = '" & EscapeSqlText(dsInsertData.Tables("finalApplicationDecision").Rows(0)("requirement").ToString()) & "' Where APPLICATION_FORM_NO = '" & EscapeSqlText(AppNo) & "'"
         End If
 
         Dim strpan As String
@@ -98,7 +98,7 @@ Partial Public Class ImmediateAnnuity
                 strpan = ""
             End If
 
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strpan & "',RuleName = '" & dsInsertData.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "', Decision = '" & dsInsertData.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "', Comment ='" & dsInsertData.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") & "', Requirement = '" & dsInsertData.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & "', APPLICATION_NUMBER='" & dsInsertData.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strpan & "',RuleName = '" & dsInsertData.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "', Decision = '" & dsInsertData.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "', Comment ='" & EscapeSqlText(dsInsertData.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment").ToString()) & "', Requirement = '" & EscapeSqlText(dsInsertData.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement").ToString()) & "', APPLICATION_NUMBER='" & dsInsertData.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & EscapeSqlText(AppNo) & "' and PROD_SEQUENCE = " & ProdSeq
         End If
 
         objDB.ExecuteNonSql(strInsertDataSQL)
@@ -110,7 +110,7 @@ Partial Public Class ImmediateAnnuity
                 'Do Nothing
             ElseIf QPEorPQS = "PQS" Then
                 If dsInsertData.Tables("ruleDecisions").Rows(bre)("products_Id") = ProdSeq - 1 Then
-                    strBreDetail(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsInsertData.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','" & dsInsertData.Tables("ruleDecisions").Rows(bre)("ruleName") & "','" & dsInsertData.Tables("ruleDecisions").Rows(bre)("decision") & "','" & dsInsertData.Tables("ruleDecisions").Rows(bre)("comment") & "','" & dsInsertData.Tables("ruleDecisions").Rows(bre)("requirement") & "')"
+                    strBreDetail(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsInsertData.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','" & dsInsertData.Tables("ruleDecisions").Rows(bre)("ruleName") & "','" & dsInsertData.Tables("ruleDecisions").Rows(bre)("decision") & "','" & EscapeSqlText(dsInsertData.Tables("ruleDecisions").Rows(bre)("comment").ToString()) & "','" & EscapeSqlText(dsInsertData.Tables("ruleDecisions").Rows(bre)("requirement").ToString()) & "')"
                 Else
                     strBreDetail(0) = ""
                 End If
