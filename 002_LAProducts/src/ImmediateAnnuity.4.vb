@@ -4,8 +4,9 @@ Partial Public Class ImmediateAnnuity
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim oConn As New OleDbConnection
         Dim oComm As New OleDbCommand
-        Dim oDR As OleDb.OleDbDataReader
+        Dim oDR As OleDb.OleDbDataReader = Nothing
         oConn.ConnectionString = ConnectionString
+        Try
         oConn.Open()
         oComm.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' A Nothing application number is sent as an empty string, so the query returns no rows.
@@ -67,9 +68,11 @@ Partial Public Class ImmediateAnnuity
         Loop
         LoadComplete = True
         PopulateUpfront()
-        oDR.Close()
-        oComm.Dispose()
-        oConn.Close()
+        Finally
+            If oDR IsNot Nothing Then oDR.Close()
+            oComm.Dispose()
+            oConn.Close()
+        End Try
     End Sub
 
     Private Sub ImmediateAnnuity_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -113,7 +116,7 @@ Partial Public Class ImmediateAnnuity
         Call cmbPODSPAge_SelectedIndexChanged(sender, e)
         LoadComplete = True
         ' The date is built as month/day/year and read by Date.Parse in the current culture.
-        txtPODSpouseAge.Text = AgeCalculation(Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text))
+        txtPODSpouseAge.Text = AgeCalculation(Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture))
         MaritalChange()
         'Payment Mode Changes 20 August 2008
         If blnShowDeleteButton = False Then
@@ -221,14 +224,14 @@ Partial Public Class ImmediateAnnuity
         ' If any spouse date part is blank, the birth dates are not passed to the calculation.
         If Not (cmbPODSPDay.Text = "" Or cmbPODSPMonth.Text = "" Or cmbPODSPYear.Text = "") Then
             appdob = CDate(DateOfBirth)
-            spousedob = Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)
+            spousedob = Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)
 
             xParameter.DateOfBirth = appdob
             xParameter.SpouseBirthDate = spousedob
         End If
 
         appage = Age
-        spouseage = AgeCalculation_IA(Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text))
+        spouseage = AgeCalculation_IA(Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture))
         iCurrentSpouseAge = CInt(spouseage.ToString())
         txtPODCurrentAge.Text = Trim(Str(appage))
         txtPODSpouseAge.Text = Trim(Str(iCurrentSpouseAge))
@@ -312,11 +315,11 @@ Partial Public Class ImmediateAnnuity
             If (appMonth > Spousemnth) Then
                 AgeDiff = AgeDiff - 1
             ElseIf (appMonth < Spousemnth) Then
-                AgeDiff = AgeDiff + 1
+                ' The later birthday falls later in the year, so the year gap stands.
             ElseIf (appDay > Spouseday) Then
                 AgeDiff = AgeDiff - 1
             ElseIf (appDay < Spouseday) Then
-                AgeDiff = AgeDiff + 1
+                ' The later birthday falls later in the month, so the year gap stands.
             End If
         End If
 
