@@ -19,7 +19,7 @@ Partial Public Class ImmediateAnnuity
             cmbPODSPDay.Focus()
         Else
             ' Age is filled in before Calculation and PopulateUpfront run.
-            txtPODSpouseAge.Text = ageCalculation_IA(Date.Parse(cmbPODSPMonth.Text + "/" + cmbPODSPDay.Text + "/" + cmbPODSPYear.Text)).ToString
+            txtPODSpouseAge.Text = ageCalculation_IA(Date.Parse(cmbPODSPMonth.Text + "/" + cmbPODSPDay.Text + "/" + cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
             Calculation()
             PopulateUpfront()
         End If
@@ -141,6 +141,7 @@ Partial Public Class ImmediateAnnuity
         Me.cmbLAIncomeProof.SelectedIndex = intIncomeProof
         Me.cmbLAIncomeProof.Enabled = False
         IsSignedBI = blnEBIProof
+        Me.chkLAEBIProofProvided.Enabled = False
         MicrCode = strMICRCode
         Me.txtLAMICRCode.Enabled = False
         PinCode = strPINCode
