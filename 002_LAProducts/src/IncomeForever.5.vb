@@ -21,7 +21,7 @@ Partial Public Class IncomeForever
             inputParams.SpouseAge = Convert.ToInt32(txtPODSpouseAge.Text)
             ' The string is built as month/day/year, so Date.Parse reads it as intended only under
             ' a culture using that order.
-            inputParams.SpouseBirthDate = Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)
+            inputParams.SpouseBirthDate = Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)
         Else
             ' Unmarried applicants get a notional spouse five years younger, e.g. 40 gives 35,
             ' with a matching birth date.
@@ -462,6 +462,7 @@ Partial Public Class IncomeForever
             EbiOutput_8 = macroCalculator.getMacroCalculation_SS(8, EbiInputSavingsSuraksha)
             EbiOutput_4 = macroCalculator.getMacroCalculation_SS(4, EbiInputSavingsSuraksha)
         Catch exp As Exception
+            Throw
         End Try
     End Sub
 
