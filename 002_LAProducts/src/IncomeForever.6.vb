@@ -106,7 +106,7 @@ Partial Public Class IncomeForever
             drProduct.Item("singlePremium") = ""
             drProduct.Item("comboSeqNo") = ComboSeqNo
             drProduct.Item("productTerm") = productTerm
-            drProduct.Item("productMaturityAge") = productTerm
+            drProduct.Item("productMaturityAge") = Age + productTerm
             drProduct.Item("productVestingAge") = ""
             drProduct.Item("modalPremium") = Math.Round(Val(Me.txtPODModalPremium.Text) / 2)
             drProduct.Item("totalPremium") = Math.Round(Val(Me.txtPODModalPremium.Text) / 2)
@@ -192,9 +192,10 @@ Partial Public Class IncomeForever
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim cnAdoConn As OleDbConnection = New OleDbConnection()
         Dim cmdAdoCmd As OleDbCommand = New OleDbCommand
-        Dim drAdoReader As OleDbDataReader
+        Dim drAdoReader As OleDbDataReader = Nothing
 
         cnAdoConn.ConnectionString = ConnectionString
+        Try
         cnAdoConn.Open()
 
         cmdAdoCmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
@@ -228,9 +229,11 @@ Partial Public Class IncomeForever
         End While
 
 
-        drAdoReader.Close()
-        cmdAdoCmd.Dispose()
-        cnAdoConn.Close()
+        Finally
+            If drAdoReader IsNot Nothing Then drAdoReader.Close()
+            cmdAdoCmd.Dispose()
+            cnAdoConn.Close()
+        End Try
 
 
     End Sub
