@@ -65,6 +65,7 @@ Partial Public Class IncomeForever
         cmbLAIncomeProof.SelectedIndex = intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = strPINCode
@@ -128,7 +129,7 @@ Partial Public Class IncomeForever
         If TotalFPD <> "" Then
             ' The threshold is inclusive: 45000 enables the options, 44999.99 does not. It applies
             ' only when the first entry of cmbLAPayModeFPD is selected.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= CDbl(45000) Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= CDbl(45000) Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
