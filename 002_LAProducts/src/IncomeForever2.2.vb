@@ -78,7 +78,8 @@ Inherits LAProducts.Product
         ' Index 0 is the earliest year, so the default spouse birth date is today's day and month
         ' 99 years back.
         cmbPODSPYear.SelectedIndex = 0
-        txtPODSpouseAge.Text = Common.ageCalculation(Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)).ToString
+        cmbPODSPDay.SelectedIndex = Math.Min(cmbPODSPDay.SelectedIndex, DateTime.DaysInMonth(Integer.Parse(cmbPODSPYear.Text), cmbPODSPMonth.SelectedIndex + 1) - 1)
+        txtPODSpouseAge.Text = Common.ageCalculation(Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
         MaritalChange()
         ' The parameter object is only needed while the form loads and is released here.
         objParameterToRead = Nothing
