@@ -37,7 +37,7 @@ Partial Public Class IncomeForever2
         If gen = "MALE" Then
             maxAGE = Age + 20 - maxSPAGE
         Else
-            maxAGE = (-1) * Age + 20 - maxSPAGE
+            maxAGE = (-1) * Age - 20 + maxSPAGE
         End If
         Dim maxDiff As Integer = maxAGE
         Dim diff_AGE20_first As Long = 0
