@@ -118,7 +118,7 @@ Partial Public Class IncomeForever2
             drPrd("singlePremium") = ""
             drPrd("comboSeqNo") = ComboSeqNo
             drPrd("productTerm") = productTerm
-            drPrd("productMaturityAge") = productTerm
+            drPrd("productMaturityAge") = Age + productTerm
             drPrd("productVestingAge") = ""
             drPrd("modalPremium") = Math.Round(Val(txtPODModalPremium.Text) / 2)
             drPrd("totalPremium") = Math.Round(Val(txtPODModalPremium.Text) / 2)
@@ -217,8 +217,9 @@ Partial Public Class IncomeForever2
     Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim cnn As OleDbConnection = New OleDbConnection
         Dim cmd As OleDbCommand = New OleDbCommand
-        Dim rdr As OleDbDataReader
+        Dim rdr As OleDbDataReader = Nothing
         cnn.ConnectionString = ConnectionString
+        Try
         cnn.Open()
         ' OleDb binds "?" placeholders by position, so the parameter name below is not used for
         ' matching.
@@ -247,9 +248,11 @@ Partial Public Class IncomeForever2
             ' premium split and sum assured above.
             txtPODModalPremium.Text = rdr("TOTAL_FIRST_PREMIUM")
         End While
-        rdr.Close()
-        cmd.Dispose()
-        cnn.Close()
+        Finally
+            If rdr IsNot Nothing Then rdr.Close()
+            cmd.Dispose()
+            cnn.Close()
+        End Try
     End Sub
     Overrides Sub InsertApplicantData(ByVal QPEorPQS As String, Optional ByVal ProdSeq As Integer = 1)
         ' The counter is reset so that the two inserts below are numbered from the start.
