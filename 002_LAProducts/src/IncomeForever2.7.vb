@@ -72,6 +72,7 @@ Partial Public Class IncomeForever2
         cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = Common.blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
 
         MicrCode = Common.strMICRCode
         txtLAMICRCode.Enabled = False
@@ -155,7 +156,7 @@ Partial Public Class IncomeForever2
             ' PAN, Form 60 and NRI choices open only for pay mode index 0 with a total of 45000 or
             ' more. Any other case disables all three and clears their flags. An empty TotalFPD
             ' leaves them unchanged.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
@@ -282,7 +283,7 @@ Partial Public Class IncomeForever2
             cmbPODSPDay.Focus()
             Exit Sub
         End If
-        txtPODSpouseAge.Text = Common.ageCalculation_IA(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)).ToString()
+        txtPODSpouseAge.Text = Common.ageCalculation_IA(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString()
     End Sub
 
     ''' <summary>
