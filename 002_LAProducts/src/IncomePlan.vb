@@ -1002,8 +1002,9 @@ Public Class IncomePlan
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim LoadConnection As New OleDb.OleDbConnection
         Dim LoadCommand As New OleDb.OleDbCommand
-        Dim LoadReader As OleDb.OleDbDataReader
+        Dim LoadReader As OleDb.OleDbDataReader = Nothing
         LoadConnection.ConnectionString = ConnectionString
+        Try
         LoadConnection.Open()
 
         LoadCommand.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
@@ -1038,9 +1039,11 @@ Public Class IncomePlan
             cmbPODProductType.SelectedIndex = GetComboText(LoadReader("PRODUCTTYPE"), cmbPODProductType)
         End While
 
-        LoadReader.Close()
-        LoadCommand.Dispose()
-        LoadConnection.Close()
+        Finally
+            If LoadReader IsNot Nothing Then LoadReader.Close()
+            LoadCommand.Dispose()
+            LoadConnection.Close()
+        End Try
     End Sub
     ''' <summary>
     ''' Saves customer and product rows for QPE or PQS, then copies the rule decisions from the XML
@@ -1187,7 +1190,7 @@ Public Class IncomePlan
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
             strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & SqlText(dsXml.Tables("finalApplicationDecision").Rows(0).Item("ruleName")) & "', Decision = '" & SqlText(dsXml.Tables("finalApplicationDecision").Rows(0).Item("decision")) & "', " & _
-                                "Comment ='" & SqlText(dsXml.Tables("finalApplicationDecision").Rows(0).Item("comment")) & "', Requirement = '" & SqlText(dsXml.Tables("finalApplicationDecision").Rows(0).Item("requirement")) & "'"
+                                "Comment ='" & SqlText(dsXml.Tables("finalApplicationDecision").Rows(0).Item("comment")) & "', Requirement = '" & SqlText(dsXml.Tables("finalApplicationDecision").Rows(0).Item("requirement")) & "' Where APPLICATION_FORM_NO = '" & SqlText(AppNo) & "'"
         End If
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(3) = ""
@@ -1271,6 +1274,7 @@ Public Class IncomePlan
         cmbLAIncomeProof.SelectedIndex = Common.intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = Common.blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = Common.strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = Common.strPINCode
