@@ -85,7 +85,7 @@ Partial Public Class GSIPLakhpati
 
         ' The current time is part of the name, so separate runs get separate files.
         ' FileMode.Create below overwrites any file that already has the same name.
-        Dim fileName As String = ImagePath + "/PDFs/Lakhpati" + DateTime.Now.ToString("yyyymonthdayhrsminsec") + ".pdf"
+        Dim fileName As String = ImagePath + "/PDFs/Lakhpati" + DateTime.Now.ToString("yyyyMMddHHmmss") + ".pdf"
         Try
             ' Compared case-sensitively with "Male". Any other value, including an empty one,
             ' yields "Ms. ".
