@@ -77,7 +77,7 @@ Partial Public Class SmartKidRegularPremium
         Dim dblTotalFirstPrem As Double
         Dim dtePolicyCommenceDt As Date
 
-        dtePolicyCommenceDt = cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text
+        dtePolicyCommenceDt = Date.Parse(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text, System.Globalization.CultureInfo.InvariantCulture)
 
         If (dsApplicant.Tables("applicant").Rows(0)("ageProofType")) = "Standard" Then
 
@@ -200,7 +200,7 @@ Partial Public Class SmartKidRegularPremium
                             "RuleName = '" & dsApplicant.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', " &
                             "Decision = '" & dsApplicant.Tables("finalApplicationDecision").Rows(0)("decision") & "', " &
                             "Comment ='" & Replace(dsApplicant.Tables("finalApplicationDecision").Rows(0)("comment").ToString(), "'", "''") & "', " &
-                            "Requirement = '" & dsApplicant.Tables("finalApplicationDecision").Rows(0)("requirement") & "'" &
+                            "Requirement = '" & Replace(dsApplicant.Tables("finalApplicationDecision").Rows(0)("requirement").ToString(), "'", "''") & "'" &
                             " Where APPLICATION_FORM_NO = '" & AppNo & "'"
         End If
 
@@ -222,7 +222,7 @@ Partial Public Class SmartKidRegularPremium
                                   "RuleName = '" & dsApplicant.Tables("finalProductDecision").Rows((ProdSeq - 1))("ruleName") & "', " &
                                   "Decision = '" & dsApplicant.Tables("finalProductDecision").Rows((ProdSeq - 1))("decision") & "', " &
                                   "Comment ='" & Replace(dsApplicant.Tables("finalProductDecision").Rows((ProdSeq - 1))("comment").ToString(), "'", "''") & "', " &
-                                  "Requirement = '" & dsApplicant.Tables("finalProductDecision").Rows((ProdSeq - 1))("requirement") & "', " &
+                                  "Requirement = '" & Replace(dsApplicant.Tables("finalProductDecision").Rows((ProdSeq - 1))("requirement").ToString(), "'", "''") & "', " &
                                   "APPLICATION_NUMBER='" & dsApplicant.Tables("products").Rows((ProdSeq - 1))("applicationNumber") & "'" &
                                   " Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
         End If
@@ -243,7 +243,7 @@ Partial Public Class SmartKidRegularPremium
                         dsApplicant.Tables("ruleDecisions").Rows(i)("ruleName") & "','" &
                         dsApplicant.Tables("ruleDecisions").Rows(i)("decision") & "','" &
                         Replace(dsApplicant.Tables("ruleDecisions").Rows(i)("comment").ToString(), "'", "''") & "','" &
-                        dsApplicant.Tables("ruleDecisions").Rows(i)("requirement") & "')"
+                        Replace(dsApplicant.Tables("ruleDecisions").Rows(i)("requirement").ToString(), "'", "''") & "')"
 
                 Else
                     strArrAppProdRules(0) = ""
