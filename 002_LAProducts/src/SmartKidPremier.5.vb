@@ -341,7 +341,7 @@ Partial Public Class SmartKidPremier
 
         ' The date text is built month first from the three combos, so their defaults must be set
         ' before this line.
-        Me.txtSpousAge.Text = Common.ageCalculation_IA(DateTime.Parse(cmbSpouseMonth.Text & "/" & cmbSpouseDay.Text & "/" & cmbSpouseYear.Text)).ToString()
+        Me.txtSpousAge.Text = Common.ageCalculation_IA(DateTime.Parse(cmbSpouseMonth.Text & "/" & cmbSpouseDay.Text & "/" & cmbSpouseYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString()
 
 
         intMinChildAge = objParameterToRead.getValueForSArray("SKP_MinChildAge", 0)
