@@ -41,7 +41,7 @@ Partial Public Class SmartKidPremier
                                      "GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
                                      "values('" & _
                                          1 & "','" & _
-                                         FirstName & "','" & LastName & "',#" & _
+                                         Replace(FirstName, "\'", "\'\'") & "','" & Replace(LastName, "\'", "\'\'") & "',#" & _
                                          DateOfBirth & "#,'" & _
                                          Gender & "'," & Age & ",'" & AgeProof & "','" & _
                                          MaritalStatus & "','Yes','" & _
@@ -54,7 +54,7 @@ Partial Public Class SmartKidPremier
                                      "GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
                                      "values('" & _
                                          1 & "','" & _
-                                         FirstName & "','" & LastName & "',#" & _
+                                         Replace(FirstName, "\'", "\'\'") & "','" & Replace(LastName, "\'", "\'\'") & "',#" & _
                                          DateOfBirth & "#,'" & _
                                          Gender & "'," & Age & ",'" & AgeProof & "','" & _
                                          MaritalStatus & "','No','" & _
@@ -69,8 +69,8 @@ Partial Public Class SmartKidPremier
                                             "GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
                                             "values('" & AppNo & "','" & _
                                                 Date.Today & "','" & _
-                                                FirstName & "','" & _
-                                                LastName & "',#" & _
+                                                Replace(FirstName, "\'", "\'\'") & "','" & _
+                                                Replace(LastName, "\'", "\'\'") & "',#" & _
                                                 DateOfBirth & "#,'" & _
                                                 Gender & "'," & _
                                                 Age & ",'" & _
@@ -84,8 +84,8 @@ Partial Public Class SmartKidPremier
                                             "GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
                                             "values('" & AppNo & "','" & _
                                                 Date.Today & "','" & _
-                                                FirstName & "','" & _
-                                                LastName & "',#" & _
+                                                Replace(FirstName, "\'", "\'\'") & "','" & _
+                                                Replace(LastName, "\'", "\'\'") & "',#" & _
                                                 DateOfBirth & "#,'" & _
                                                 Gender & "'," & _
                                                 Age & ",'" & _
@@ -208,7 +208,7 @@ Partial Public Class SmartKidPremier
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsdata.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & dsdata.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & dsdata.Tables("finalApplicationDecision").Rows(0)("comment") & "', Requirement = '" & dsdata.Tables("finalApplicationDecision").Rows(0)("requirement") & "' Where APPLICATION_FORM_NO = '" & AppNo & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsdata.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & dsdata.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & Replace(dsdata.Tables("finalApplicationDecision").Rows(0)("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(dsdata.Tables("finalApplicationDecision").Rows(0)("requirement").ToString(), "'", "''") & "' Where APPLICATION_FORM_NO = '" & AppNo & "'"
         End If
 
         If QPEorPQS = "QPE" Then
@@ -225,7 +225,7 @@ Partial Public Class SmartKidPremier
                 strPan = ""
             End If
 
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPan & "',RuleName = '" & dsdata.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "', Decision = '" & dsdata.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "', Comment ='" & dsdata.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") & "', Requirement = '" & dsdata.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & "', APPLICATION_NUMBER='" & dsdata.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPan & "',RuleName = '" & dsdata.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "', Decision = '" & dsdata.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "', Comment ='" & Replace(dsdata.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(dsdata.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement").ToString(), "'", "''") & "', APPLICATION_NUMBER='" & dsdata.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
         End If
 
         objDB.ExecuteNonSql(strInsertDataSQL)
@@ -235,7 +235,7 @@ Partial Public Class SmartKidPremier
             If QPEorPQS = "QPE" Then
             ElseIf QPEorPQS = "PQS" Then
                 If dsdata.Tables("ruleDecisions").Rows(iloop)("products_Id") = ProdSeq - 1 Then
-                    strInsertDataSQL1(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsdata.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','" & dsdata.Tables("ruleDecisions").Rows(iloop)("ruleName") & "','" & dsdata.Tables("ruleDecisions").Rows(iloop)("decision") & "','" & dsdata.Tables("ruleDecisions").Rows(iloop)("comment") & "','" & dsdata.Tables("ruleDecisions").Rows(iloop)("requirement") & "')"
+                    strInsertDataSQL1(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsdata.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','" & dsdata.Tables("ruleDecisions").Rows(iloop)("ruleName") & "','" & dsdata.Tables("ruleDecisions").Rows(iloop)("decision") & "','" & Replace(dsdata.Tables("ruleDecisions").Rows(iloop)("comment").ToString(), "'", "''") & "','" & Replace(dsdata.Tables("ruleDecisions").Rows(iloop)("requirement").ToString(), "'", "''") & "')"
                 Else
                     strInsertDataSQL1(0) = ""
                 End If
