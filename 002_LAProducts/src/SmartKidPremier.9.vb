@@ -11,6 +11,7 @@ Partial Public Class SmartKidPremier
         Dim cmdLoadData As New OleDbCommand
         con.ConnectionString = ConnectionString
         con.Open()
+        Try
         'for New DB
         cmdLoadData.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OleDb binds "?" placeholders by position, so the parameter name is not used. A Nothing
@@ -95,9 +96,11 @@ Partial Public Class SmartKidPremier
             IsForm60 = IIf(drProduct.Item("PAN").ToString().Trim().ToUpper() = "FORM60/61", True, False)
             IsPanDeclarationNRI = IIf(drProduct.Item("PAN").ToString().Trim().ToUpper() = "PAN DECLARATION (FOR NRI’S)", True, False)
         End While
-        drProduct.Close()
-        cmdLoadData.Dispose()
-        con.Close()
+        Finally
+            If drProduct IsNot Nothing Then drProduct.Close()
+            cmdLoadData.Dispose()
+            con.Close()
+        End Try
     End Sub
     ''' <summary>
     ''' Runs on every life-assured document edit, including each keystroke in the MICR and PIN
@@ -156,6 +159,7 @@ Partial Public Class SmartKidPremier
         cmbLAIncomeProof.SelectedIndex = intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = strPINCode
@@ -171,14 +175,15 @@ Partial Public Class SmartKidPremier
         ' previous one, starting at 0, the first year.
         Dim SelectedIndex As Integer
 
-        ' The top-up form is built once and reused. Its year lists reflect the payment term at
-        ' creation, and later term changes are not picked up until the form is discarded.
+        ' The top-up form is built once and reused. Its term, premium and year lists are set
+        ' again on every opening, so later term changes are picked up.
         If frmtopup_SKP Is Nothing Then
             frmtopup_SKP = New frmTopUpNew
+            frmtopup_SKP.CloseMe = False
+        End If
             Dim intcnt As Integer
             Dim intyear As Integer
             Dim intvalue As Integer
-            frmtopup_SKP.CloseMe = False
             frmtopup_SKP.ProductTerm = cmbPODTermOfIllustration.Text
             frmtopup_SKP.AnnualPremium = txtPODAnnualPremium.Text
             frmtopup_SKP.PensionProduct = False
@@ -191,9 +196,8 @@ Partial Public Class SmartKidPremier
                 For intyear = 1 To Int32.Parse(cmbPODTermOfIllustration.Text)
                     frmtopup_SKP.GetRequiredTopUp_YearCombo(intcnt).Items.Add(intyear)
                 Next
-                frmtopup_SKP.GetRequiredTopUp_YearCombo(intcnt).SelectedIndex = SelectedIndex
+                frmtopup_SKP.GetRequiredTopUp_YearCombo(intcnt).SelectedIndex = Math.Min(SelectedIndex, frmtopup_SKP.GetRequiredTopUp_YearCombo(intcnt).Items.Count - 1)
             Next
-        End If
 
         frmtopup_SKP.ShowDialog()
 
@@ -202,6 +206,7 @@ Partial Public Class SmartKidPremier
         End If
         ' Discarding the form makes the next click rebuild it from the current term and premium.
         If frmtopup_SKP.CloseMe = True Then
+            frmtopup_SKP.Dispose()
             frmtopup_SKP = Nothing
             btntopup.BackColor = Color.Gray
         End If
@@ -417,19 +422,19 @@ Partial Public Class SmartKidPremier
     Private Sub cmbPDDay_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbSpouseDay.SelectedIndexChanged
         If cmbSpouseMonth.Text <> "" And cmbSpouseDay.Text <> "" And cmbSpouseYear.Text <> "" Then
 
-            txtSpousAge.Text = ageCalculation_IA(Date.Parse(cmbSpouseMonth.Text & "/" & cmbSpouseDay.Text & "/" & cmbSpouseYear.Text)).ToString
+            txtSpousAge.Text = ageCalculation_IA(Date.Parse(cmbSpouseMonth.Text & "/" & cmbSpouseDay.Text & "/" & cmbSpouseYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
         End If
     End Sub
 
     Private Sub cmbPDMonth_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbSpouseMonth.SelectedIndexChanged
         If cmbSpouseMonth.Text <> "" And cmbSpouseDay.Text <> "" And cmbSpouseYear.Text <> "" Then
-            txtSpousAge.Text = ageCalculation_IA(Date.Parse(cmbSpouseMonth.Text & "/" & cmbSpouseDay.Text & "/" & cmbSpouseYear.Text)).ToString
+            txtSpousAge.Text = ageCalculation_IA(Date.Parse(cmbSpouseMonth.Text & "/" & cmbSpouseDay.Text & "/" & cmbSpouseYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
         End If
     End Sub
 
     Private Sub cmbPDYear_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbSpouseYear.SelectedIndexChanged
         If cmbSpouseMonth.Text <> "" And cmbSpouseDay.Text <> "" And cmbSpouseYear.Text <> "" Then
-            txtSpousAge.Text = ageCalculation_IA(Date.Parse(cmbSpouseMonth.Text & "/" & cmbSpouseDay.Text & "/" & cmbSpouseYear.Text)).ToString
+            txtSpousAge.Text = ageCalculation_IA(Date.Parse(cmbSpouseMonth.Text & "/" & cmbSpouseDay.Text & "/" & cmbSpouseYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
         End If
     End Sub
     ''' <summary>
