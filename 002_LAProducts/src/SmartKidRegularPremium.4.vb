@@ -218,11 +218,11 @@ Partial Public Class SmartKidRegularPremium
     Private Sub txtFRDRiderSumAssured2_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFRDRiderSumAssured4.TextChanged, txtFRDRiderSumAssured3.TextChanged, txtFRDRiderSumAssured2.TextChanged
         Select Case sender.Name
             Case "txtFRDRiderSumAssured2"
-                If Not chkFRDRider2.Checked And Integer.Parse(txtFRDRiderSumAssured2.Text) = 0 And Age >= iMinAge And Age <= iMaxAge Then PopulateUpfront()
+                If Not chkFRDRider2.Checked AndAlso Integer.Parse(txtFRDRiderSumAssured2.Text) = 0 And Age >= iMinAge And Age <= iMaxAge Then PopulateUpfront()
             Case "txtFRDRiderSumAssured3"
-                If Not chkFRDRider3.Checked And Integer.Parse(txtFRDRiderSumAssured3.Text) = 0 And Age >= iMinAge And Age <= iMaxAge Then PopulateUpfront()
+                If Not chkFRDRider3.Checked AndAlso Integer.Parse(txtFRDRiderSumAssured3.Text) = 0 And Age >= iMinAge And Age <= iMaxAge Then PopulateUpfront()
             Case "txtFRDRiderSumAssured4"
-                If Not chkFRDRider4.Checked And Integer.Parse(txtFRDRiderSumAssured4.Text) = 0 And Age >= iMinAge And Age <= iMaxAge Then PopulateUpfront()
+                If Not chkFRDRider4.Checked AndAlso Integer.Parse(txtFRDRiderSumAssured4.Text) = 0 And Age >= iMinAge And Age <= iMaxAge Then PopulateUpfront()
         End Select
     End Sub
 
