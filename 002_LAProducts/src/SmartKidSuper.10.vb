@@ -13,15 +13,17 @@ Partial Public Class SmartKidSuper
         Dim objcmd As New OleDbCommand()
         objconn.ConnectionString = ConnectionString
         objconn.Open()
+        Dim drJade As OleDbDataReader = Nothing
+        Try
         ' OleDb binds ? placeholders by position, so the parameter name is not used for matching.
         objcmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         objcmd.Parameters.AddWithValue("@APPLICATION_NUMBER", strAppNo)
         objcmd.Connection = objconn
-        Dim drJade As OleDbDataReader = objcmd.ExecuteReader
+        drJade = objcmd.ExecuteReader
         While drJade.Read
-            ' The payment-mode combo is reset to its first entry on every row. The stored mode
-            ' only decides whether the ECS city controls are shown.
-            cmbPODPaymentMode.SelectedIndex = 0
+            ' The payment-mode combo is set from the stored mode, which also decides whether the
+            ' ECS city controls are shown.
+            cmbPODPaymentMode.SelectedIndex = GetComboText(CStr(drJade("MODEOFPAYMENT")), cmbPODPaymentMode)
             If drJade("MODEOFPAYMENT") = "Monthly-ECS" Then
                 cmbPODECSCity.Visible = True
                 lblPODECSCity.Visible = True
@@ -90,9 +92,11 @@ Partial Public Class SmartKidSuper
             '''end Addition for form60/61 24072015
 
         End While
-        drJade.Close()
-        objcmd.Dispose()
-        objconn.Close()
+        Finally
+            If drJade IsNot Nothing Then drJade.Close()
+            objcmd.Dispose()
+            objconn.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -203,6 +207,7 @@ Partial Public Class SmartKidSuper
         cmbLAIncomeProof.SelectedIndex = intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = strPINCode
@@ -251,11 +256,11 @@ Partial Public Class SmartKidSuper
             btntopup.BackColor = Color.White
         End If
         If CBool(frmtopup_WB.CloseMe) Then
-            frmtopup_WB = Nothing
             btntopup.BackColor = Color.Gray
         End If
-        ' The reference is released after every call, so each click builds and fills a new top-up
+        ' The form is released after every call, so each click builds and fills a new top-up
         ' form.
+        frmtopup_WB.Dispose()
         frmtopup_WB = Nothing
     End Sub
     Private Sub cmbPortfolio_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbPortfolio.SelectedIndexChanged
@@ -381,7 +386,7 @@ Partial Public Class SmartKidSuper
 
     End Sub
     ''' <summary>
-    ''' The min check assigns the result in both of its branches, so it decides the return value.
+    ''' The minimum is checked only when the maximum is not exceeded.
     ''' When LoadComplete is False the function returns False.
     ''' </summary>
     Function SumAssuredSustability() As Boolean
@@ -397,13 +402,7 @@ Partial Public Class SmartKidSuper
                 SumAssuredSustability = False
                 MessageBox.Show("Sum Assured should not be greater than " & intMaxSumAssured.ToString, StrProductName)
                 txtPODSumAssured.Text = intMaxSA
-            Else
-                SumAssuredSustability = True
-            End If
-
-            ' A value above the maximum is replaced before this check runs, so this check compares
-            ' against the replaced value.
-            If CDbl(txtPODSumAssured.Text) < intMinSumAssured Then
+            ElseIf CDbl(txtPODSumAssured.Text) < intMinSumAssured Then
                 SumAssuredSustability = False
                 MessageBox.Show("Sum Assured should not be less then " & intMinSumAssured.ToString, StrProductName)
                 txtPODSumAssured.Text = intMinSumAssured
@@ -447,7 +446,7 @@ Partial Public Class SmartKidSuper
     ''' </summary>
     Sub Enable_PAn()
         If TotalFPD <> "" Then
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(CStr(TotalFPD)) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(CStr(TotalFPD)) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
