@@ -5,11 +5,12 @@ Partial Public Class SmartkidNewULRP
     Inherits Product
 
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
-        Dim objdr As OleDbDataReader
+        Dim objdr As OleDbDataReader = Nothing
         Dim objConn As New OleDbConnection
         Dim objCmd As New OleDbCommand
         objConn.ConnectionString = ConnectionString
         objConn.Open()
+        Try
         objCmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OleDb matches the ? placeholder by position, not by the parameter name. A Nothing
         ' application number is sent as an empty string.
@@ -79,9 +80,11 @@ Partial Public Class SmartkidNewULRP
             IsHtWtSubmitted = IIf(objdr.Item("HT_WT") = "Submitted", True, False)
             IsNomPropAppointee = IIf(objdr.Item("NOM_AP") = "Submitted", True, False)
         End While
-        objdr.Close()
-        objCmd.Dispose()
-        objConn.Close()
+        Finally
+            If objdr IsNot Nothing Then objdr.Close()
+            objCmd.Dispose()
+            objConn.Close()
+        End Try
     End Sub
     Private Sub ChangeInLASection()
         ' The flag is cleared first, and SetLADetails runs before the broadcast, so the other
@@ -134,6 +137,7 @@ Partial Public Class SmartkidNewULRP
         Me.cmbLAIncomeProof.SelectedIndex = Common.intIncomeProof
         Me.cmbLAIncomeProof.Enabled = False
         Me.IsSignedBI = Common.blnEBIProof
+        Me.chkLAEBIProofProvided.Enabled = False
         Me.MicrCode = Common.strMICRCode
         Me.txtLAMICRCode.Enabled = False
         Me.PinCode = Common.strPINCode
@@ -146,11 +150,12 @@ Partial Public Class SmartkidNewULRP
 
     Private Sub btntopup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btntopup.Click
         Dim selYear As Integer
-        ' The dialog is built and filled once, then reused. Term and premium are read only here,
-        ' so later edits to them do not reach a dialog that still exists.
+        ' The dialog is built once, then reused. Term, premium and year lists are set again on
+        ' every opening, so later edits to them reach a dialog that still exists.
         If IsNothing(frmtopup_SKNULRP) Then
             frmtopup_SKNULRP = New frmTopUpNew
             frmtopup_SKNULRP.CloseMe = False
+        End If
             frmtopup_SKNULRP.ProductTerm = Me.cmbPODTermOfIllustration.Text
             ' CDbl throws when the annual premium text is empty or not numeric.
             frmtopup_SKNULRP.AnnualPremium = CDbl(Me.txtPODAnnualPremium.Text)
@@ -168,9 +173,8 @@ Partial Public Class SmartkidNewULRP
                 For terminlize = 1 To Integer.Parse(Me.cmbPODTermOfIllustration.Text)
                     Me.frmtopup_SKNULRP.GetRequiredTopUp_YearCombo(Rider).Items.Add(terminlize)
                 Next
-                Me.frmtopup_SKNULRP.GetRequiredTopUp_YearCombo(Rider).SelectedIndex = selYear
+                Me.frmtopup_SKNULRP.GetRequiredTopUp_YearCombo(Rider).SelectedIndex = Math.Min(selYear, Me.frmtopup_SKNULRP.GetRequiredTopUp_YearCombo(Rider).Items.Count - 1)
             Next
-        End If
         frmtopup_SKNULRP.ShowDialog()
         ' A white button shows that a top-up was saved.
         If (CBool(Me.frmtopup_SKNULRP.SavedSuccessfully)) Then
@@ -179,6 +183,7 @@ Partial Public Class SmartkidNewULRP
         ' When the dialog sets CloseMe, it is discarded. The next click then builds a new one with
         ' the current term and premium.
         If Me.frmtopup_SKNULRP.CloseMe Then
+            Me.frmtopup_SKNULRP.Dispose()
             Me.frmtopup_SKNULRP = Nothing
             btntopup.BackColor = Color.Gray
         End If
