@@ -100,13 +100,13 @@ TraceInsertionOnProductTable:
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & ds.Tables.Item("finalApplicationDecision").Rows.Item(0).Item("ruleName") & "', Decision = '" & ds.Tables.Item("finalApplicationDecision").Rows.Item(0).Item("decision") & "', Comment ='" & ds.Tables.Item("finalApplicationDecision").Rows.Item(0).Item("comment") & "', Requirement = '" & ds.Tables.Item("finalApplicationDecision").Rows.Item(0).Item("requirement") & "' Where APPLICATION_FORM_NO = '" & AppNo & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & ds.Tables.Item("finalApplicationDecision").Rows.Item(0).Item("ruleName") & "', Decision = '" & ds.Tables.Item("finalApplicationDecision").Rows.Item(0).Item("decision") & "', Comment ='" & Replace(ds.Tables.Item("finalApplicationDecision").Rows.Item(0).Item("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(ds.Tables.Item("finalApplicationDecision").Rows.Item(0).Item("requirement").ToString(), "'", "''") & "' Where APPLICATION_FORM_NO = '" & AppNo & "'"
         End If
 
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(3) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set RuleName = '" & ds.Tables.Item("finalProductDecision").Rows.Item(ProdSeq - 1).Item("ruleName") & "', Decision = '" & ds.Tables.Item("finalProductDecision").Rows.Item(ProdSeq - 1).Item("decision") & "', Comment ='" & ds.Tables.Item("finalProductDecision").Rows.Item(ProdSeq - 1).Item("comment") & "', Requirement = '" & ds.Tables.Item("finalProductDecision").Rows.Item(ProdSeq - 1).Item("requirement") & "', APPLICATION_NUMBER='" & ds.Tables.Item("products").Rows.Item(ProdSeq - 1).Item("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set RuleName = '" & ds.Tables.Item("finalProductDecision").Rows.Item(ProdSeq - 1).Item("ruleName") & "', Decision = '" & ds.Tables.Item("finalProductDecision").Rows.Item(ProdSeq - 1).Item("decision") & "', Comment ='" & Replace(ds.Tables.Item("finalProductDecision").Rows.Item(ProdSeq - 1).Item("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(ds.Tables.Item("finalProductDecision").Rows.Item(ProdSeq - 1).Item("requirement").ToString(), "'", "''") & "', APPLICATION_NUMBER='" & ds.Tables.Item("products").Rows.Item(ProdSeq - 1).Item("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
         End If
         objDB.ExecuteNonSql(strInsertDataSQL)
 
@@ -117,7 +117,7 @@ TraceInsertionOnProductTable:
             If QPEorPQS = "QPE" Then
             ElseIf QPEorPQS = "PQS" Then
                 If ds.Tables.Item("ruleDecisions").Rows(cntBRE).Item("products_Id") = ProdSeq - 1 Then
-                    SQLInsertAllBRE(0) = "Insert into PQS_BRE_DETAILS Values ('" & ds.Tables.Item("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & ds.Tables.Item("ruleDecisions").Rows(cntBRE).Item("ruleName") & "','" & ds.Tables.Item("ruleDecisions").Rows(cntBRE).Item("decision") & "','" & ds.Tables.Item("ruleDecisions").Rows(cntBRE).Item("comment") & "','" & ds.Tables.Item("ruleDecisions").Rows(cntBRE).Item("requirement") & "')"
+                    SQLInsertAllBRE(0) = "Insert into PQS_BRE_DETAILS Values ('" & ds.Tables.Item("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & ds.Tables.Item("ruleDecisions").Rows(cntBRE).Item("ruleName") & "','" & ds.Tables.Item("ruleDecisions").Rows(cntBRE).Item("decision") & "','" & Replace(ds.Tables.Item("ruleDecisions").Rows(cntBRE).Item("comment").ToString(), "'", "''") & "','" & Replace(ds.Tables.Item("ruleDecisions").Rows(cntBRE).Item("requirement").ToString(), "'", "''") & "')"
                 Else
                     SQLInsertAllBRE(0) = ""
                 End If
