@@ -30,6 +30,7 @@ Partial Public Class SmartkidNewULSP
         Me.cmbLAIncomeProof.Enabled = False
 
         Me.IsSignedBI = blnEBIProof
+        Me.chkLAEBIProofProvided.Enabled = False
 
         Me.MicrCode = strMICRCode
         Me.txtLAMICRCode.Enabled = False
@@ -50,6 +51,7 @@ Partial Public Class SmartkidNewULSP
         If IsNothing(frmtopup_SKNULSP) Then
             frmtopup_SKNULSP = New frmTopUpNew
             frmtopup_SKNULSP.CloseMe = False
+        End If
             frmtopup_SKNULSP.ProductTerm = Me.txtPODTermOfIllustration.Text
             frmtopup_SKNULSP.AnnualPremium = Me.txtPODSinglePremium.Text
             frmtopup_SKNULSP.PensionProduct = False
@@ -67,9 +69,8 @@ Partial Public Class SmartkidNewULSP
                 For i As Integer = 1 To Integer.Parse(Me.txtPODTermOfIllustration.Text)
                     Me.frmtopup_SKNULSP.GetRequiredTopUp_YearCombo(JJ).Items.Add(i)
                 Next
-                Me.frmtopup_SKNULSP.GetRequiredTopUp_YearCombo(JJ).SelectedIndex = iSelectIndex
+                Me.frmtopup_SKNULSP.GetRequiredTopUp_YearCombo(JJ).SelectedIndex = Math.Min(iSelectIndex, Me.frmtopup_SKNULSP.GetRequiredTopUp_YearCombo(JJ).Items.Count - 1)
             Next
-        End If
         frmtopup_SKNULSP.ShowDialog()
         If frmtopup_SKNULSP.SavedSuccessfully Then
             btntopup.BackColor = Color.White
@@ -77,6 +78,7 @@ Partial Public Class SmartkidNewULSP
         ' Once the dialog sets CloseMe, its entries are dropped and the next click builds a fresh
         ' dialog.
         If frmtopup_SKNULSP.CloseMe = True Then
+            Me.frmtopup_SKNULSP.Dispose()
             Me.frmtopup_SKNULSP = Nothing
             btntopup.BackColor = Color.Gray
         End If
