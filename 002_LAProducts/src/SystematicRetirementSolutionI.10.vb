@@ -253,6 +253,7 @@ Partial Public Class SystematicRetirementSolutionI
 
         'Set the Checkbox EBI Signed
         IsSignedBI = Common.blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = Common.strMICRCode
         txtLAMICRCode.Enabled = False
         'PinCode
@@ -349,10 +350,10 @@ Partial Public Class SystematicRetirementSolutionI
             MessageBox.Show("The Date is not present on this month Please Select Another", StrProductName)
             cmbPODSPDay.Focus()
         Else
-            ' The date is built month/day/year and parsed with the current culture.
+            ' The date is built month/day/year and parsed with the invariant culture.
             strDate = cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text
 
-            strPremCalcAge = Common.ageCalculation_IA(DateTime.Parse(strDate))
+            strPremCalcAge = Common.ageCalculation_IA(DateTime.Parse(strDate, System.Globalization.CultureInfo.InvariantCulture))
 
             txtPODSpouseAge.Text = strPremCalcAge.ToString
 
@@ -397,7 +398,7 @@ Partial Public Class SystematicRetirementSolutionI
                 strDate = cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text
 
 
-                str_app_dob = Date.Parse(strDate)
+                str_app_dob = Date.Parse(strDate, System.Globalization.CultureInfo.InvariantCulture)
 
                 If Int_Gender_Flag = 1 Then
                     int_Age_diff = Me.getAgeDifference((InputData_DOB), str_app_dob, Int_Gender_Flag)
@@ -417,9 +418,8 @@ Partial Public Class SystematicRetirementSolutionI
         End If
         intAgeMain = Age + EbiInput_term
         If UCase(MaritalStatus) = "MARRIED" Then
-            ' This assigns a month/day/year string to a Date through implicit conversion, so it
-            ' follows the current culture.
-            InputData_DOB_Spouse = cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text
+            ' The month/day/year string is parsed with the invariant culture.
+            InputData_DOB_Spouse = Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)
             intAgeSpouse = Common.ageCalculation_IA(InputData_DOB_Spouse) + EbiInput_term
         Else
             intAgeSpouse = Age + EbiInput_term - 5
@@ -563,12 +563,12 @@ Partial Public Class SystematicRetirementSolutionI
             If SpouseMonth > AppMonth Then
                 Age_diff = Age_diff - 1
             ElseIf SpouseMonth < AppMonth Then
-                Age_diff = Age_diff + 1
+                ' The later birthday falls later in the year, so the year gap stands.
             ElseIf SpouseDay > AppDay Then
                 Age_diff = Age_diff - 1
 
             ElseIf SpouseDay < AppDay Then
-                Age_diff = Age_diff + 1
+                ' The later birthday falls later in the month, so the year gap stands.
             End If
         End If
         Return Age_diff
@@ -591,7 +591,7 @@ Partial Public Class SystematicRetirementSolutionI
     ''' </summary>
     Public Sub Enable_PAn()
         If TotalFPD <> "" Then
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
