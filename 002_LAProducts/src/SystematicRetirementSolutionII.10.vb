@@ -201,6 +201,7 @@ Partial Public Class SystematicRetirementSolutionII
         cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = Common.blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
 
         MicrCode = Common.strMICRCode
         txtLAMICRCode.Enabled = False
@@ -280,9 +281,8 @@ Partial Public Class SystematicRetirementSolutionII
             cmbPODSPDay.Focus()
             Exit Sub
         End If
-        ' The string is built month/day/year, so it parses as meant only under a culture that
-        ' reads dates month first.
-        txtPODSpouseAge.Text = Common.ageCalculation_IA(Date.Parse(Me.cmbPODSPMonth.Text + "/" + Me.cmbPODSPDay.Text + "/" + Me.cmbPODSPYear.Text)).ToString()
+        ' The string is built month/day/year and parsed with the invariant culture.
+        txtPODSpouseAge.Text = Common.ageCalculation_IA(Date.Parse(Me.cmbPODSPMonth.Text + "/" + Me.cmbPODSPDay.Text + "/" + Me.cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString()
         PopulateUpfront()
     End Sub
 
@@ -324,7 +324,7 @@ Partial Public Class SystematicRetirementSolutionII
         If UCase(MaritalStatus) = "MARRIED" Then
             If Not (cmbPODSPDay.Text = "" Or cmbPODSPMonth.Text = "" Or cmbPODSPYear.Text = "") Then
                 dobAppSerObs = DateOfBirth
-                dobSpouse = Date.Parse(Me.cmbPODSPMonth.Text + "/" + Me.cmbPODSPDay.Text + "/" + Me.cmbPODSPYear.Text)
+                dobSpouse = Date.Parse(Me.cmbPODSPMonth.Text + "/" + Me.cmbPODSPDay.Text + "/" + Me.cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)
                 If iGender = 1 Then
                     NumOfYear_ageDiffer = getAgeDifference(dobAppSerObs, dobSpouse, iGender)
                 Else
@@ -339,7 +339,7 @@ Partial Public Class SystematicRetirementSolutionII
         End If
         iAge = Age + EbiInput_term
         If UCase(MaritalStatus) = "MARRIED" Then
-            iSPAge = Common.ageCalculation_IA(Date.Parse(Me.cmbPODSPMonth.Text + "/" + Me.cmbPODSPDay.Text + "/" + Me.cmbPODSPYear.Text)) + EbiInput_term
+            iSPAge = Common.ageCalculation_IA(Date.Parse(Me.cmbPODSPMonth.Text + "/" + Me.cmbPODSPDay.Text + "/" + Me.cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)) + EbiInput_term
         Else
             iSPAge = Age + EbiInput_term - 5
         End If
@@ -424,7 +424,7 @@ Partial Public Class SystematicRetirementSolutionII
     End Function
     ''' <summary>
     ''' Returns the spouse's year of birth minus the applicant's for gender 1, and the reverse
-    ''' otherwise. Month and day then move the result by one.
+    ''' otherwise, less one when the later-born's birthday falls earlier in the year.
     ''' </summary>
     Public Function getAgeDifference(ByVal appdob As Date, ByVal SpouseDOB As Date, ByVal iGender As Integer) As Integer
         Dim iAgeDiff As Integer
@@ -450,11 +450,11 @@ Partial Public Class SystematicRetirementSolutionII
             If m1 > m2 Then
                 iAgeDiff -= 1
             ElseIf m1 < m2 Then
-                iAgeDiff += 1
+                ' The later birthday falls later in the year, so the year gap stands.
             ElseIf d1 > d2 Then
                 iAgeDiff -= 1
             ElseIf d1 < d2 Then
-                iAgeDiff += 1
+                ' The later birthday falls later in the month, so the year gap stands.
             End If
         End If
         Return iAgeDiff
@@ -485,7 +485,7 @@ Partial Public Class SystematicRetirementSolutionII
         ''Enable Pan and Form 60 Check BOx based on condition
 
         If TotalFPD <> "" Then
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
