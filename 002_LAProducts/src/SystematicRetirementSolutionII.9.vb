@@ -75,9 +75,8 @@ Partial Public Class SystematicRetirementSolutionII
                     intSpouseAge = Convert.ToInt64(txtPODSpouseAge.Text)
                 End If
                 EbiInput.SpouseAge = intSpouseAge
-                ' DateTime.Parse uses the machine's current culture. Whether the month/day/year
-                ' text is read in that order depends on the regional settings.
-                EbiInput.SpouseBirthDate = DateTime.Parse(String.Concat(cmbPODSPMonth.Text, "/", cmbPODSPDay.Text, "/", cmbPODSPYear.Text))
+                ' The month/day/year text is parsed with the invariant culture.
+                EbiInput.SpouseBirthDate = DateTime.Parse(String.Concat(cmbPODSPMonth.Text, "/", cmbPODSPDay.Text, "/", cmbPODSPYear.Text), System.Globalization.CultureInfo.InvariantCulture)
             Else
                 ' When not married, a spouse is still assumed, 5 years older for a female
                 ' policyholder and 5 years younger otherwise. The birth date is shifted to match.
