@@ -78,9 +78,10 @@ Partial Public Class TaxFreeIncomeSolution
             cmbPODSPYear.Items.Add(i)
         Next
         cmbPODSPYear.SelectedIndex = 0
+        cmbPODSPDay.SelectedIndex = Math.Min(cmbPODSPDay.SelectedIndex, DateTime.DaysInMonth(Integer.Parse(cmbPODSPYear.Text), cmbPODSPMonth.SelectedIndex + 1) - 1)
 
 
-        Me.txtPODSpouseAge.Text = ageCalculation(Date.Parse(Me.cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)).ToString()
+        Me.txtPODSpouseAge.Text = ageCalculation(Date.Parse(Me.cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString()
 
 
         MaritalChange()
