@@ -142,7 +142,7 @@ Partial Public Class TaxFreeIncomeSolution
 		If QPEorPQS = "QPE" Then
 			strInsertDataSQL(2) = ""
 		ElseIf QPEorPQS = "PQS" Then
-			strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & EscapeSqlText(dsPol.Tables("finalApplicationDecision").Rows(0)("ruleName")) & "', Decision = '" & EscapeSqlText(dsPol.Tables("finalApplicationDecision").Rows(0)("decision")) & "', Comment ='" & EscapeSqlText(dsPol.Tables("finalApplicationDecision").Rows(0)("comment")) & "', Requirement = '" & EscapeSqlText(dsPol.Tables("finalApplicationDecision").Rows(0)("requirement")) & "'"
+			strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & EscapeSqlText(dsPol.Tables("finalApplicationDecision").Rows(0)("ruleName")) & "', Decision = '" & EscapeSqlText(dsPol.Tables("finalApplicationDecision").Rows(0)("decision")) & "', Comment ='" & EscapeSqlText(dsPol.Tables("finalApplicationDecision").Rows(0)("comment")) & "', Requirement = '" & EscapeSqlText(dsPol.Tables("finalApplicationDecision").Rows(0)("requirement")) & "' Where APPLICATION_FORM_NO = '" & AppNo & "'"
 		End If
 
 		If QPEorPQS = "QPE" Then
