@@ -83,9 +83,8 @@ Partial Public Class TaxFreeIncomeSolution
                 End If
 
                 EbiInput.SpouseAge = intSpouseAge
-                ' The text is built as month/day/year, so the parse depends on the current culture
-                ' reading the month first.
-                EbiInput.SpouseBirthDate = DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)
+                ' The text is built as month/day/year and parsed with the invariant culture.
+                EbiInput.SpouseBirthDate = DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)
             Else
                 ' With no spouse, a notional spouse is assumed 5 years older than a female life or
                 ' 5 years younger otherwise. The birth date moves by the same 5 years.
