@@ -221,6 +221,7 @@ Partial Public Class TaxFreeIncomeSolution
         cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = Common.blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
 
         MicrCode = Common.strMICRCode
 
@@ -310,9 +311,8 @@ Partial Public Class TaxFreeIncomeSolution
 
         End If
 
-        ' The text is built month first, so DateTime.Parse reads it as intended only under a
-        ' culture whose date order is month/day/year.
-        txtPODSpouseAge.Text = Common.ageCalculation_IA(DateTime.Parse(cmbPODSPMonth.Text + "/" + cmbPODSPDay.Text + "/" + cmbPODSPYear.Text)).ToString
+        ' The text is built month first and parsed with the invariant culture.
+        txtPODSpouseAge.Text = Common.ageCalculation_IA(DateTime.Parse(cmbPODSPMonth.Text + "/" + cmbPODSPDay.Text + "/" + cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
         ' Upfront values are refreshed because the spouse age feeds the income calculation.
         PopulateUpfront()
 
@@ -368,7 +368,7 @@ Partial Public Class TaxFreeIncomeSolution
             Else
 
                 dtDob = DateOfBirth
-                dtSpouseDoB = (DateTime.Parse(cmbPODSPMonth.Text + "/" + cmbPODSPDay.Text + "/" + cmbPODSPYear.Text))
+                dtSpouseDoB = (DateTime.Parse(cmbPODSPMonth.Text + "/" + cmbPODSPDay.Text + "/" + cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture))
 
 
                 ' From here any runtime error jumps to ErrHandler and returns whatever value was
@@ -390,7 +390,7 @@ Partial Public Class TaxFreeIncomeSolution
         ' When not married the other life is assumed to be 5 years younger, so 35.
         FemaleYoungerAge2 = Age + EbiInput_term
         If UCase(MaritalStatus) = "MARRIED" Then
-            spAge = Common.ageCalculation_IA((DateTime.Parse(cmbPODSPMonth.Text + "/" + cmbPODSPDay.Text + "/" + cmbPODSPYear.Text)))
+            spAge = Common.ageCalculation_IA((DateTime.Parse(cmbPODSPMonth.Text + "/" + cmbPODSPDay.Text + "/" + cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)))
             FemaleElderAge2 = spAge + EbiInput_term
         Else
             FemaleElderAge2 = Age + EbiInput_term - 5
@@ -522,17 +522,17 @@ ErrHandler:
         ' The month and day adjustment applies only when the year difference is 0 or more.
         ' Negative differences are returned as the raw year difference.
         If Agediff >= 0 Then
-            ' The result moves by exactly one unless both dates fall on the same month and day.
+            ' The result drops by one when the later-born's birthday falls earlier in the year.
             ' For example, with gender 1, equal years, applicant month 8 and spouse month 3 give
             ' -1.
             If intGirlDOM > intParDOM Then
                 Agediff = Agediff - 1
             ElseIf intGirlDOM < intParDOM Then
-                Agediff = Agediff + 1
+                ' The later birthday falls later in the year, so the year gap stands.
             ElseIf intGirlDOB > intParDOB Then
                 Agediff = Agediff - 1
             ElseIf intGirlDOB < intParDOB Then
-                Agediff = Agediff + 1
+                ' The later birthday falls later in the month, so the year gap stands.
             End If
         End If
 
@@ -563,7 +563,7 @@ ErrHandler:
         If TotalFPD <> "" Then
             ' Only the first payment mode with a total of 45000 or more, 45000 included, enables
             ' the tax-ID options.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
 
 
