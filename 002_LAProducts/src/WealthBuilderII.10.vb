@@ -44,8 +44,8 @@ Partial Public Class WealthBuilderII
                 & "ProposerNRI," _
                 & "DISTANCEMARKET) " _
                 & "values('" & 1 & "','" _
-                & FirstName & "','" _
-                & LastName & "'," _
+                & Replace(FirstName, "\'", "\'\'") & "','" _
+                & Replace(LastName, "\'", "\'\'") & "'," _
                 & "#" & DateOfBirth & "#" & ",'" _
                 & Gender & "'," _
                 & Age & ",'" _
@@ -66,8 +66,8 @@ Partial Public Class WealthBuilderII
                 & "ProposerNRI," _
                 & "DISTANCEMARKET) " _
                 & "values('" & 1 & "','" _
-                & FirstName & "','" _
-                & LastName & "'," _
+                & Replace(FirstName, "\'", "\'\'") & "','" _
+                & Replace(LastName, "\'", "\'\'") & "'," _
                 & "#" & DateOfBirth & "#" & ",'" _
                 & Gender & "'," _
                 & Age & ",'" _
@@ -95,8 +95,8 @@ Partial Public Class WealthBuilderII
                             & "DISTANCEMARKET) " _
                             & "values('" & AppNo _
                             & "','" & Date.Today _
-                            & "','" & FirstName & "','" _
-                            & LastName & "'," _
+                            & "','" & Replace(FirstName, "\'", "\'\'") & "','" _
+                            & Replace(LastName, "\'", "\'\'") & "'," _
                             & "#" & DateOfBirth & "#" & ",'" _
                             & Gender & "'," _
                             & Age & ",'" _
@@ -119,8 +119,8 @@ Partial Public Class WealthBuilderII
                             & "DISTANCEMARKET) " _
                             & "values('" & AppNo _
                             & "','" & Date.Today _
-                            & "','" & FirstName & "','" _
-                            & LastName & "'," _
+                            & "','" & Replace(FirstName, "\'", "\'\'") & "','" _
+                            & Replace(LastName, "\'", "\'\'") & "'," _
                             & "#" & DateOfBirth & "#" & ",'" _
                             & Gender & "'," _
                             & Age & ",'" _
@@ -343,8 +343,8 @@ Partial Public Class WealthBuilderII
             strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" _
                 & dsTemp.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "', Decision = '" _
                 & dsTemp.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', Comment ='" _
-                & dsTemp.Tables("finalApplicationDecision").Rows(0).Item("comment") & "', Requirement = '" _
-                & dsTemp.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "'"
+                & Replace(dsTemp.Tables("finalApplicationDecision").Rows(0).Item("comment").ToString(), "'", "''") & "', Requirement = '" _
+                & Replace(dsTemp.Tables("finalApplicationDecision").Rows(0).Item("requirement").ToString(), "'", "''") & "' Where APPLICATION_FORM_NO = '" & AppNo & "'"
         End If
 
         If QPEorPQS = "QPE" Then
@@ -364,8 +364,8 @@ Partial Public Class WealthBuilderII
             strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & str & "',RuleName = '" _
                 & dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "', Decision = '" _
                 & dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', Comment ='" _
-                & dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "', Requirement = '" _
-                & dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "', APPLICATION_NUMBER='" _
+                & Replace(dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment").ToString(), "'", "''") & "', Requirement = '" _
+                & Replace(dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement").ToString(), "'", "''") & "', APPLICATION_NUMBER='" _
                 & dsTemp.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "' Where APPLICATION_FORM_NO = '" _
                 & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
         End If
@@ -383,8 +383,8 @@ Partial Public Class WealthBuilderII
                      & dsTemp.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" _
                      & dsTemp.Tables("ruleDecisions").Rows(j).Item("ruleName") & "','" _
                      & dsTemp.Tables("ruleDecisions").Rows(j).Item("decision") & "','" _
-                     & dsTemp.Tables("ruleDecisions").Rows(j).Item("comment") & "','" _
-                     & dsTemp.Tables("ruleDecisions").Rows(j).Item("requirement") & "')"
+                     & Replace(dsTemp.Tables("ruleDecisions").Rows(j).Item("comment").ToString(), "'", "''") & "','" _
+                     & Replace(dsTemp.Tables("ruleDecisions").Rows(j).Item("requirement").ToString(), "'", "''") & "')"
                 Else
                     strSummarySQL(0) = ""
                 End If
