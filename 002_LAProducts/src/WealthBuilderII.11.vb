@@ -5,11 +5,12 @@ Partial Public Class WealthBuilderII
   
 #Region "GetDataonProductScreen"
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
-        Dim drApplicationDetails As OleDbDataReader
+        Dim drApplicationDetails As OleDbDataReader = Nothing
         Dim cnLADP As New OleDbConnection
         Dim cmdLADP As New OleDbCommand
         cnLADP.ConnectionString = ConnectionString
         cnLADP.Open()
+        Try
         cmdLADP.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OleDb binds "?" markers by position, so the parameter name is not used and the order of
         ' the Add calls must follow the markers. A null application number is bound as an empty
@@ -20,7 +21,7 @@ Partial Public Class WealthBuilderII
         ' Every matching row writes into the same controls, so the last row read wins. If no row
         ' matches, the screen keeps its current values.
         While drApplicationDetails.Read()
-            cmbPODPaymentMode.SelectedIndex = 0
+            cmbPODPaymentMode.SelectedIndex = Common.GetComboText(drApplicationDetails("MODEOFPAYMENT"), cmbPODPaymentMode)
             ' The ECS city is shown and filled only for "Monthly-ECS". Every other mode hides it.
             If drApplicationDetails("MODEOFPAYMENT") = "Monthly-ECS" Then
                 cmbPODECSCity.Visible = True
@@ -93,9 +94,11 @@ Partial Public Class WealthBuilderII
             IsForm60 = IIf(drApplicationDetails("PAN").ToString().Trim().ToUpper() = "FORM60/61", True, False)
             IsPanDeclarationNRI = IIf(drApplicationDetails("PAN").ToString().Trim().ToUpper() = "PAN DECLARATION (FOR NRI’S)", True, False)
         End While
-        drApplicationDetails.Close()
-        cmdLADP.Dispose()
-        cnLADP.Close()
+        Finally
+            If drApplicationDetails IsNot Nothing Then drApplicationDetails.Close()
+            cmdLADP.Dispose()
+            cnLADP.Close()
+        End Try
     End Sub
 #End Region
 
@@ -160,6 +163,7 @@ Partial Public Class WealthBuilderII
         cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = Common.blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = Common.strMICRCode
         txtLAMICRCode.Enabled = False
 
@@ -224,9 +228,9 @@ Partial Public Class WealthBuilderII
         End If
 
         If frmtopup_WB.CloseMe Then
-            frmtopup_WB = Nothing
             Me.btntopup.BackColor = Color.Gray
         End If
+        frmtopup_WB.Dispose()
         frmtopup_WB = Nothing
     End Sub
 
@@ -331,10 +335,7 @@ Partial Public Class WealthBuilderII
                 MessageBox.Show("Sum Assured should not be greater than " + intMaxSumAssured.ToString(), StrProductName)
                 txtPODSumAssured.Text = intMaxSA
 
-            Else
-                SumAssuredSustability = True
-            End If
-            If (Convert.ToDouble(txtPODSumAssured.Text) < intMinSumAssured) Then
+            ElseIf (Convert.ToDouble(txtPODSumAssured.Text) < intMinSumAssured) Then
                 SumAssuredSustability = False
                 MessageBox.Show("Sum Assured should not be less then " + intMinSumAssured.ToString(), StrProductName)
                 txtPODSumAssured.Text = intMinSumAssured
