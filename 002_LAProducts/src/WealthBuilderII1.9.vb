@@ -11,18 +11,19 @@ Partial Public Class WealthBuilderII1
 
         Dim objConnection As New OleDb.OleDbConnection
         Dim objcmd As New OleDb.OleDbCommand
-        Dim objDataReader As OleDb.OleDbDataReader
+        Dim objDataReader As OleDb.OleDbDataReader = Nothing
 
         objConnection.ConnectionString = ConnectionString
         objConnection.Open()
+        Try
         objcmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         objcmd.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, String.Empty))
         objcmd.Connection = objConnection
         objDataReader = objcmd.ExecuteReader
         Do While objDataReader.Read
-            ' The payment mode combo is always reset to its first entry, whatever mode was saved.
-            ' Only the ECS city visibility follows the stored MODEOFPAYMENT.
-            cmbPODPaymentMode.SelectedIndex = 0
+            ' The payment mode combo is set from the stored MODEOFPAYMENT, which also decides the
+            ' ECS city visibility.
+            cmbPODPaymentMode.SelectedIndex = GetComboText(objDataReader("MODEOFPAYMENT"), cmbPODPaymentMode)
             If objDataReader("MODEOFPAYMENT") = "Monthly-ECS" Then
                 cmbPODECSCity.Visible = True
                 lblPODECSCity.Visible = True
@@ -104,9 +105,11 @@ Partial Public Class WealthBuilderII1
         Loop
         ' The reader is closed before the connection, because an open reader keeps the connection
         ' busy.
-        objDataReader.Close()
-        objcmd.Dispose()
-        objConnection.Close()
+        Finally
+            If objDataReader IsNot Nothing Then objDataReader.Close()
+            objcmd.Dispose()
+            objConnection.Close()
+        End Try
 
     End Sub
 
@@ -170,6 +173,7 @@ Partial Public Class WealthBuilderII1
         cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
 
@@ -226,11 +230,10 @@ Partial Public Class WealthBuilderII1
 
         End If
         If frmtopup_WB.CloseMe = True Then
-            frmtopup_WB = Nothing
             btntopup.BackColor = System.Drawing.Color.Gray
         End If
-        ' This assignment always runs, so the IsNothing test above is always True on the next
-        ' click.
+        ' This always runs, so the IsNothing test above is always True on the next click.
+        frmtopup_WB.Dispose()
         frmtopup_WB = Nothing
     End Sub
 
@@ -368,7 +371,7 @@ Partial Public Class WealthBuilderII1
             ' first entry and the total is at least 45000. For example, 45000 enables them, while
             ' 44999 disables them and clears all three flags. An empty TotalFPD leaves everything
             ' as it was, and non-numeric text makes Double.Parse throw.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
