@@ -108,7 +108,7 @@ Partial Public Class WholeLife
         Dim currentAge As Integer = ageCalculation(DateOfBirth)
         Dim rider4Age As Integer
         ' The start date text is built month first, then day, then year, from the three combos.
-        vestingAge = ageCalculation_ACBWhole(Date.Parse(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text).ToString)
+        vestingAge = ageCalculation_ACBWhole(Date.Parse(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text, System.Globalization.CultureInfo.InvariantCulture).ToString)
         With cmbPODTermofIllustration
             ' With no term chosen, nothing is recalculated.
             If .SelectedIndex = -1 Then
@@ -129,12 +129,12 @@ Partial Public Class WholeLife
                 ' cover to age 50.
                 If chkFRDRider1.Checked Then
                     If vestingAge > 65 Then
-                        txtFRDRiderCoverageTerm1.Text = "OverAged"
                         If (vestingAge + iTerm) < 70 Then
                             txtFRDRiderCoverageTerm1.Text = "Max Maturity"
                         Else
                             txtFRDRiderCoverageTerm1.Text = 65 - vestingAge
                         End If
+                        txtFRDRiderCoverageTerm1.Text = "OverAged"
                     End If
                 End If
 
@@ -158,7 +158,7 @@ Partial Public Class WholeLife
                     End If
                     ' A zero sum assured overrides the cover age with "0". Otherwise ages outside
                     ' 18 to 60 show "NA".
-                    If Double.Parse(txtFRDRiderSumAssured2.Text) = 0 Then
+                    If Val(txtFRDRiderSumAssured2.Text) = 0 Then
                         txtFRDRiderCoverageAge2.Text = "0"
                     ElseIf iAge < 18 Or iAge > 60 Then
                         txtFRDRiderCoverageAge2.Text = "NA"
@@ -178,7 +178,7 @@ Partial Public Class WholeLife
                     Else
                         txtFRDRiderCoverageTerm3.Text = "N.A at this age"
                     End If
-                    If Double.Parse(txtFRDRiderSumAssured3.Text) = 0 Then
+                    If Val(txtFRDRiderSumAssured3.Text) = 0 Then
                         txtFRDRiderCoverageAge3.Text = 0
                     ElseIf iAge < 18 Or iAge > 55 Then
                         txtFRDRiderCoverageAge3.Text = "NA"
@@ -201,7 +201,7 @@ Partial Public Class WholeLife
                         txtFRDRiderCoverageTerm4.Text = 65 - iAge
                         txtFRDRiderCoverageAge4.Text = iAge + (65 - iAge)
                     End If
-                    If Double.Parse(txtFRDRiderSumAssured4.Text) = 0 Then
+                    If Val(txtFRDRiderSumAssured4.Text) = 0 Then
                         txtFRDRiderCoverageAge4.Text = "0"
                     ElseIf iAge < 18 Or iAge > 60 Then
                         txtFRDRiderCoverageAge4.Text = "NA"
@@ -345,13 +345,13 @@ Partial Public Class WholeLife
 
         Select Case sender.Name
             Case "txtFRDRiderSumAssured2"
-                If chkFRDRider2.Checked = False And Integer.Parse(txtFRDRiderSumAssured2.Text) = 0 _
+                If chkFRDRider2.Checked = False AndAlso Integer.Parse(txtFRDRiderSumAssured2.Text) = 0 _
                     And Age >= iMinAge And Age <= iMaxAge Then PopulateUpfront()
             Case "txtFRDRiderSumAssured3"
-                If chkFRDRider3.Checked = False And Integer.Parse(txtFRDRiderSumAssured3.Text) = 0 _
+                If chkFRDRider3.Checked = False AndAlso Integer.Parse(txtFRDRiderSumAssured3.Text) = 0 _
                     And Age >= iMinAge And Age <= iMaxAge Then PopulateUpfront()
             Case "txtFRDRiderSumAssured4"
-                If chkFRDRider4.Checked = False And Integer.Parse(txtFRDRiderSumAssured4.Text) = 0 _
+                If chkFRDRider4.Checked = False AndAlso Integer.Parse(txtFRDRiderSumAssured4.Text) = 0 _
                     And Age >= iMinAge And Age <= iMaxAge Then PopulateUpfront()
         End Select
 
