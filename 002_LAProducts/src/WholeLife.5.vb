@@ -118,7 +118,7 @@ Partial Public Class WholeLife
                 MessageBox.Show("The Date is not present on this month Please Select Another", StrProductName)
                 cmbPODPCDay.Focus()
             Else
-                Age = Me.ageCalculation_ACBWhole(CDate(Date.Parse(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text).ToString))
+                Age = Me.ageCalculation_ACBWhole(CDate(Date.Parse(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text, System.Globalization.CultureInfo.InvariantCulture).ToString))
             End If
         End If
     End Sub
@@ -172,9 +172,9 @@ Partial Public Class WholeLife
         ' Rider lookups use these DOB-based ages, while the base rate uses AgeACB from the
         ' commencement date.
         istartAge = Common.ageCalculation(CDate(DateOfBirth))
-        ' Date.Parse reads this string with the current culture, so the month/day/year order
-        ' relies on a culture that reads month first. It throws if any date combo is empty.
-        AgeACB = Me.ageCalculation_ACBWhole(CDate(Date.Parse(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text).ToString))
+        ' Date.Parse reads this month/day/year string with the invariant culture. It throws if
+        ' any date combo is empty.
+        AgeACB = Me.ageCalculation_ACBWhole(CDate(Date.Parse(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text, System.Globalization.CultureInfo.InvariantCulture).ToString))
 
         iAgeAsOnCommDate = Common.ageCalculation(CDate(DateOfBirth))
 
