@@ -37,23 +37,23 @@ Partial Public Class WholeLife
 
         If QPEorPQS = "QPE" Then
             If Staff Then
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & bDisMarket & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & Replace(FirstName, "\'", "\'\'") & "','" & Replace(LastName, "\'", "\'\'") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & bDisMarket & "')"
             Else
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & bDisMarket & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & Replace(FirstName, "\'", "\'\'") & "','" & Replace(LastName, "\'", "\'\'") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & bDisMarket & "')"
             End If
         ElseIf QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
                 If Staff Then
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & AppNo & "','" & System.DateTime.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & bDisMarket & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & AppNo & "','" & System.DateTime.Today & "','" & Replace(FirstName, "\'", "\'\'") & "','" & Replace(LastName, "\'", "\'\'") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & bDisMarket & "')"
                 Else
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & AppNo & "','" & System.DateTime.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & bDisMarket & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & AppNo & "','" & System.DateTime.Today & "','" & Replace(FirstName, "\'", "\'\'") & "','" & Replace(LastName, "\'", "\'\'") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & bDisMarket & "')"
                 End If
             Else
                 strInsertDataSQL(0) = ""
             End If
         End If
 
-        datePODPCDate = (cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text)
+        datePODPCDate = Date.Parse(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text, System.Globalization.CultureInfo.InvariantCulture)
 
         If dsFinal.Tables("applicant").Rows(0)("ageProofType") = "Standard" Then
             dTotalNSAP = 0
@@ -108,7 +108,7 @@ Partial Public Class WholeLife
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsFinal.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & dsFinal.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & dsFinal.Tables("finalApplicationDecision").Rows(0)("comment") & "', Requirement = '" & dsFinal.Tables("finalApplicationDecision").Rows(0)("requirement") & "' Where APPLICATION_FORM_NO = '" & AppNo & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsFinal.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & dsFinal.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & Replace(dsFinal.Tables("finalApplicationDecision").Rows(0)("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(dsFinal.Tables("finalApplicationDecision").Rows(0)("requirement").ToString(), "'", "''") & "' Where APPLICATION_FORM_NO = '" & AppNo & "'"
         End If
 
         If QPEorPQS = "QPE" Then
@@ -126,7 +126,7 @@ Partial Public Class WholeLife
                 astrPan = ""
             End If
 
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & astrPan & "', RuleName = '" & dsFinal.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "', Decision = '" & dsFinal.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "', Comment ='" & dsFinal.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") & "', Requirement = '" & dsFinal.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & "', APPLICATION_NUMBER='" & dsFinal.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & astrPan & "', RuleName = '" & dsFinal.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "', Decision = '" & dsFinal.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "', Comment ='" & Replace(dsFinal.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(dsFinal.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement").ToString(), "'", "''") & "', APPLICATION_NUMBER='" & dsFinal.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
         End If
 
         objDB.ExecuteNonSql(strInsertDataSQL)
@@ -136,7 +136,7 @@ Partial Public Class WholeLife
             If QPEorPQS = "QPE" Then
             ElseIf QPEorPQS = "PQS" Then
                 If dsFinal.Tables("ruleDecisions").Rows(iCount).Item("products_Id") = ProdSeq - 1 Then
-                    strInsertBRESQL(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsFinal.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','" & dsFinal.Tables("ruleDecisions").Rows(iCount).Item("ruleName") & "','" & dsFinal.Tables("ruleDecisions").Rows(iCount).Item("decision") & "','" & dsFinal.Tables("ruleDecisions").Rows(iCount).Item("comment") & "','" & dsFinal.Tables("ruleDecisions").Rows(iCount).Item("requirement") & "')"
+                    strInsertBRESQL(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsFinal.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','" & dsFinal.Tables("ruleDecisions").Rows(iCount).Item("ruleName") & "','" & dsFinal.Tables("ruleDecisions").Rows(iCount).Item("decision") & "','" & Replace(dsFinal.Tables("ruleDecisions").Rows(iCount).Item("comment").ToString(), "'", "''") & "','" & Replace(dsFinal.Tables("ruleDecisions").Rows(iCount).Item("requirement").ToString(), "'", "''") & "')"
                 Else
                     strInsertBRESQL(0) = ""
                 End If
