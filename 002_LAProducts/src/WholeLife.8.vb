@@ -8,10 +8,11 @@ Partial Public Class WholeLife
     'Load Data For Edit
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim conAppLaunch As New OleDbConnection
-        Dim objRecord As OleDbDataReader
+        Dim objRecord As OleDbDataReader = Nothing
         Dim objCmd As New OleDbCommand
         conAppLaunch.ConnectionString = ConnectionString
         conAppLaunch.Open()
+        Try
 
         'Load Product Details
         objCmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS" & " where APPLICATION_NUMBER = ?"
@@ -84,9 +85,11 @@ Partial Public Class WholeLife
 
         CalcPrem()
 
-        objRecord.Close()
-        objCmd.Dispose()
-        conAppLaunch.Close()
+        Finally
+            If objRecord IsNot Nothing Then objRecord.Close()
+            objCmd.Dispose()
+            conAppLaunch.Close()
+        End Try
     End Sub
 
     Public Overrides Sub EBI_Generate()
@@ -117,9 +120,8 @@ Partial Public Class WholeLife
         End Select
         EbiInput.FirstName = FirstName
         EbiInput.LastName = LastName
-        ' The date string is built month first, so Date.Parse only reads it correctly under a
-        ' culture that expects month before day.
-        EbiInput.Age = ageCalculation_ACBWhole(CDate(Date.Parse(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text).ToString))
+        ' The date string is built month first and parsed with the invariant culture.
+        EbiInput.Age = ageCalculation_ACBWhole(CDate(Date.Parse(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text, System.Globalization.CultureInfo.InvariantCulture).ToString))
         EbiInput.Term = Integer.Parse(cmbPODTermofIllustration.Text)
         ' Integer.Parse throws on empty or non-numeric text. The rider sum and term boxes must
         ' hold numbers even for riders that are not selected; a saved proposal loads those as the
