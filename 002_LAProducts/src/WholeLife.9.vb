@@ -21,9 +21,8 @@ Partial Public Class WholeLife
         dSnpRateMid6 = objParameterToRead.getValueForDArray("WL_ReversionaryBonus6", Age, EbiInput.Term - 9)
         dSnpRateMid10 = objParameterToRead.getValueForDArray("WL_ReversionaryBonus10", Age, EbiInput.Term - 9)
 
-        ' The date string is built month first. DateTime.Parse reads it using the current
-        ' culture's date order.
-        Dim wlage As Integer = ageCalculation_ACBWhole(DateTime.Parse(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text).ToString())
+        ' The date string is built month first and parsed with the invariant culture.
+        Dim wlage As Integer = ageCalculation_ACBWhole(DateTime.Parse(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text, System.Globalization.CultureInfo.InvariantCulture).ToString())
         For i = 1 To 100 - EbiInput.Age
             OPWLINFCI(i - 1) = New TraditionalOutputParameters()
             OPWLINFCI(i - 1).Year = i
@@ -291,6 +290,7 @@ Partial Public Class WholeLife
         cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = strPINCode
@@ -308,7 +308,7 @@ Partial Public Class WholeLife
         If LoadComplete And LoadEXE Then
             ValidateInputData()
             AllocateUpfrontValues()
-            Age = ageCalculation_ACBWhole(DateTime.Parse(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text).ToString())
+            Age = ageCalculation_ACBWhole(DateTime.Parse(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text, System.Globalization.CultureInfo.InvariantCulture).ToString())
         End If
 
     End Sub
@@ -420,7 +420,7 @@ Partial Public Class WholeLife
         If TotalFPD <> "" Then
             ' Only payment mode index 0 with a total of at least 45000 enables the PAN, Form 60
             ' and NRI options. Otherwise all three are disabled and cleared.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
