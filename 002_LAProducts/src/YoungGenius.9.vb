@@ -65,6 +65,7 @@ Partial Public Class YoungGenius
         cmbLAIncomeProof.SelectedIndex = intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
 
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
@@ -171,9 +172,9 @@ Partial Public Class YoungGenius
             System.Windows.Forms.MessageBox.Show("The Date is not present on this month Please Select Another", StrProductName)
             cmbPODSPDay.Focus()
         Else
-            ' The date text is built in month/day/year order, e.g. "2/29/2024", so Date.Parse must
-            ' read it month first to give the intended date.
-            txtPODChildAge.Text = ageCalculation_IA(Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)).ToString
+            ' The date text is built in month/day/year order, e.g. "2/29/2024", and Date.Parse reads
+            ' it month first with the invariant culture.
+            txtPODChildAge.Text = ageCalculation_IA(Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
         End If
     End Sub
     Private Sub txtPODModalPremium_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPODModalPremium.TextChanged
