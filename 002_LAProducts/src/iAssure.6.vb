@@ -154,7 +154,7 @@ Partial Public Class iAssure
             ' finalApplicationDecision.
             strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & QuoteSqlText(QPEorPQSds.Tables("finalApplicationDecision").Rows(0).Item("ruleName")) & _
                                                     "', Decision = '" & QuoteSqlText(QPEorPQSds.Tables("finalApplicationDecision").Rows(0).Item("decision")) & "', Comment ='" & QuoteSqlText(QPEorPQSds.Tables("finalApplicationDecision").Rows(0).Item("comment")) & _
-                                                    "', Requirement = '" & QuoteSqlText(QPEorPQSds.Tables("finalApplicationDecision").Rows(0).Item("requirement")) & "'"
+                                                    "', Requirement = '" & QuoteSqlText(QPEorPQSds.Tables("finalApplicationDecision").Rows(0).Item("requirement")) & "' Where APPLICATION_FORM_NO = '" & QuoteSqlText(AppNo) & "'"
         End If
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(3) = ""
