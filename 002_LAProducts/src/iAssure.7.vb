@@ -16,12 +16,14 @@ Partial Public Class iAssure
         Dim dbCommand As New OleDb.OleDbCommand
         dbConnection.ConnectionString = ConnectionString
         dbConnection.Open()
+        Dim DbRead1 As OleDb.OleDbDataReader = Nothing
+        Try
         dbCommand.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?" 'fixed 06012011
         ' OleDb binds "?" placeholders by position, so the parameter name is not used. A Nothing
         ' application number is sent as an empty string.
         dbCommand.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, String.Empty))
         dbCommand.Connection = dbConnection
-        Dim DbRead1 As OleDb.OleDbDataReader = dbCommand.ExecuteReader()
+        DbRead1 = dbCommand.ExecuteReader()
         ' If no row matches, the controls keep their current values. If several rows match, the
         ' last one read wins.
         While DbRead1.Read()
@@ -57,9 +59,11 @@ Partial Public Class iAssure
             IsPanDeclarationNRI = IIf(DbRead1("PAN").ToString().Trim().ToUpper() = "PAN DECLARATION (FOR NRI’S)", True, False)
 
         End While
-        DbRead1.Close()
-        dbCommand.Dispose()
-        dbConnection.Close()
+        Finally
+            If DbRead1 IsNot Nothing Then DbRead1.Close()
+            dbCommand.Dispose()
+            dbConnection.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -111,6 +115,7 @@ Partial Public Class iAssure
         cmbLAIncomeProof.SelectedIndex = intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = strPINCode
@@ -209,7 +214,7 @@ Partial Public Class iAssure
             ' The options are enabled only for the first payment mode with a collected amount of
             ' at least 45000. In every other case they are disabled and all three choices are
             ' cleared.
-            If (cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000) Then
+            If (cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000) Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
