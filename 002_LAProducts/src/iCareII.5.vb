@@ -68,7 +68,7 @@ Partial Public Class iCareII
         End If
 
         Dim strDPC1 As String = cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text
-        Dim dDPC1 As Date = CDate(strDPC1)
+        Dim dDPC1 As Date = Date.Parse(strDPC1, System.Globalization.CultureInfo.InvariantCulture)
 
         dbCIBRPremAmt = (Math.Round(dTotalFirstPremXRT))
 
@@ -151,7 +151,7 @@ Partial Public Class iCareII
             strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & SqlText(dsXML.Tables("finalApplicationDecision").Rows(0)("ruleName")) &
                                    "', Decision = '" & SqlText(dsXML.Tables("finalApplicationDecision").Rows(0)("decision")) &
                                    "', Comment ='" & SqlText(dsXML.Tables("finalApplicationDecision").Rows(0)("comment")) &
-                                   "', Requirement = '" & SqlText(dsXML.Tables("finalApplicationDecision").Rows(0)("requirement")) & "'"
+                                   "', Requirement = '" & SqlText(dsXML.Tables("finalApplicationDecision").Rows(0)("requirement")) & "' Where APPLICATION_FORM_NO = '" & SqlText(AppNo) & "'"
         End If
 
         If (QPEorPQS = "QPE") Then
