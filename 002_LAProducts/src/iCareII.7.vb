@@ -433,6 +433,7 @@ Partial Public Class iCareII
         Me.cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = Common.blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
 
         MicrCode = Common.strMICRCode
         Me.txtLAMICRCode.Enabled = False
@@ -471,7 +472,7 @@ Partial Public Class iCareII
     ''' </summary>
     Public Sub Enable_PAn()
         If TotalFPD <> "" Then
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(CStr(TotalFPD)) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(CStr(TotalFPD)) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
             Else
