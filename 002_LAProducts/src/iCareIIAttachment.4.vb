@@ -44,8 +44,8 @@ Inherits Product
                                         "(APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB" & _
                                         ",GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & _
                                         2 & "','" & _
-                                        Me.FirstName & "','" & _
-                                        Me.LastName & "',#" & _
+                                        Replace(Me.FirstName, "\'", "\'\'") & "','" & _
+                                        Replace(Me.LastName, "\'", "\'\'") & "',#" & _
                                         Me.DateOfBirth & "#,'" & _
                                         Me.Gender & "'," & _
                                         Me.Age & ",'" & _
@@ -59,8 +59,8 @@ Inherits Product
                                         "(APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB" & _
                                         ",GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & _
                                         2 & "','" & _
-                                        Me.FirstName & "','" & _
-                                        Me.LastName & "',#" & _
+                                        Replace(Me.FirstName, "\'", "\'\'") & "','" & _
+                                        Replace(Me.LastName, "\'", "\'\'") & "',#" & _
                                         Me.DateOfBirth & "#,'" & _
                                         Me.Gender & "'," & _
                                         Me.Age & ",'" & _
@@ -79,8 +79,8 @@ Inherits Product
                                             ",GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & _
                                             AppNo & "','" & _
                                             Date.Today & "','" & _
-                                            Me.FirstName & "','" & _
-                                            Me.LastName & "',#" & _
+                                            Replace(Me.FirstName, "\'", "\'\'") & "','" & _
+                                            Replace(Me.LastName, "\'", "\'\'") & "',#" & _
                                             Me.DateOfBirth & "#,'" & _
                                             Me.Gender & "'," & _
                                             Me.Age & ",'" & _
@@ -95,8 +95,8 @@ Inherits Product
                                             ",GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & _
                                              AppNo & "','" & _
                                              Date.Today & "','" & _
-                                            Me.FirstName & "','" & _
-                                            Me.LastName & "',#" & _
+                                            Replace(Me.FirstName, "\'", "\'\'") & "','" & _
+                                            Replace(Me.LastName, "\'", "\'\'") & "',#" & _
                                             Me.DateOfBirth & "#,'" & _
                                             Me.Gender & "'," & _
                                             Me.Age & ",'" & _
@@ -111,7 +111,7 @@ Inherits Product
             End If
         End If
 
-        Dim theDate1 As Date = cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text
+        Dim theDate1 As Date = Date.Parse(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text, System.Globalization.CultureInfo.InvariantCulture)
         Dim totalfirstprem As Double = Math.Round(dTotalFirstPremXRT)
         '****For EBI Commission****
         If B_OBTERO_SaleChannel = False Then
@@ -244,8 +244,8 @@ Inherits Product
             strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & _
                                     dsTemp.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "', Decision = '" & _
                                     dsTemp.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', Comment ='" & _
-                                    dsTemp.Tables("finalApplicationDecision").Rows(0).Item("comment") & "', Requirement = '" & _
-                                    dsTemp.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "'"
+                                    Replace(dsTemp.Tables("finalApplicationDecision").Rows(0).Item("comment").ToString(), "'", "''") & "', Requirement = '" & _
+                                    Replace(dsTemp.Tables("finalApplicationDecision").Rows(0).Item("requirement").ToString(), "'", "''") & "' Where APPLICATION_FORM_NO = '" & AppNo & "'"
         End If
 
         If QPEorPQS = "QPE" Then
@@ -263,8 +263,8 @@ Inherits Product
                                 PanNumber & "',RuleName = '" & _
                                     dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "', Decision = '" & _
                                     dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', Comment ='" & _
-                                    dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "', Requirement = '" & _
-                                    dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "', APPLICATION_NUMBER='" & _
+                                    Replace(dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment").ToString(), "'", "''") & "', Requirement = '" & _
+                                    Replace(dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement").ToString(), "'", "''") & "', APPLICATION_NUMBER='" & _
                                     dsTemp.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & _
                                     AppNo & "' and PROD_SEQUENCE = " & ProdSeq
         End If
@@ -281,7 +281,7 @@ Inherits Product
             If QPEorPQS = "QPE" Then
             ElseIf QPEorPQS = "PQS" Then
                 If dsTemp.Tables("ruleDecisions").Rows(i).Item("products_Id") = ProdSeq - 1 Then
-                    strBreRules(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsTemp.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & dsTemp.Tables("ruleDecisions").Rows(i).Item("ruleName") & "','" & dsTemp.Tables("ruleDecisions").Rows(i).Item("decision") & "','" & dsTemp.Tables("ruleDecisions").Rows(i).Item("comment") & "','" & dsTemp.Tables("ruleDecisions").Rows(i).Item("requirement") & "')"
+                    strBreRules(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsTemp.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & dsTemp.Tables("ruleDecisions").Rows(i).Item("ruleName") & "','" & dsTemp.Tables("ruleDecisions").Rows(i).Item("decision") & "','" & Replace(dsTemp.Tables("ruleDecisions").Rows(i).Item("comment").ToString(), "'", "''") & "','" & Replace(dsTemp.Tables("ruleDecisions").Rows(i).Item("requirement").ToString(), "'", "''") & "')"
                 Else
                     strBreRules(0) = ""
                 End If
