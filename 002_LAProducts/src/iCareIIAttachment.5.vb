@@ -11,13 +11,14 @@ Partial Public Class iCareIIAttachment
     ''' </summary>
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim sSQL As String
-        Dim oDR As OleDbDataReader
+        Dim oDR As OleDbDataReader = Nothing
         Dim ocm As OleDbCommand
         Dim ocn As New OleDbConnection
         ocm = New OleDbCommand
         ocn.ConnectionString = ConnectionString
         sSQL = ""
         ocn.Open()
+        Try
         sSQL = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ocm.CommandText = sSQL
         ocm.Parameters.AddWithValue("@APPLICATION_NUMBER", strAppNo)
@@ -52,9 +53,11 @@ Partial Public Class iCareIIAttachment
             IsPan = IIf(oDR("PAN").ToString.Trim.ToUpper = "PAN", True, False)
             IsForm60 = IIf(oDR("PAN").ToString.Trim.ToUpper = "FORM60/61", True, False)
         End While
-        oDR.Close()
-        ocm.Dispose()
-        ocn.Close()
+        Finally
+            If oDR IsNot Nothing Then oDR.Close()
+            ocm.Dispose()
+            ocn.Close()
+        End Try
     End Sub
 
 #End Region
@@ -500,6 +503,7 @@ Partial Public Class iCareIIAttachment
         cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
 
