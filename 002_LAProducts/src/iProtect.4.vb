@@ -68,7 +68,7 @@ Partial Public Class iProtect
 		End If
 		
 		'to insert main product data into Product table
-		dlastdepdate = cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text
+		dlastdepdate = Date.Parse(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text, System.Globalization.CultureInfo.InvariantCulture)
 		dTotFirstPremFDP = System.Math.Round(dTotalFirstPremXRT)
 		If Not Common.B_OBTERO_SaleChannel Then
 			strSalesChannel = cmbSalesChannel.Text
@@ -130,8 +130,8 @@ Partial Public Class iProtect
 			strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS" & " set " & "RuleName = '" & _
 			RuleSet.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "', " & _
 			"Decision = '" & RuleSet.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', " & _
-			"Comment ='" & RuleSet.Tables("finalApplicationDecision").Rows(0).Item("comment") & "', " & _
-			"Requirement = '" & RuleSet.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "'"
+			"Comment ='" & Replace(RuleSet.Tables("finalApplicationDecision").Rows(0).Item("comment").ToString(), "'", "''") & "', " & _
+			"Requirement = '" & Replace(RuleSet.Tables("finalApplicationDecision").Rows(0).Item("requirement").ToString(), "'", "''") & "' Where APPLICATION_FORM_NO = '" & AppNo & "'"
 		End If
 		
 		'Insert final rule Decision and Message for product
@@ -150,8 +150,8 @@ Partial Public Class iProtect
 			strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS" & " set " & "Pan='" & strPan & "'," & "RuleName = '" & _
 			RuleSet.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "', " & _
 			"Decision = '" & RuleSet.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', " & _
-			"Comment ='" & RuleSet.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "', " & _
-			"Requirement = '" & RuleSet.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "', " & _
+			"Comment ='" & Replace(RuleSet.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment").ToString(), "'", "''") & "', " & _
+			"Requirement = '" & Replace(RuleSet.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement").ToString(), "'", "''") & "', " & _
 			"APPLICATION_NUMBER='" & RuleSet.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "' " & _
 			 "Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
 		End If
@@ -164,7 +164,7 @@ Partial Public Class iProtect
             If QPEorPQS = "QPE" Then
             ElseIf QPEorPQS = "PQS" Then
                 If RuleSet.Tables("ruleDecisions").Rows(RDCount).Item("products_Id") = ProdSeq - 1 Then
-                    strRule(0) = "Insert into PQS_BRE_DETAILS Values (" & "'" & RuleSet.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & RuleSet.Tables("ruleDecisions").Rows(RDCount).Item("ruleName") & "','" & RuleSet.Tables("ruleDecisions").Rows(RDCount).Item("decision") & "','" & RuleSet.Tables("ruleDecisions").Rows(RDCount).Item("comment") & "','" & RuleSet.Tables("ruleDecisions").Rows(RDCount).Item("requirement") & "'" & ")"
+                    strRule(0) = "Insert into PQS_BRE_DETAILS Values (" & "'" & RuleSet.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & RuleSet.Tables("ruleDecisions").Rows(RDCount).Item("ruleName") & "','" & RuleSet.Tables("ruleDecisions").Rows(RDCount).Item("decision") & "','" & Replace(RuleSet.Tables("ruleDecisions").Rows(RDCount).Item("comment").ToString(), "'", "''") & "','" & Replace(RuleSet.Tables("ruleDecisions").Rows(RDCount).Item("requirement").ToString(), "'", "''") & "'" & ")"
                 Else
                     strRule(0) = ""
                 End If 'check prod id
