@@ -21,9 +21,10 @@ Partial Public Class iProtect
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim objConnection As New OleDbConnection
         Dim objCommand As New OleDbCommand
-        Dim objReader As OleDbDataReader
+        Dim objReader As OleDbDataReader = Nothing
         objConnection.ConnectionString = ConnectionString
         objConnection.Open()
+        Try
         objCommand.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' Jet OLE DB binds ? placeholders by position, so the parameter name is not matched. A
         ' Nothing application number is sent as an empty string.
@@ -68,9 +69,11 @@ Partial Public Class iProtect
 
             txtPODSumAssured.Text = objReader("BASEPLANSUMASSURED")
         End While
-        objReader.Close()
-        objCommand.Dispose()
-        objConnection.Close()
+        Finally
+            If objReader IsNot Nothing Then objReader.Close()
+            objCommand.Dispose()
+            objConnection.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -550,6 +553,7 @@ Partial Public Class iProtect
         cmbLAIncomeProof.SelectedIndex = intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = strPINCode
