@@ -59,13 +59,13 @@ Partial Public Class SmartKidSuper
         Else
 
 
-            ' Combo rows leave productSubName blank and set no productTerm.
+            ' Combo rows carry the computed productSubName and set no productTerm.
             Dim drProduct As DataRow = dt.Tables("products").NewRow
             drProduct.Item("Application_Id") = 0
             drProduct.Item("products_Id") = ProductID
             drProduct.Item("productCode") = strProductCode
             drProduct.Item("productName") = StrProductName
-            drProduct.Item("productSubName") = ""
+            drProduct.Item("productSubName") = strSubName
             drProduct.Item("basePlanSumAssured") = txtPODSumAssured.Text
             drProduct.Item("basePremium") = txtPODModalPremium.Text
             drProduct.Item("totalPremiumWOXRT") = txtPODModalPremium.Text
