@@ -14,7 +14,8 @@ Partial Public Class GrandParentGiftingSolutionModerate
         cmd = New System.Data.OleDb.OleDbCommand
         conPos.ConnectionString = ConnectionString
         conPos.Open()
-        Dim Reader As OleDb.OleDbDataReader
+        Dim Reader As OleDb.OleDbDataReader = Nothing
+        Try
         cmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OLE DB binds "?" placeholders by position, not by name. A null application number is
         ' sent as an empty string.
@@ -25,7 +26,7 @@ Partial Public Class GrandParentGiftingSolutionModerate
         ' Each row overwrites the form fields, so if several rows match, the last one wins. If
         ' none match, the controls are left as they were.
         While Reader.Read
-            cmbPaymentMode.SelectedIndex = 0
+            cmbPaymentMode.SelectedIndex = GetComboText(CType(Reader("MODEOFPAYMENT"), String), cmbPaymentMode)
             ' Only the exact value "Monthly-ECS" shows the ECS city picker and its label. Any
             ' other mode hides both.
             If (Reader("MODEOFPAYMENT") = "Monthly-ECS") Then
@@ -50,9 +51,11 @@ Partial Public Class GrandParentGiftingSolutionModerate
             IsHtWtSubmitted = IIf(Reader("HT_WT") = "Submitted", True, False)
             IsNomPropAppointee = IIf(Reader("NOM_AP") = "Submitted", True, False)
         End While
-        Reader.Close()
+        Finally
+        If Reader IsNot Nothing Then Reader.Close()
         cmd.Dispose()
         conPos.Close()
+        End Try
     End Sub
 
     Public Sub CalculateComboPremium()
