@@ -15,15 +15,16 @@ Partial Public Class GrandParentGiftingSolutionConservative
         OleDbCmdLAProductDetails = New OleDbCommand
         ConnectionGen.ConnectionString = ConnectionString
         ConnectionGen.Open()
+        Dim OleDbReaderLAProductDetails As OleDbDataReader = Nothing
+        Try
         OleDbCmdLAProductDetails.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OLE DB binds ? placeholders by position, so the parameter name is not used for matching.
         ' A Nothing application number is sent as an empty string.
         OleDbCmdLAProductDetails.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, ""))
         OleDbCmdLAProductDetails.Connection = ConnectionGen
-        Dim OleDbReaderLAProductDetails As OleDbDataReader
         OleDbReaderLAProductDetails = OleDbCmdLAProductDetails.ExecuteReader()
         While OleDbReaderLAProductDetails.Read()
-            cmbPaymentMode.SelectedIndex = 0
+            cmbPaymentMode.SelectedIndex = GetComboText(OleDbReaderLAProductDetails("MODEOFPAYMENT"), cmbPaymentMode)
             ' The ECS city picker and its label are shown only for the exact mode "Monthly-ECS".
             ' Every other mode hides them.
             If OleDbReaderLAProductDetails("MODEOFPAYMENT") = "Monthly-ECS" Then
@@ -48,9 +49,11 @@ Partial Public Class GrandParentGiftingSolutionConservative
             IsHtWtSubmitted = IIf(OleDbReaderLAProductDetails("HT_WT") = "Submitted", True, False)
             IsNomPropAppointee = IIf(OleDbReaderLAProductDetails("NOM_AP") = "Submitted", True, False)
         End While
-        OleDbReaderLAProductDetails.Close()
+        Finally
+        If OleDbReaderLAProductDetails IsNot Nothing Then OleDbReaderLAProductDetails.Close()
         OleDbCmdLAProductDetails.Dispose()
         ConnectionGen.Close()
+        End Try
     End Sub
 
     Public Sub CalculateComboPremium()
