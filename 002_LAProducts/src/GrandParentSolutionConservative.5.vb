@@ -8,19 +8,21 @@ Partial Public Class GrandParentSolutionConservative
         Dim cmdNew As New OleDbCommand
         ConnNew.ConnectionString = ConnectionString
         ConnNew.Open()
+        Dim rstat As OleDbDataReader = Nothing
+        Try
         cmdNew.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' A Nothing application number becomes an empty string, so the parameter always has a
         ' value. OLE DB binds "?" by position, not by the parameter's name.
         cmdNew.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, String.Empty))
         cmdNew.Connection = ConnNew
 
-        Dim rstat As OleDbDataReader = cmdNew.ExecuteReader()
+        rstat = cmdNew.ExecuteReader()
         ' If several rows match, the last row's values stay on screen. If none match, the controls
         ' keep whatever they showed before.
         While rstat.Read = True
 
 
-            cmbPaymentMode.SelectedIndex = 0
+            cmbPaymentMode.SelectedIndex = Common.GetComboText(rstat("MODEOFPAYMENT"), cmbPaymentMode)
             ' The ECS city picker is shown only for "Monthly-ECS". Other modes hide it but keep
             ' its current selection.
             If rstat("MODEOFPAYMENT") = "Monthly-ECS" Then
@@ -46,9 +48,11 @@ Partial Public Class GrandParentSolutionConservative
             IsNomPropAppointee = IIf(rstat("NOM_AP") = "Submitted", True, False)
 
         End While
-        rstat.Close()
+        Finally
+        If rstat IsNot Nothing Then rstat.Close()
         cmdNew.Dispose()
         ConnNew.Close()
+        End Try
     End Sub
 
     Public Sub CalculateComboPremium()
