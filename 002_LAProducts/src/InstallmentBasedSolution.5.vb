@@ -5,9 +5,10 @@ Partial Public Class InstallmentBasedSolution
         Dim strAppSQL As String = ""
         Dim objDBConnection As New OleDb.OleDbConnection
         Dim objSQLCmd As New OleDb.OleDbCommand
-        Dim dr As OleDb.OleDbDataReader
+        Dim dr As OleDb.OleDbDataReader = Nothing
         objDBConnection.ConnectionString = ConnectionString
         objDBConnection.Open()
+        Try
 
         strAppSQL = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
 
@@ -22,7 +23,7 @@ Partial Public Class InstallmentBasedSolution
         ' last row read wins.
         While dr.Read
 
-            cmbPaymentMode.SelectedIndex = 0
+            cmbPaymentMode.SelectedIndex = Common.GetComboText(dr("MODEOFPAYMENT"), cmbPaymentMode)
 
             ' The ECS city picker is shown only for the "Monthly-ECS" mode.
             If dr("MODEOFPAYMENT") = "Monthly-ECS" Then
@@ -49,9 +50,11 @@ Partial Public Class InstallmentBasedSolution
             IsNomPropAppointee = IIf(dr("NOM_AP") = "Submitted", True, False)
         End While
 
-        dr.Close()
+        Finally
+        If dr IsNot Nothing Then dr.Close()
         objSQLCmd.Dispose()
         objDBConnection.Close()
+        End Try
     End Sub
 
     Public Sub CalculateComboPremium()
