@@ -13,9 +13,9 @@ Partial Public Class GrandParentSolutionConservative : Inherits Product
         strModeOfPayment = cmbPaymentMode.Text
         If QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
-                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where [APPLICATION_NO]='CM" & AppNo & "AP0101'"
+                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & Replace(AppNo, "'", "''") & "'"
+                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & Replace(AppNo, "'", "''") & "'"
+                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where [APPLICATION_NO]='CM" & Replace(AppNo, "'", "''") & "AP0101'"
                 objDB.ExecuteNonSql(strDeleteExitingData)
             End If
         End If
@@ -23,18 +23,18 @@ Partial Public Class GrandParentSolutionConservative : Inherits Product
         If QPEorPQS = "QPE" Then
 
             If Staff Then
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & 1 & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & 1 & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes')"
             Else
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & 1 & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & 1 & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No')"
             End If
 
         ElseIf QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
 
                 If Staff Then
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & AppNo & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes'," & IIf(DistanceMarket, "'Yes'", "'No'") & ")"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes'," & IIf(DistanceMarket, "'Yes'", "'No'") & ")"
                 Else
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & AppNo & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No'," & IIf(DistanceMarket, "'Yes'", "'No'") & ")"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No'," & IIf(DistanceMarket, "'Yes'", "'No'") & ")"
                 End If
 
             Else
@@ -47,7 +47,7 @@ Partial Public Class GrandParentSolutionConservative : Inherits Product
              & "(APPLICATION_FORM_NO,T_ADBR_PREMIUM, T_ABR_PREMIUM, T_CIR_PREMIUM,LSRP_PORTFOLIO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, TOTAL_FIRST_PREMIUM,MAXIMISER, BALANCER, PROTECTOR, PRESERVER,MULTIPLIER,RICH,FLEXIBAL,NAVA,NAVB,NAVC,RGF5,RGF10, ANNUALPREMIUM, PAYMENTTERM,BASEPLANSUMASSURED, PRODUCTTERM, MODALPREMIUM, ADBR_SA, CIR_SA, WOPR_SA, ADBR_TERM, CIR_TERM, WOPR_TERM,SalesChannel,ECSCITY_UI, ECSCITY_NAME,MAXIMISER2, BALANCER2, PROTECTOR2, PRESERVER2,MULTIPLIER2,RICH2,FLEXIBAL2,MAXIMISER5,MAXIMISER52) values('" & 1 & "',0,0," & Convert.ToInt64(0) & ",'" & "Fixed" & "'," & ProdSeq & ",'" & "APP" & 1 & "','" & strProductCode & "','" & "Systematic Retirement Solution" & "','" & strModeOfPayment & "'," & txtModalPremium.Text & "," & 0 & "," & 0 & "," & IncomeFundPer & "," & MoneyMarketPer & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & txtModalPremium.Text & "," & Integer.Parse(ppt) & "," & 0
         ElseIf QPEorPQS = "PQS" Then
             strInsertDataSQL(1) = "insert into PQS_LA_PRODUCT_DETAILS " _
-            & "(state,APPLICATION_FORM_NO,T_ADBR_PREMIUM, T_ABR_PREMIUM, T_CIR_PREMIUM,LSRP_PORTFOLIO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, TOTAL_FIRST_PREMIUM, ANNUALPREMIUM,MAXIMISER, BALANCER, PROTECTOR, PRESERVER,MULTIPLIER,RICH,FLEXIBAL,NAVA,NAVB,NAVC,RGF5,RGF10, PAYMENTTERM,BASEPLANSUMASSURED, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD, PRODUCTTERM, MODALPREMIUM, ADBR_SA, CIR_SA, WOPR_SA, ADBR_TERM, CIR_TERM, WOPR_TERM,SalesChannel,ECSCITY_UI, ECSCITY_NAME,MAXIMISER2, BALANCER2, PROTECTOR2, PRESERVER2,CHILDAGEATENTRY,PREMIUMARREAR,T_PREMIUM_INSTALLMENT,SERVICETAX,EDUCESS) values(1,'" & AppNo & "',0,0," & Convert.ToInt64(0) & ",'" & "Fixed" & "'," & ProdSeq & ",'" & AppNo & "','" & strProductCode & "','" & StrProductName & "','" & strModeOfPayment & "'," & TotalFPD & "," & txtAnnualPremium.Text & "," & EbiInput.MultiCapGrowthPCT & "," & EbiInput.MultiCapBalPCT & "," & EbiInput.IncomePCT & "," & EbiInput.MoneyMarketPCT & "," & EbiInput.BluechipPCT & "," & EbiInput.OpportunityPCT & "," & EbiInput.MaximizerPCT & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & Integer.Parse(EbiInput.PremiumPaymentTerm) & "," & (dblProduct1SumAssured + dblProduct2SumAssured)
+            & "(state,APPLICATION_FORM_NO,T_ADBR_PREMIUM, T_ABR_PREMIUM, T_CIR_PREMIUM,LSRP_PORTFOLIO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, TOTAL_FIRST_PREMIUM, ANNUALPREMIUM,MAXIMISER, BALANCER, PROTECTOR, PRESERVER,MULTIPLIER,RICH,FLEXIBAL,NAVA,NAVB,NAVC,RGF5,RGF10, PAYMENTTERM,BASEPLANSUMASSURED, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD, PRODUCTTERM, MODALPREMIUM, ADBR_SA, CIR_SA, WOPR_SA, ADBR_TERM, CIR_TERM, WOPR_TERM,SalesChannel,ECSCITY_UI, ECSCITY_NAME,MAXIMISER2, BALANCER2, PROTECTOR2, PRESERVER2,CHILDAGEATENTRY,PREMIUMARREAR,T_PREMIUM_INSTALLMENT,SERVICETAX,EDUCESS) values(1,'" & Replace(AppNo, "'", "''") & "',0,0," & Convert.ToInt64(0) & ",'" & "Fixed" & "'," & ProdSeq & ",'" & Replace(AppNo, "'", "''") & "','" & strProductCode & "','" & StrProductName & "','" & strModeOfPayment & "'," & TotalFPD & "," & txtAnnualPremium.Text & "," & EbiInput.MultiCapGrowthPCT & "," & EbiInput.MultiCapBalPCT & "," & EbiInput.IncomePCT & "," & EbiInput.MoneyMarketPCT & "," & EbiInput.BluechipPCT & "," & EbiInput.OpportunityPCT & "," & EbiInput.MaximizerPCT & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & Integer.Parse(EbiInput.PremiumPaymentTerm) & "," & (dblProduct1SumAssured + dblProduct2SumAssured)
         End If
         If QPEorPQS = "PQS" Then
             strInsertDataSQL(1) &= ",'" & AddressPhotoProof & "'"
@@ -86,7 +86,7 @@ Partial Public Class GrandParentSolutionConservative : Inherits Product
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & ds.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "', Decision = '" & ds.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', Comment ='" & ds.Tables("finalApplicationDecision").Rows(0).Item("comment") & "', Requirement = '" & ds.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & ds.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "', Decision = '" & ds.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', Comment ='" & Replace(ds.Tables("finalApplicationDecision").Rows(0).Item("comment") & "", "'", "''") & "', Requirement = '" & Replace(ds.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
         End If
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(3) = ""
@@ -100,7 +100,7 @@ Partial Public Class GrandParentSolutionConservative : Inherits Product
             Else
                 strPan = ""
             End If
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPan & "',RuleName = '" & ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "', Decision = '" & ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', Comment ='" & ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "', Requirement = '" & ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "', APPLICATION_NUMBER='" & ds.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPan & "',RuleName = '" & ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "', Decision = '" & ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', Comment ='" & Replace(ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "", "'", "''") & "', Requirement = '" & Replace(ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "", "'", "''") & "', APPLICATION_NUMBER='" & ds.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "' and PROD_SEQUENCE = " & ProdSeq
         End If
 
         objDB.ExecuteNonSql(strInsertDataSQL)
@@ -112,7 +112,7 @@ Partial Public Class GrandParentSolutionConservative : Inherits Product
 
             ElseIf QPEorPQS = "PQS" Then
                 If ds.Tables("ruleDecisions").Rows(i).Item("products_Id") = ProdSeq - 1 Then
-                    strRuleName(0) = "Insert into PQS_BRE_DETAILS Values ('" & ds.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & ds.Tables("ruleDecisions").Rows(i).Item("ruleName") & "','" & ds.Tables("ruleDecisions").Rows(i).Item("decision") & "','" & ds.Tables("ruleDecisions").Rows(i).Item("comment") & "','" & ds.Tables("ruleDecisions").Rows(i).Item("requirement") & "')"
+                    strRuleName(0) = "Insert into PQS_BRE_DETAILS Values ('" & ds.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & ds.Tables("ruleDecisions").Rows(i).Item("ruleName") & "','" & ds.Tables("ruleDecisions").Rows(i).Item("decision") & "','" & Replace(ds.Tables("ruleDecisions").Rows(i).Item("comment") & "", "'", "''") & "','" & Replace(ds.Tables("ruleDecisions").Rows(i).Item("requirement") & "", "'", "''") & "')"
                 Else
                     strRuleName(0) = ""
                 End If
