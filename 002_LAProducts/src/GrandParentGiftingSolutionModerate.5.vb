@@ -19,9 +19,9 @@ Partial Public Class GrandParentGiftingSolutionModerate
 
         If QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
-                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where [APPLICATION_NO]='" & "CM" & AppNo & "AP0101'"
+                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & Replace(AppNo, "'", "''") & "'"
+                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & Replace(AppNo, "'", "''") & "'"
+                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where [APPLICATION_NO]='" & "CM" & Replace(AppNo, "'", "''") & "AP0101'"
                 objDB.ExecuteNonSql(strDeleteExitingData)
             End If
         End If
@@ -29,16 +29,16 @@ Partial Public Class GrandParentGiftingSolutionModerate
 
         If QPEorPQS = "QPE" Then
             If Staff Then
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & 1 & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & 1 & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes')"
             Else
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & 1 & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & 1 & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No')"
             End If
         ElseIf QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
                 If Staff Then
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & AppNo & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes')"
                 Else
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & AppNo & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No')"
                 End If
             Else
                 strInsertDataSQL(0) = ""
@@ -54,7 +54,7 @@ Partial Public Class GrandParentGiftingSolutionModerate
         ElseIf QPEorPQS = "PQS" Then
             strInsertDataSQL(1) = "insert into PQS_LA_PRODUCT_DETAILS (state,APPLICATION_FORM_NO,T_ADBR_PREMIUM, T_ABR_PREMIUM, T_CIR_PREMIUM,LSRP_PORTFOLIO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, TOTAL_FIRST_PREMIUM, ANNUALPREMIUM," _
                        & "MAXIMISER, BALANCER, PROTECTOR, PRESERVER,MULTIPLIER,RICH,FLEXIBAL,NAVA,NAVB,NAVC,RGF5,RGF10, PAYMENTTERM,BASEPLANSUMASSURED, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD, PRODUCTTERM, MODALPREMIUM, ADBR_SA, CIR_SA, WOPR_SA, ADBR_TERM, CIR_TERM, WOPR_TERM,SalesChannel,ECSCITY_UI, ECSCITY_NAME,MAXIMISER2, BALANCER2, PROTECTOR2, PRESERVER2,MULTIPLIER2,RICH2,FLEXIBAL2,MAXIMISER5,MAXIMISER52,WITHDB) values(" _
-                        & 1 & ",'" & AppNo & "',0,0," & System.Convert.ToInt64(0) & ",'" & "Fixed" & "'," & ProdSeq & ",'" & AppNo _
+                        & 1 & ",'" & Replace(AppNo, "'", "''") & "',0,0," & System.Convert.ToInt64(0) & ",'" & "Fixed" & "'," & ProdSeq & ",'" & Replace(AppNo, "'", "''") _
                         & "','" & strProductCode & "','" & StrProductName & "','" & strPayMode & "'," & dblProduct1TotalPremium + dblProduct2TotalPremium & "," & txtAnnualPremium.Text & "," & EbiInput.MultiCapGrowthPCT * 100 & "," & EbiInput.MultiCapBalPCT * 100 _
                         & "," & EbiInput.IncomePCT * 100 & "," & EbiInput.MoneyMarketPCT * 100 & "," & EbiInput.BluechipPCT * 100 & "," & EbiInput.OpportunityPCT * 100 & "," & EbiInput.MaximizerPCT * 100 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & Integer.Parse(EbiInput.PremiumPaymentTerm) & "," & dblProduct1SumAssured + dblProduct2SumAssured
         End If
@@ -95,7 +95,7 @@ Partial Public Class GrandParentGiftingSolutionModerate
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & ds.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & ds.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & ds.Tables("finalApplicationDecision").Rows(0)("comment") & "', Requirement = '" & ds.Tables("finalApplicationDecision").Rows(0)("requirement") & "' Where APPLICATION_FORM_NO = '" & AppNo & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & ds.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & ds.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & Replace(ds.Tables("finalApplicationDecision").Rows(0)("comment") & "", "'", "''") & "', Requirement = '" & Replace(ds.Tables("finalApplicationDecision").Rows(0)("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
 
         End If
 
@@ -112,7 +112,7 @@ Partial Public Class GrandParentGiftingSolutionModerate
                 strPanNumber = ""
             End If
 
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPanNumber & "',RuleName = '" & ds.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "', Decision = '" & ds.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "', Comment ='" & ds.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") & "', Requirement = '" & ds.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & "', APPLICATION_NUMBER='" & ds.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPanNumber & "',RuleName = '" & ds.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "', Decision = '" & ds.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "', Comment ='" & Replace(ds.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") & "", "'", "''") & "', Requirement = '" & Replace(ds.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & "", "'", "''") & "', APPLICATION_NUMBER='" & ds.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "' and PROD_SEQUENCE = " & ProdSeq
         End If
         objDB.ExecuteNonSql(strInsertDataSQL)
 
@@ -122,7 +122,7 @@ Partial Public Class GrandParentGiftingSolutionModerate
             If QPEorPQS = "QPE" Then
             ElseIf QPEorPQS = "PQS" Then
                 If ds.Tables.Item("ruleDecisions").Rows(PWCR)("products_Id") = (ProdSeq - 1) Then
-                    strBRE(0) = "Insert into PQS_BRE_DETAILS Values ('" & ds.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','" & ds.Tables.Item("ruleDecisions").Rows(PWCR)("ruleName") & "','" & ds.Tables.Item("ruleDecisions").Rows(PWCR)("decision") & "','" & ds.Tables.Item("ruleDecisions").Rows(PWCR)("comment") & "','" & ds.Tables.Item("ruleDecisions").Rows(PWCR)("requirement") & "')"
+                    strBRE(0) = "Insert into PQS_BRE_DETAILS Values ('" & ds.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','" & ds.Tables.Item("ruleDecisions").Rows(PWCR)("ruleName") & "','" & ds.Tables.Item("ruleDecisions").Rows(PWCR)("decision") & "','" & Replace(ds.Tables.Item("ruleDecisions").Rows(PWCR)("comment") & "", "'", "''") & "','" & Replace(ds.Tables.Item("ruleDecisions").Rows(PWCR)("requirement") & "", "'", "''") & "')"
                 Else
                     strBRE(0) = ""
                 End If
