@@ -191,6 +191,7 @@ Partial Public Class FamilyIncomeSolution2Aggressive
         cmbLAIncomeProof.SelectedIndex = intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = strPINCode
@@ -306,7 +307,7 @@ Partial Public Class FamilyIncomeSolution2Aggressive
             ' payment mode and totals 45000 or more. Any other mode, or a smaller amount, disables
             ' the three boxes and clears all three flags. A blank TotalFPD leaves everything as it
             ' is.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
