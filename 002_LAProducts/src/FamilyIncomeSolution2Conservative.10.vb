@@ -204,6 +204,7 @@ Partial Public Class FamilyIncomeSolution2Conservative
         cmbLAIncomeProof.SelectedIndex = intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = strPINCode
@@ -286,7 +287,7 @@ Partial Public Class FamilyIncomeSolution2Conservative
         If TotalFPD <> "" Then
             ' PAN, Form 60 and NRI become available only for pay mode index 0 with a total of
             ' 45000 or more. Exactly 45000 qualifies.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
