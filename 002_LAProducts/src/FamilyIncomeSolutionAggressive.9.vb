@@ -228,6 +228,7 @@ Partial Public Class FamilyIncomeSolutionAggressive
         cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
 
         MicrCode = strMICRCode
 
@@ -371,7 +372,7 @@ Partial Public Class FamilyIncomeSolutionAggressive
     ''' </summary>
     Sub Enable_PAn()
         If TotalFPD <> "" Then
-            If cmbLAPayModeFPD.SelectedIndex = Payment_Mode.By_Cheque And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = Payment_Mode.By_Cheque AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
