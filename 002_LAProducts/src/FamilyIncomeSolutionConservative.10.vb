@@ -183,6 +183,7 @@ Partial Public Class FamilyIncomeSolutionConservative
         cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = Common.blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
 
         MicrCode = Common.strMICRCode
         txtLAMICRCode.Enabled = False
