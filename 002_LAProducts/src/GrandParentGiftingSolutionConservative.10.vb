@@ -40,18 +40,19 @@ Partial Public Class GrandParentGiftingSolutionConservative
                 End If
             Next
         End If
+        Return True
 
     End Function
 
     Public Function MergePdfFiles(ByVal pdfFiles() As String, ByVal outputPath As String) As String
         Dim strOutput As String = ""
+        Dim reader As PdfReader = Nothing
+        Dim document As Document = Nothing
+        Dim writer As PdfWriter = Nothing
         Try
             Dim i As Integer = 0, n As Integer = 0
             Dim strFileName As String = String.Empty
-            Dim reader As PdfReader = Nothing
             Dim page As Integer = 0
-            Dim document As Document = Nothing
-            Dim writer As PdfWriter = Nothing
             Dim cb As PdfContentByte = Nothing
             Dim importedPage As PdfImportedPage = Nothing
             Dim rotation As Integer = 0
@@ -91,6 +92,7 @@ Partial Public Class GrandParentGiftingSolutionConservative
                         ' Get the page size of the current pdf file page to the next
                         ' file to merge page or leave it default using the 1st file page
                         document.SetPageSize(reader.GetPageSizeWithRotation(p))
+                        rotation = reader.GetPageRotation(p)
                         document.NewPage()
                         ' Create imported page of the next file page to merge
                         importedPage = writer.GetImportedPage(reader, p)
@@ -110,6 +112,9 @@ Partial Public Class GrandParentGiftingSolutionConservative
                     ' The next reader is opened only while files remain, so the loop ends after
                     ' the last file's pages.
                     If i < n Then
+                        writer.FreeReader(reader)
+                        reader.Close()
+                        reader = Nothing
                         strFileName = pdfFiles(i)
                         reader = New PdfReader(strFileName)
                         page = reader.NumberOfPages
@@ -121,6 +126,18 @@ Partial Public Class GrandParentGiftingSolutionConservative
                 strOutput = outputPath
             End If
         Catch ex As Exception
+            Try
+                If document IsNot Nothing Then document.Close()
+            Catch
+            End Try
+            Try
+                If reader IsNot Nothing Then reader.Close()
+            Catch
+            End Try
+            Try
+                If writer IsNot Nothing AndAlso File.Exists(outputPath) Then File.Delete(outputPath)
+            Catch
+            End Try
             ' Any failure surfaces as a new Exception carrying only the original message.
             Throw New Exception(ex.Message)
         End Try
@@ -339,6 +356,7 @@ Partial Public Class GrandParentGiftingSolutionConservative
         Me.cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = Common.blnEBIProof
+        Me.chkLAEBIProofProvided.Enabled = False
 
 
         MicrCode = Common.strMICRCode
@@ -405,7 +423,7 @@ Partial Public Class GrandParentGiftingSolutionConservative
         If TotalFPD <> "" Then
             ' Identity options stay open only for payment mode index 0 with a first premium of at
             ' least 45000; 45000 enables them, 44999 disables and clears them.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
