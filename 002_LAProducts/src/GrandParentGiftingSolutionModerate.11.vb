@@ -29,6 +29,7 @@ Partial Public Class GrandParentGiftingSolutionModerate
                 End If
             Next
         End If
+        Return True
 
     End Function
     Public Function MergePdfFiles(ByVal pdfFiles() As String, ByVal outputPath As String) As String
@@ -82,6 +83,7 @@ Partial Public Class GrandParentGiftingSolutionModerate
                         ' SetPageSize affects only the next page, so it must come before NewPage
                         ' for each imported page to keep its own size and orientation.
                         docOutput.SetPageSize(rdrCurrent.GetPageSizeWithRotation(intPage + 1))
+                        intRotation = rdrCurrent.GetPageRotation(intPage + 1)
                         docOutput.NewPage()
                         pageCurrent = writer.GetImportedPage(rdrCurrent, intPage + 1)
 
@@ -103,6 +105,9 @@ Partial Public Class GrandParentGiftingSolutionModerate
                     ' only while files remain.
                     intCurrentPage += 1
                     If intCurrentPage < intPdfFilesCount Then
+                        writer.FreeReader(rdrCurrent)
+                        rdrCurrent.Close()
+                        rdrCurrent = Nothing
                         strCurrentPdf = pdfFiles(intCurrentPage)
                         rdrCurrent = New PdfReader(strCurrentPdf)
                         intNumberOfPages = rdrCurrent.NumberOfPages
@@ -117,6 +122,18 @@ Partial Public Class GrandParentGiftingSolutionModerate
                 strResult = outputPath
             End If
         Catch ex As Exception
+            Try
+                If docOutput IsNot Nothing Then docOutput.Close()
+            Catch
+            End Try
+            Try
+                If rdrCurrent IsNot Nothing Then rdrCurrent.Close()
+            Catch
+            End Try
+            Try
+                If writer IsNot Nothing AndAlso File.Exists(outputPath) Then File.Delete(outputPath)
+            Catch
+            End Try
             ' Callers receive only the original message; the exception type and stack trace are
             ' not kept.
             Throw New Exception(ex.Message)
@@ -302,6 +319,7 @@ Partial Public Class GrandParentGiftingSolutionModerate
         cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
 
@@ -418,7 +436,7 @@ Partial Public Class GrandParentGiftingSolutionModerate
             ' Tax-ID choices open only for the first pay mode with a total first premium of at
             ' least 45,000. At 44,999 all three flags are cleared and the boxes disabled.
             ' Double.Parse throws on non-numeric text.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
