@@ -202,6 +202,7 @@ Partial Public Class GrandParentSolutionConservative
         cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
 
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
@@ -279,7 +280,7 @@ Partial Public Class GrandParentSolutionConservative
     ''' </summary>
     Sub Enable_PAn()
         If TotalFPD <> "" Then
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
