@@ -198,6 +198,7 @@ Partial Public Class InstallmentBasedSolution
         cmbLAIncomeProof.SelectedIndex = intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = strPINCode
@@ -318,7 +319,7 @@ Partial Public Class InstallmentBasedSolution
         If TotalFPD <> "" Then
             ' The tax options open only for pay mode index 0 with a first premium of at least
             ' 45000. For example, 45000 enables them and 44999 does not.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
 
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
