@@ -57,7 +57,7 @@ Partial Public Class FamilyIncomeSolution2Aggressive
             Exit Sub
         End If
         Dim intAge As Integer
-        intAge = Common.ageCalculation_IA(System.DateTime.Parse(cmbPODSPMonth.Text + "/" + cmbPODSPDay.Text + "/" + cmbPODSPYear.Text))
+        intAge = Common.ageCalculation_IA(New Date(Integer.Parse(cmbPODSPYear.Text), Integer.Parse(cmbPODSPMonth.Text), Integer.Parse(cmbPODSPDay.Text)))
         txtPODSpouseAge.Text = intAge.ToString()
     End Sub
 
