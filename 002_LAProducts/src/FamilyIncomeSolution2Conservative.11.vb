@@ -111,9 +111,9 @@ Partial Public Class FamilyIncomeSolution2Conservative
             cmbPODSPDay.Focus()
         Else
 
-            ' The text is built month first and parsed with the current culture, so it reads as
-            ' intended only where that culture expects month/day/year.
-            txtPODSpouseAge.Text = Common.ageCalculation_IA(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)).ToString()
+            ' The date is built from its year, month and day parts, so it reads the same under
+            ' every culture.
+            txtPODSpouseAge.Text = Common.ageCalculation_IA(New Date(Integer.Parse(cmbPODSPYear.Text), Integer.Parse(cmbPODSPMonth.Text), Integer.Parse(cmbPODSPDay.Text))).ToString()
 
         End If
     End Sub
