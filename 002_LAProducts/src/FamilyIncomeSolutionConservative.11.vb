@@ -105,8 +105,8 @@ Partial Public Class FamilyIncomeSolutionConservative
             MessageBox.Show("The Date is not present on this month Please Select Another", StrProductName)
             Me.cmbPODSPDay.Focus()
         Else
-            ' The date text is built month first, as M/D/YYYY.
-            Me.txtPODSpouseAge.Text = ageCalculation_IA(DateTime.Parse(Me.cmbPODSPMonth.Text & "/" & Me.cmbPODSPDay.Text & "/" & Me.cmbPODSPYear.Text)).ToString
+            ' The date is built from its year, month and day parts.
+            Me.txtPODSpouseAge.Text = ageCalculation_IA(New Date(Integer.Parse(Me.cmbPODSPYear.Text), Integer.Parse(Me.cmbPODSPMonth.Text), Integer.Parse(Me.cmbPODSPDay.Text))).ToString
         End If
     End Sub
 End Class
