@@ -44,8 +44,8 @@ Partial Public Class GrandParentGiftingSolutionConservative
             MessageBox.Show("The Date is not present on this month Please Select Another", StrProductName)
             cmbPODSPDay.Focus()
         Else
-            ' The date string is built as month/day/year.
-            txtPODSpouseAge.Text = Common.ageCalculation_IA(Date.Parse(cmbPODSPMonth.Text + "/" + cmbPODSPDay.Text + "/" + cmbPODSPYear.Text)).ToString
+            ' The date is built from its year, month and day parts.
+            txtPODSpouseAge.Text = Common.ageCalculation_IA(New Date(Integer.Parse(cmbPODSPYear.Text), Integer.Parse(cmbPODSPMonth.Text), Integer.Parse(cmbPODSPDay.Text))).ToString
         End If
     End Sub
 
@@ -96,9 +96,9 @@ Partial Public Class GrandParentGiftingSolutionConservative
         ' Any mode text containing "YES", in any case, turns backdating on.
         If cmbBackDation.Text.ToUpper.Contains("YES") Then
             ' The backdated date must fall strictly after April 1 of the previous calendar year,
-            ' built as "04/01/" plus that year. If it does not, only the message shows, and the
+            ' whatever the culture. If it does not, only the message shows, and the
             ' date controls and amount to collect stay as they were.
-            If Not (Common.dtBackDatedDate(cmbPODPCDay.Text, cmbPODPCMonth.Text, cmbPODPCYear.Text) > Date.Parse("04/01/" & CStr((DatePart("yyyy", Now) - 1)))) Then
+            If Not (Common.dtBackDatedDate(cmbPODPCDay.Text, cmbPODPCMonth.Text, cmbPODPCYear.Text) > New Date(DatePart("yyyy", Now) - 1, 4, 1)) Then
 
                 MsgBox("The BackDated Policy should not beyond Financial Year")
             Else
