@@ -156,9 +156,10 @@ Partial Public Class GrandParentGiftingSolutionConservative
         Next counter
 
         cmbPODSPYear.SelectedIndex = 0
+        cmbPODSPDay.SelectedIndex = Math.Min(cmbPODSPDay.SelectedIndex, DateTime.DaysInMonth(Integer.Parse(cmbPODSPYear.Text), cmbPODSPMonth.SelectedIndex + 1) - 1)
 
         ' The spouse age is worked out here even though the spouse controls are hidden just below.
-        txtPODSpouseAge.Text = Common.ageCalculation(Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)).ToString
+        txtPODSpouseAge.Text = Common.ageCalculation(New Date(Integer.Parse(cmbPODSPYear.Text), Integer.Parse(cmbPODSPMonth.Text), Integer.Parse(cmbPODSPDay.Text))).ToString
 
         lblPODSpouseDataofBirth.Visible = False
         cmbPODSPMonth.Visible = False
