@@ -120,9 +120,9 @@ Partial Public Class GrandParentGiftingSolutionConservative
 
             If cmbBackDation.Text.ToUpper().Contains("YES") Then
                 ' The backdated date must fall after the cutoff, and dates on or before it are
-                ' rejected. Date.Parse reads the cutoff under the current culture. Run in 2024,
-                ' the cutoff string is "04/01/2023".
-                If Common.dtBackDatedDate(cmbPODPCDay.Text, cmbPODPCMonth.Text, cmbPODPCYear.Text) <= Date.Parse("04/01/" & (DatePart("yyyy", Now) - 1)) Then
+                ' rejected. The cutoff is built from its year, month and day. Run in 2024,
+                ' the cutoff is 1 April 2023.
+                If Common.dtBackDatedDate(cmbPODPCDay.Text, cmbPODPCMonth.Text, cmbPODPCYear.Text) <= New Date(DatePart("yyyy", Now) - 1, 4, 1) Then
                     MsgBox("The BackDated Policy should not beyond Financial Year")
                     cmbPODPCYear.Focus()
                     Return False
