@@ -42,9 +42,9 @@ Partial Public Class GrandParentGiftingSolutionModerate
             Exit Sub
         End If
 
-        ' Date.Parse reads this month/day/year string in the current culture's date order, so the
+        ' The date is built from its year, month and day parts, so the
         ' day check above must pass first.
-        txtPODSpouseAge.Text = Common.ageCalculation_IA(Date.Parse(cmbPODSPMonth.Text + "/" + cmbPODSPDay.Text + "/" + cmbPODSPYear.Text)).ToString()
+        txtPODSpouseAge.Text = Common.ageCalculation_IA(New Date(Integer.Parse(cmbPODSPYear.Text), Integer.Parse(cmbPODSPMonth.Text), Integer.Parse(cmbPODSPDay.Text))).ToString()
     End Sub
 
     Private Sub txtModalPremium_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtModalPremium.Validated
