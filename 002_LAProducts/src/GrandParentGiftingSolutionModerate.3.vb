@@ -128,10 +128,11 @@ Partial Public Class GrandParentGiftingSolutionModerate
         Next
         ' Index 0 is the oldest year, Y-99.
         cmbPODSPYear.SelectedIndex = 0
+        cmbPODSPDay.SelectedIndex = Math.Min(cmbPODSPDay.SelectedIndex, DateTime.DaysInMonth(Integer.Parse(cmbPODSPYear.Text), cmbPODSPMonth.SelectedIndex + 1) - 1)
 
-        ' The date is built as month/day/year from the combo texts, so the three combos must
+        ' The date is built from the year, month and day combo texts, so the three combos must
         ' already hold a valid date here.
-        txtPODSpouseAge.Text = Common.ageCalculation(DateTime.Parse(cmbPODSPMonth.Text + "/" + cmbPODSPDay.Text + "/" + cmbPODSPYear.Text)).ToString
+        txtPODSpouseAge.Text = Common.ageCalculation(New Date(Integer.Parse(cmbPODSPYear.Text), Integer.Parse(cmbPODSPMonth.Text), Integer.Parse(cmbPODSPDay.Text))).ToString
         MaritalChange()
 
         If RdbFundAllc.Checked Then PnlFundAllc.Visible = True
