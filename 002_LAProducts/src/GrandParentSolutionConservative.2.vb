@@ -233,12 +233,13 @@ Partial Public Class GrandParentSolutionConservative
         Next
 
         ' Index 0 picks the oldest year, so the default spouse birth date is today's day and month
-        ' 99 years back. The date string below is built as month/day/year and parsed with the
+        ' 99 years back. The date below is built from its year, month and day parts, whatever the
         ' current culture.
         cmbPODSPYear.SelectedIndex = 0
+        cmbPODSPDay.SelectedIndex = Math.Min(cmbPODSPDay.SelectedIndex, DateTime.DaysInMonth(Integer.Parse(cmbPODSPYear.Text), cmbPODSPMonth.SelectedIndex + 1) - 1)
 
         '*** Setting Age text box
-        txtPODSpouseAge.Text = CStr(ageCalculation(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)))
+        txtPODSpouseAge.Text = CStr(ageCalculation(New Date(Integer.Parse(cmbPODSPYear.Text), Integer.Parse(cmbPODSPMonth.Text), Integer.Parse(cmbPODSPDay.Text))))
 
 
         '*** Seting Marital status 
