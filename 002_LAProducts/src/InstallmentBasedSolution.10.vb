@@ -34,7 +34,7 @@ Partial Public Class InstallmentBasedSolution
             MessageBox.Show("The Date is not present on this month Please Select Another", StrProductName)
             cmbPODSPDay.Focus()
         Else
-            Me.txtPODSpouseAge.Text = Common.ageCalculation_IA(DateTime.Parse(Me.cmbPODSPMonth.Text & "/" & Me.cmbPODSPDay.Text & "/" & Me.cmbPODSPYear.Text)).ToString()
+            Me.txtPODSpouseAge.Text = Common.ageCalculation_IA(New Date(Integer.Parse(Me.cmbPODSPYear.Text), Integer.Parse(Me.cmbPODSPMonth.Text), Integer.Parse(Me.cmbPODSPDay.Text))).ToString()
         End If
     End Sub
     Private Sub txtModalPremium_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtModalPremium.Validated
