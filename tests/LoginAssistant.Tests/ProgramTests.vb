@@ -684,18 +684,17 @@ Public Class ProgramTests
 
     ' These products save under their screen's title, not the Product table's name; retrieved,
     ' each loads the row FrmMain's retrieve hands it: its application number, the login section
-    ' and, saved Half-Yearly, the pay mode (modeBox). The Family Income, Grand Parent Gifting and
-    ' Wealth Protection loads set Yearly whatever was saved, so their mode is not checked ("").
+    ' and, saved Half-Yearly, the pay mode (modeBox).
     <Theory>
-    <InlineData("Family Income Solution Aggressive", "txtFRDGrowth", "100", "")>
-    <InlineData("Family Income Solution Moderate", "", "", "")>
-    <InlineData("Family Income Solution Conservative", "", "", "")>
-    <InlineData("Family Income Solution II - Aggressive", "txtFRDGrowth", "100", "")>
-    <InlineData("Family Income Solution II - Conservative", "", "", "")>
-    <InlineData("Grand Parent Gifting Solution - Aggressive", "txtFRDGrowth", "100", "")>
-    <InlineData("Grand Parent Gifting Solution - Moderate", "txtFRDGrowth", "100", "")>
-    <InlineData("Grand Parent Gifting Solution - Conservative", "", "", "")>
-    <InlineData("Wealth Protection Solution Conservative", "", "", "")>
+    <InlineData("Family Income Solution Aggressive", "txtFRDGrowth", "100", "cmbPaymentMode")>
+    <InlineData("Family Income Solution Moderate", "", "", "cmbPaymentMode")>
+    <InlineData("Family Income Solution Conservative", "", "", "cmbPaymentMode")>
+    <InlineData("Family Income Solution II - Aggressive", "txtFRDGrowth", "100", "cmbPaymentMode")>
+    <InlineData("Family Income Solution II - Conservative", "", "", "cmbPaymentMode")>
+    <InlineData("Grand Parent Gifting Solution - Aggressive", "txtFRDGrowth", "100", "cmbPaymentMode")>
+    <InlineData("Grand Parent Gifting Solution - Moderate", "txtFRDGrowth", "100", "cmbPaymentMode")>
+    <InlineData("Grand Parent Gifting Solution - Conservative", "", "", "cmbPaymentMode")>
+    <InlineData("Wealth Protection Solution Conservative", "", "", "cmbPaymentMode")>
     <InlineData("Systematic Income Solution", "", "", "cmbPODPaymentMode")>
     <InlineData("Tax Free Income Solution", "", "", "cmbPODPaymentMode")>
     Public Sub PrintInstaQuote_ProductSavedUnderItsTitleReopensWithItsSavedRow(productName As String, box As String, entry As String, modeBox As String)
