@@ -1102,13 +1102,14 @@ Exit_Function:
         Dim myComm As New System.Data.OleDb.OleDbCommand
         myConn.ConnectionString = ConnectionString
         myConn.Open()
+        Dim myReader As OleDbDataReader = Nothing
+        Try
         myComm.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OLE DB binds "?" placeholders by position, not by name. A Nothing application number is
         ' sent as an empty string.
         myComm.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, String.Empty))
 
         myComm.Connection = myConn
-        Dim myReader As OleDbDataReader
         myReader = myComm.ExecuteReader
         ' If several rows match, the last one read wins. If none match, the controls keep the
         ' values set during Load.
@@ -1136,9 +1137,11 @@ Exit_Function:
             Me.IsHtWtSubmitted = IIf(myReader("HT_WT") = "Submitted", True, False)
             Me.IsNomPropAppointee = IIf(myReader("NOM_AP") = "Submitted", True, False)
         Loop
-        myReader.Close()
-        myComm.Dispose()
-        myConn.Close()
+        Finally
+            If myReader IsNot Nothing Then myReader.Close()
+            myComm.Dispose()
+            myConn.Close()
+        End Try
 
     End Sub
 
@@ -1241,7 +1244,7 @@ Exit_Function:
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & SqlText(DSMDIXMLRead.Tables("finalApplicationDecision").Rows(0)("ruleName")) & "', Decision = '" & SqlText(DSMDIXMLRead.Tables("finalApplicationDecision").Rows(0)("decision")) & "', Comment ='" & SqlText(DSMDIXMLRead.Tables("finalApplicationDecision").Rows(0)("comment")) & "', Requirement = '" & SqlText(DSMDIXMLRead.Tables("finalApplicationDecision").Rows(0)("requirement")) & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & SqlText(DSMDIXMLRead.Tables("finalApplicationDecision").Rows(0)("ruleName")) & "', Decision = '" & SqlText(DSMDIXMLRead.Tables("finalApplicationDecision").Rows(0)("decision")) & "', Comment ='" & SqlText(DSMDIXMLRead.Tables("finalApplicationDecision").Rows(0)("comment")) & "', Requirement = '" & SqlText(DSMDIXMLRead.Tables("finalApplicationDecision").Rows(0)("requirement")) & "' Where APPLICATION_FORM_NO = '" & SqlText(Me.AppNo) & "'"
 
         End If
 
@@ -1344,6 +1347,7 @@ Exit_Function:
         Me.cmbLAIncomeProof.SelectedIndex = Common.intIncomeProof
         Me.cmbLAIncomeProof.Enabled = False
         Me.IsSignedBI = Common.blnEBIProof
+        Me.chkLAEBIProofProvided.Enabled = False
         Me.MicrCode = Common.strMICRCode
         Me.txtLAMICRCode.Enabled = False
         Me.PinCode = Common.strPINCode
