@@ -76,6 +76,7 @@ Partial Public Class EllitePension2
         cmbLAIncomeProof.SelectedIndex = intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = strPINCode
