@@ -205,7 +205,7 @@ Partial Public Class LifeGuard
                 MessageBox.Show("The Date is not present on this month Please Select Another", StrProductName)
                 cmbPODPCDay.Focus()
             Else
-                Age = GetAgeCalcBD(Date.Parse(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text).ToString)
+                Age = GetAgeCalcBD(New Date(Integer.Parse(cmbPODPCYear.Text), Integer.Parse(cmbPODPCMonth.Text), Integer.Parse(cmbPODPCDay.Text)).ToString)
             End If
         End If
 
