@@ -571,7 +571,7 @@ Partial Public Class LifeGuard
     End Sub
 
     Private Sub txtFRDRiderSumAssured_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtPODRiderAmountCover2.TextChanged
-        If Not chkPODRider2.Checked And Integer.Parse(txtPODRiderAmountCover2.Text) = 0 And Age >= iMinAge And Age <= iMaxAge Then PopulateUpfront()
+        If Not chkPODRider2.Checked AndAlso Integer.Parse(txtPODRiderAmountCover2.Text) = 0 And Age >= iMinAge And Age <= iMaxAge Then PopulateUpfront()
     End Sub
 
     Private Sub chkFRDRider_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkPODRider2.CheckedChanged
