@@ -265,10 +265,11 @@ Partial Public Class LifeGuard
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim cn As New OleDb.OleDbConnection
         Dim cmd As New OleDb.OleDbCommand
-        Dim rsData As OleDb.OleDbDataReader
+        Dim rsData As OleDb.OleDbDataReader = Nothing
 
         cn.ConnectionString = ConnectionString
         cn.Open()
+        Try
         cmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OLE DB binds "?" by position, so the parameter name has no effect. A Nothing application
         ' number is sent as an empty string.
@@ -323,10 +324,12 @@ Partial Public Class LifeGuard
             IsForm60 = IIf(rsData("PAN").ToString.Trim.ToUpper = "FORM60/61", True, False)
             IsPanDeclarationNRI = IIf(rsData("PAN").ToString.Trim.ToUpper = "PAN DECLARATION (FOR NRI’S)", True, False)
         End While
-        rsData.Close()
+        Finally
+        If rsData IsNot Nothing Then rsData.Close()
 
         cmd.Dispose()
         cn.Close()
+        End Try
 
     End Sub
 
