@@ -34,9 +34,9 @@ Partial Public Class LifeGuard
         'If QPEorPQS are equal to PQS then remove application data for that Application and Insert again.
         If QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
-                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where Right([APPLICATION_NO]," & AppNo.Length & ")='" & AppNo & "'"
+                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & Replace(AppNo, "'", "''") & "'"
+                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & Replace(AppNo, "'", "''") & "'"
+                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where Right([APPLICATION_NO]," & AppNo.Length & ")='" & Replace(AppNo, "'", "''") & "'"
 
                 'Execute sql query to delete data of applications with application no. AppNo
                 objDB.ExecuteNonSql(strDeleteExitingData)
@@ -48,13 +48,13 @@ Partial Public Class LifeGuard
             If Staff Then
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS " & _
                 "(APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
-                "values('" & 1 & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & _
+                "values('" & 1 & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & _
                 "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & sDistanceMarket & "')"
 
             Else
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS " & _
                 "(APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
-                "values('" & 1 & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & _
+                "values('" & 1 & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & _
                 "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & sDistanceMarket & "')"
             End If
 
@@ -64,13 +64,13 @@ Partial Public Class LifeGuard
                 If Staff Then
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS " & _
                     "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
-                    "values('" & AppNo & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & _
+                    "values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & _
                     "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & sDistanceMarket & "')"
 
                 Else
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS " & _
                     "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
-                    "values('" & AppNo & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & _
+                    "values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & _
                     "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & sDistanceMarket & "')"
                 End If
 
@@ -80,7 +80,7 @@ Partial Public Class LifeGuard
 
         End If
 
-        Dim ldtPODPolicyCommencementDate As DateTime = CDate(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text)
+        Dim ldtPODPolicyCommencementDate As DateTime = New Date(Integer.Parse(cmbPODPCYear.Text), Integer.Parse(cmbPODPCMonth.Text), Integer.Parse(cmbPODPCDay.Text))
 
         'If ageProofType is standard then do not consider NSAP charges in premium and add them to loading
         If DataSet.Tables("applicant").Rows(0)("ageProofType") = "Standard" Then
@@ -115,7 +115,7 @@ Partial Public Class LifeGuard
              " ADBR_SA, BASEPREMIUM, T_ADBR_PREMIUM, T_WOPR_PREMIUM, NONSTDAGEPROOFEXTRA," & _
              " T_PREMIUM_INSTALLMENT, SERVICETAX, EDUCESS, PREMIUMARREAR, STANDEDUCESSARREARS," & _
              " INTERESTAMOUNT, TOTAL_FIRST_PREMIUM, ECSCITY_UI, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD) " & _
-             "values(" & 1 & ",'" & AppNo & "'," & ProdSeq & ",'" & AppNo & "','" & strProductCode & "','" & "LifeGuard" & _
+             "values(" & 1 & ",'" & Replace(AppNo, "'", "''") & "'," & ProdSeq & ",'" & Replace(AppNo, "'", "''") & "','" & strProductCode & "','" & "LifeGuard" & _
              "','" & cmbPODPaymentMode.Text & "','" & cmbPODProductType.Text & "'," & txtPODSumAssured.Text & "," & cmbPODTermofIllustration.Text & _
              ",#" & ldtPODPolicyCommencementDate & "#," & txtPODRiderAmountCover1.Text & "," & txtPODRiderAmountCover2.Text & "," & dLifeGuardPremium & "," & _
              dADBRPremium & "," & dWOPRPremium & "," & dNSAPCharges & "," & dFinalPremium & "," & _
@@ -149,8 +149,8 @@ Partial Public Class LifeGuard
 
             strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & DataSet.Tables("finalApplicationDecision").Rows(ProdSeq - 1)("ruleName") & "', " & _
             "Decision = '" & DataSet.Tables("finalApplicationDecision").Rows(ProdSeq - 1)("decision") & "', " & _
-            "Comment ='" & DataSet.Tables("finalApplicationDecision").Rows(ProdSeq - 1)("comment") & "', " & _
-            "Requirement = '" & DataSet.Tables("finalApplicationDecision").Rows(ProdSeq - 1)("requirement") & "'"
+            "Comment ='" & Replace(DataSet.Tables("finalApplicationDecision").Rows(ProdSeq - 1)("comment") & "", "'", "''") & "', " & _
+            "Requirement = '" & Replace(DataSet.Tables("finalApplicationDecision").Rows(ProdSeq - 1)("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
 
         End If
 
@@ -176,8 +176,8 @@ Partial Public Class LifeGuard
 
             strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPan & "',RuleName = '" & DataSet.Tables("finalProductDecision").Rows(0)("ruleName") & "', " & _
             "Decision = '" & DataSet.Tables("finalProductDecision").Rows(0)("decision") & "', " & _
-            "Comment ='" & DataSet.Tables("finalProductDecision").Rows(0)("comment") & "', " & _
-            "Requirement = '" & DataSet.Tables("finalProductDecision").Rows(0)("requirement") & "', APPLICATION_NUMBER='" & DataSet.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+            "Comment ='" & Replace(DataSet.Tables("finalProductDecision").Rows(0)("comment") & "", "'", "''") & "', " & _
+            "Requirement = '" & Replace(DataSet.Tables("finalProductDecision").Rows(0)("requirement") & "", "'", "''") & "', APPLICATION_NUMBER='" & Replace(DataSet.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "' and PROD_SEQUENCE = " & ProdSeq
         End If
 
         objDB.ExecuteNonSql(strInsertDataSQL)
@@ -192,11 +192,11 @@ Partial Public Class LifeGuard
 
             ElseIf QPEorPQS = "PQS" Then
                 If DataSet.Tables("ruleDecisions").Rows(i)("products_Id") = ProdSeq - 1 Then
-                    sqlBREDetailProd(0) = "Insert into PQS_BRE_DETAILS Values ('" & DataSet.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','" & _
+                    sqlBREDetailProd(0) = "Insert into PQS_BRE_DETAILS Values ('" & Replace(DataSet.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "", "'", "''") & "','" & _
                      DataSet.Tables("ruleDecisions").Rows(i)("ruleName") & "','" & _
                      DataSet.Tables("ruleDecisions").Rows(i)("decision") & "','" & _
-                     DataSet.Tables("ruleDecisions").Rows(i)("comment") & "','" & _
-                     DataSet.Tables("ruleDecisions").Rows(i)("requirement") & "')"
+                     Replace(DataSet.Tables("ruleDecisions").Rows(i)("comment") & "", "'", "''") & "','" & _
+                     Replace(DataSet.Tables("ruleDecisions").Rows(i)("requirement") & "", "'", "''") & "')"
                 Else
                     sqlBREDetailProd(0) = ""
                 End If
@@ -210,7 +210,7 @@ Partial Public Class LifeGuard
         If QPEorPQS = "QPE" Then
         ElseIf QPEorPQS = "PQS" Then
 
-            sqlEduCessArrear(0) = "Insert into PQS_BRE_DETAILS Values ('" & DataSet.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','','ACCEPTED','Total First Premium','" & _
+            sqlEduCessArrear(0) = "Insert into PQS_BRE_DETAILS Values ('" & Replace(DataSet.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "", "'", "''") & "','','ACCEPTED','Total First Premium','" & _
                   DataSet.Tables("products").Rows(ProdSeq - 1)("productFPD") & "')"
 
             objDB.ExecuteNonSql(sqlEduCessArrear)
