@@ -64,6 +64,7 @@ Partial Public Class LifeGuard
         cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
 
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
@@ -158,7 +159,7 @@ Partial Public Class LifeGuard
 
             ' Double.Parse throws a FormatException on non-numeric text, and this runs on every
             ' keystroke in the collected-premium box.
-            If (cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000) Then
+            If (cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000) Then
 
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
