@@ -127,11 +127,12 @@ Partial Public Class LifeLinkPensionSP
 
         ' The top-up form is built only once and kept between clicks, so entries made in it
         ' survive until CloseMe drops it.
+        Dim intYear As Integer
+        Dim intTopupYear As Integer
         If IsNothing(frmtopup_LLPSP) Then
-            Dim intYear As Integer
-            Dim intTopupYear As Integer
             frmtopup_LLPSP = New frmTopUpNew
             frmtopup_LLPSP.CloseMe = False
+        End If
             frmtopup_LLPSP.ProductTerm = txtPODTermOfIllustration.Text
             frmtopup_LLPSP.AnnualPremium = txtPODAnnualPremium.Text
             frmtopup_LLPSP.PensionProduct = True
@@ -142,7 +143,7 @@ Partial Public Class LifeLinkPensionSP
                 ' If a combo has no items, RTUIndex still holds the index from the previous year,
                 ' or 0 for the first year, and that value is applied below.
                 If frmtopup_LLPSP.GetRequiredTopUp_YearCombo(intTopupYear).Items.Count > 0 Then
-                    RTUIndex = frmtopup_LLPSP.GetRequiredTopUp_YearCombo(intTopupYear).SelectedIndex
+                    RTUIndex = CInt(Val(frmtopup_LLPSP.GetRequiredTopUp_YearCombo(intTopupYear).Text)) - 1
                 End If
                 frmtopup_LLPSP.GetRequiredTopUp_YearCombo(intTopupYear).Items.Clear()
                 ' Integer.Parse throws if the term box is empty or not numeric. PopulateTerm
@@ -150,9 +151,8 @@ Partial Public Class LifeLinkPensionSP
                 For intYear = 1 To Integer.Parse(txtPODTermOfIllustration.Text)
                     frmtopup_LLPSP.GetRequiredTopUp_YearCombo(intTopupYear).Items.Add(intYear)
                 Next
-                frmtopup_LLPSP.GetRequiredTopUp_YearCombo(intTopupYear).SelectedIndex = RTUIndex
+                frmtopup_LLPSP.GetRequiredTopUp_YearCombo(intTopupYear).SelectedIndex = Math.Min(RTUIndex, frmtopup_LLPSP.GetRequiredTopUp_YearCombo(intTopupYear).Items.Count - 1)
             Next
-        End If
 
         frmtopup_LLPSP.ShowDialog()
         If frmtopup_LLPSP.SavedSuccessfully Then
@@ -161,6 +161,7 @@ Partial Public Class LifeLinkPensionSP
         ' Gray means the top-up form was discarded and will be rebuilt on the next click. White
         ' means the top-ups were saved.
         If frmtopup_LLPSP.CloseMe = True Then
+            frmtopup_LLPSP.Dispose()
             frmtopup_LLPSP = Nothing
             btnTopUp.BackColor = Color.Gray
         End If
