@@ -269,10 +269,11 @@ Partial Public Class LifeLinkPensionSP
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim objOleDbConnection As New OleDbConnection
         Dim objOleDbCommand As New OleDbCommand
-        Dim objOleDbDataReader As OleDbDataReader
+        Dim objOleDbDataReader As OleDbDataReader = Nothing
 
         objOleDbConnection.ConnectionString = ConnectionString
         objOleDbConnection.Open()
+        Try
         ' OleDb binds "?" placeholders by position. The parameter name is ignored, so parameter
         ' order must follow the placeholders.
         objOleDbCommand.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
@@ -377,8 +378,10 @@ Partial Public Class LifeLinkPensionSP
         End While
 
 
-        objOleDbDataReader.Close()
+        Finally
+        If objOleDbDataReader IsNot Nothing Then objOleDbDataReader.Close()
         objOleDbCommand.Dispose()
         objOleDbConnection.Close()
+        End Try
     End Sub
 End Class
