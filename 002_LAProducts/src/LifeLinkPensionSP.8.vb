@@ -4,9 +4,9 @@ Partial Public Class LifeLinkPensionSP
     Public Overrides Sub InsertApplicantData(ByVal QPEorPQS As String, Optional ByVal ProdSeq As Integer = 1)
         If QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
-                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where Right([APPLICATION_NO]," & AppNo.Length & ")='" & AppNo & "'"
+                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & Replace(AppNo, "'", "''") & "'"
+                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & Replace(AppNo, "'", "''") & "'"
+                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where Right([APPLICATION_NO]," & AppNo.Length & ")='" & Replace(AppNo, "'", "''") & "'"
                 objDB.ExecuteNonSql(strDeleteExitingData)
             End If
         End If
@@ -34,11 +34,11 @@ Partial Public Class LifeLinkPensionSP
                 If Staff Then
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS " & _
                                    "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
-                                   "values('" & AppNo & "','" & Date.Today & "','" & Replace(CStr(FirstName), "'", "''") & "','" & Replace(CStr(LastName), "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & distm & "')"
+                                   "values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(CStr(FirstName), "'", "''") & "','" & Replace(CStr(LastName), "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & distm & "')"
                 Else
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS " & _
                                         "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
-                                        "values('" & AppNo & "','" & Date.Today & "','" & Replace(CStr(FirstName), "'", "''") & "','" & Replace(CStr(LastName), "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & distm & "')"
+                                        "values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(CStr(FirstName), "'", "''") & "','" & Replace(CStr(LastName), "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & distm & "')"
                 End If
             Else
                 strInsertDataSQL(0) = ""
@@ -62,7 +62,7 @@ Partial Public Class LifeLinkPensionSP
                                  "PRODUCT_CODE, PROD_NAME, PRODUCTTERM, MODALPREMIUM,ANNUALPREMIUM," & _
                                  "MODEOFPAYMENT, TOTAL_FIRST_PREMIUM, BASEPLANSUMASSURED, LSRP_PORTFOLIO, MAXIMISER, BALANCER, PROTECTOR, PRESERVER,MULTIPLIER,RICH,FLEXIBAL,PREMIUM_TYPE, " & _
                                   " VESTINGAGE, LIFEANNUITYWROP, LIFEANNUITYROP, LASTSURVIVORROP, LASTSURVIVORWROP, LIFEANNUITYGUARANTEEDFOR, FREQUENCYOFPENSION, SPOUSE_AGE, ECSCITY_UI,SalesChannel, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD,NRI) " & _
-                                  "values(" & 1 & ",'" & AppNo & "'," & ProdSeq & ",'" & AppNo & "','" & strProductCode & "','" & "LifeLink Pension SP" & "'," & cmbPODTermofIllustration.Text & "," & txtPODModalPremium.Text & "," & txtPODAnnualPremium.Text & ",'" & "Single" & "'," & txtPODTotalFirstPremium.Text & "," & txtPODSumAssured.Text & ",'" & " " & "'," & txtFRDMulticapGrowth.Text & "," & txtFRDMulticapBal.Text & "," & txtFRDIncome.Text & "," & txtFRDMoneyMarket.Text & "," & txtFRDBlueChip.Text & "," & txtFRDOpportunity.Text & "," & txtFRDFlexiBal.Text & ",'" & IIf(chkFRDRGF.Checked, "Yes", "No") & "'"
+                                  "values(" & 1 & ",'" & Replace(AppNo, "'", "''") & "'," & ProdSeq & ",'" & Replace(AppNo, "'", "''") & "','" & strProductCode & "','" & "LifeLink Pension SP" & "'," & cmbPODTermofIllustration.Text & "," & txtPODModalPremium.Text & "," & txtPODAnnualPremium.Text & ",'" & "Single" & "'," & txtPODTotalFirstPremium.Text & "," & txtPODSumAssured.Text & ",'" & " " & "'," & txtFRDMulticapGrowth.Text & "," & txtFRDMulticapBal.Text & "," & txtFRDIncome.Text & "," & txtFRDMoneyMarket.Text & "," & txtFRDBlueChip.Text & "," & txtFRDOpportunity.Text & "," & txtFRDFlexiBal.Text & ",'" & IIf(chkFRDRGF.Checked, "Yes", "No") & "'"
 
 
         End If
@@ -117,8 +117,8 @@ Partial Public Class LifeLinkPensionSP
             strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set " & _
             "RuleName = '" & dsTotal.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "', " & _
             "Decision = '" & dsTotal.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', " & _
-            "Comment ='" & dsTotal.Tables("finalApplicationDecision").Rows(0).Item("comment") & "', " & _
-            "Requirement = '" & dsTotal.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "'"
+            "Comment ='" & Replace(dsTotal.Tables("finalApplicationDecision").Rows(0).Item("comment") & "", "'", "''") & "', " & _
+            "Requirement = '" & Replace(dsTotal.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
 
         End If
 
@@ -131,10 +131,10 @@ Partial Public Class LifeLinkPensionSP
             strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set " & _
             "RuleName = '" & dsTotal.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "', " & _
             "Decision = '" & dsTotal.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', " & _
-            "Comment ='" & dsTotal.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "', " & _
-            "Requirement = '" & dsTotal.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "', " & _
-            "APPLICATION_NUMBER='" & dsTotal.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & _
-            "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+            "Comment ='" & Replace(dsTotal.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "", "'", "''") & "', " & _
+            "Requirement = '" & Replace(dsTotal.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "", "'", "''") & "', " & _
+            "APPLICATION_NUMBER='" & Replace(dsTotal.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "", "'", "''") & _
+            "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "' and PROD_SEQUENCE = " & ProdSeq
 
         End If
 
@@ -151,8 +151,8 @@ Partial Public Class LifeLinkPensionSP
 
                 If dsTotal.Tables("ruleDecisions").Rows(i).Item("products_Id") = ProdSeq - 1 Then
 
-                    strnewsql(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsTotal.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & _
-                            dsTotal.Tables("ruleDecisions").Rows(i).Item("ruleName") & "','" & dsTotal.Tables("ruleDecisions").Rows(i).Item("decision") & "','" & dsTotal.Tables("ruleDecisions").Rows(i).Item("comment") & "','" & dsTotal.Tables("ruleDecisions").Rows(i).Item("requirement") & "')"
+                    strnewsql(0) = "Insert into PQS_BRE_DETAILS Values ('" & Replace(dsTotal.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "", "'", "''") & "','" & _
+                            dsTotal.Tables("ruleDecisions").Rows(i).Item("ruleName") & "','" & dsTotal.Tables("ruleDecisions").Rows(i).Item("decision") & "','" & Replace(dsTotal.Tables("ruleDecisions").Rows(i).Item("comment") & "", "'", "''") & "','" & Replace(dsTotal.Tables("ruleDecisions").Rows(i).Item("requirement") & "", "'", "''") & "')"
                 Else
                     strnewsql(0) = ""
                 End If
@@ -167,7 +167,7 @@ Partial Public Class LifeLinkPensionSP
 
         ElseIf QPEorPQS = "PQS" Then
 
-            strnewsql1(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsTotal.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & _
+            strnewsql1(0) = "Insert into PQS_BRE_DETAILS Values ('" & Replace(dsTotal.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "", "'", "''") & "','" & _
                                         "" & "','" & "ACCEPTED" & "','Total First Premium','" & dsTotal.Tables("products").Rows(ProdSeq - 1).Item("productFPD") & "')"
 
             objDB.ExecuteNonSql(strnewsql1)
