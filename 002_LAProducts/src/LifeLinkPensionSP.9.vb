@@ -65,6 +65,7 @@ Partial Public Class LifeLinkPensionSP : Inherits Product
 
         'Checkbox typeset used
         IsSignedBI = Common.blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
 
         'text type used
         MicrCode = Common.strMICRCode
