@@ -6,30 +6,30 @@ Partial Public Class LifeLinkSuperPension
     Public Overrides Sub InsertApplicantData(ByVal QPEorPQS As String, Optional ByVal ProdSeq As Integer = 1)
         If QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
-                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where Right([APPLICATION_NO]," & AppNo.Length & ")='" & AppNo & "'"
+                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & Replace(AppNo, "'", "''") & "'"
+                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & Replace(AppNo, "'", "''") & "'"
+                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where Right([APPLICATION_NO]," & AppNo.Length & ")='" & Replace(AppNo, "'", "''") & "'"
                 objDB.ExecuteNonSql(strDeleteExitingData)
             End If
         End If
         If QPEorPQS = "QPE" Then
             If Staff Then
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) " & _
-                                    "values('" & 1 & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & _
+                                    "values('" & 1 & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & _
                                     AgeProof & "','" & MaritalStatus & "','" & "Yes" & "')"
             Else
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) " & _
-                                        "values('" & 1 & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & _
+                                        "values('" & 1 & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & _
                                         AgeProof & "','" & MaritalStatus & "','" & "No" & "')"
             End If
         ElseIf (QPEorPQS = "PQS") Then
             If (ProdSeq = 1) Then
                 If Staff Then
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) " & _
-                        "values('" & AppNo & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & _
+                        "values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & _
                         AgeProof & "','" & MaritalStatus & "','" & "Yes" & "')"
                 Else : strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) " & _
-                "values('" & AppNo & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & _
+                "values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & _
                 AgeProof & "','" & MaritalStatus & "','" & "No" & "')"
                 End If
 
@@ -50,7 +50,7 @@ Partial Public Class LifeLinkSuperPension
                     "TOTAL_FIRST_PREMIUM, MAXIMISER, BALANCER, PROTECTOR, PRESERVER,MULTIPLIER,RICH,FLEXIBAL, PREMIUM_TYPE, VESTINGAGE, " & _
                     "LIFEANNUITYWROP, LIFEANNUITYROP, LASTSURVIVORROP, LASTSURVIVORWROP, " & _
                     "LIFEANNUITYGUARANTEEDFOR, FREQUENCYOFPENSION, SPOUSE_AGE, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD) values(" & _
-                    1 & ",'" & AppNo & "'," & ProdSeq & "," & "'" & AppNo & "','U44','LifeLink Super Pension'," & Me.txtPODTermofpolicy.Text & "," & Me.txtPODSinglePremium.Text & "," & Me.txtPODTotalFirstPremium.Text & "," & txtFRDGrowth.Text & "," & Me.txtFRDBalance.Text & "," & Me.txtFRDProtecter.Text & "," & Me.txtFRDPreserver.Text & "," & txtFRDMultiplier.Text & "," & Me.txtFRDRICH.Text & "," & _
+                    1 & ",'" & Replace(AppNo, "'", "''") & "'," & ProdSeq & "," & "'" & Replace(AppNo, "'", "''") & "','U44','LifeLink Super Pension'," & Me.txtPODTermofpolicy.Text & "," & Me.txtPODSinglePremium.Text & "," & Me.txtPODTotalFirstPremium.Text & "," & txtFRDGrowth.Text & "," & Me.txtFRDBalance.Text & "," & Me.txtFRDProtecter.Text & "," & Me.txtFRDPreserver.Text & "," & txtFRDMultiplier.Text & "," & Me.txtFRDRICH.Text & "," & _
                     Me.txtFRDFlexiBal.Text & ",'" & IIf(chkFRDRGF.Checked = True, "Yes", "No") & "'," & Me.cmbPODVestingAge.Text
         End If
 
@@ -85,17 +85,17 @@ Partial Public Class LifeLinkSuperPension
         ElseIf QPEorPQS = "PQS" Then
             strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsocr.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "'" & _
                         ", Decision = '" & dsocr.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', Comment ='" & _
-                        dsocr.Tables("finalApplicationDecision").Rows(0).Item("comment") & "', Requirement = '" & _
-                        dsocr.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "'"
+                        Replace(dsocr.Tables("finalApplicationDecision").Rows(0).Item("comment") & "", "'", "''") & "', Requirement = '" & _
+                        Replace(dsocr.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
         End If
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(3) = ""
         ElseIf QPEorPQS = "PQS" Then
             strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set RuleName = '" & dsocr.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "'" & _
                         ", Decision = '" & dsocr.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', Comment ='" & _
-                        dsocr.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "', Requirement = '" & _
-                        dsocr.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "', APPLICATION_NUMBER='" & dsocr.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & _
-                        AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+                        Replace(dsocr.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "", "'", "''") & "', Requirement = '" & _
+                        Replace(dsocr.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "", "'", "''") & "', APPLICATION_NUMBER='" & Replace(dsocr.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & _
+                        Replace(AppNo, "'", "''") & "' and PROD_SEQUENCE = " & ProdSeq
         End If
         objDB.ExecuteNonSql(strInsertDataSQL)
 
@@ -106,11 +106,11 @@ Partial Public Class LifeLinkSuperPension
             ElseIf QPEorPQS = "PQS" Then
                 If dsocr.Tables("ruleDecisions").Rows(counter).Item("products_Id") = ProdSeq - 1 Then
                     strInsertBRESQL(0) = "Insert into PQS_BRE_DETAILS Values (" _
-                      & "'" & dsocr.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "'" _
+                      & "'" & Replace(dsocr.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "", "'", "''") & "'" _
                      & ",'" & dsocr.Tables("ruleDecisions").Rows(counter).Item("ruleName") & "'" _
                   & ",'" & dsocr.Tables("ruleDecisions").Rows(counter).Item("decision") & "'" _
-                        & ",'" & dsocr.Tables("ruleDecisions").Rows(counter).Item("comment") & "'" _
-                      & ",'" & dsocr.Tables("ruleDecisions").Rows(counter).Item("requirement") & "')"
+                        & ",'" & Replace(dsocr.Tables("ruleDecisions").Rows(counter).Item("comment") & "", "'", "''") & "'" _
+                      & ",'" & Replace(dsocr.Tables("ruleDecisions").Rows(counter).Item("requirement") & "", "'", "''") & "')"
                 Else : strInsertBRESQL(0) = ""
                 End If
                 objDB.ExecuteNonSql(strInsertBRESQL)
@@ -120,7 +120,7 @@ Partial Public Class LifeLinkSuperPension
         If QPEorPQS = "QPE" Then
         ElseIf QPEorPQS = "PQS" Then
             strInsertBRESQLFull(0) = "Insert into PQS_BRE_DETAILS Values (" _
-                & "'" & dsocr.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "'" _
+                & "'" & Replace(dsocr.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "", "'", "''") & "'" _
                & ",'" & "" & "'" _
                & ",'" & "ACCEPTED" & "'" _
                 & ",'" & "Total First Premium" & "'" _
