@@ -11,10 +11,11 @@ Partial Public Class LifeLinkSuperPension
     ''' </summary>
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim dbcon As New OleDbConnection
-        Dim dbcmd As New OleDbCommand, dtrloaddata As OleDbDataReader
+        Dim dbcmd As New OleDbCommand, dtrloaddata As OleDbDataReader = Nothing
 
         dbcon.ConnectionString = ConnectionString
         dbcon.Open()
+        Try
 
         dbcmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OleDb binds "?" by position, so the parameter name is only a label. A Nothing
@@ -84,9 +85,11 @@ Partial Public Class LifeLinkSuperPension
             IsNomPropAppointee = IIf(dtrloaddata("NOM_AP") = "Submitted", True, False)
         Loop
 
-        dtrloaddata.Close()
+        Finally
+        If dtrloaddata IsNot Nothing Then dtrloaddata.Close()
         dbcmd.Dispose()
         dbcon.Close()
+        End Try
 
     End Sub
 
@@ -154,6 +157,7 @@ Partial Public Class LifeLinkSuperPension
         cmbLAIncomeProof.SelectedIndex = intIncomeProof
         cmbLAIncomeProof.Enabled = False
         Me.IsSignedBI = blnEBIProof
+        Me.chkLAEBIProofProvided.Enabled = False
 
         Me.MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
@@ -179,6 +183,7 @@ Partial Public Class LifeLinkSuperPension
         If IsNothing(frmtopup_LLSP) Then
             frmtopup_LLSP = New frmTopUpNew
             frmtopup_LLSP.CloseMe = False
+        End If
             frmtopup_LLSP.ProductTerm = txtPODTermofpolicy.Text
             ' Premium and term must be numeric text, or CDbl and Integer.Parse throw.
             frmtopup_LLSP.AnnualPremium = CDbl(txtPODSinglePremium.Text)
@@ -189,19 +194,19 @@ Partial Public Class LifeLinkSuperPension
             ' 1 to 15. intSelectedIndex is not reset per combo, so an empty combo takes the index
             ' kept from the one before.
             For i As Integer = 1 To 10
-                If frmtopup_LLSP.GetRequiredTopUp_YearCombo(i).Items.Count > 0 Then intSelectedIndex = frmtopup_LLSP.GetRequiredTopUp_YearCombo(i).SelectedIndex
+                If frmtopup_LLSP.GetRequiredTopUp_YearCombo(i).Items.Count > 0 Then intSelectedIndex = CInt(Val(frmtopup_LLSP.GetRequiredTopUp_YearCombo(i).Text)) - 1
                 frmtopup_LLSP.GetRequiredTopUp_YearCombo(i).Items.Clear()
                 For z As Integer = 1 To Integer.Parse(txtPODTermofpolicy.Text)
                     frmtopup_LLSP.GetRequiredTopUp_YearCombo(i).Items.Add(z)
                 Next
-                frmtopup_LLSP.GetRequiredTopUp_YearCombo(i).SelectedIndex = intSelectedIndex
+                frmtopup_LLSP.GetRequiredTopUp_YearCombo(i).SelectedIndex = Math.Min(intSelectedIndex, frmtopup_LLSP.GetRequiredTopUp_YearCombo(i).Items.Count - 1)
             Next
-        End If
 
         frmtopup_LLSP.ShowDialog()
         ' White marks saved top-ups; gray marks a discarded form.
         If frmtopup_LLSP.SavedSuccessfully Then btnTopUp.BackColor = Color.White
         If frmtopup_LLSP.CloseMe = True Then
+            frmtopup_LLSP.Dispose()
             frmtopup_LLSP = Nothing
             btnTopUp.BackColor = Color.Gray
         End If
