@@ -4,10 +4,11 @@ Partial Public Class LifeLinkWealthSP
 
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim oleConn As New OleDb.OleDbConnection
-        Dim Read As OleDb.OleDbDataReader
+        Dim Read As OleDb.OleDbDataReader = Nothing
         Dim oleCmd As New OleDb.OleDbCommand
         oleConn.ConnectionString = ConnectionString
         oleConn.Open()
+        Try
         ' OleDb matches "?" placeholders by position, and the parameter name is ignored.
         oleCmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' An application number of Nothing is sent as an empty string.
@@ -59,9 +60,11 @@ Partial Public Class LifeLinkWealthSP
 
             cmbSalesChannel.SelectedIndex = GetComboText(Read.Item("SalesChannel"), cmbSalesChannel)
         End While
-        Read.Close()
+        Finally
+        If Read IsNot Nothing Then Read.Close()
         oleCmd.Dispose()
         oleConn.Close()
+        End Try
 
     End Sub
 
@@ -125,6 +128,7 @@ Partial Public Class LifeLinkWealthSP
         cmbLAIncomeProof.SelectedIndex = intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = strPINCode
@@ -300,7 +304,7 @@ Partial Public Class LifeLinkWealthSP
             ' PAN, Form 60 and NRI options open only when the first pay mode is chosen and the
             ' collected amount is at least 45000. For example, 45000 enables them and 44999.99
             ' disables them.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 chkNRI.Enabled = True
