@@ -121,7 +121,7 @@ Partial Public Class LifeLinkWealthSP
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
             ' Only the first row of finalApplicationDecision is used.
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & ToSqlText(ds.Tables("finalApplicationDecision").Rows(0)("ruleName")) & "', Decision = '" & ToSqlText(ds.Tables("finalApplicationDecision").Rows(0)("decision")) & "', Comment ='" & ToSqlText(ds.Tables("finalApplicationDecision").Rows(0)("comment")) & "', Requirement = '" & ToSqlText(ds.Tables("finalApplicationDecision").Rows(0)("requirement")) & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & ToSqlText(ds.Tables("finalApplicationDecision").Rows(0)("ruleName")) & "', Decision = '" & ToSqlText(ds.Tables("finalApplicationDecision").Rows(0)("decision")) & "', Comment ='" & ToSqlText(ds.Tables("finalApplicationDecision").Rows(0)("comment")) & "', Requirement = '" & ToSqlText(ds.Tables("finalApplicationDecision").Rows(0)("requirement")) & "' Where APPLICATION_FORM_NO = '" & ToSqlText(AppNo) & "'"
         End If
 
         If QPEorPQS = "QPE" Then
