@@ -112,7 +112,7 @@ Partial Public Class LifeStageAssure
             row("productTerm") = cmbPODTermofIllustration.Text
             row("productMaturityAge") = Age + Integer.Parse(cmbPODTermofIllustration.Text)
 
-            row("productVestingAge") = ""
+            row("productVestingAge") = Age + Integer.Parse(cmbPODTermofIllustration.Text)
             row("modalPremium") = txtPODModalPremium.Text
             row("productFPD") = IIf(AgeProofType(AgeProof), txtPODModalPremium.Text, txtPODModalPremium.Text)
             dt.Tables("products").Rows.Add(row)
