@@ -6,11 +6,12 @@ Partial Public Class LifeStageAssure
     Inherits Product
 
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
-        Dim DtReader As OleDbDataReader
+        Dim DtReader As OleDbDataReader = Nothing
         Dim Dbcon As New OleDbConnection
         Dim DbCmd As New OleDbCommand
         Dbcon.ConnectionString = ConnectionString
         Dbcon.Open()
+        Try
         DbCmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' A null application number is sent as an empty string.
         DbCmd.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, ""))
@@ -58,9 +59,11 @@ Partial Public Class LifeStageAssure
             IsHtWtSubmitted = IIf(DtReader("HT_WT") = "Submitted", True, False)
             IsNomPropAppointee = IIf(DtReader("NOM_AP") = "Submitted", True, False)
         End While
-        DtReader.Close()
+        Finally
+        If DtReader IsNot Nothing Then DtReader.Close()
         DbCmd.Dispose()
         Dbcon.Close()
+        End Try
     End Sub
 
     Public Overrides Sub InsertProdToCombo()
