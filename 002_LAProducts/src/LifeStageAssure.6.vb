@@ -24,6 +24,7 @@ Partial Public Class LifeStageAssure
         cmbLAIncomeProof.SelectedIndex = Common.intIncomeProof
         cmbLAIncomeProof.Enabled = False
         Me.IsSignedBI = Common.blnEBIProof
+        Me.chkLAEBIProofProvided.Enabled = False
 
         Me.MicrCode = Common.strMICRCode
         txtLAMICRCode.Enabled = False
