@@ -413,20 +413,20 @@ Partial Public Class LifeStageRPPension
         If IsNothing(frmtopup_LSP) Then
             frmtopup_LSP = New frmTopUpNew
             frmtopup_LSP.CloseMe = False
+        End If
             frmtopup_LSP.ProductTerm = txtPODTermOfIllustration.Text
             frmtopup_LSP.AnnualPremium = txtPODAnnualPremium.Text
             frmtopup_LSP.PensionProduct = True
             ' Each of the ten top-up year lists is filled with years 1 to the term.
             For j As Integer = 1 To 10
                 Dim index As Integer
-                If Not frmtopup_LSP.GetRequiredTopUp_YearCombo(j).Items.Count = 0 Then index = frmtopup_LSP.GetRequiredTopUp_YearCombo(j).SelectedIndex
+                If Not frmtopup_LSP.GetRequiredTopUp_YearCombo(j).Items.Count = 0 Then index = CInt(Val(frmtopup_LSP.GetRequiredTopUp_YearCombo(j).Text)) - 1
                 frmtopup_LSP.GetRequiredTopUp_YearCombo(j).Items.Clear()
                 For i As Integer = 1 To Integer.Parse(txtPODTermOfIllustration.Text)
                     frmtopup_LSP.GetRequiredTopUp_YearCombo(j).Items.Add(i)
                 Next
-                frmtopup_LSP.GetRequiredTopUp_YearCombo(j).SelectedIndex = index
+                frmtopup_LSP.GetRequiredTopUp_YearCombo(j).SelectedIndex = Math.Min(index, frmtopup_LSP.GetRequiredTopUp_YearCombo(j).Items.Count - 1)
             Next
-        End If
 
         frmtopup_LSP.ShowDialog()
 
@@ -434,6 +434,7 @@ Partial Public Class LifeStageRPPension
         ' Releasing the dialog makes the next click rebuild it from the current term and premium.
         ' Gray marks that no top-up is kept.
         If frmtopup_LSP.CloseMe = True Then
+            frmtopup_LSP.Dispose()
             frmtopup_LSP = Nothing
             btnTopUp.BackColor = Color.Gray
         End If
