@@ -175,8 +175,7 @@ Partial Public Class LifeStageRPPension
             ' The maturity age is the entry age plus the term. For example, age 35 with a term of
             ' 25 gives 60. Integer.Parse throws if the term box is empty or not a whole number.
             dt.Tables("products").Rows(0)("productMaturityAge") = Age + Integer.Parse(txtPODTermOfIllustration.Text)
-            ' On the first row the vesting age equals the maturity age. Appended rows leave it
-            ' blank.
+            ' The vesting age equals the maturity age, on the first row and on appended rows.
             dt.Tables("products").Rows(0)("productVestingAge") = Age + Integer.Parse(txtPODTermOfIllustration.Text)
 
             dt.Tables("products").Rows(0)("modalPremium") = txtPODModalPremium.Text
@@ -213,7 +212,7 @@ Partial Public Class LifeStageRPPension
             drow("comboSeqNo") = ComboSeqNo
             drow("productTerm") = txtPODTermOfIllustration.Text
             drow("productMaturityAge") = Age + Integer.Parse(txtPODTermOfIllustration.Text)
-            drow("productVestingAge") = ""
+            drow("productVestingAge") = Age + Integer.Parse(txtPODTermOfIllustration.Text)
 
             drow("modalPremium") = txtPODModalPremium.Text
             drow("productFPD") = IIf(AgeProofType(AgeProof), txtPODModalPremium.Text, txtPODModalPremium.Text)
