@@ -8,9 +8,9 @@ Partial Public Class LifeStageRPPension
 
         If QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
-                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & Me.AppNo & "'"
-                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & Me.AppNo & "'"
-                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where Right([APPLICATION_NO]," & Me.AppNo.Length & ")='" & Me.AppNo & "'"
+                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & Replace(Me.AppNo, "'", "''") & "'"
+                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & Replace(Me.AppNo, "'", "''") & "'"
+                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where Right([APPLICATION_NO]," & Me.AppNo.Length & ")='" & Replace(Me.AppNo, "'", "''") & "'"
                 Me.objDB.ExecuteNonSql(strDeleteExitingData)
             End If
         End If
@@ -29,10 +29,10 @@ Partial Public Class LifeStageRPPension
             If ProdSeq = 1 Then
                 If Me.Staff Then
 
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & Me.AppNo & "','" & Date.Today & "','" & Replace(Me.FirstName & "", "'", "''") & "','" & Replace(Me.LastName & "", "'", "''") & "',#" & Me.DateOfBirth & "#,'" & Me.Gender & "'," & Me.Age & ",'" & Me.AgeProof & "','" & Me.MaritalStatus & "','Yes')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & Replace(Me.AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(Me.FirstName & "", "'", "''") & "','" & Replace(Me.LastName & "", "'", "''") & "',#" & Me.DateOfBirth & "#,'" & Me.Gender & "'," & Me.Age & ",'" & Me.AgeProof & "','" & Me.MaritalStatus & "','Yes')"
 
                 Else
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & Me.AppNo & "','" & Date.Today & "','" & Replace(Me.FirstName & "", "'", "''") & "','" & Replace(Me.LastName & "", "'", "''") & "',#" & Me.DateOfBirth & "#,'" & Me.Gender & "'," & Me.Age & ",'" & Me.AgeProof & "','" & Me.MaritalStatus & "','No')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & Replace(Me.AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(Me.FirstName & "", "'", "''") & "','" & Replace(Me.LastName & "", "'", "''") & "',#" & Me.DateOfBirth & "#,'" & Me.Gender & "'," & Me.Age & ",'" & Me.AgeProof & "','" & Me.MaritalStatus & "','No')"
                 End If
             Else
                 strInsertDataSQL(0) = ""
@@ -44,7 +44,7 @@ Partial Public Class LifeStageRPPension
             strInsertDataSQL(1) = "insert into QPE_LA_PRODUCT_DETAILS (APPLICATION_FORM_NO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, TOTAL_FIRST_PREMIUM, ANNUALPREMIUM, MAXIMISER, BALANCER, PROTECTOR, PRESERVER,MULTIPLIER,RICH,FLEXIBAL, PRODUCTTERM, MODALPREMIUM, ECSCITY_UI, ECSCITY_NAME,LSRP_PORTFOLIO, VESTINGAGE, LIFEANNUITYWROP, LIFEANNUITYROP, LASTSURVIVORROP, LASTSURVIVORWROP, LIFEANNUITYGUARANTEEDFOR, FREQUENCYOFPENSION,PREMIUM_TYPE ,SPOUSE_AGE) values('" & 1 & "'," & ProdSeq & ",'APP" & 1 & "','" & Me.strProductCode & "','" & Me.StrProductName & "','" & Me.cmbPODPaymentMode.Text & "'," & txtPODTotalFirstPremium.Text & "," & txtPODAnnualPremium.Text
 
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(1) = "insert into PQS_LA_PRODUCT_DETAILS (state,APPLICATION_FORM_NO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, TOTAL_FIRST_PREMIUM, ANNUALPREMIUM, MAXIMISER, BALANCER, PROTECTOR, PRESERVER,MULTIPLIER,RICH,FLEXIBAL, PRODUCTTERM, MODALPREMIUM, ECSCITY_UI, ECSCITY_NAME,LSRP_PORTFOLIO, VESTINGAGE, LIFEANNUITYWROP, LIFEANNUITYROP, LASTSURVIVORROP, LASTSURVIVORWROP, LIFEANNUITYGUARANTEEDFOR, FREQUENCYOFPENSION,PREMIUM_TYPE ,SPOUSE_AGE, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD,MODEOFPAYMENTFPD) values(" & 1 & ",'" & Me.AppNo & "'," & ProdSeq & ",'" & Me.AppNo & "','" & Me.strProductCode & "','" & Me.StrProductName & "','" & Me.cmbPODPaymentMode.Text & "'," & txtPODTotalFirstPremium.Text & "," & txtPODAnnualPremium.Text
+            strInsertDataSQL(1) = "insert into PQS_LA_PRODUCT_DETAILS (state,APPLICATION_FORM_NO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, TOTAL_FIRST_PREMIUM, ANNUALPREMIUM, MAXIMISER, BALANCER, PROTECTOR, PRESERVER,MULTIPLIER,RICH,FLEXIBAL, PRODUCTTERM, MODALPREMIUM, ECSCITY_UI, ECSCITY_NAME,LSRP_PORTFOLIO, VESTINGAGE, LIFEANNUITYWROP, LIFEANNUITYROP, LASTSURVIVORROP, LASTSURVIVORWROP, LIFEANNUITYGUARANTEEDFOR, FREQUENCYOFPENSION,PREMIUM_TYPE ,SPOUSE_AGE, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD,MODEOFPAYMENTFPD) values(" & 1 & ",'" & Replace(Me.AppNo, "'", "''") & "'," & ProdSeq & ",'" & Replace(Me.AppNo, "'", "''") & "','" & Me.strProductCode & "','" & Me.StrProductName & "','" & Me.cmbPODPaymentMode.Text & "'," & txtPODTotalFirstPremium.Text & "," & txtPODAnnualPremium.Text
         End If
         strInsertDataSQL(1) &= "," & txtFRDGrowth.Text
         strInsertDataSQL(1) &= "," & txtFRDBalance.Text
@@ -100,14 +100,14 @@ Partial Public Class LifeStageRPPension
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsAppDecision.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & dsAppDecision.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & dsAppDecision.Tables("finalApplicationDecision").Rows(0)("comment") & "', Requirement = '" & dsAppDecision.Tables("finalApplicationDecision").Rows(0)("requirement") & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsAppDecision.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & dsAppDecision.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & Replace(dsAppDecision.Tables("finalApplicationDecision").Rows(0)("comment") & "", "'", "''") & "', Requirement = '" & Replace(dsAppDecision.Tables("finalApplicationDecision").Rows(0)("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(Me.AppNo, "'", "''") & "'"
         End If
 
 
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(3) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set RuleName = '" & dsAppDecision.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "', Decision = '" & dsAppDecision.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "', Comment ='" & dsAppDecision.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") & "', Requirement = '" & dsAppDecision.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & "', APPLICATION_NUMBER='" & dsAppDecision.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & Me.AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set RuleName = '" & dsAppDecision.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "', Decision = '" & dsAppDecision.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "', Comment ='" & Replace(dsAppDecision.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") & "", "'", "''") & "', Requirement = '" & Replace(dsAppDecision.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & "", "'", "''") & "', APPLICATION_NUMBER='" & Replace(dsAppDecision.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(Me.AppNo, "'", "''") & "' and PROD_SEQUENCE = " & ProdSeq
         End If
 
         Me.objDB.ExecuteNonSql(strInsertDataSQL)
@@ -119,7 +119,7 @@ Partial Public Class LifeStageRPPension
 
             ElseIf QPEorPQS = "PQS" Then
                 If dsAppDecision.Tables("ruleDecisions").Rows(intCount)("products_Id") = ProdSeq - 1 Then
-                    strRuleReasons(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsAppDecision.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','" & dsAppDecision.Tables("ruleDecisions").Rows(intCount)("ruleName") & "','" & dsAppDecision.Tables("ruleDecisions").Rows(intCount)("decision") & "','" & dsAppDecision.Tables("ruleDecisions").Rows(intCount)("comment") & "','" & dsAppDecision.Tables("ruleDecisions").Rows(intCount)("requirement") & "')"
+                    strRuleReasons(0) = "Insert into PQS_BRE_DETAILS Values ('" & Replace(dsAppDecision.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "", "'", "''") & "','" & dsAppDecision.Tables("ruleDecisions").Rows(intCount)("ruleName") & "','" & dsAppDecision.Tables("ruleDecisions").Rows(intCount)("decision") & "','" & Replace(dsAppDecision.Tables("ruleDecisions").Rows(intCount)("comment") & "", "'", "''") & "','" & Replace(dsAppDecision.Tables("ruleDecisions").Rows(intCount)("requirement") & "", "'", "''") & "')"
                 Else
                     strRuleReasons(0) = ""
                 End If
@@ -132,7 +132,7 @@ Partial Public Class LifeStageRPPension
         If QPEorPQS = "QPE" Then
 
         ElseIf QPEorPQS = "PQS" Then
-            strFPD(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsAppDecision.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','','ACCEPTED','Total First Premium','" & dsAppDecision.Tables("products").Rows(0)("productFPD") & "')"
+            strFPD(0) = "Insert into PQS_BRE_DETAILS Values ('" & Replace(dsAppDecision.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "", "'", "''") & "','','ACCEPTED','Total First Premium','" & dsAppDecision.Tables("products").Rows(0)("productFPD") & "')"
             Me.objDB.ExecuteNonSql(strFPD)
         End If
         Me.SetSummaryFPD(dsAppDecision.Tables("products").Rows(ProdSeq - 1)("productFPD"), AppNo)
