@@ -17,12 +17,13 @@ Partial Public Class LifeStageRPPension
 
         Dim objconn As OleDbConnection = New OleDbConnection
         Dim objComm As OleDbCommand = New OleDbCommand
-        Dim objDr As OleDbDataReader
+        Dim objDr As OleDbDataReader = Nothing
 
         'Open connection
 
         objconn.ConnectionString = ConnectionString
         objconn.Open()
+        Try
         objComm.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OLE DB binds by position to the "?" placeholder, so the parameter name is not used.
         ' Nothing becomes an empty string, which matches no row and leaves the form unchanged.
@@ -102,11 +103,13 @@ Partial Public Class LifeStageRPPension
 
         End While
 
-        objDr.Close()
+        Finally
+        If objDr IsNot Nothing Then objDr.Close()
 
 
         objComm.Dispose()
         objconn.Close()
+        End Try
 
     End Sub
 
