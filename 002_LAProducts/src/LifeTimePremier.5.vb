@@ -15,20 +15,20 @@ Partial Public Class LifeTimePremier
         End If
         If QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
-                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where Right([APPLICATION_NO]," & AppNo.Length & ")='" & AppNo & "'"
+                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & Replace(AppNo, "'", "''") & "'"
+                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & Replace(AppNo, "'", "''") & "'"
+                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where Right([APPLICATION_NO]," & AppNo.Length & ")='" & Replace(AppNo, "'", "''") & "'"
                 objDB.ExecuteNonSql(strDeleteExitingData)
             End If
         End If
         If QPEorPQS = "QPE" Then
             If Staff Then
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & _
-                                        1 & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" _
+                                        1 & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" _
                                         & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & DistanceMarketNRI & "')"
             Else
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & _
-                                        1 & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" _
+                                        1 & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" _
                                         & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & DistanceMarketNRI & "')"
             End If
         ElseIf QPEorPQS = "PQS" Then
@@ -36,11 +36,11 @@ Partial Public Class LifeTimePremier
 
                 If Staff Then
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & _
-                                     AppNo & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" _
+                                     Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" _
                                      & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & DistanceMarketNRI & "')"
                 Else
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & _
-                                        AppNo & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" _
+                                        Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" _
                                         & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & DistanceMarketNRI & "')"
                 End If
 
@@ -59,7 +59,7 @@ Partial Public Class LifeTimePremier
                                                 " APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, TOTAL_FIRST_PREMIUM, ANNUALPREMIUM,BASEPLANSUMASSURED, MAXIMISER, BALANCER," & _
                                         " PROTECTOR, PRESERVER,MULTIPLIER,RICH,FLEXIBAL, PRODUCTTERM, MODALPREMIUM, ECSCITY_UI, ECSCITY_NAME,LSRP_PORTFOLIO,COVERCONTINUANCEOPTIONAVAILE,PREMIUM_TYPE ,PAYMENTTERM,SalesChannel,RGFTerm," & _
                                                 "ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD,MODEOFPAYMENTFPD, ADBR_SA, CIR_SA, WOPR_SA, ADBR_TERM, CIR_TERM, WOPR_TERM) values(" & _
-                                                1 & ",'" & AppNo & "',0,0," & Convert.ToInt64(txtFRDRiderTotalPremium.Text) & "," & ProdSeq & ",'" & AppNo & "','" & _
+                                                1 & ",'" & Replace(AppNo, "'", "''") & "',0,0," & Convert.ToInt64(txtFRDRiderTotalPremium.Text) & "," & ProdSeq & ",'" & Replace(AppNo, "'", "''") & "','" & _
                                         strProductCode & "','" & StrProductName & "','" & cmbPODPaymentMode.Text & "'," & txtPODTotalFirstPremium.Text & "," & txtPODAnnualPremium.Text
         End If
         strInsertDataSQL(1) = strInsertDataSQL(1) & "," & txtPODSumAssured.Text
@@ -111,8 +111,8 @@ Partial Public Class LifeTimePremier
         ElseIf QPEorPQS = "PQS" Then
             strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsFinalAppDecision.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & _
                                                     "', Decision = '" & dsFinalAppDecision.Tables("finalApplicationDecision").Rows(0).Item("decision") & _
-                                                    "', Comment ='" & dsFinalAppDecision.Tables("finalApplicationDecision").Rows(0).Item("comment") & _
-                                                    "', Requirement = '" & dsFinalAppDecision.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "'"
+                                                    "', Comment ='" & Replace(dsFinalAppDecision.Tables("finalApplicationDecision").Rows(0).Item("comment") & "", "'", "''") & _
+                                                    "', Requirement = '" & Replace(dsFinalAppDecision.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
         End If
 
         Dim strNriPan As String
@@ -131,10 +131,10 @@ Partial Public Class LifeTimePremier
             strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strNriPan & _
                                                     "',RuleName = '" & dsFinalAppDecision.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & _
                                                     "', Decision = '" & dsFinalAppDecision.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & _
-                                                    "', Comment ='" & dsFinalAppDecision.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & _
-                                                    "', Requirement = '" & dsFinalAppDecision.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & _
-                                                    "', APPLICATION_NUMBER='" & dsFinalAppDecision.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & _
-                                                    "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+                                                    "', Comment ='" & Replace(dsFinalAppDecision.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "", "'", "''") & _
+                                                    "', Requirement = '" & Replace(dsFinalAppDecision.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "", "'", "''") & _
+                                                    "', APPLICATION_NUMBER='" & Replace(dsFinalAppDecision.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "", "'", "''") & _
+                                                    "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "' and PROD_SEQUENCE = " & ProdSeq
         End If
 
         objDB.ExecuteNonSql(strInsertDataSQL)
@@ -145,7 +145,7 @@ Partial Public Class LifeTimePremier
                 'No need of any update
             ElseIf QPEorPQS = "PQS" Then
                 If dsFinalAppDecision.Tables("ruleDecisions").Rows(i).Item("products_Id") = ProdSeq - 1 Then
-                    strInsertDataBRE(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsFinalAppDecision.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & dsFinalAppDecision.Tables("ruleDecisions").Rows(i).Item("ruleName") & "','" & dsFinalAppDecision.Tables("ruleDecisions").Rows(i).Item("decision") & "','" & dsFinalAppDecision.Tables("ruleDecisions").Rows(i).Item("comment") & "','" & dsFinalAppDecision.Tables("ruleDecisions").Rows(i).Item("requirement") & "')"
+                    strInsertDataBRE(0) = "Insert into PQS_BRE_DETAILS Values ('" & Replace(dsFinalAppDecision.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "", "'", "''") & "','" & dsFinalAppDecision.Tables("ruleDecisions").Rows(i).Item("ruleName") & "','" & dsFinalAppDecision.Tables("ruleDecisions").Rows(i).Item("decision") & "','" & Replace(dsFinalAppDecision.Tables("ruleDecisions").Rows(i).Item("comment") & "", "'", "''") & "','" & Replace(dsFinalAppDecision.Tables("ruleDecisions").Rows(i).Item("requirement") & "", "'", "''") & "')"
                 Else
                     strInsertDataBRE(0) = ""
                 End If
@@ -157,7 +157,7 @@ Partial Public Class LifeTimePremier
         If QPEorPQS = "QPE" Then
             'No need of any update
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataAppDecision(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsFinalAppDecision.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','','ACCEPTED','Total First Premium','" & dsFinalAppDecision.Tables("products").Rows(0).Item("productFPD") & "')"
+            strInsertDataAppDecision(0) = "Insert into PQS_BRE_DETAILS Values ('" & Replace(dsFinalAppDecision.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "", "'", "''") & "','','ACCEPTED','Total First Premium','" & dsFinalAppDecision.Tables("products").Rows(0).Item("productFPD") & "')"
             objDB.ExecuteNonSql(strInsertDataAppDecision)
         End If
         SetSummaryFPD(dsFinalAppDecision.Tables("products").Rows(ProdSeq - 1).Item("productFPD"), AppNo)
