@@ -14,7 +14,9 @@ Partial Public Class LifeTimePremier
         cmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         cmd.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, ""))
         cmd.Connection = conn
-        Dim rst As OleDb.OleDbDataReader = cmd.ExecuteReader
+        Dim rst As OleDb.OleDbDataReader = Nothing
+        Try
+        rst = cmd.ExecuteReader
         ' Each row overwrites the same controls, so the last row read wins. With no row, the
         ' screen is left unchanged.
         While rst.Read
@@ -68,9 +70,11 @@ Partial Public Class LifeTimePremier
             IsForm60 = IIf(rst("PAN").ToString.Trim.ToUpper = "FORM60/61", True, False)
             IsPanDeclarationNRI = IIf(rst("PAN").ToString.Trim.ToUpper = "PAN DECLARATION (FOR NRI’S)", True, False)
         End While
-        rst.Close()
+        Finally
+        If rst IsNot Nothing Then rst.Close()
         cmd.Dispose()
         conn.Close()
+        End Try
     End Sub
     Private Sub ChangeInLASection()
         blnSetData = False
@@ -121,6 +125,7 @@ Partial Public Class LifeTimePremier
         cmbLAIncomeProof.SelectedIndex = intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = strPINCode
@@ -137,6 +142,7 @@ Partial Public Class LifeTimePremier
         If IsNothing(frmtopup_PW) Then
             frmtopup_PW = New frmTopUpNew
             frmtopup_PW.CloseMe = False
+        End If
             ' Top-up years run from 1 to the term minus 5. A term of 20 gives years 1 to 15.
             frmtopup_PW.ProductTerm = CDbl(cmbPODTermofIllustration.Text) - 5
             frmtopup_PW.AnnualPremium = CDbl(txtPODAnnualPremium.Text)
@@ -146,22 +152,22 @@ Partial Public Class LifeTimePremier
             For Year As Integer = 1 To 10
                 ' This keeps each year's selection while its list of years is rebuilt.
                 If frmtopup_PW.GetRequiredTopUp_YearCombo(Year).Items.Count > 0 Then
-                    SelectedIndex = frmtopup_PW.GetRequiredTopUp_YearCombo(Year).SelectedIndex
+                    SelectedIndex = CInt(Val(frmtopup_PW.GetRequiredTopUp_YearCombo(Year).Text)) - 1
                 End If
                 frmtopup_PW.GetRequiredTopUp_YearCombo(Year).Items.Clear()
                 For CntYear As Integer = 1 To Integer.Parse(CDbl(cmbPODTermofIllustration.Text) - 5)
                     frmtopup_PW.GetRequiredTopUp_YearCombo(Year).Items.Add(CntYear)
                 Next
-                frmtopup_PW.GetRequiredTopUp_YearCombo(Year).SelectedIndex = SelectedIndex
+                frmtopup_PW.GetRequiredTopUp_YearCombo(Year).SelectedIndex = Math.Min(SelectedIndex, frmtopup_PW.GetRequiredTopUp_YearCombo(Year).Items.Count - 1)
 
             Next
-        End If
         frmtopup_PW.ShowDialog()
         If CBool(frmtopup_PW.SavedSuccessfully) Then
             btnTopUp.BackColor = Color.White
         End If
         ' Dropping the form makes the next click rebuild it with the current term and premium.
         If CBool(frmtopup_PW.CloseMe) Then
+            frmtopup_PW.Dispose()
             frmtopup_PW = Nothing
             btnTopUp.BackColor = Color.Gray
         End If
