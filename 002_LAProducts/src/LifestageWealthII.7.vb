@@ -20,9 +20,9 @@ Partial Public Class LifestageWealthII
 
         If QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
-                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where Right([APPLICATION_NO]," & AppNo.Length & ")='" & AppNo & "'"
+                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & Replace(AppNo, "'", "''") & "'"
+                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & Replace(AppNo, "'", "''") & "'"
+                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where Right([APPLICATION_NO]," & AppNo.Length & ")='" & Replace(AppNo, "'", "''") & "'"
                 objDB.ExecuteNonSql(strDeleteExitingData)
             End If
 
@@ -33,15 +33,15 @@ Partial Public Class LifestageWealthII
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO," & _
                                                     "FIRST_NAME,LAST_NAME,DOB,GENDER," & _
                                                     "AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values(" & _
-                                                    "'" & 1 & "','" & FirstName & "','" & _
-                                                    LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & _
+                                                    "'" & 1 & "','" & Replace(FirstName, "'", "''") & "','" & _
+                                                    Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & _
                                                     Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & DistanceMarketting & "')"
             Else
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO," & _
                                                     "FIRST_NAME,LAST_NAME,DOB,GENDER," & _
                                                     "AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values(" & _
-                                                    "'" & 1 & "','" & FirstName & "','" & _
-                                                    LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & _
+                                                    "'" & 1 & "','" & Replace(FirstName, "'", "''") & "','" & _
+                                                    Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & _
                                                     Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & DistanceMarketting & "')"
             End If
         ElseIf QPEorPQS = "PQS" Then
@@ -50,17 +50,17 @@ Partial Public Class LifestageWealthII
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO," & _
                                           "APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER," & _
                                           "AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values(" & _
-                                                        "'" & AppNo & "','" & _
-                                                         Date.Today & "','" & FirstName & "','" & _
-                                                        LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & _
+                                                        "'" & Replace(AppNo, "'", "''") & "','" & _
+                                                         Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & _
+                                                        Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & _
                                                         Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & DistanceMarketting & "')"
                 Else
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO," & _
                                         "APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER," & _
                                         "AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values(" & _
-                                                       "'" & AppNo & "','" & _
-                                                        Date.Today & "','" & FirstName & "','" & _
-                                                       LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & _
+                                                       "'" & Replace(AppNo, "'", "''") & "','" & _
+                                                        Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & _
+                                                       Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & _
                                                        Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & DistanceMarketting & "')"
                 End If
             Else
@@ -100,8 +100,8 @@ Partial Public Class LifestageWealthII
                                   "PROTECTOR, PRESERVER,MULTIPLIER,RICH,FLEXIBAL,PREMIUM_TYPE, " & _
                                   "ECSCITY_UI,PAYMENTTERM,Premium_Option, ADBR_SA, CIR_SA, WOPR_SA, " & _
                                   "ADBR_TERM, CIR_TERM, WOPR_TERM, CHILDAGEATENTRY, CHILDAGEATMATURITY, SalesChannel,ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD" & _
-                                  ",RGFTerm) values(" & 1 & ",'" & AppNo & "',0,0," & _
-                                  Convert.ToInt64(txtFRDRiderTotalPremium.Text) & "," & ProdSeq & ",'" & AppNo & "','" & strProductCode & "','LifeStage Wealth II'," & _
+                                  ",RGFTerm) values(" & 1 & ",'" & Replace(AppNo, "'", "''") & "',0,0," & _
+                                  Convert.ToInt64(txtFRDRiderTotalPremium.Text) & "," & ProdSeq & ",'" & Replace(AppNo, "'", "''") & "','" & strProductCode & "','LifeStage Wealth II'," & _
                                   cmbTerm.SelectedItem & "," & txtPODModalPremium.Text & "," & txtPODAnnualPremium.Text & ",'" & cmbPODPaymentMode.Text & "'," & _
                                   txtPODSumAssured.Text & ",'" & cmbPortfolio.Text & "'," & txtPODTotalFirstPremium.Text & "," & txtFRDGrowth.Text & "," & txtFRDBalance.Text & "," & txtFRDProtecter.Text & "," & txtFRDPreserver.Text & "," & _
                                   txtFRDMultiplier.Text & "," & txtFRDRICH.Text & "," & txtFRDFlexiBal.Text & ",'" & IIf(chkFRDRGF.Checked, "Yes", "No") & "','" & cmbPODECSCity.Text & "'" & "," & cmbPODTermOfIllustration.Text & ",'" & CmbPPo.SelectedItem & "'"
@@ -143,8 +143,8 @@ Partial Public Class LifestageWealthII
             strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set " & _
                                      "RuleName = '" & ds.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "', " & _
                                      "Decision = '" & ds.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', " & _
-                                     "Comment ='" & ds.Tables("finalApplicationDecision").Rows(0).Item("comment") & "', " & _
-                                     "Requirement = '" & ds.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "'"
+                                     "Comment ='" & Replace(ds.Tables("finalApplicationDecision").Rows(0).Item("comment") & "", "'", "''") & "', " & _
+                                     "Requirement = '" & Replace(ds.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
         End If
 
         If QPEorPQS = "QPE" Then
@@ -161,9 +161,9 @@ Partial Public Class LifestageWealthII
             End If
             strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & pan & "',RuleName = '" & ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "', " & _
                                    "Decision = '" & ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', " & _
-                                   "Comment ='" & ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "', " & _
-                                   "Requirement = '" & ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "', APPLICATION_NUMBER='" & ds.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "'" & _
-                                   " Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+                                   "Comment ='" & Replace(ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "", "'", "''") & "', " & _
+                                   "Requirement = '" & Replace(ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "", "'", "''") & "', APPLICATION_NUMBER='" & Replace(ds.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "", "'", "''") & "'" & _
+                                   " Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "' and PROD_SEQUENCE = " & ProdSeq
         End If
 
         objDB.ExecuteNonSql(strInsertDataSQL)
@@ -174,11 +174,11 @@ Partial Public Class LifestageWealthII
 
             ElseIf QPEorPQS = "PQS" Then
                 If ds.Tables("ruleDecisions").Rows(intRuleCount).Item("products_Id") = ProdSeq - 1 Then
-                    strInsertRuleDecisionData(0) = "Insert into PQS_BRE_DETAILS Values ('" & ds.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & _
+                    strInsertRuleDecisionData(0) = "Insert into PQS_BRE_DETAILS Values ('" & Replace(ds.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "", "'", "''") & "','" & _
                                                   ds.Tables("ruleDecisions").Rows(intRuleCount).Item("ruleName") & "','" & _
                                                   ds.Tables("ruleDecisions").Rows(intRuleCount).Item("decision") & "','" & _
-                                                  ds.Tables("ruleDecisions").Rows(intRuleCount).Item("comment") & "','" & _
-                                                  ds.Tables("ruleDecisions").Rows(intRuleCount).Item("requirement") & "')"
+                                                  Replace(ds.Tables("ruleDecisions").Rows(intRuleCount).Item("comment") & "", "'", "''") & "','" & _
+                                                  Replace(ds.Tables("ruleDecisions").Rows(intRuleCount).Item("requirement") & "", "'", "''") & "')"
                 Else
                     strInsertRuleDecisionData(0) = ""
                 End If
@@ -188,7 +188,7 @@ Partial Public Class LifestageWealthII
         strSummaryFPD = New String(1) {}
         If QPEorPQS = "QPE" Then
         ElseIf QPEorPQS = "PQS" Then
-            strSummaryFPD(0) = "Insert into PQS_BRE_DETAILS Values ('" & ds.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','','ACCEPTED','Total First Premium','" & _
+            strSummaryFPD(0) = "Insert into PQS_BRE_DETAILS Values ('" & Replace(ds.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "", "'", "''") & "','','ACCEPTED','Total First Premium','" & _
                                           ds.Tables("products").Rows(ProdSeq - 1).Item("productFPD") & "')"
             objDB.ExecuteNonSql(strSummaryFPD)
         End If
