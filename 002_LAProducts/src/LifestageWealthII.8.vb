@@ -16,7 +16,8 @@ Partial Public Class LifestageWealthII
         cmdProductPoint.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         cmdProductPoint.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, String.Empty))
         cmdProductPoint.Connection = conProduct
-        Dim rdProductPoint As OleDbDataReader
+        Dim rdProductPoint As OleDbDataReader = Nothing
+        Try
         rdProductPoint = cmdProductPoint.ExecuteReader
         While rdProductPoint.Read = True
 
@@ -99,9 +100,11 @@ Partial Public Class LifestageWealthII
             ' assured with the computed minimum, and setting it last keeps the saved value.
             txtPODSumAssured.Text = rdProductPoint("BASEPLANSUMASSURED")
         End While
-        rdProductPoint.Close()
+        Finally
+        If rdProductPoint IsNot Nothing Then rdProductPoint.Close()
         cmdProductPoint.Dispose()
         conProduct.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -160,6 +163,7 @@ Partial Public Class LifestageWealthII
         cmbLAIncomeProof.SelectedIndex = intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = strPINCode
@@ -182,6 +186,7 @@ Partial Public Class LifestageWealthII
         If IsNothing(frmtopup_LSWII) = True Then
             frmtopup_LSWII = New frmTopUpNew
             frmtopup_LSWII.CloseMe = False
+        End If
             frmtopup_LSWII.ProductTerm = cmbPODTermOfIllustration.Text
 
             frmtopup_LSWII.AnnualPremium = CDbl(txtPODAnnualPremium.Text)
@@ -190,16 +195,15 @@ Partial Public Class LifestageWealthII
             ' example 1..20 for a 20-year term. The previous index is then reselected.
             For i = 1 To 10
                 If frmtopup_LSWII.GetRequiredTopUp_YearCombo(i).Items.Count > 0 Then
-                    jj = frmtopup_LSWII.GetRequiredTopUp_YearCombo(i).SelectedIndex
+                    jj = CInt(Val(frmtopup_LSWII.GetRequiredTopUp_YearCombo(i).Text)) - 1
                 End If
                 frmtopup_LSWII.GetRequiredTopUp_YearCombo(i).Items.Clear()
                 For y As Integer = 1 To Integer.Parse(cmbPODTermOfIllustration.Text)
                     frmtopup_LSWII.GetRequiredTopUp_YearCombo(i).Items.Add(y)
                 Next
-                frmtopup_LSWII.GetRequiredTopUp_YearCombo(i).SelectedIndex = jj
+                frmtopup_LSWII.GetRequiredTopUp_YearCombo(i).SelectedIndex = Math.Min(jj, frmtopup_LSWII.GetRequiredTopUp_YearCombo(i).Items.Count - 1)
             Next
 
-        End If
         frmtopup_LSWII.ShowDialog()
         If frmtopup_LSWII.SavedSuccessfully = True Then
             btntopup.BackColor = Color.White
@@ -207,6 +211,7 @@ Partial Public Class LifestageWealthII
         ' Discarding the dialog makes the next click rebuild it with the current term and annual
         ' premium.
         If frmtopup_LSWII.CloseMe = True Then
+            frmtopup_LSWII.Dispose()
             frmtopup_LSWII = Nothing
             btntopup.BackColor = Color.Gray
         End If
