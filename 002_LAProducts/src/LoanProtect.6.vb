@@ -278,7 +278,7 @@ Partial Public Class LoanProtect
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
             ' The application decision comes from the first row of finalApplicationDecision.
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & SqlLiteral(dsBreLa.Tables("finalApplicationDecision").Rows(0).Item("ruleName")) & "', Decision = '" & SqlLiteral(dsBreLa.Tables("finalApplicationDecision").Rows(0).Item("decision")) & "', Comment ='" & SqlLiteral(dsBreLa.Tables("finalApplicationDecision").Rows(0).Item("comment")) & "', Requirement = '" & SqlLiteral(dsBreLa.Tables("finalApplicationDecision").Rows(0).Item("requirement")) & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & SqlLiteral(dsBreLa.Tables("finalApplicationDecision").Rows(0).Item("ruleName")) & "', Decision = '" & SqlLiteral(dsBreLa.Tables("finalApplicationDecision").Rows(0).Item("decision")) & "', Comment ='" & SqlLiteral(dsBreLa.Tables("finalApplicationDecision").Rows(0).Item("comment")) & "', Requirement = '" & SqlLiteral(dsBreLa.Tables("finalApplicationDecision").Rows(0).Item("requirement")) & "' Where APPLICATION_FORM_NO = '" & SqlLiteral(AppNo) & "'"
         End If
 
         If QPEorPQS = "QPE" Then
