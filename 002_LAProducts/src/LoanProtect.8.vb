@@ -29,6 +29,7 @@ Partial Public Class LoanProtect
         cmbLAIncomeProof.SelectedIndex = Common.intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = Common.blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = Common.strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = Common.strPINCode
@@ -153,7 +154,7 @@ Partial Public Class LoanProtect
         If TotalFPD <> "" Then
             ' PAN and Form 60 are offered only for pay mode index 0 with a first premium of at
             ' least 45000. Otherwise both are cleared. An empty TotalFPD leaves them untouched.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
             Else
