@@ -36,7 +36,7 @@ Partial Public Class MediAssure
         ' The text is only parsed once CheckDOB accepts the day, month and year. The string is
         ' built month first, and Date.Parse reads it with the current culture.
         If CheckDOB(CInt(cmbSelfDay.Text), CInt(cmbSelfMonth.Text), CInt(cmbSelfYear.Text)) = True Then
-            Me.txtSelfCurrentAge.Text = ageCalculation(Date.Parse(cmbSelfMonth.Text & "/" & cmbSelfDay.Text & "/" & cmbSelfYear.Text)).ToString
+            Me.txtSelfCurrentAge.Text = ageCalculation(New Date(Integer.Parse(cmbSelfYear.Text), Integer.Parse(cmbSelfMonth.Text), Integer.Parse(cmbSelfDay.Text))).ToString
             Me.Age = Me.txtSelfCurrentAge.Text
         End If
         cmbSpouseDay.SelectedIndex = 11
