@@ -48,25 +48,25 @@ Partial Public Class MediAssure
 
         If QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
-                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where Right([APPLICATION_NO]," & AppNo.Length & ")='" & AppNo & "'"
+                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & SqlQuote(AppNo) & "'"
+                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & SqlQuote(AppNo) & "'"
+                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where Right([APPLICATION_NO]," & AppNo.Length & ")='" & SqlQuote(AppNo) & "'"
                 objDB.ExecuteNonSql(strDeleteExitingData)
             End If
         End If
 
         If QPEorPQS = "QPE" Then
             If Staff = True Then
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & IsDM & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & SqlQuote(FirstName) & "','" & SqlQuote(LastName) & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & IsDM & "')"
             Else
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & IsDM & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & SqlQuote(FirstName) & "','" & SqlQuote(LastName) & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & IsDM & "')"
             End If
         ElseIf QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
                 If Staff = True Then
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & AppNo & "','" & Date.Today() & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & IsDM & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & SqlQuote(AppNo) & "','" & Date.Today() & "','" & SqlQuote(FirstName) & "','" & SqlQuote(LastName) & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & IsDM & "')"
                 Else
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & AppNo & "','" & Date.Today() & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & IsDM & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & SqlQuote(AppNo) & "','" & Date.Today() & "','" & SqlQuote(FirstName) & "','" & SqlQuote(LastName) & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & IsDM & "')"
                 End If
             Else
                 strInsertDataSQL(0) = ""
@@ -131,25 +131,25 @@ Partial Public Class MediAssure
             strInsertDataSQL(1) += dTotalFirstPremium & ",'"
             strInsertDataSQL(1) = strInsertDataSQL(1) & cmbPODECSCity.Text & "',"
             strInsertDataSQL(1) += bchkSpouse & ",'"
-            strInsertDataSQL(1) += strFirstNameMA & " ','"
+            strInsertDataSQL(1) += SqlQuote(strFirstNameMA) & " ','"
             strInsertDataSQL(1) += strGenderMA & "',#"
             strInsertDataSQL(1) += dtDOBMA & "#,"
             strInsertDataSQL(1) += intAgeMA & ","
 
             strInsertDataSQL(1) += bchkChild1 & ",'"
-            strInsertDataSQL(1) += strChild1Name & "','"
+            strInsertDataSQL(1) += SqlQuote(strChild1Name) & "','"
             strInsertDataSQL(1) += strChild1Gender & "',#"
             strInsertDataSQL(1) += dtChild1DOB & "#,"
             strInsertDataSQL(1) += intChild1Age & ","
 
             strInsertDataSQL(1) += bchkChild2 & ",'"
-            strInsertDataSQL(1) += strChild2Name & "','"
+            strInsertDataSQL(1) += SqlQuote(strChild2Name) & "','"
             strInsertDataSQL(1) += strChild2Gender & "',#"
             strInsertDataSQL(1) += dtChild2DOB & "#,"
             strInsertDataSQL(1) += intChild2Age & ","
 
             strInsertDataSQL(1) += bchkChild3 & ",'"
-            strInsertDataSQL(1) += strChild3Name & "','"
+            strInsertDataSQL(1) += SqlQuote(strChild3Name) & "','"
             strInsertDataSQL(1) += strChild3Gender & "',#"
             strInsertDataSQL(1) += dtChild3DOB & "#,"
             strInsertDataSQL(1) += intChild3Age & ",'"
@@ -162,7 +162,7 @@ Partial Public Class MediAssure
             "PREMIUM_AMT, PREMIUMARREAR, STANDEDUCESSARREARS, INTERESTAMOUNT, TOTAL_FIRST_PREMIUM,COLLECTEDPRODUCTFPD,MODEOFPAYMENTFPD,ECSCITY_UI," & _
             "ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP,MA_SPOUSE,MA_SPOUSENAME,MA_SPOUSEGENDER,MA_SPOUSEDOB,MA_SPOUSEAGE,MA_CHILD1,MA_CHILD1NAME,MA_CHILD1GENDER,MA_CHILD1DOB,MA_CHILD1AGE,MA_CHILD2,MA_CHILD2NAME,MA_CHILD2GENDER,MA_CHILD2DOB,MA_CHILD2AGE,MA_CHILD3,MA_CHILD3NAME,MA_CHILD3GENDER,MA_CHILD3DOB,MA_CHILD3AGE,MA_GOLDSILVER,MA_ZONE)"
 
-            strInsertDataSQL(1) += "values(" & 1 & ",'" & AppNo & "'," & ProdSeq & ",'" & AppNo & "','" & StrProductName & "','" & strProductCode & "','" & cmbPODPaymentMode.Text & "'," & Int32.Parse(cmbPODNoOfUnits.Text) & "," & cmbPODTermofIllustration.Text & ",'" & "" & "',#" & strDOCI & "#," & dFinalPremium & "," & dServiceTax & "," & dEduCess & "," & dTotalModalPremium & "," & dPremiumArrear & "," & dSTEduCessArrear & "," & dInterestAmount & "," & dTotalFirstPremium & ",'" & TotalFPD & "','" & PayModeFPD & "','" & IIf(cmbPODPaymentMode.Text = "Monthly-ECS", cmbPODECSCity.Text, "") & "'"
+            strInsertDataSQL(1) += "values(" & 1 & ",'" & SqlQuote(AppNo) & "'," & ProdSeq & ",'" & SqlQuote(AppNo) & "','" & StrProductName & "','" & strProductCode & "','" & cmbPODPaymentMode.Text & "'," & Int32.Parse(cmbPODNoOfUnits.Text) & "," & cmbPODTermofIllustration.Text & ",'" & "" & "',#" & strDOCI & "#," & dFinalPremium & "," & dServiceTax & "," & dEduCess & "," & dTotalModalPremium & "," & dPremiumArrear & "," & dSTEduCessArrear & "," & dInterestAmount & "," & dTotalFirstPremium & ",'" & TotalFPD & "','" & PayModeFPD & "','" & IIf(cmbPODPaymentMode.Text = "Monthly-ECS", cmbPODECSCity.Text, "") & "'"
         End If
         If QPEorPQS = "PQS" Then
             strInsertDataSQL(1) = strInsertDataSQL(1) & ",'" & AddressPhotoProof & "','"
@@ -185,25 +185,25 @@ Partial Public Class MediAssure
             End If
 
             strInsertDataSQL(1) += bchkSpouse & ",'"
-            strInsertDataSQL(1) += strFirstNameMA & " ','"
+            strInsertDataSQL(1) += SqlQuote(strFirstNameMA) & " ','"
             strInsertDataSQL(1) += strGenderMA & "',#"
             strInsertDataSQL(1) += dtDOBMA & "#,"
             strInsertDataSQL(1) += intAgeMA & ","
 
             strInsertDataSQL(1) += bchkChild1 & ",'"
-            strInsertDataSQL(1) += strChild1Name & "','"
+            strInsertDataSQL(1) += SqlQuote(strChild1Name) & "','"
             strInsertDataSQL(1) += strChild1Gender & "',#"
             strInsertDataSQL(1) += dtChild1DOB & "#,"
             strInsertDataSQL(1) += intChild1Age & ","
 
             strInsertDataSQL(1) += bchkChild2 & ",'"
-            strInsertDataSQL(1) += strChild2Name & "','"
+            strInsertDataSQL(1) += SqlQuote(strChild2Name) & "','"
             strInsertDataSQL(1) += strChild2Gender & "',#"
             strInsertDataSQL(1) += dtChild2DOB & "#,"
             strInsertDataSQL(1) += intChild2Age & ","
 
             strInsertDataSQL(1) += bchkChild3 & ",'"
-            strInsertDataSQL(1) += strChild3Name & "','"
+            strInsertDataSQL(1) += SqlQuote(strChild3Name) & "','"
             strInsertDataSQL(1) += strChild3Gender & "',#"
             strInsertDataSQL(1) += dtChild3DOB & "#,"
             strInsertDataSQL(1) += intChild3Age & ",'"
@@ -221,7 +221,7 @@ Partial Public Class MediAssure
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & DsXml.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & DsXml.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & DsXml.Tables("finalApplicationDecision").Rows(0)("comment") & "', Requirement = '" & DsXml.Tables("finalApplicationDecision").Rows(0)("requirement") & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & DsXml.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & DsXml.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & SqlQuote(DsXml.Tables("finalApplicationDecision").Rows(0)("comment")) & "', Requirement = '" & SqlQuote(DsXml.Tables("finalApplicationDecision").Rows(0)("requirement")) & "' Where APPLICATION_FORM_NO = '" & SqlQuote(AppNo) & "'"
         End If
 
         If QPEorPQS = "QPE" Then
@@ -237,7 +237,7 @@ Partial Public Class MediAssure
             Else
                 strPanMA = ""
             End If
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPanMA & "',RuleName = '" & DsXml.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "', Decision = '" & DsXml.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "', Comment ='" & DsXml.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") & "', Requirement = '" & DsXml.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & "', APPLICATION_NUMBER='" & DsXml.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPanMA & "',RuleName = '" & DsXml.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "', Decision = '" & DsXml.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "', Comment ='" & SqlQuote(DsXml.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment")) & "', Requirement = '" & SqlQuote(DsXml.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement")) & "', APPLICATION_NUMBER='" & SqlQuote(DsXml.Tables("products").Rows(ProdSeq - 1)("applicationNumber")) & "' Where APPLICATION_FORM_NO = '" & SqlQuote(AppNo) & "' and PROD_SEQUENCE = " & ProdSeq
         End If
 
         objDB.ExecuteNonSql(strInsertDataSQL)
@@ -248,7 +248,7 @@ Partial Public Class MediAssure
 
             ElseIf QPEorPQS = "PQS" Then
                 If DsXml.Tables("ruleDecisions").Rows(intRuleDecisions)("products_Id") = ProdSeq - 1 Then
-                    strInsertBRE(0) = "Insert into PQS_BRE_DETAILS Values ('" & DsXml.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','" & DsXml.Tables("ruleDecisions").Rows(intRuleDecisions)("ruleName") & "','" & DsXml.Tables("ruleDecisions").Rows(intRuleDecisions)("decision") & "','" & DsXml.Tables("ruleDecisions").Rows(intRuleDecisions)("comment") & "','" & DsXml.Tables("ruleDecisions").Rows(intRuleDecisions)("requirement") & "')"
+                    strInsertBRE(0) = "Insert into PQS_BRE_DETAILS Values ('" & SqlQuote(DsXml.Tables("products").Rows(ProdSeq - 1)("applicationNumber")) & "','" & DsXml.Tables("ruleDecisions").Rows(intRuleDecisions)("ruleName") & "','" & DsXml.Tables("ruleDecisions").Rows(intRuleDecisions)("decision") & "','" & SqlQuote(DsXml.Tables("ruleDecisions").Rows(intRuleDecisions)("comment")) & "','" & SqlQuote(DsXml.Tables("ruleDecisions").Rows(intRuleDecisions)("requirement")) & "')"
                 Else
                     strInsertBRE(0) = ""
                 End If
@@ -261,7 +261,7 @@ Partial Public Class MediAssure
         If QPEorPQS = "QPE" Then
 
         ElseIf QPEorPQS = "PQS" Then
-            strTFP(0) = "Insert into PQS_BRE_DETAILS Values ('" & DsXml.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','','ACCEPTED','Total First Premium','" & DsXml.Tables("products").Rows(ProdSeq - 1)("productFPD") & "')"
+            strTFP(0) = "Insert into PQS_BRE_DETAILS Values ('" & SqlQuote(DsXml.Tables("products").Rows(ProdSeq - 1)("applicationNumber")) & "','','ACCEPTED','Total First Premium','" & DsXml.Tables("products").Rows(ProdSeq - 1)("productFPD") & "')"
             objDB.ExecuteNonSql(strTFP)
         End If
 
