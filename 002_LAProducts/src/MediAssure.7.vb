@@ -280,9 +280,8 @@ Partial Public Class MediAssure
         If chkSpouse.Checked = True Then
             strSpouseName = txtSpouse.Text
             strSpouseGender = cmbSpouseGender.Text
-            ' Dates are built month/day/year, the same order the checkbox handlers pass to
-            ' DateTime.Parse.
-            dtSpouseDOB = cmbSpouseMonth.Text & "/" & cmbSpouseDay.Text & "/" & cmbSpouseYear.Text
+            ' Dates are built from the year, month and day combos, as the checkbox handlers do.
+            dtSpouseDOB = New Date(Integer.Parse(cmbSpouseYear.Text), Integer.Parse(cmbSpouseMonth.Text), Integer.Parse(cmbSpouseDay.Text))
             intSpouseAge = txtSpouseCurrentAge.Text
             bchkSpouse = True
         End If
@@ -290,7 +289,7 @@ Partial Public Class MediAssure
         If chkChild1.Checked = True Then
             strChild1Name = txtChild1.Text
             strChild1Gender = cmbChild1Gender.Text
-            dtChild1DOB = cmbChild1Month.Text & "/" & cmbChild1Day.Text & "/" & cmbChild1Year.Text
+            dtChild1DOB = New Date(Integer.Parse(cmbChild1Year.Text), Integer.Parse(cmbChild1Month.Text), Integer.Parse(cmbChild1Day.Text))
             ' For a child under one year this text holds months, and lblChild1Month is the only
             ' marker of that.
             intChild1Age = txtChild1CurrentAge.Text
@@ -300,7 +299,7 @@ Partial Public Class MediAssure
         If chkChild2.Checked = True Then
             strChild2Name = txtChild2.Text
             strChild2Gender = cmbChild2Gender.Text
-            dtChild2DOB = cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text
+            dtChild2DOB = New Date(Integer.Parse(cmbChild2Year.Text), Integer.Parse(cmbChild2Month.Text), Integer.Parse(cmbChild2Day.Text))
             intChild2Age = txtChild2CurrentAge.Text
             bchkChild2 = True
         End If
@@ -308,7 +307,7 @@ Partial Public Class MediAssure
         If chkChild3.Checked = True Then
             strChild3Name = txtChild3.Text
             strChild3Gender = cmbChild3Gender.Text
-            dtChild3DOB = cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text
+            dtChild3DOB = New Date(Integer.Parse(cmbChild3Year.Text), Integer.Parse(cmbChild3Month.Text), Integer.Parse(cmbChild3Day.Text))
             intChild3Age = txtChild3CurrentAge.Text
             bchkChild3 = True
         End If
@@ -389,6 +388,7 @@ Partial Public Class MediAssure
         cmbLAIncomeProof.SelectedIndex = Common.intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = Common.blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = Common.strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = Common.strPINCode
@@ -413,7 +413,7 @@ Partial Public Class MediAssure
             chkChild1.Enabled = True
             If CheckDOB(cmbSpouseDay.Text, cmbSpouseMonth.Text, cmbSpouseYear.Text) = True Then
                 ' DateTime.Parse reads the month/day/year string under the current culture.
-                txtSpouseCurrentAge.Text = Common.ageCalculation(DateTime.Parse(cmbSpouseMonth.Text & "/" & cmbSpouseDay.Text & "/" & cmbSpouseYear.Text)).ToString()
+                txtSpouseCurrentAge.Text = Common.ageCalculation(New Date(Integer.Parse(cmbSpouseYear.Text), Integer.Parse(cmbSpouseMonth.Text), Integer.Parse(cmbSpouseDay.Text))).ToString()
             End If
         End If
         Call CalcModalPremium()
@@ -428,12 +428,12 @@ Partial Public Class MediAssure
         If chkChild1.Checked = True Then
             chkChild2.Enabled = True
             If CheckDOB(cmbChild1Day.Text, cmbChild1Month.Text, cmbChild1Year.Text) = True Then
-                txtChild1CurrentAge.Text = Common.ageCalculation(DateTime.Parse(cmbChild1Month.Text & "/" & cmbChild1Day.Text & "/" & cmbChild1Year.Text)).ToString()
+                txtChild1CurrentAge.Text = Common.ageCalculation(New Date(Integer.Parse(cmbChild1Year.Text), Integer.Parse(cmbChild1Month.Text), Integer.Parse(cmbChild1Day.Text))).ToString()
                 ' The Text is compared with 0 through implicit conversion. An age of 0 years is
                 ' replaced by the age in months.
                 If txtChild1CurrentAge.Text = 0 Then
                     lblChild1Month.Visible = True
-                    txtChild1CurrentAge.Text = Common.ageInMonthsCalculation(DateTime.Parse(cmbChild1Month.Text & "/" & cmbChild1Day.Text & "/" & cmbChild1Year.Text)).ToString()
+                    txtChild1CurrentAge.Text = Common.ageInMonthsCalculation(New Date(Integer.Parse(cmbChild1Year.Text), Integer.Parse(cmbChild1Month.Text), Integer.Parse(cmbChild1Day.Text))).ToString()
                 End If
             End If
         End If
@@ -454,10 +454,10 @@ Partial Public Class MediAssure
             If chkChild2.Checked = True Then
                 chkChild3.Enabled = True
                 If CheckDOB(cmbChild2Day.Text, cmbChild2Month.Text, cmbChild2Year.Text) = True Then
-                    txtChild2CurrentAge.Text = Common.ageCalculation(DateTime.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text)).ToString()
+                    txtChild2CurrentAge.Text = Common.ageCalculation(New Date(Integer.Parse(cmbChild2Year.Text), Integer.Parse(cmbChild2Month.Text), Integer.Parse(cmbChild2Day.Text))).ToString()
                     If txtChild2CurrentAge.Text = 0 Then
                         lblChild2Month.Visible = True
-                        txtChild2CurrentAge.Text = Common.ageInMonthsCalculation(DateTime.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text)).ToString()
+                        txtChild2CurrentAge.Text = Common.ageInMonthsCalculation(New Date(Integer.Parse(cmbChild2Year.Text), Integer.Parse(cmbChild2Month.Text), Integer.Parse(cmbChild2Day.Text))).ToString()
                     End If
                 End If
             End If
@@ -477,10 +477,10 @@ Partial Public Class MediAssure
             lblChild3Month.Visible = False
             If chkChild3.Checked = True Then
                 If CheckDOB(cmbChild3Day.Text, cmbChild3Month.Text, cmbChild3Year.Text) = True Then
-                    txtChild3CurrentAge.Text = Common.ageCalculation(DateTime.Parse(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text)).ToString()
+                    txtChild3CurrentAge.Text = Common.ageCalculation(New Date(Integer.Parse(cmbChild3Year.Text), Integer.Parse(cmbChild3Month.Text), Integer.Parse(cmbChild3Day.Text))).ToString()
                     If txtChild3CurrentAge.Text = 0 Then
                         lblChild3Month.Visible = True
-                        txtChild3CurrentAge.Text = Common.ageInMonthsCalculation(DateTime.Parse(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text)).ToString()
+                        txtChild3CurrentAge.Text = Common.ageInMonthsCalculation(New Date(Integer.Parse(cmbChild3Year.Text), Integer.Parse(cmbChild3Month.Text), Integer.Parse(cmbChild3Day.Text))).ToString()
                     End If
                 End If
             End If
