@@ -130,7 +130,7 @@ Partial Public Class MediAssure
             If CheckDOB(cmbSpouseDay.Text, cmbSpouseMonth.Text, cmbSpouseYear.Text) Then
                 ' The date string is built month first, so DateTime.Parse reads it correctly only
                 ' where the current culture parses M/d/yyyy.
-                txtSpouseCurrentAge.Text = ageCalculation(DateTime.Parse(cmbSpouseMonth.Text & "/" & cmbSpouseDay.Text & "/" & cmbSpouseYear.Text)).ToString
+                txtSpouseCurrentAge.Text = ageCalculation(New Date(Integer.Parse(cmbSpouseYear.Text), Integer.Parse(cmbSpouseMonth.Text), Integer.Parse(cmbSpouseDay.Text))).ToString
                 CalcModalPremium(True)
             Else
                 sender.Focus
@@ -144,13 +144,13 @@ Partial Public Class MediAssure
         lblChild1Month.Visible = False
         If blnLoadDateFirstTime = True Then
             If CheckDOB(cmbChild1Day.Text, cmbChild1Month.Text, cmbChild1Year.Text) Then
-                txtChild1CurrentAge.Text = ageCalculation(DateTime.Parse(cmbChild1Month.Text & "/" & cmbChild1Day.Text & "/" & cmbChild1Year.Text)).ToString
+                txtChild1CurrentAge.Text = ageCalculation(New Date(Integer.Parse(cmbChild1Year.Text), Integer.Parse(cmbChild1Month.Text), Integer.Parse(cmbChild1Day.Text))).ToString
                 ' Under one full year, the age box holds months instead of years, and the visible
                 ' label marks that. CheckValidAge reads the label to know which unit is in the
                 ' box. A child born five months ago shows 5 with the label visible.
                 If txtChild1CurrentAge.Text = 0 Then
                     lblChild1Month.Visible = True
-                    txtChild1CurrentAge.Text = ageInMonthsCalculation(DateTime.Parse(cmbChild1Month.Text & "/" & cmbChild1Day.Text & "/" & cmbChild1Year.Text)).ToString
+                    txtChild1CurrentAge.Text = ageInMonthsCalculation(New Date(Integer.Parse(cmbChild1Year.Text), Integer.Parse(cmbChild1Month.Text), Integer.Parse(cmbChild1Day.Text))).ToString
                 End If
             Else
                 sender.Focus
@@ -162,10 +162,10 @@ Partial Public Class MediAssure
         lblChild2Month.Visible = False
         If blnLoadDateFirstTime = True Then
             If CheckDOB(cmbChild2Day.Text, cmbChild2Month.Text, cmbChild2Year.Text) Then
-                txtChild2CurrentAge.Text = ageCalculation(DateTime.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text)).ToString
+                txtChild2CurrentAge.Text = ageCalculation(New Date(Integer.Parse(cmbChild2Year.Text), Integer.Parse(cmbChild2Month.Text), Integer.Parse(cmbChild2Day.Text))).ToString
                 If txtChild2CurrentAge.Text = 0 Then
                     lblChild2Month.Visible = True
-                    txtChild2CurrentAge.Text = ageInMonthsCalculation(DateTime.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text)).ToString
+                    txtChild2CurrentAge.Text = ageInMonthsCalculation(New Date(Integer.Parse(cmbChild2Year.Text), Integer.Parse(cmbChild2Month.Text), Integer.Parse(cmbChild2Day.Text))).ToString
                 End If
             Else
                 sender.Focus
@@ -177,10 +177,10 @@ Partial Public Class MediAssure
         lblChild3Month.Visible = False
         If blnLoadDateFirstTime = True Then
             If CheckDOB(cmbChild3Day.Text, cmbChild3Month.Text, cmbChild3Year.Text) Then
-                txtChild3CurrentAge.Text = ageCalculation(DateTime.Parse(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text)).ToString
+                txtChild3CurrentAge.Text = ageCalculation(New Date(Integer.Parse(cmbChild3Year.Text), Integer.Parse(cmbChild3Month.Text), Integer.Parse(cmbChild3Day.Text))).ToString
                 If txtChild3CurrentAge.Text = 0 Then
                     lblChild3Month.Visible = True
-                    txtChild3CurrentAge.Text = ageInMonthsCalculation(DateTime.Parse(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text)).ToString
+                    txtChild3CurrentAge.Text = ageInMonthsCalculation(New Date(Integer.Parse(cmbChild3Year.Text), Integer.Parse(cmbChild3Month.Text), Integer.Parse(cmbChild3Day.Text))).ToString
                 End If
             Else
                 sender.Focus
@@ -191,7 +191,7 @@ Partial Public Class MediAssure
     Private Sub cmbSelf_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbSelfYear.SelectedIndexChanged, cmbSelfMonth.SelectedIndexChanged, cmbSelfDay.SelectedIndexChanged
         If blnLoadDateFirstTime Then
             If CheckDOB(cmbSelfDay.Text, cmbSelfMonth.Text, cmbSelfYear.Text) Then
-                txtSelfCurrentAge.Text = ageCalculation(DateTime.Parse(cmbSelfMonth.Text & "/" & cmbSelfDay.Text & "/" & cmbSelfYear.Text)).ToString
+                txtSelfCurrentAge.Text = ageCalculation(New Date(Integer.Parse(cmbSelfYear.Text), Integer.Parse(cmbSelfMonth.Text), Integer.Parse(cmbSelfDay.Text))).ToString
             Else
                 sender.Focus
             End If
@@ -357,7 +357,7 @@ Partial Public Class MediAssure
                     MessageBox.Show("The Date is not present on this month Please Select Another", StrProductName)
                     cmbDOIDay.Focus()
                 Else
-                    Age = GetAgeCalcBD(DateTime.Parse(cmbDOIMonth.Text & "/" & cmbDOIDay.Text & "/" & cmbDOIPCYear.Text).ToString)
+                    Age = GetAgeCalcBD(New Date(Integer.Parse(cmbDOIPCYear.Text), Integer.Parse(cmbDOIMonth.Text), Integer.Parse(cmbDOIDay.Text)).ToString)
                     txtSelfCurrentAge.Text = Age
                 End If
             End If
@@ -386,7 +386,7 @@ Partial Public Class MediAssure
             ' Only the Yearly mode at index 0 with a total of at least 45000 enables the three
             ' options. 45000 enables them and 44999.99 disables them. An empty TotalFPD leaves
             ' them as they are.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 '------ enable all three --------
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
