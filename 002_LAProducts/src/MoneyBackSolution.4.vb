@@ -181,7 +181,7 @@ Partial Public Class MoneyBackSolution
             InvestmentReturn.Append("<EduCess_2>" & Math.Round(combo1.EducationCess_US).ToString() & "</EduCess_2>")
             InvestmentReturn.Append("<PremiumInstallment_1>" & Math.Round(combo1.TotalPremium).ToString() & "</PremiumInstallment_1>")
             InvestmentReturn.Append("<PremiumInstallment_2>" & Math.Round(combo1.TotalPremium_US).ToString() & "</PremiumInstallment_2>")
-            InvestmentReturn.Append("<SalesChannel>" & ebiInput.salesChannel.ToString().Replace("<", "&lt;").Replace(">", "&gt;").Replace("&", "&amp;") & "</SalesChannel>")
+            InvestmentReturn.Append("<SalesChannel>" & ebiInput.salesChannel.ToString().Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;") & "</SalesChannel>")
             ' PayoutTerm - 1 is the final year of policy j. It must be read before PayoutTerm
             ' is moved forward below.
             InvestmentReturn.Append("<GuaranteedSumAssuredScen10>" & Math.Round(ebiOutput_8(j - 1, PayoutTerm - 1).GuaranteeAddition) & "</GuaranteedSumAssuredScen10>")
