@@ -117,7 +117,7 @@ Partial Public Class MoneyBackSolution
             prodRow("singlePremium") = ""
             prodRow("comboSeqNo") = ComboSeqNo
             prodRow("productTerm") = productTerm
-            prodRow("productMaturityAge") = productTerm
+            prodRow("productMaturityAge") = Age + productTerm
             prodRow("productVestingAge") = ""
             prodRow("modalPremium") = Math.Round(Val(txtPODModalPremium.Text) / 2)
             prodRow("totalPremium") = Math.Round(Val(txtPODModalPremium.Text) / 2)
@@ -213,11 +213,12 @@ Partial Public Class MoneyBackSolution
 
         Dim oleConnect As New OleDb.OleDbConnection
         Dim oleCmd As New OleDb.OleDbCommand
-        Dim oleRdr As OleDb.OleDbDataReader
+        Dim oleRdr As OleDb.OleDbDataReader = Nothing
 
 
         oleConnect.ConnectionString = ConnectionString
         oleConnect.Open()
+        Try
 
         ' OleDb binds "?" placeholders by position, not by name, so the parameter name is ignored
         ' and only the order of parameters matters.
@@ -257,9 +258,11 @@ Partial Public Class MoneyBackSolution
 
         Loop
 
-        oleRdr.Close()
+        Finally
+        If oleRdr IsNot Nothing Then oleRdr.Close()
         oleCmd.Dispose()
         oleConnect.Close()
+        End Try
     End Sub
     'function to insert Prduct data
     Public Overrides Sub InsertApplicantData(ByVal QPEorPQS As String, Optional ByVal ProdSeq As Integer = 1)
