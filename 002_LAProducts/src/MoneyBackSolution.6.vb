@@ -74,6 +74,7 @@ Partial Public Class MoneyBackSolution
         cmbLAIncomeProof.SelectedIndex = Common.intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = Common.blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = Common.strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = Common.strPINCode
@@ -154,7 +155,7 @@ Partial Public Class MoneyBackSolution
             ' The declarations open only when the first-premium pay mode is the first entry and
             ' the total is 45000 or more. At 44999 they are disabled and cleared. An empty total
             ' leaves them as they are.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
