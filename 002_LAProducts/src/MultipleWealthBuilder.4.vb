@@ -67,8 +67,9 @@ Partial Public Class MultipleWealthBuilder
             cmbPODSPYear.Items.Add(intYear)
         Next
         cmbPODSPYear.SelectedIndex = 0
-        ' The birth date is built as month/day/year from the three combos.
-        txtPODSpouseAge.Text = ageCalculation(Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)).ToString
+        cmbPODSPDay.SelectedIndex = Math.Min(cmbPODSPDay.SelectedIndex, DateTime.DaysInMonth(Integer.Parse(cmbPODSPYear.Text), cmbPODSPMonth.SelectedIndex + 1) - 1)
+        ' The birth date is built from the year, month and day combos.
+        txtPODSpouseAge.Text = ageCalculation(New Date(Integer.Parse(cmbPODSPYear.Text), Integer.Parse(cmbPODSPMonth.Text), Integer.Parse(cmbPODSPDay.Text))).ToString
         MaritalChange()
 
         txtPODTerm.Text = 10
