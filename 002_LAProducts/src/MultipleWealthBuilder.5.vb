@@ -58,7 +58,7 @@ Partial Public Class MultipleWealthBuilder
             drProducts("products_Id") = ProductID
             drProducts("productCode") = strProductCode
             drProducts("productName") = StrProductName
-            drProducts("productSubName") = ""
+            drProducts("productSubName") = "AO0" & CStr(DifferenceAge / 5)
             drProducts("basePlanSumAssured") = Me.dt_payout.Rows(PayoutTerm).Item("Final_SA")
             drProducts("basePremium") = Me.txtPODModalPremium.Text
             drProducts("totalPremiumWOXRT") = Me.txtPODModalPremium.Text
