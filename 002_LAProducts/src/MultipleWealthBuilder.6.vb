@@ -17,10 +17,11 @@ Partial Public Class MultipleWealthBuilder
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim ConnectionNew As New OleDbConnection
         Dim CommandNew As New OleDbCommand
-        Dim DataReaderNew As OleDbDataReader
+        Dim DataReaderNew As OleDbDataReader = Nothing
         ConnectionNew.ConnectionString = ConnectionString
 
         ConnectionNew.Open()
+        Try
         CommandNew.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' A Nothing application number is sent as an empty string. OleDb binds by position of ?,
         ' not by the parameter name.
@@ -43,9 +44,11 @@ Partial Public Class MultipleWealthBuilder
             IsHtWtSubmitted = IIf(DataReaderNew.Item("HT_WT") = "Submitted", True, False)
             IsNomPropAppointee = IIf(DataReaderNew.Item("NOM_AP") = "Submitted", True, False)
         End While
-        DataReaderNew.Close()
+        Finally
+        If DataReaderNew IsNot Nothing Then DataReaderNew.Close()
         CommandNew.Dispose()
         ConnectionNew.Close()
+        End Try
     End Sub
     Public Sub CalculateComboPremium()
         Dim dServiceTax As Double
