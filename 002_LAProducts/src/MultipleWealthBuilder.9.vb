@@ -199,6 +199,7 @@ Partial Public Class MultipleWealthBuilder
         cmbLAIncomeProof.SelectedIndex = intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = strPINCode
@@ -272,7 +273,7 @@ Partial Public Class MultipleWealthBuilder
             cmbPODSPDay.Focus()
             Exit Sub
         End If
-        txtPODSpouseAge.Text = ageCalculation_IA(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)).ToString()
+        txtPODSpouseAge.Text = ageCalculation_IA(New Date(Integer.Parse(cmbPODSPYear.Text), Integer.Parse(cmbPODSPMonth.Text), Integer.Parse(cmbPODSPDay.Text))).ToString()
         PopulateUpfront()
 
     End Sub
@@ -317,7 +318,7 @@ Partial Public Class MultipleWealthBuilder
                 Exit Function
             End If
             dot_A = CDate(DateOfBirth)
-            dtSpouse = DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)
+            dtSpouse = New Date(Integer.Parse(cmbPODSPYear.Text), Integer.Parse(cmbPODSPMonth.Text), Integer.Parse(cmbPODSPDay.Text))
             If iGender = 1 Then
                 iMaxPolicyDuration = getAgeDifference(dot_A, dtSpouse, iGender)
             Else
@@ -332,7 +333,7 @@ Partial Public Class MultipleWealthBuilder
         ' Both ages are taken at the end of the term, when the annuity would start.
         iAppAge = Age + EbiInput_term
         If UCase(MaritalStatus) = "MARRIED" Then
-            iSpouseAge = ageCalculation_IA(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)) + EbiInput_term
+            iSpouseAge = ageCalculation_IA(New Date(Integer.Parse(cmbPODSPYear.Text), Integer.Parse(cmbPODSPMonth.Text), Integer.Parse(cmbPODSPDay.Text))) + EbiInput_term
 
         Else
             ' A single applicant is treated as having a spouse five years younger, which matches
@@ -482,11 +483,11 @@ Partial Public Class MultipleWealthBuilder
             If iApMonth > iSpouseMonth Then
                 iSpouseYear = iSpouseYear - 1
             ElseIf iApMonth < iSpouseMonth Then
-                iSpouseYear = iSpouseYear + 1
+                ' The later birthday falls later in the year, so the year gap stands.
             ElseIf iApDay > iSpouseDay Then
                 iSpouseYear = iSpouseYear - 1
             ElseIf iApDay < iSpouseDay Then
-                iSpouseYear = iSpouseYear + 1
+                ' The later birthday falls later in the month, so the year gap stands.
             End If
 
         End If
