@@ -301,7 +301,7 @@ Partial Public Class PinnacleII
                 " set RuleName = '" & SqlText(QPEorPQSds.Tables("finalApplicationDecision").Rows(0)("ruleName")) & _
                 "', Decision = '" & SqlText(QPEorPQSds.Tables("finalApplicationDecision").Rows(0)("decision")) & _
                                         "', Comment ='" & SqlText(QPEorPQSds.Tables("finalApplicationDecision").Rows(0)("comment")) & _
-                                        "', Requirement = '" & SqlText(QPEorPQSds.Tables("finalApplicationDecision").Rows(0)("requirement")) & "'"
+                                        "', Requirement = '" & SqlText(QPEorPQSds.Tables("finalApplicationDecision").Rows(0)("requirement")) & "' Where APPLICATION_FORM_NO = '" & SqlText(AppNo) & "'"
 
         End If
 
