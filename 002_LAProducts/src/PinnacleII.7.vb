@@ -19,10 +19,11 @@ Partial Public Class PinnacleII
 
         Dim Cn As New OleDbConnection
         Dim Cm As New OleDbCommand
-        Dim Dr As OleDbDataReader
+        Dim Dr As OleDbDataReader = Nothing
 
         Cn.ConnectionString = ConnectionString
         Cn.Open()
+        Try
         ' OLE DB binds "?" by position, so the parameter name is ignored and order matters.
         Cm.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' A null application number is sent as an empty string.
@@ -66,9 +67,11 @@ Partial Public Class PinnacleII
             IsHtWtSubmitted = IIf(Dr("HT_WT") = "Submitted", True, False)
             IsNomPropAppointee = IIf(Dr("NOM_AP") = "Submitted", True, False)
         Loop
-        Dr.Close()
+        Finally
+        If Dr IsNot Nothing Then Dr.Close()
         Cm.Dispose()
         Cn.Close()
+        End Try
 
     End Sub
 
@@ -127,6 +130,7 @@ Partial Public Class PinnacleII
         cmbLAIncomeProof.SelectedIndex = intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = strPINCode
@@ -435,7 +439,7 @@ Partial Public Class PinnacleII
             ' PAN and Form 60 are offered only when the first-premium payment mode is the first
             ' entry and the collected first premium is at least 45000. Otherwise both flags are
             ' cleared.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
             Else
