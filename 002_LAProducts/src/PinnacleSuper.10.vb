@@ -16,13 +16,14 @@ Partial Public Class PinnacleSuper
         Dim objConn As New OleDbConnection
 
         'Declare a variable of DataReader type.
-        Dim rsPinnacleSuper As OleDbDataReader
+        Dim rsPinnacleSuper As OleDbDataReader = Nothing
 
         objCmd = New OleDbCommand
         'set Connection String property of Connection object.
         objConn.ConnectionString = ConnectionString
         'Open the Connection
         objConn.Open()
+        Try
 
         'Write a SQL Query to get data from PQS_LA_PRODUCT_DETAILS Table using DataReader Object
         objCmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
@@ -41,9 +42,9 @@ Partial Public Class PinnacleSuper
             'Loop through the DataReader Object and assign the values to the Form Controls.
             While .Read
 
-                ' The payment mode combo always starts at its first entry; MODEOFPAYMENT only
-                ' decides whether the ECS city fields show.
-                cmbPODPaymentMode.SelectedIndex = 0
+                ' The payment mode combo is set from the stored MODEOFPAYMENT; a single-pay row
+                ' (saved as "Single Pay", not in the list) keeps the first entry.
+                cmbPODPaymentMode.SelectedIndex = Math.Max(GetComboText(.Item("MODEOFPAYMENT").ToString, cmbPODPaymentMode), 0)
                 If .Item("MODEOFPAYMENT") = "Monthly-ECS" Then
                     cmbPODECSCity.Visible = True
                     lblPODECSCity.Visible = True
@@ -159,13 +160,14 @@ Partial Public Class PinnacleSuper
 
 
             End While
-
-            .Close()
         End With
 
+        Finally
+        If rsPinnacleSuper IsNot Nothing Then rsPinnacleSuper.Close()
         objCmd.Dispose()
         'Close the Connection
         objConn.Close()
+        End Try
     End Sub
 
 #End Region
@@ -233,6 +235,7 @@ ByVal e As System.EventArgs) Handles cmbLAIdentityProof.SelectedIndexChanged
         cmbLAIncomeProof.Enabled = False
 
         IsSignedBI = blnEBIProof
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = strMICRCode
         txtLAMICRCode.Enabled = False
 
@@ -294,6 +297,7 @@ ByVal e As System.EventArgs) Handles txtPODSumAssured.TextChanged
         If IsNothing(frmtopup_PINSUP) = True Then
             frmtopup_PINSUP = New frmTopUpNew
             frmtopup_PINSUP.CloseMe = False
+        End If
             frmtopup_PINSUP.ProductTerm = txtPODTerm.Text
             frmtopup_PINSUP.AnnualPremium = txtPODAnnualPremium.Text
             frmtopup_PINSUP.PensionProduct = False
@@ -303,7 +307,7 @@ ByVal e As System.EventArgs) Handles txtPODSumAssured.TextChanged
             For intYear = 1 To 10
 
                 If frmtopup_PINSUP.GetRequiredTopUp_YearCombo(intYear).Items.Count > 0 Then
-                    intSelectedIndex = frmtopup_PINSUP.GetRequiredTopUp_YearCombo(intYear).SelectedIndex
+                    intSelectedIndex = CInt(Val(frmtopup_PINSUP.GetRequiredTopUp_YearCombo(intYear).Text)) - 1
                 End If
                 frmtopup_PINSUP.GetRequiredTopUp_YearCombo(intYear).Items.Clear()
                 For intTopUpterm = 1 To Integer.Parse(txtPODTerm.Text)
@@ -311,10 +315,9 @@ ByVal e As System.EventArgs) Handles txtPODSumAssured.TextChanged
                 Next
                 ' This restores the previous selection, or the index carried from the prior year
                 ' when the combo was empty.
-                frmtopup_PINSUP.GetRequiredTopUp_YearCombo(intYear).SelectedIndex = intSelectedIndex
+                frmtopup_PINSUP.GetRequiredTopUp_YearCombo(intYear).SelectedIndex = Math.Min(intSelectedIndex, frmtopup_PINSUP.GetRequiredTopUp_YearCombo(intYear).Items.Count - 1)
             Next
 
-        End If
         frmtopup_PINSUP.ShowDialog()
         If frmtopup_PINSUP.SavedSuccessfully Then
             btntopup.BackColor = Color.White
@@ -322,6 +325,7 @@ ByVal e As System.EventArgs) Handles txtPODSumAssured.TextChanged
         ' When CloseMe is set, the form is discarded so the next click rebuilds it from the
         ' current term and premium.
         If frmtopup_PINSUP.CloseMe = True Then
+            frmtopup_PINSUP.Dispose()
             frmtopup_PINSUP = Nothing
             btntopup.BackColor = Color.Gray
         End If
