@@ -26,25 +26,25 @@ Partial Public Class PinnacleSuper
 
         If QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
-                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & AppNo & "'"
-                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where Right([APPLICATION_NO]," & AppNo.Length & ")='" & AppNo & "'"
+                strDeleteExitingData(0) = "Delete * from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='" & SqlLiteral(AppNo) & "'"
+                strDeleteExitingData(1) = "Delete * from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & SqlLiteral(AppNo) & "'"
+                strDeleteExitingData(2) = "Delete * from PQS_BRE_DETAILS where Right([APPLICATION_NO]," & AppNo.Length & ")='" & SqlLiteral(AppNo) & "'"
                 objDB.ExecuteNonSql(strDeleteExitingData)
             End If
         End If
 
         If QPEorPQS = "QPE" Then
             If CBool(Staff) = True Then
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & 1 & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & Distance & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & 1 & "','" & Date.Today & "','" & SqlLiteral(FirstName) & "','" & SqlLiteral(LastName) & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & Distance & "')"
             Else
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & 1 & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & Distance & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & 1 & "','" & Date.Today & "','" & SqlLiteral(FirstName) & "','" & SqlLiteral(LastName) & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & Distance & "')"
             End If
         ElseIf QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
                 If CBool(Staff) = True Then
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & AppNo & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & Distance & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & SqlLiteral(AppNo) & "','" & Date.Today & "','" & SqlLiteral(FirstName) & "','" & SqlLiteral(LastName) & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & Distance & "')"
                 Else
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & AppNo & "','" & Date.Today & "','" & FirstName & "','" & LastName & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & Distance & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & SqlLiteral(AppNo) & "','" & Date.Today & "','" & SqlLiteral(FirstName) & "','" & SqlLiteral(LastName) & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & Distance & "')"
                 End If
             Else
                 strInsertDataSQL(0) = ""
@@ -72,7 +72,7 @@ Partial Public Class PinnacleSuper
                 & " PAYMENTTERM,BASEPLANSUMASSURED, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP," _
                 & " COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD, PRODUCTTERM," _
                 & " MODALPREMIUM, ADBR_SA, CIR_SA, WOPR_SA, ADBR_TERM, CIR_TERM, WOPR_TERM,SalesChannel,ECSCITY_UI, ECSCITY_NAME,MAXIMISER2, BALANCER2, PROTECTOR2, PRESERVER2,MULTIPLIER2,RICH2,FLEXIBAL2,MAXIMISER5,MAXIMISER52) " _
-                & "values(" & 1 & ",'" & AppNo & "',0,0," & Convert.ToInt64(txtFRDRiderTotalPremium.Text) & ",'" & cmbPortfolio.Text & "'," & ProdSeq & ",'" & AppNo & "','" & strProductCode & "','Pinnacle Super','" & strPodPayMode & "'," & _
+                & "values(" & 1 & ",'" & SqlLiteral(AppNo) & "',0,0," & Convert.ToInt64(txtFRDRiderTotalPremium.Text) & ",'" & cmbPortfolio.Text & "'," & ProdSeq & ",'" & SqlLiteral(AppNo) & "','" & strProductCode & "','Pinnacle Super','" & strPodPayMode & "'," & _
                 txtPODTotalFirstpremium.Text & "," & txtPODAnnualPremium.Text & "," & txtFRDGrowth.Text & "," & txtFRDBalance.Text & "," & txtFRDProtecter.Text & "," & txtFRDPreserver.Text & "," & txtFRDMultiplier.Text & "," & txtFRDRICH.Text & "," & txtFRDFlexiBal.Text & "," & txtFRDNAVA.Text & "," & txtFRDNAVB.Text & "," & txtFRDNAVC.Text & "," & _
                 txtFRDRGFFund5.Text & "," & txtFRDRGFFund10.Text & "," & Integer.Parse(txtPODPPT.Text) & "," & _
                 txtPODSumAssured.Text
@@ -113,7 +113,7 @@ Partial Public Class PinnacleSuper
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsQPEorPQS.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & dsQPEorPQS.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & dsQPEorPQS.Tables("finalApplicationDecision").Rows(0)("comment") & "', Requirement = '" & dsQPEorPQS.Tables("finalApplicationDecision").Rows(0)("requirement") & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsQPEorPQS.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & dsQPEorPQS.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & SqlLiteral(dsQPEorPQS.Tables("finalApplicationDecision").Rows(0)("comment")) & "', Requirement = '" & SqlLiteral(dsQPEorPQS.Tables("finalApplicationDecision").Rows(0)("requirement")) & "' Where APPLICATION_FORM_NO = '" & SqlLiteral(AppNo) & "'"
         End If
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(3) = ""
@@ -133,7 +133,7 @@ Partial Public Class PinnacleSuper
                 End If
             End If
 
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPan & "',RuleName = '" & dsQPEorPQS.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "', Decision = '" & dsQPEorPQS.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "', Comment ='" & dsQPEorPQS.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") & "', Requirement = '" & dsQPEorPQS.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & "', APPLICATION_NUMBER='" & dsQPEorPQS.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPan & "',RuleName = '" & dsQPEorPQS.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "', Decision = '" & dsQPEorPQS.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "', Comment ='" & SqlLiteral(dsQPEorPQS.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment")) & "', Requirement = '" & SqlLiteral(dsQPEorPQS.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement")) & "', APPLICATION_NUMBER='" & SqlLiteral(dsQPEorPQS.Tables("products").Rows(ProdSeq - 1)("applicationNumber")) & "' Where APPLICATION_FORM_NO = '" & SqlLiteral(AppNo) & "' and PROD_SEQUENCE = " & ProdSeq
         End If
 
         objDB.ExecuteNonSql(strInsertDataSQL)
@@ -143,7 +143,7 @@ Partial Public Class PinnacleSuper
             If QPEorPQS = "QPE" Then
             ElseIf QPEorPQS = "PQS" Then
                 If dsQPEorPQS.Tables("ruleDecisions").Rows(k)("products_Id") = ProdSeq - 1 Then
-                    strInsertIntoBRE(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsQPEorPQS.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','" & dsQPEorPQS.Tables("ruleDecisions").Rows(k)("ruleName") & "','" & dsQPEorPQS.Tables("ruleDecisions").Rows(k)("decision") & "','" & dsQPEorPQS.Tables("ruleDecisions").Rows(k)("comment") & "','" & dsQPEorPQS.Tables("ruleDecisions").Rows(k)("requirement") & "')"
+                    strInsertIntoBRE(0) = "Insert into PQS_BRE_DETAILS Values ('" & SqlLiteral(dsQPEorPQS.Tables("products").Rows(ProdSeq - 1)("applicationNumber")) & "','" & dsQPEorPQS.Tables("ruleDecisions").Rows(k)("ruleName") & "','" & dsQPEorPQS.Tables("ruleDecisions").Rows(k)("decision") & "','" & SqlLiteral(dsQPEorPQS.Tables("ruleDecisions").Rows(k)("comment")) & "','" & SqlLiteral(dsQPEorPQS.Tables("ruleDecisions").Rows(k)("requirement")) & "')"
 
                 Else
                     strInsertIntoBRE(0) = ""
@@ -154,7 +154,7 @@ Partial Public Class PinnacleSuper
         ReDim strAccDecline(1)
         If QPEorPQS = "QPE" Then
         ElseIf QPEorPQS = "PQS" Then
-            strAccDecline(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsQPEorPQS.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','','ACCEPTED','Total First Premium','" & dsQPEorPQS.Tables("products").Rows(ProdSeq - 1)("productFPD") & "')"
+            strAccDecline(0) = "Insert into PQS_BRE_DETAILS Values ('" & SqlLiteral(dsQPEorPQS.Tables("products").Rows(ProdSeq - 1)("applicationNumber")) & "','','ACCEPTED','Total First Premium','" & dsQPEorPQS.Tables("products").Rows(ProdSeq - 1)("productFPD") & "')"
             objDB.ExecuteNonSql(strAccDecline)
         End If
         SetSummaryFPD(CStr(dsQPEorPQS.Tables("products").Rows(ProdSeq - 1)("productFPD")), CStr(AppNo))
