@@ -28,7 +28,8 @@ Partial Public Class MediAssure
         cmdLoadPOD.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, ""))
         cmdLoadPOD.Connection = conLoadPOD
 
-        Dim drLoadPOD As OleDbDataReader
+        Dim drLoadPOD As OleDbDataReader = Nothing
+        Try
         drLoadPOD = cmdLoadPOD.ExecuteReader()
 
         ' Each row read overwrites the controls, so with duplicate rows the last one wins. If no
@@ -130,9 +131,11 @@ Partial Public Class MediAssure
         End While
 
         ' The reader is closed before the connection that it uses.
-        drLoadPOD.Close()
+        Finally
+        If drLoadPOD IsNot Nothing Then drLoadPOD.Close()
         cmdLoadPOD.Dispose()
         conLoadPOD.Close()
+        End Try
 
     End Sub
 
