@@ -14,7 +14,8 @@ Partial Public Class LoanProtect
         ' Nothing application number into an empty string.
         cmd.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, ""))
         cmd.Connection = cn
-        Dim rs As OleDbDataReader
+        Dim rs As OleDbDataReader = Nothing
+        Try
         rs = cmd.ExecuteReader()
 
         ' When several rows match, the last row's values stay in the controls. When no row
@@ -52,9 +53,11 @@ Partial Public Class LoanProtect
             IsPan = IIf(rs("PAN").ToString().Trim().ToUpper() = "PAN", True, False)
             IsForm60 = IIf(rs("PAN").ToString().Trim().ToUpper() = "FORM60/61", True, False)
         Loop
-        rs.Close()
+        Finally
+        If rs IsNot Nothing Then rs.Close()
         cmd.Dispose()
         cn.Close()
+        End Try
 	End Sub
 	
 	Public Overrides Function ValidateInputData() As Boolean
