@@ -16,10 +16,11 @@ Partial Public Class AnmolBachat
         ' wins.
         Dim con As New OleDbConnection
         Dim cmd As New OleDbCommand
-        Dim dr As OleDbDataReader
+        Dim dr As OleDbDataReader = Nothing
 
         con.ConnectionString = ConnectionString
         Call con.Open()
+        Try
 
         cmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OleDb binds ? parameters by position, and the name is ignored. A Nothing application
@@ -99,11 +100,12 @@ Partial Public Class AnmolBachat
 
         Loop
 
-
-        dr.Close()
+        Finally
+        If dr IsNot Nothing Then dr.Close()
 
         cmd.Dispose()
         con.Close()
+        End Try
     End Sub
 
     Private Sub ChangeInLASection()
@@ -321,7 +323,7 @@ Partial Public Class AnmolBachat
             ' The tax-ID checkboxes are enabled only for the first FPD pay mode with a
             ' collected first premium of at least 45000. Otherwise all three flags are
             ' cleared. An empty TotalFPD leaves everything unchanged.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
