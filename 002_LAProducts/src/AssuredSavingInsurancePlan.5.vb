@@ -28,7 +28,9 @@ Partial Public Class AssuredSavingInsurancePlan
         Dim oCommand As New OleDbCommand
 
         oConnection.ConnectionString = ConnectionString
+        Dim oReader As OleDbDataReader = Nothing
         oConnection.Open()
+        Try
 
         oCommand.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OleDb binds ? placeholders by position, so the parameter name is ignored and only the
@@ -36,7 +38,7 @@ Partial Public Class AssuredSavingInsurancePlan
         oCommand.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, ""))
         oCommand.Connection = oConnection
 
-        Dim oReader As OleDbDataReader = oCommand.ExecuteReader()
+        oReader = oCommand.ExecuteReader()
 
         ' Each matching row overwrites the controls, so the last row wins. No rows leaves the
         ' screen as it was.
@@ -115,10 +117,12 @@ Partial Public Class AssuredSavingInsurancePlan
             Me.IsPanDeclarationNRI = IIf(oReader("PAN").ToString.Trim.ToUpper = "PAN DECLARATION (FOR NRI’S)", True, False)
 
         Loop
-        oReader.Close()
+        Finally
+        If oReader IsNot Nothing Then oReader.Close()
 
         oCommand.Dispose()
         oConnection.Close()
+        End Try
     End Sub
 
 #End Region
@@ -325,7 +329,7 @@ Partial Public Class AssuredSavingInsurancePlan
         ' Double.Parse throw. The PAN choices open only when the FPD mode index is 0 and the total
         ' is at least 45000. Otherwise all three are disabled and cleared, e.g. at 44999.
         If TotalFPD <> "" Then
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
