@@ -14,13 +14,15 @@ Partial Public Class CashBak
         Dim adOLEDBCommand As New OleDb.OleDbCommand
 
         adOLEDBConnection.ConnectionString = ConnectionString
+        Dim MyDataReader As OleDb.OleDbDataReader = Nothing
         adOLEDBConnection.Open()
+        Try
         adOLEDBCommand.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OleDb binds parameters by the position of ?, not by name. A Nothing application number
         ' is sent as an empty string.
         adOLEDBCommand.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, ""))
         adOLEDBCommand.Connection = adOLEDBConnection
-        Dim MyDataReader As OleDb.OleDbDataReader = adOLEDBCommand.ExecuteReader
+        MyDataReader = adOLEDBCommand.ExecuteReader
 
         ' Each matching row overwrites the controls, so the last row wins. If there is no row, the
         ' controls keep their current values.
@@ -95,9 +97,11 @@ Partial Public Class CashBak
         End While
         ' This runs even when no row was read.
         CalcModalPremium()
-        MyDataReader.Close()
+        Finally
+        If MyDataReader IsNot Nothing Then MyDataReader.Close()
         adOLEDBCommand.Dispose()
         adOLEDBConnection.Close()
+        End Try
     End Sub
 
     Public Overrides Function ValidateInputData() As Boolean
