@@ -787,6 +787,29 @@ Public Class ProductsGroup1Tests
                     End Sub)
     End Sub
 
+    ' The maximum accumulated bonus of each scenario (10 and 6) is the largest yearly figure of that
+    ' scenario, and the total maturity benefit adds it to that scenario's terminal bonus.
+    <Fact>
+    Public Sub CashrichRetirementSolution_MaturityFiguresKeepTheirScenario()
+        OnOwnThread(Sub()
+            Dim f = Ready(Open(Of CashrichRetirementSolution)(40))
+            Dim p = CType(f.P, CashrichRetirementSolution)
+            Try
+                PdfsWrittenBy(AddressOf p.EBI_Generate)
+                Dim ds = CType(GetType(CashrichRetirementSolution).GetField("ds", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(p), DataSet)
+                Dim rows = ds.Tables("BenefitDetails").Rows.Cast(Of DataRow)().ToList()
+                Dim last = rows(rows.Count - 1)
+                For Each sc In {"10", "6"}
+                    Dim acc = CDbl(rows(0)("Est_acc_rev" & sc & "_1"))
+                    Assert.Equal(rows.Max(Function(r) CDbl(r("Est_acc_reversionary" & sc & "_1"))), acc, 0)
+                    Assert.InRange(CDbl(rows(0)("EstimatedTotalMaturityBenefit" & sc & "_1")) - CDbl(last("Est_terminal" & sc & "_1")) - acc - CDbl(last("GuaranteedMaturityBenefit_1")), -2.0, 2.0)
+                Next
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
+    End Sub
+
     <Fact>
     Public Sub CashrichWealthSolution_IllustrationPdf()
         OnOwnThread(Sub()
@@ -1006,6 +1029,30 @@ Public Class ProductsGroup1Tests
                                 Assert.Equal(saved("txtPODAnnualPremium"), Ctl(loaded, "txtPODAnnualPremium").Text)
                             End Sub)
                     End Sub)
+    End Sub
+
+    ' The rules decision of a save lands on its own application only; another application's
+    ' customer row keeps its decision.
+    <Fact>
+    Public Sub AnmolBachat_SaveKeepsOtherApplicationsDecision()
+        Dim run = Sub(sql As String)
+                      Using cn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TALMERO.MDB") & ";Journal Mode=WAL"), cmd = cn.CreateCommand()
+                          cn.Open()
+                          cmd.CommandText = sql
+                          cmd.ExecuteNonQuery()
+                      End Using
+                  End Sub
+        run("delete from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='60000090'")
+        run("insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,Decision) values('60000090','Other','REFERRED')")
+        Try
+            OnOwnThread(Sub()
+                            SaveAndLoad(Of AnmolBachat)("60000010",
+                                Sub(p) Ctl(p, "txtPODModalPremium").Text = "12000",
+                                Sub(saved, loaded) Assert.Equal("REFERRED", CStr(DbScalar("select Decision from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='60000090'"))))
+                        End Sub)
+        Finally
+            run("delete from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='60000090'")
+        End Try
     End Sub
 
     <Fact>
