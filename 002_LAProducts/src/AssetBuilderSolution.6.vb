@@ -146,7 +146,7 @@ Partial Public Class AssetBuilderSolution
             ' The declarations unlock only for payment mode index 0 with a total of at least
             ' 45000; 44999 or any other mode disables them and clears all three flags. An empty
             ' TotalFPD leaves them as they are.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(CStr(TotalFPD)) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(CStr(TotalFPD)) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
