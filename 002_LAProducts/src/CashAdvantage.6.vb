@@ -571,7 +571,7 @@ Partial Public Class CashAdvantage
     ''' </summary>
     Public Sub Enable_PAn()
         If TotalFPD <> "" Then
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
