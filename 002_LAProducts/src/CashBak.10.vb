@@ -73,7 +73,7 @@ Partial Public Class CashBak
         If TotalFPD <> "" Then
 
             ' Index 0 is the cash mode; the 45000 threshold is inclusive.
-            If (cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000) Then
+            If (cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000) Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
