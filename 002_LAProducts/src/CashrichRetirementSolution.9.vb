@@ -149,7 +149,7 @@ Partial Public Class CashrichRetirementSolution : Inherits Product
             ' The boxes are enabled only for the first pay mode with a total of at least 45000, so
             ' exactly 45000 qualifies. Any other case disables the boxes and clears all three
             ' declaration flags.
-            If (cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000) Then
+            If (cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000) Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
