@@ -183,7 +183,7 @@ Partial Public Class CashrichWealthSolution
             ' chosen, and any non-empty TotalFPD must parse as a number. The three declarations
             ' are offered only for the first pay mode with a first premium of 45000 or more.
             ' Otherwise they are disabled and cleared.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
