@@ -432,7 +432,7 @@ Partial Public Class EliteAdvantage
             ' The tax-ID options are enabled only for the first payment mode with a total first
             ' premium of at least 45000. Otherwise they are disabled and all three flags are
             ' cleared.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
