@@ -95,7 +95,7 @@ Partial Public Class ForeverIncome
 
             ' Both sides of And are evaluated, so TotalFPD is parsed even when another payment
             ' mode is chosen. The threshold is inclusive: exactly 45000 enables the declarations.
-            If Me.cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(Me.TotalFPD) >= 45000 Then
+            If Me.cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(Me.TotalFPD) >= 45000 Then
                 Me.ChkPan.Enabled = True
                 Me.chkFrm60.Enabled = True
                 Me.ChkNRI.Enabled = True
