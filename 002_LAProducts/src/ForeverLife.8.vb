@@ -319,7 +319,7 @@ Partial Public Class ForeverLife
         cmbLAIncomeProof.SelectedIndex = Common.intIncomeProof
         cmbLAIncomeProof.Enabled = False
         IsSignedBI = Common.blnEBIProof
-        'Screen is already disabled.
+        chkLAEBIProofProvided.Enabled = False
         MicrCode = Common.strMICRCode
         txtLAMICRCode.Enabled = False
         PinCode = Common.strPINCode
@@ -435,7 +435,7 @@ Partial Public Class ForeverLife
             ' runs on each change of the collected premium. Pay mode index 0 with at least 45000
             ' enables both options, anything else clears them, and a blank total leaves them as
             ' they are.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 Me.ChkPan.Enabled = True
                 Me.chkFrm60.Enabled = True
             Else
