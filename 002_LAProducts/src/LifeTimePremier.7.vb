@@ -12,7 +12,7 @@ Partial Public Class LifeTimePremier
         If TotalFPD <> "" Then
             ' And evaluates both sides, so Double.Parse runs even when another pay mode is
             ' selected. The limit is inclusive: 45000 enables, 44999.99 disables.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 Me.ChkPan.Enabled = True
                 Me.chkFrm60.Enabled = True
                 Me.ChkNRI.Enabled = True
