@@ -39,7 +39,7 @@ Partial Public Class LifestageWealthII
         If TotalFPD <> "" Then
             ' The check includes 45000 itself. "And" does not short-circuit, so Double.Parse runs
             ' whatever the pay mode and throws on non-numeric text.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(CStr(TotalFPD)) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(CStr(TotalFPD)) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
