@@ -11,7 +11,7 @@ Partial Public Class MultipleWealthBuilder
         If TotalFPD <> "" Then
             ' Declarations are offered only for pay mode index 0 with total premium of at least
             ' 45000; otherwise all three flags are cleared.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
