@@ -134,7 +134,7 @@ Partial Public Class PinnacleSuper
         If TotalFPD <> "" Then
             ' These choices apply only for pay mode index 0 with a total of 45000 or more.
             ' Otherwise all three are cleared and disabled.
-            If (cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000) Then
+            If (cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000) Then
 
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
