@@ -22,7 +22,7 @@ Partial Public Class RetirementBenefit
             ' Both conditions are always evaluated because VB's And does not short-circuit, so
             ' TotalFPD must parse as a number even when another pay mode is selected. The
             ' limit is inclusive: 45,000 enables the options and 44,999.99 does not.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
