@@ -136,7 +136,7 @@ Partial Public Class SaveNProtect
             ' The declarations open only for the first payment mode and a total of 45000 or more.
             ' An empty total leaves the boxes as they are. Text that is not numeric makes
             ' Double.Parse throw.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
