@@ -24,7 +24,7 @@ Partial Public Class SmartKidPremier
             ' Only the first payment mode (index 0) with a total of at least 45000 enables the
             ' options, so 45000 qualifies and 44999.99 does not. VB's And evaluates both sides, so
             ' TotalFPD is parsed even when another mode is selected.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(CStr(TotalFPD)) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(CStr(TotalFPD)) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
                 ChkNRI.Enabled = True
