@@ -23,7 +23,7 @@ Partial Public Class iCareIIAttachment
             ' And does not short-circuit, so Double.Parse runs even when the first pay mode is not
             ' selected and throws on non-numeric text. The threshold is inclusive, so exactly
             ' 45000 enables both boxes.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
             Else
