@@ -8,7 +8,7 @@ Partial Public Class iProtect
         If TotalFPD <> "" Then
             ' Both checkboxes are enabled only for the first payment mode with a total of 45000 or
             ' more. Otherwise both flags are cleared. An empty total changes nothing.
-            If cmbLAPayModeFPD.SelectedIndex = 0 And Double.Parse(TotalFPD) >= 45000 Then
+            If cmbLAPayModeFPD.SelectedIndex = 0 AndAlso Double.Parse(TotalFPD) >= 45000 Then
                 ChkPan.Enabled = True
                 chkFrm60.Enabled = True
             Else
