@@ -252,7 +252,7 @@ Partial Public Class FamilyIncomeSolution2Aggressive : Inherits Product
             saMult = EbiInput.saMultiple
 
         Catch ex As Exception
-
+            Throw
         End Try
 
 
