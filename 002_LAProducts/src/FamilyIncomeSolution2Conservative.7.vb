@@ -182,7 +182,7 @@ Partial Public Class FamilyIncomeSolution2Conservative
             dblProduct2SumAssured = ebiInput4.DeathBenefit
             saMult = ebiInput7.saMultiple
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 
