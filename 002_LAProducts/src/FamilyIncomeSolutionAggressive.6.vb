@@ -207,6 +207,7 @@ Partial Public Class FamilyIncomeSolutionAggressive
             dblProduct2SumAssured = ebiInput4.DeathBenefit
             saMult = EbiInput.saMultiple
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub
