@@ -264,7 +264,7 @@ Partial Public Class GrandParentGiftingSolutionAggressive
             saMult = EbiInput.saMultiple
 
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 End Class
