@@ -191,8 +191,8 @@ Partial Public Class GrandParentGiftingSolutionAggressive : Inherits Product
             ' This appends to the local EBIResponse, which starts empty in every call, so repeated
             ' runs do not accumulate earlier output.
             EBIResponse.Append("<EBIResponse>")
-            EBIResponse.Append("<FirstName>" & EbiInput.FirstName & "</FirstName>")
-            EBIResponse.Append("<LastName>" & EbiInput.LastName & "</LastName>")
+            EBIResponse.Append("<FirstName>" & System.Security.SecurityElement.Escape(EbiInput.FirstName) & "</FirstName>")
+            EBIResponse.Append("<LastName>" & System.Security.SecurityElement.Escape(EbiInput.LastName) & "</LastName>")
             EBIResponse.Append("<DateOfBirth>" + DateOfBirth + "</DateOfBirth>")
             EBIResponse.Append("<Gender>" + Gender + "</Gender>")
             EBIResponse.Append("<MaritalStatus>" + MaritalStatus + "</MaritalStatus>")
@@ -200,7 +200,7 @@ Partial Public Class GrandParentGiftingSolutionAggressive : Inherits Product
             EBIResponse.Append("<Age>" & EbiInput.Age.ToString() & "</Age>")
             ' The flag is written as "1" or "0".
             EBIResponse.Append("<ServiceTaxNotApplicable>" + IIf(EbiInput.ServiceTaxNotApplicable = True, "1", "0") + "</ServiceTaxNotApplicable>")
-            EBIResponse.Append("<AgeProof>" & AgeProof.ToString.Replace("<", "&lt;").Replace(">", "&gt;").Replace("&", "&amp;") & "</AgeProof>")
+            EBIResponse.Append("<AgeProof>" & AgeProof.ToString.Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;") & "</AgeProof>")
             EBIResponse.Append(Illustration2)
             ' The success code is fixed. Failures never reach the XML; they end in the Catch block
             ' instead.
