@@ -46,8 +46,8 @@ Partial Public Class GrandParentGiftingSolutionConservative
 #Region "Generate Input"
     ''' <summary>
     ''' Fills EbiInput, splits it into ebiInput4 (80%) and ebiInput5 (20%), and sets the per-plan
-    ''' premium, tax and sum assured fields. Any exception is swallowed, so the fields after the
-    ''' failing step keep their earlier values.
+    ''' premium, tax and sum assured fields. Any exception is passed on to the caller; the fields
+    ''' after the failing step keep their earlier values.
     ''' </summary>
     Private Sub generateInput(Optional ByVal isBackDate As Boolean = False)
         Try
@@ -213,7 +213,7 @@ Partial Public Class GrandParentGiftingSolutionConservative
             dblProduct2SumAssured = IIf(isBackDate, (Double.Parse(txtAnnualPremium.Text) * 0.2 * ebiInput5.saMultiple), (ebiInput5.AnnPremium * ebiInput5.saMultiple))
             saMult = ebiInput4.saMultiple
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 #End Region
@@ -352,8 +352,8 @@ Partial Public Class GrandParentGiftingSolutionConservative
             EBIResponse_BQ_PS.Append(PS1)
             EBIResponse_BQ_PS.Append(EBIResponse_Details_BQ)
             EBIResponse_PS.Append("<EBIResponse>")
-            EBIResponse_PS.Append("<FirstName>" + EbiInput.FirstName + "</FirstName>")
-            EBIResponse_PS.Append("<LastName>" + EbiInput.LastName + "</LastName>")
+            EBIResponse_PS.Append("<FirstName>" + System.Security.SecurityElement.Escape(EbiInput.FirstName) + "</FirstName>")
+            EBIResponse_PS.Append("<LastName>" + System.Security.SecurityElement.Escape(EbiInput.LastName) + "</LastName>")
             EBIResponse_PS.Append("<DateOfBirth>" + DateOfBirth + "</DateOfBirth>")
             EBIResponse_PS.Append("<Gender>" + Gender + "</Gender>")
             EBIResponse_PS.Append("<MaritalStatus>" + MaritalStatus + "</MaritalStatus>")
