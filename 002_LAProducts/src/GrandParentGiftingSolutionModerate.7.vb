@@ -184,7 +184,7 @@ Partial Public Class GrandParentGiftingSolutionModerate
         Fund_allocation.Append("<Value>" & EbiInput.HighNAVBPCT * 100 & "</Value>")
         Fund_allocation.Append("</Fund>")
 
-        ' Only the display label is set for this fund; no Fund element is written for it.
+        ' The display label is set first; the Fund element is written after the label block.
         If EbiInput.HighNAVCPCT > 0 And Len(Fund1) = 0 And Len(Fund2) = 0 And Len(Fund3) = 0 And Len(Fund4) = 0 And Len(Fund5) = 0 And Len(Fund6) = 0 And Len(Fund7) = 0 And Len(Fund8) = 0 And Len(Fund9) = 0 Then
             Fund1 = "Highest NAV Fund C :" & EbiInput.HighNAVCPCT * 100
         ElseIf EbiInput.HighNAVCPCT > 0 And Len(Fund2) = 0 Then
@@ -206,10 +206,14 @@ Partial Public Class GrandParentGiftingSolutionModerate
         ElseIf EbiInput.HighNAVCPCT > 0 Then
             Fund10 = "Highest NAV Fund C :" & EbiInput.HighNAVCPCT * 100
         End If
+        Fund_allocation.Append("<Fund>")
+        Fund_allocation.Append("<Name>Highest NAV Fund C</Name>")
+        Fund_allocation.Append("<Value>" & EbiInput.HighNAVCPCT * 100 & "</Value>")
+        Fund_allocation.Append("</Fund>")
 
         ' The Return Guarantee funds are placed after the Highest NAV funds. Fund 5 can reach
-        ' Fund11 and Fund 10 can reach Fund12. As with Highest NAV Fund C, only the labels are set
-        ' here.
+        ' Fund11 and Fund 10 can reach Fund12. As with Highest NAV Fund C, each label block is
+        ' followed by its Fund element.
         If EbiInput.RGF5PCT > 0 And Len(Fund1) = 0 And Len(Fund2) = 0 And Len(Fund3) = 0 And Len(Fund4) = 0 And Len(Fund5) = 0 And Len(Fund6) = 0 And Len(Fund7) = 0 And Len(Fund8) = 0 And Len(Fund9) = 0 And Len(Fund10) = 0 Then
             Fund1 = "Return Guarantee Fund 5 :" & EbiInput.RGF5PCT * 100
         ElseIf EbiInput.RGF5PCT > 0 And Len(Fund2) = 0 Then
@@ -233,6 +237,10 @@ Partial Public Class GrandParentGiftingSolutionModerate
         ElseIf EbiInput.RGF5PCT > 0 Then
             Fund11 = "Return Guarantee Fund 5 :" & EbiInput.RGF5PCT * 100
         End If
+        Fund_allocation.Append("<Fund>")
+        Fund_allocation.Append("<Name>Return Guarantee Fund 5</Name>")
+        Fund_allocation.Append("<Value>" & EbiInput.RGF5PCT * 100 & "</Value>")
+        Fund_allocation.Append("</Fund>")
         If EbiInput.RGF10PCT > 0 And Len(Fund1) = 0 And Len(Fund2) = 0 And Len(Fund3) = 0 And Len(Fund4) = 0 And Len(Fund5) = 0 And Len(Fund6) = 0 And Len(Fund7) = 0 And Len(Fund8) = 0 And Len(Fund9) = 0 And Len(Fund10) = 0 And Len(Fund11) = 0 Then
             Fund1 = "Return Guarantee Fund 10 :" & EbiInput.RGF10PCT * 100
         ElseIf EbiInput.RGF10PCT > 0 And Len(Fund2) = 0 Then
@@ -258,6 +266,10 @@ Partial Public Class GrandParentGiftingSolutionModerate
         ElseIf EbiInput.RGF10PCT > 0 Then
             Fund12 = "Return Guarantee Fund 10 :" & EbiInput.RGF10PCT * 100
         End If
+        Fund_allocation.Append("<Fund>")
+        Fund_allocation.Append("<Name>Return Guarantee Fund 10</Name>")
+        Fund_allocation.Append("<Value>" & EbiInput.RGF10PCT * 100 & "</Value>")
+        Fund_allocation.Append("</Fund>")
 
         ' Maximiser V is the thirteenth and last fund in the main list. The main list has exactly
         ' one slot per fund, so it cannot run out of slots.
@@ -283,7 +295,7 @@ Partial Public Class GrandParentGiftingSolutionModerate
             Fund10 = "Maximiser V :" & EbiInput.MaximizerPCT * 100
         ElseIf EbiInput.MaximizerPCT > 0 And Len(Fund11) = 0 Then
             Fund11 = "Maximiser V :" & EbiInput.MaximizerPCT * 100
-        ElseIf EbiInput.MaximizerPCT > 0 Then
+        ElseIf EbiInput.MaximizerPCT > 0 And Len(Fund12) = 0 Then
             Fund12 = "Maximiser V :" & EbiInput.MaximizerPCT * 100
         ElseIf EbiInput.MaximizerPCT > 0 Then
             Fund13 = "Maximiser V :" & EbiInput.MaximizerPCT * 100
@@ -381,7 +393,7 @@ Partial Public Class GrandParentGiftingSolutionModerate
             Fund5_2 = "Maximiser V :" & EbiInput.MaximizerPCT2 * 100
         ElseIf EbiInput.MaximizerPCT2 > 0 And Len(Fund6_2) = 0 Then
             Fund6_2 = "Maximiser V :" & EbiInput.MaximizerPCT2 * 100
-        ElseIf EbiInput.MaximizerPCT2 > 0 Then
+        ElseIf EbiInput.MaximizerPCT2 > 0 And Len(Fund7_2) = 0 Then
             Fund7_2 = "Maximiser V :" & EbiInput.MaximizerPCT2 * 100
         ElseIf EbiInput.MaximizerPCT2 > 0 Then
             Fund8_2 = "Maximiser V :" & EbiInput.MaximizerPCT2 * 100
