@@ -272,7 +272,7 @@ Partial Public Class GrandParentGiftingSolutionModerate
             dblProduct2SumAssured = ebiInput4.AnnPremium * ebiInput4.saMultiple
             saMult = EbiInput.saMultiple
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 
