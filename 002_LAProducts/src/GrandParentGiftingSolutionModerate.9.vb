@@ -167,8 +167,8 @@ Partial Public Class GrandParentGiftingSolutionModerate
             IllustrationULIP.Append(Comborider)
 
             Sh1Response.Append("<EBIResponse>")
-            Sh1Response.Append("<FirstName>" + EbiInput.FirstName + "</FirstName>")
-            Sh1Response.Append("<LastName>" + EbiInput.LastName + "</LastName>")
+            Sh1Response.Append("<FirstName>" + System.Security.SecurityElement.Escape(EbiInput.FirstName) + "</FirstName>")
+            Sh1Response.Append("<LastName>" + System.Security.SecurityElement.Escape(EbiInput.LastName) + "</LastName>")
             Sh1Response.Append("<DateOfBirth>" + DateOfBirth + "</DateOfBirth>")
             Sh1Response.Append("<Gender>" + Gender + "</Gender>")
             Sh1Response.Append("<MaritalStatus>" + MaritalStatus + "</MaritalStatus>")
@@ -176,7 +176,7 @@ Partial Public Class GrandParentGiftingSolutionModerate
             Sh1Response.Append("<Age>" + EbiInput.Age.ToString + "</Age>")
             Sh1Response.Append("<ServiceTaxNotApplicable>" + IIf(EbiInput.ServiceTaxNotApplicable = True, "1", "0") + "</ServiceTaxNotApplicable>")
 
-            Sh1Response.Append("<AgeProof>" + AgeProof.ToString.Replace("<", "&lt;").Replace(">", "&gt;").Replace("&", "&amp;") + "</AgeProof>")
+            Sh1Response.Append("<AgeProof>" + AgeProof.ToString.Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;") + "</AgeProof>")
             Sh1Response.Append(IllustrationULIP)
             Sh1Response.Append("<ErrorCode>E00</ErrorCode><ErrorMessage>Success</ErrorMessage>")
 
