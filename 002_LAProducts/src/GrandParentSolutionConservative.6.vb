@@ -302,7 +302,7 @@ Partial Public Class GrandParentSolutionConservative
             Me.Fund10 = "Maximiser V :" & Me.EbiInput.MaximizerPCT * 100
         ElseIf Me.EbiInput.MaximizerPCT > 0 And Len(Fund11) = 0 Then
             Me.Fund11 = "Maximiser V :" & Me.EbiInput.MaximizerPCT * 100
-        ElseIf Me.EbiInput.MaximizerPCT > 0 Then
+        ElseIf Me.EbiInput.MaximizerPCT > 0 And Len(Fund12) = 0 Then
             Me.Fund12 = "Maximiser V :" & Me.EbiInput.MaximizerPCT * 100
         ElseIf Me.EbiInput.MaximizerPCT > 0 Then
             Me.Fund13 = "Maximiser V :" & Me.EbiInput.MaximizerPCT * 100
@@ -393,7 +393,7 @@ Partial Public Class GrandParentSolutionConservative
             Me.Fund5_2 = "Maximiser V :" & Me.EbiInput.MaximizerPCT2 * 100
         ElseIf Me.EbiInput.MaximizerPCT2 > 0 And Len(Fund6_2) = 0 Then
             Me.Fund6_2 = "Maximiser V :" & Me.EbiInput.MaximizerPCT2 * 100
-        ElseIf Me.EbiInput.MaximizerPCT2 > 0 Then
+        ElseIf Me.EbiInput.MaximizerPCT2 > 0 And Len(Fund7_2) = 0 Then
             Me.Fund7_2 = "Maximiser V :" & Me.EbiInput.MaximizerPCT2 * 100
         ElseIf Me.EbiInput.MaximizerPCT2 > 0 Then
             Me.Fund8_2 = "Maximiser V :" & Me.EbiInput.MaximizerPCT2 * 100
