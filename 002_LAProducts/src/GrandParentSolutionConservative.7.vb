@@ -21,7 +21,7 @@ Partial Public Class GrandParentSolutionConservative
         End If
     End Function
     ''' <summary>
-    ''' Any exception ends this method without a message, so fields assigned before the failing step
+    ''' Any exception ends this method and is passed on to the caller; fields assigned before the failing step
     ''' keep their new values.
     ''' </summary>
     Private Sub generateInput()
@@ -184,7 +184,7 @@ Partial Public Class GrandParentSolutionConservative
             saMult = EbiInput.saMultiple
 
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Sub
