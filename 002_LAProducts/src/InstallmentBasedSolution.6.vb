@@ -220,6 +220,10 @@ Partial Public Class InstallmentBasedSolution
         ElseIf (EbiInput.HighNAVCPCT > 0) Then
             Fund10 = "Highest NAV Fund C :" & (EbiInput.HighNAVCPCT * 100)
         End If
+        Fund_allocation.Append("<Fund>")
+        Fund_allocation.Append("<Name>Highest NAV Fund C</Name>")
+        Fund_allocation.Append("<Value>" & (EbiInput.HighNAVCPCT * 100) & "</Value>")
+        Fund_allocation.Append("</Fund>")
 
         ' Return Guarantee Fund 5 can reach at most Fund11.
         If (EbiInput.RGF5PCT > 0 And Len(Fund1) = 0 And Len(Fund2) = 0 And Len(Fund3) = 0 And Len(Fund4) = 0 And Len(Fund5) = 0 And _
@@ -246,6 +250,10 @@ Partial Public Class InstallmentBasedSolution
         ElseIf (EbiInput.RGF5PCT > 0) Then
             Fund11 = "Return Guarantee Fund 5 :" & (EbiInput.RGF5PCT * 100)
         End If
+        Fund_allocation.Append("<Fund>")
+        Fund_allocation.Append("<Name>Return Guarantee Fund 5</Name>")
+        Fund_allocation.Append("<Value>" & (EbiInput.RGF5PCT * 100) & "</Value>")
+        Fund_allocation.Append("</Fund>")
 
         ' Return Guarantee Fund 10 can reach at most Fund12.
         If (EbiInput.RGF10PCT > 0 And Len(Fund1) = 0 And Len(Fund2) = 0 And Len(Fund3) = 0 And Len(Fund4) = 0 And Len(Fund5) = 0 And _
@@ -274,6 +282,10 @@ Partial Public Class InstallmentBasedSolution
         ElseIf (EbiInput.RGF10PCT > 0) Then
             Fund12 = "Return Guarantee Fund 10 :" & (EbiInput.RGF10PCT * 100)
         End If
+        Fund_allocation.Append("<Fund>")
+        Fund_allocation.Append("<Name>Return Guarantee Fund 10</Name>")
+        Fund_allocation.Append("<Value>" & (EbiInput.RGF10PCT * 100) & "</Value>")
+        Fund_allocation.Append("</Fund>")
 
         ' Maximiser V is the last fund of set one, so its first condition tests every slot before
         ' it.
@@ -301,7 +313,7 @@ Partial Public Class InstallmentBasedSolution
             Fund10 = "Maximiser V :" & (EbiInput.MaximizerPCT * 100)
         ElseIf (EbiInput.MaximizerPCT > 0 And Len(Fund11) = 0) Then
             Fund11 = "Maximiser V :" & (EbiInput.MaximizerPCT * 100)
-        ElseIf (EbiInput.MaximizerPCT > 0) Then
+        ElseIf (EbiInput.MaximizerPCT > 0 And Len(Fund12) = 0) Then
             Fund12 = "Maximiser V :" & (EbiInput.MaximizerPCT * 100)
         ElseIf (EbiInput.MaximizerPCT > 0) Then
             Fund13 = "Maximiser V :" & (EbiInput.MaximizerPCT * 100)
@@ -403,7 +415,7 @@ Partial Public Class InstallmentBasedSolution
             Fund5_2 = "Maximiser V :" & (EbiInput.MaximizerPCT2 * 100)
         ElseIf (EbiInput.MaximizerPCT2 > 0 And Len(Fund6_2) = 0) Then
             Fund6_2 = "Maximiser V :" & (EbiInput.MaximizerPCT2 * 100)
-        ElseIf (EbiInput.MaximizerPCT2 > 0) Then
+        ElseIf (EbiInput.MaximizerPCT2 > 0 And Len(Fund7_2) = 0) Then
             Fund7_2 = "Maximiser V :" & (EbiInput.MaximizerPCT2 * 100)
         ElseIf (EbiInput.MaximizerPCT2 > 0) Then
             Fund8_2 = "Maximiser V :" & (EbiInput.MaximizerPCT2 * 100)
