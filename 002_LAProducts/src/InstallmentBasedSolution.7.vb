@@ -27,7 +27,7 @@ Partial Public Class InstallmentBasedSolution
     ''' <summary>
     ''' Builds the inputs for the traditional plan (ebiInput4) and the unit-linked plan
     ''' (ebiInputUlip) from the form, then stores premiums, taxes, totals and sums assured in
-    ''' the fields. Any exception ends the method in the empty Catch, so the fields assigned
+    ''' the fields. Any exception ends the method and is passed on to the caller; the fields assigned
     ''' after the failing step keep their earlier values.
     ''' </summary>
     Private Sub generateInput()
@@ -279,7 +279,7 @@ Partial Public Class InstallmentBasedSolution
             dblProduct2SumAssured = ebiInput4.DeathBenefit
             saMult = EbiInput.saMultiple
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Sub
