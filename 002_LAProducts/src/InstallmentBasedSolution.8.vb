@@ -177,7 +177,7 @@ Partial Public Class InstallmentBasedSolution
             ulipPremiumSm.Append("<EduCess_2>" & Math.Round(ebiOutput.SwatchBharat_US).ToString & "</EduCess_2>")
             ' ebiInput4.salesChannel is written as stored, because the channel mapping above
             ' changes only EbiInput.
-            ulipPremiumSm.Append("<SalesChannel>" & ebiInput4.salesChannel.ToString.Replace("<", "&lt;").Replace(">", "&gt;").Replace("&", "&amp;") & "</SalesChannel>")
+            ulipPremiumSm.Append("<SalesChannel>" & ebiInput4.salesChannel.ToString.Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;") & "</SalesChannel>")
             ulipPremiumSm.Append("</PremiumSummary1>")
             '-------PremiumSummary1 is Traditional outputs ends-------------------------------------
 
@@ -196,15 +196,15 @@ Partial Public Class InstallmentBasedSolution
             ' Every fragment is wrapped in a single EBIResponse element because an XML document
             ' allows only one root.
             EBIResponse.Append("<EBIResponse>")
-            EBIResponse.Append("<FirstName>" + EbiInput.FirstName + "</FirstName>")
-            EBIResponse.Append("<LastName>" + EbiInput.LastName + "</LastName>")
+            EBIResponse.Append("<FirstName>" + System.Security.SecurityElement.Escape(EbiInput.FirstName) + "</FirstName>")
+            EBIResponse.Append("<LastName>" + System.Security.SecurityElement.Escape(EbiInput.LastName) + "</LastName>")
             EBIResponse.Append("<DateOfBirth>" + DateOfBirth + "</DateOfBirth>")
             EBIResponse.Append("<Gender>" + Gender + "</Gender>")
             EBIResponse.Append("<MaritalStatus>" + MaritalStatus + "</MaritalStatus>")
             EBIResponse.Append("<Staff>" + Staff.ToString + "</Staff>")
             EBIResponse.Append("<Age>" + EbiInput.Age.ToString + "</Age>")
             EBIResponse.Append("<ServiceTaxNotApplicable>" + IIf(EbiInput.ServiceTaxNotApplicable = True, "1", "0") + "</ServiceTaxNotApplicable>")
-            EBIResponse.Append("<AgeProof>" + AgeProof.ToString.Replace("<", "&lt;").Replace(">", "&gt;").Replace("&", "&amp;") + "</AgeProof>")
+            EBIResponse.Append("<AgeProof>" + AgeProof.ToString.Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;") + "</AgeProof>")
             EBIResponse.Append(ComboSummary)
             ' The success codes are reached only when nothing above threw. Any failure goes to the
             ' Catch instead, and no dataset or PDF is produced.
