@@ -432,8 +432,8 @@ Partial Public Class IncomeForever2
                     .Rows(TermYr - 1)("Non_Guaranteed_Surrender6_1") = Math.Round(EbiOutputCA(TermYr - 1).NonGuaranteedSurrenderValue2)
                     .Rows(TermYr - 1)("Non_Guaranteed_Surrender10_1") = Math.Round(EbiOutputCA(TermYr - 1).NonGuaranteedSurrenderValue1)
                     .Rows(TermYr - 1)("TotalGCB_1") = Math.Round(total2GCB)
-                    .Rows(TermYr - 1)("Est_acc_rev6_1") = Math.Round(maxEstimatedAccumulatedBonus10)
-                    .Rows(TermYr - 1)("Est_acc_rev10_1") = Math.Round(maxEstimatedAccumulatedBonus6)
+                    .Rows(TermYr - 1)("Est_acc_rev6_1") = Math.Round(maxEstimatedAccumulatedBonus6)
+                    .Rows(TermYr - 1)("Est_acc_rev10_1") = Math.Round(maxEstimatedAccumulatedBonus10)
                     .Rows(TermYr - 1)("Terminal_bonus6_1") = Math.Round(EbiOutputCA(EbiInput.Term - 1).EstimatedTerminalBonus2)
                     .Rows(TermYr - 1)("Terminal_bonus10_1") = Math.Round(EbiOutputCA(EbiInput.Term - 1).EstimatedTerminalBonus1)
                     .Rows(TermYr - 1)("ModalPremium_1") = Math.Round(modalPremiumCA)
@@ -443,8 +443,8 @@ Partial Public Class IncomeForever2
                     .Rows(TermYr - 1)("EduCess2_1") = 0
                     .Rows(TermYr - 1)("PremiumInstallment_1") = Math.Round(EbiOutput.TotalFirstPremium)
                     .Rows(TermYr - 1)("PremiumInstallment2_1") = Math.Round(EbiOutput.TotalPremium)
-                    .Rows(TermYr - 1)("EstimatedTotalMaturityBenefit10_1") = Math.Round(EbiOutputCA(EbiInput.Term - 1).EstimatedTerminalBonus2 + maxEstimatedAccumulatedBonus6 + guaranteedCashBenefit)
-                    .Rows(TermYr - 1)("EstimatedTotalMaturityBenefit6_1") = Math.Round(EbiOutputCA(EbiInput.Term - 1).EstimatedTerminalBonus1 + maxEstimatedAccumulatedBonus10 + guaranteedCashBenefit)
+                    .Rows(TermYr - 1)("EstimatedTotalMaturityBenefit10_1") = Math.Round(EbiOutputCA(EbiInput.Term - 1).EstimatedTerminalBonus1 + maxEstimatedAccumulatedBonus10 + guaranteedCashBenefit)
+                    .Rows(TermYr - 1)("EstimatedTotalMaturityBenefit6_1") = Math.Round(EbiOutputCA(EbiInput.Term - 1).EstimatedTerminalBonus2 + maxEstimatedAccumulatedBonus6 + guaranteedCashBenefit)
                 End With
             Next
         Catch exp As Exception
