@@ -14,9 +14,10 @@ Partial Public Class SmartKidRegularPremium
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim objDBCon As New OleDb.OleDbConnection
         Dim objCmd As New OleDb.OleDbCommand
-        Dim objRdr As OleDb.OleDbDataReader
+        Dim objRdr As OleDb.OleDbDataReader = Nothing
         objDBCon.ConnectionString = ConnectionString
         objDBCon.Open()
+        Try
         ' OleDb binds "?" placeholders by position, so the parameter name is only a label.
         objCmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' Substituting an empty string means the placeholder always receives a value, even when
@@ -100,9 +101,11 @@ Partial Public Class SmartKidRegularPremium
         ' Runs after the loop, so the premium reflects the last row read; if no row matched, it
         ' works on whatever the controls already held.
         CalcModalPremium()
-        objRdr.Close()
-        objCmd.Dispose()
-        objDBCon.Close()
+        Finally
+            If objRdr IsNot Nothing Then objRdr.Close()
+            objCmd.Dispose()
+            objDBCon.Close()
+        End Try
     End Sub
 
     Public Overrides Sub EBI_Generate()
