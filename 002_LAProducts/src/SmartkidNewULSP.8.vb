@@ -9,9 +9,10 @@ Partial Public Class SmartkidNewULSP
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim objOleDbConnection As New System.Data.OleDb.OleDbConnection
         Dim objOleDbCommand As New System.Data.OleDb.OleDbCommand
-        Dim objOleDbDataReader As System.Data.OleDb.OleDbDataReader
+        Dim objOleDbDataReader As System.Data.OleDb.OleDbDataReader = Nothing
         objOleDbConnection.ConnectionString = ConnectionString
         objOleDbConnection.Open()
+        Try
         ' OleDb binds "?" placeholders by position, so the parameter name is ignored and the order
         ' of AddWithValue calls must match the placeholders.
         objOleDbCommand.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
@@ -65,9 +66,11 @@ Partial Public Class SmartkidNewULSP
             IsHtWtSubmitted = IIf(objOleDbDataReader("HT_WT") = "Submitted", True, False)
             IsNomPropAppointee = IIf(objOleDbDataReader("NOM_AP") = "Submitted", True, False)
         Loop
-        objOleDbDataReader.Close()
-        objOleDbCommand.Dispose()
-        objOleDbConnection.Close()
+        Finally
+            If objOleDbDataReader IsNot Nothing Then objOleDbDataReader.Close()
+            objOleDbCommand.Dispose()
+            objOleDbConnection.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -188,11 +191,12 @@ Partial Public Class SmartkidNewULSP
         End If
     End Function
     Private Sub btnWithDrawal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWithDrawal.Click
-        ' The withdrawal form is built once and kept, so its year lists are filled only on first
-        ' use. A later term change is not picked up until CloseMe has discarded the form.
+        ' The withdrawal form is built once and kept. Its term and year lists are filled again on
+        ' every opening, so a later term change is picked up.
         If IsNothing(frmwithdrawal_SKNULSP) Then
             frmwithdrawal_SKNULSP = New frmWirhDrawalNew
             frmwithdrawal_SKNULSP.CloseMe = False
+        End If
 
             frmwithdrawal_SKNULSP.ProductTerm = txtPODTermOfIllustration.Text
 
@@ -223,11 +227,9 @@ Partial Public Class SmartkidNewULSP
                     frmwithdrawal_SKNULSP.GetRequired_WithDrawalCombo(iRowCount).Items.Add(iDropDownStartValue)
                 Next iDropDownStartValue
 
-                ' With a term below 6 the list is empty, and setting SelectedIndex to 0 on an
-                ' empty ComboBox throws ArgumentOutOfRangeException.
-                frmwithdrawal_SKNULSP.GetRequired_WithDrawalCombo(iRowCount).SelectedIndex = iPreviousSelectedIndex
+                ' With a term below 6 the list is empty and nothing is selected.
+                frmwithdrawal_SKNULSP.GetRequired_WithDrawalCombo(iRowCount).SelectedIndex = Math.Min(iPreviousSelectedIndex, frmwithdrawal_SKNULSP.GetRequired_WithDrawalCombo(iRowCount).Items.Count - 1)
             Next iRowCount
-        End If
 
         frmwithdrawal_SKNULSP.ShowDialog()
 
@@ -239,6 +241,7 @@ Partial Public Class SmartkidNewULSP
         ' Discarding the form here means the next click rebuilds the year lists from the current
         ' term.
         If frmwithdrawal_SKNULSP.CloseMe = True Then
+            frmwithdrawal_SKNULSP.Dispose()
             frmwithdrawal_SKNULSP = Nothing
             btnWithDrawal.BackColor = Color.Gray
         End If
