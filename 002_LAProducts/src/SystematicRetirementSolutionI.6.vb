@@ -9,10 +9,11 @@ Partial Public Class SystematicRetirementSolutionI : Inherits Product
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim objConn As New OleDbConnection
         Dim objCmdSelect As New OleDbCommand
-        Dim objDR As OleDbDataReader
+        Dim objDR As OleDbDataReader = Nothing
 
         objConn.ConnectionString = ConnectionString
         objConn.Open()
+        Try
         objCmdSelect.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' A Nothing application number is sent as an empty string.
         objCmdSelect.Parameters.AddWithValue("?", If(strAppNo, String.Empty))
@@ -37,9 +38,11 @@ Partial Public Class SystematicRetirementSolutionI : Inherits Product
             IsHtWtSubmitted = IIf(objDR.Item("HT_WT") = "Submitted", True, False)
             IsNomPropAppointee = IIf(objDR.Item("NOM_AP") = "Submitted", True, False)
         Loop
-        objDR.Close()
-        objCmdSelect.Dispose()
-        objConn.Close()
+        Finally
+            If objDR IsNot Nothing Then objDR.Close()
+            objCmdSelect.Dispose()
+            objConn.Close()
+        End Try
     End Sub
 
     Public Sub CalculateComboPremium()
