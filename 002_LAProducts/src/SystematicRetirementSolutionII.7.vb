@@ -15,13 +15,14 @@ Partial Public Class SystematicRetirementSolutionII
 
         FundConnection.ConnectionString = ConnectionString
         FundConnection.Open()
+        Dim FundReader As OleDbDataReader = Nothing
+        Try
         Fundcommand.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OleDb matches parameters by position to the "?", so the name is ignored. A null number
         ' is sent as an empty string.
         Fundcommand.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, String.Empty))
         Fundcommand.Connection = FundConnection
 
-        Dim FundReader As OleDbDataReader
         FundReader = Fundcommand.ExecuteReader()
         ' With several matching rows the last one wins. With none, the controls keep their current
         ' values.
@@ -45,9 +46,11 @@ Partial Public Class SystematicRetirementSolutionII
             IsNomPropAppointee = IIf(FundReader("NOM_AP") = "Submitted", True, False)
 
         End While
-        FundReader.Close()
-        Fundcommand.Dispose()
-        FundConnection.Close()
+        Finally
+            If FundReader IsNot Nothing Then FundReader.Close()
+            Fundcommand.Dispose()
+            FundConnection.Close()
+        End Try
     End Sub
 
     Public Sub CalculateComboPremium()
