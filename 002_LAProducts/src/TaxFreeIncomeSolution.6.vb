@@ -11,12 +11,13 @@ Partial Public Class TaxFreeIncomeSolution
         Dim cmd As New OleDbCommand
         cn.ConnectionString = ConnectionString
         cn.Open()
+        Dim dr As OleDbDataReader = Nothing
+        Try
         cmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' A null application number is sent as an empty string, so the parameter always has a
         ' value.
         cmd.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, String.Empty))
         cmd.Connection = cn
-        Dim dr As OleDbDataReader
         dr = cmd.ExecuteReader
         ' If several rows match, the last one read wins. If none match, the controls keep their
         ' values.
@@ -36,9 +37,11 @@ Partial Public Class TaxFreeIncomeSolution
             IsNomPropAppointee = IIf(dr("NOM_AP") = "Submitted", True, False)
         End While
 
-        dr.Close()
-        cmd.Dispose()
-        cn.Close()
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            cmd.Dispose()
+            cn.Close()
+        End Try
     End Sub
 
     Public Sub CalculateComboPremium()
