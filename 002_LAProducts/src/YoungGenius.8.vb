@@ -210,13 +210,14 @@ Partial Public Class YoungGenius
     Public Overrides Sub LoadDataonProduct(ByVal strAppNo As String)
         Dim cmd As OleDbCommand
         Dim conn As OleDbConnection
-        Dim rs As OleDbDataReader
+        Dim rs As OleDbDataReader = Nothing
 
         conn = New OleDbConnection
         cmd = New OleDbCommand
 
         conn.ConnectionString = ConnectionString
         conn.Open()
+        Try
         cmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         ' OLE DB binds "?" placeholders by position, so the parameter name is ignored. A Nothing
         ' application number is sent as an empty string.
@@ -243,9 +244,11 @@ Partial Public Class YoungGenius
             IsNomPropAppointee = IIf(rs.Item("NOM_AP") = "Submitted", True, False)
 
         Loop
-        rs.Close()
-        cmd.Dispose()
-        conn.Close()
+        Finally
+            If rs IsNot Nothing Then rs.Close()
+            cmd.Dispose()
+            conn.Close()
+        End Try
 
     End Sub
 
