@@ -11,10 +11,11 @@ Partial Public Class iCareII
 
         Dim objOLEConn As New OleDb.OleDbConnection
         Dim objOLECmd As New OleDb.OleDbCommand
-        Dim objOLEDR As OleDb.OleDbDataReader
+        Dim objOLEDR As OleDb.OleDbDataReader = Nothing
 
         objOLEConn.ConnectionString = ConnectionString
         objOLEConn.Open()
+        Try
         objOLECmd.CommandText = "Select * from PQS_LA_PRODUCT_DETAILS where APPLICATION_NUMBER = ?"
         objOLECmd.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, ""))
         objOLECmd.Connection = objOLEConn
@@ -68,9 +69,11 @@ Partial Public Class iCareII
             txtPODSumAssured.Text = objOLEDR("BASEPLANSUMASSURED")
 
         End While
-        objOLEDR.Close()
-        objOLECmd.Dispose()
-        objOLEConn.Close()
+        Finally
+            If objOLEDR IsNot Nothing Then objOLEDR.Close()
+            objOLECmd.Dispose()
+            objOLEConn.Close()
+        End Try
 
 
     End Sub
