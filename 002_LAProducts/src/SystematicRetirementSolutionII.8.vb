@@ -363,7 +363,7 @@ Partial Public Class SystematicRetirementSolutionII
         ElseIf EbiInput.MaximizerPCT > 0.0# And Len(Fund11) = 0 Then
             Fund11 = "Maximiser V :" & (EbiInput.MaximizerPCT * 100.0#)
 
-        ElseIf EbiInput.MaximizerPCT > 0.0# Then
+        ElseIf EbiInput.MaximizerPCT > 0.0# And Len(Fund12) = 0 Then
             Fund12 = "Maximiser V :" & (EbiInput.MaximizerPCT * 100.0#)
 
         ElseIf EbiInput.MaximizerPCT > 0.0# Then
@@ -488,7 +488,7 @@ Partial Public Class SystematicRetirementSolutionII
         ElseIf EbiInput.MaximizerPCT2 > 0.0# And Len(Fund6_2) = 0 Then
             Fund6_2 = "Maximiser V :" & (EbiInput.MaximizerPCT2 * 100.0#)
 
-        ElseIf EbiInput.MaximizerPCT2 > 0.0# Then
+        ElseIf EbiInput.MaximizerPCT2 > 0.0# And Len(Fund7_2) = 0 Then
             Fund7_2 = "Maximiser V :" & (EbiInput.MaximizerPCT2 * 100.0#)
 
         ElseIf EbiInput.MaximizerPCT2 > 0.0# Then
