@@ -359,7 +359,7 @@ Partial Public Class WealthBuilderII
         ElseIf EbiInput.MaximizerPCT > 0 And Len(Fund11) = 0 Then
             Fund11 = "Maximiser V :" & CStr(EbiInput.MaximizerPCT * 100)
 
-        ElseIf EbiInput.MaximizerPCT > 0 Then
+        ElseIf EbiInput.MaximizerPCT > 0 And Len(Fund12) = 0 Then
             Fund12 = "Maximiser V :" & CStr(EbiInput.MaximizerPCT * 100)
 
         ElseIf EbiInput.MaximizerPCT > 0 Then
@@ -490,7 +490,7 @@ Partial Public Class WealthBuilderII
         ElseIf EbiInput.MaximizerPCT2 > 0 And Len(Fund6_2) = 0 Then
             Fund6_2 = "Maximiser V :" & CStr(EbiInput.MaximizerPCT2 * 100)
 
-        ElseIf EbiInput.MaximizerPCT2 > 0 Then
+        ElseIf EbiInput.MaximizerPCT2 > 0 And Len(Fund7_2) = 0 Then
             Fund7_2 = "Maximiser V :" & CStr(EbiInput.MaximizerPCT2 * 100)
 
         ElseIf EbiInput.MaximizerPCT2 > 0 Then
