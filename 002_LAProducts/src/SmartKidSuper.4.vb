@@ -267,7 +267,7 @@ Partial Public Class SmartKidSuper
             ' default of False, as it also does whenever LoadComplete or LoadEXE is False.
             If afterLoad > 0 Then
                 Dim intPPT As Integer
-                Dim inttot, Term As Int32
+                Dim inttot As Decimal, Term As Int32
                 Dim Paymode As String
                 Paymode = CmbPPo.Text
                 intPPT = Convert.ToInt32(txtPODPPT.Text)
@@ -302,12 +302,12 @@ Partial Public Class SmartKidSuper
                     txtMaximizeIndiaFund.Text = 0
                 End If
 
-                ' CInt rounds the total to the nearest integer, so fractional shares such as 33.3
-                ' + 33.3 + 33.4 still make 100. The allocation passes only when the rounded total
-                ' is exactly 100.
-                inttot = CInt(Convert.ToDouble(txtFRDGrowth.Text) + Convert.ToDouble(txtFRDMultiplier.Text) _
-                     + Convert.ToDouble(txtFRDRICH.Text) + Convert.ToDouble(txtFRDBalance.Text) + Convert.ToDouble(txtFRDProtecter.Text) _
-                     + Convert.ToDouble(txtFRDPreserver.Text) + Convert.ToDouble(txtMaximiserV.Text) + Convert.ToDouble(txtMaximizeIndiaFund.Text))
+                ' The total is kept as a Decimal, so fractional shares such as 33.3 + 33.3 + 33.4
+                ' make exactly 100 and 50.4 + 49.4 = 99.8 fails. The allocation passes only when
+                ' the total is exactly 100.
+                inttot = Convert.ToDecimal(txtFRDGrowth.Text) + Convert.ToDecimal(txtFRDMultiplier.Text) _
+                     + Convert.ToDecimal(txtFRDRICH.Text) + Convert.ToDecimal(txtFRDBalance.Text) + Convert.ToDecimal(txtFRDProtecter.Text) _
+                     + Convert.ToDecimal(txtFRDPreserver.Text) + Convert.ToDecimal(txtMaximiserV.Text) + Convert.ToDecimal(txtMaximizeIndiaFund.Text)
 
                 If objFrmProduct.ValidateBasicInput Then
                     ValidateInputData = False
