@@ -236,7 +236,7 @@ Partial Public Class WealthBuilderII
         End If
     End Sub
     Public Overrides Function ValidateInputData() As Boolean
-        Dim TotalAllocation As Integer
+        Dim TotalAllocation As Decimal
         Dim MinPremium As Integer
         Dim intPayterm As Integer
         Dim CombinationPays As String
@@ -274,9 +274,9 @@ Partial Public Class WealthBuilderII
                     txtMaximiserV.Text = 0
                 End If
 
-                ' The Double sum is rounded to a whole number when stored in the Integer. For
-                ' example, 49.7 + 50.2 = 99.9 is stored as 100.
-                TotalAllocation = Convert.ToDouble(txtFRDGrowth.Text) + Convert.ToDouble(txtFRDMultiplier.Text) + Convert.ToDouble(txtFRDRICH.Text) + Convert.ToDouble(txtFRDBalance.Text) + Convert.ToDouble(txtFRDProtecter.Text) + Convert.ToDouble(txtFRDPreserver.Text) + Convert.ToDouble(txtMaximiserV.Text)
+                ' The sum is kept as a Decimal, so fractional shares are not rounded. For
+                ' example, 49.7 + 50.2 = 99.9 stays 99.9 and fails.
+                TotalAllocation = Convert.ToDecimal(txtFRDGrowth.Text) + Convert.ToDecimal(txtFRDMultiplier.Text) + Convert.ToDecimal(txtFRDRICH.Text) + Convert.ToDecimal(txtFRDBalance.Text) + Convert.ToDecimal(txtFRDProtecter.Text) + Convert.ToDecimal(txtFRDPreserver.Text) + Convert.ToDecimal(txtMaximiserV.Text)
 
                 ' The checks run in this order, and only the first failing one shows a message. A
                 ' True result from the basic check stops validation here.
