@@ -400,10 +400,11 @@ Partial Public Class SmartkidNewULRP
         Dim k As Integer
 
         ' The withdrawal form is created once and reused across openings until it is discarded
-        ' below.
+        ' below. Its term and year lists are set again on every opening.
         If IsNothing(frmwithdrawal_SKNULRP) Then
             frmwithdrawal_SKNULRP = New frmWirhDrawalNew
             frmwithdrawal_SKNULRP.CloseMe = False
+        End If
             frmwithdrawal_SKNULRP.ProductTerm = cmbPODTermOfIllustration.Text
             ' At most 5 withdrawals can be entered.
             frmwithdrawal_SKNULRP.MaximumWithdrawal = 5
@@ -421,10 +422,9 @@ Partial Public Class SmartkidNewULRP
                     frmwithdrawal_SKNULRP.GetRequired_WithDrawalCombo(i).Items.Add(k)
                 Next
 
-                frmwithdrawal_SKNULRP.GetRequired_WithDrawalCombo(i).SelectedIndex = intIndex
+                frmwithdrawal_SKNULRP.GetRequired_WithDrawalCombo(i).SelectedIndex = Math.Min(intIndex, frmwithdrawal_SKNULRP.GetRequired_WithDrawalCombo(i).Items.Count - 1)
             Next
 
-        End If
 
         frmwithdrawal_SKNULRP.ShowDialog()
 
@@ -436,6 +436,7 @@ Partial Public Class SmartkidNewULRP
         ' When CloseMe is set, the form and its entries are dropped, so
         ' TheWithDrawlForTheYear_SKUL returns 0 again. Gray marks no withdrawals.
         If frmwithdrawal_SKNULRP.CloseMe = True Then
+            frmwithdrawal_SKNULRP.Dispose()
             frmwithdrawal_SKNULRP = Nothing
             btnWithDrawal.BackColor = Color.Gray
         End If
