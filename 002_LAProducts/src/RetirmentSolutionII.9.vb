@@ -405,7 +405,7 @@ Partial Public Class RetirmentSolutionII
 
             Cell = New PdfPCell(New Phrase(New Chunk("Year", FContent)))
             Cell.HorizontalAlignment = Element.ALIGN_CENTER
-            Cell.VerticalAlignment = Element.ALIGN_CENTER
+            Cell.VerticalAlignment = Element.ALIGN_MIDDLE
             ' The first three headings drop their bottom border and the three empty cells below
             ' them drop their top border. Each pair therefore reads as one tall heading cell
             ' across both header rows.
@@ -414,7 +414,7 @@ Partial Public Class RetirmentSolutionII
 
             Cell = New PdfPCell(New Phrase(New Chunk("Age", FContent)))
             Cell.HorizontalAlignment = Element.ALIGN_CENTER
-            Cell.VerticalAlignment = Element.ALIGN_CENTER
+            Cell.VerticalAlignment = Element.ALIGN_MIDDLE
             Cell.BorderWidthBottom = 0
             rptTable.AddCell(Cell)
 
@@ -437,19 +437,19 @@ Partial Public Class RetirmentSolutionII
             ' row.
             Cell = New PdfPCell(New Phrase(New Chunk("", FContent)))
             Cell.HorizontalAlignment = Element.ALIGN_CENTER
-            Cell.VerticalAlignment = Element.ALIGN_CENTER
+            Cell.VerticalAlignment = Element.ALIGN_MIDDLE
             Cell.BorderWidthTop = 0
             rptTable.AddCell(Cell)
 
             Cell = New PdfPCell(New Phrase(New Chunk("", FContent)))
             Cell.HorizontalAlignment = Element.ALIGN_CENTER
-            Cell.VerticalAlignment = Element.ALIGN_CENTER
+            Cell.VerticalAlignment = Element.ALIGN_MIDDLE
             Cell.BorderWidthTop = 0
             rptTable.AddCell(Cell)
 
             Cell = New PdfPCell(New Phrase(New Chunk("", FContent)))
             Cell.HorizontalAlignment = Element.ALIGN_CENTER
-            Cell.VerticalAlignment = Element.ALIGN_CENTER
+            Cell.VerticalAlignment = Element.ALIGN_MIDDLE
             Cell.BorderWidthTop = 0
             rptTable.AddCell(Cell)
 
@@ -500,13 +500,13 @@ Partial Public Class RetirmentSolutionII
                 ' spills into the next.
                 Cell = New PdfPCell(New Phrase(New Chunk(dsSNP.Tables("InvestmentReturn").Rows(i - 1)("Age").ToString(), FContent)))
                 Cell.HorizontalAlignment = Element.ALIGN_CENTER
-                Cell.VerticalAlignment = Element.ALIGN_CENTER
+                Cell.VerticalAlignment = Element.ALIGN_MIDDLE
                 Cell.BorderWidthTop = 0
                 rptTable.AddCell(Cell)
 
                 Cell = New PdfPCell(New Phrase(New Chunk(dsSNP.Tables("InvestmentReturn").Rows(i - 1)("AnnualPremium").ToString(), FContent)))
                 Cell.HorizontalAlignment = Element.ALIGN_CENTER
-                Cell.VerticalAlignment = Element.ALIGN_CENTER
+                Cell.VerticalAlignment = Element.ALIGN_MIDDLE
                 Cell.BorderWidthTop = 0
                 rptTable.AddCell(Cell)
 
@@ -957,18 +957,18 @@ Partial Public Class RetirmentSolutionII
             tbl.AddCell(c1)
 
             Dim strSalesChannel As String = dsSNP.Tables("PremiumSummary").Rows(0)("SalesChannel").ToString()
-            c1 = New PdfPCell(New Phrase(New Chunk(strSalesChannel, FContent)))
             c1 = New PdfPCell(New Phrase(New Chunk("Sales Channel :", FContent)))
             c1.PaddingLeft = 5
             c1.HorizontalAlignment = Element.ALIGN_CENTER
             c1.Colspan = 2
             tbl.AddCell(c1)
-            c1 = New PdfPCell(New Phrase(New Chunk("Agency", FContent)))
+            c1 = New PdfPCell(New Phrase(New Chunk(strSalesChannel, FContent)))
             c1.PaddingLeft = 5
             c1.HorizontalAlignment = Element.ALIGN_CENTER
             c1.BorderWidth = 0
             tbl.AddCell(c1)
             c1 = New PdfPCell(New Phrase(New Chunk("", FContent)))
+            c1.Colspan = 2
             c1.PaddingLeft = 2
             c1.HorizontalAlignment = Element.ALIGN_CENTER
             c1.BorderWidth = 0
@@ -1584,17 +1584,17 @@ Partial Public Class RetirmentSolutionII
             tblA.SpacingAfter = 20
             tblA.SpacingAfter = 20
             doc.Add(tblA)
-        Catch dex As DocumentException
-        Catch ioex As IOException
         Catch ex As Exception
+            MessageBox.Show(ex.Message, StrProductName)
+            pdfPath = ""
         Finally
             ' Runs after success and after any exception caught above, so the document and the
             ' file stream the writer owns are closed in both cases.
             doc.Close()
         End Try
-        ' The path is returned whether or not the building inside the Try finished. Failures
-        ' before the Try, such as missing data or a locked old file, reach the caller as
-        ' exceptions; those caught above do not.
+        ' A failure inside the Try is shown and an empty path is returned, so the caller opens
+        ' no incomplete PDF. Failures before the Try, such as missing data or a locked old file,
+        ' reach the caller as exceptions.
         Return pdfPath
     End Function
 
