@@ -13,8 +13,8 @@ Partial Public Class ProtectPlus
         Return 0
     End Function
     Private Sub generateInput()
-        ' If a parse or lookup fails, the method stops at that step, and any fields not yet
-        ' assigned keep their earlier values.
+        ' If a parse or lookup fails, the method stops at that step and passes the error on;
+        ' any fields not yet assigned keep their earlier values.
         Try
             EbiInput.FirstName = FirstName
             EbiInput.LastName = LastName
@@ -155,6 +155,7 @@ Partial Public Class ProtectPlus
             dblProduct2SumAssured = ebiInput4.DeathBenefit
             saMult = CInt(EbiInput.SAOption)
         Catch ex As Exception
+            Throw
         End Try
     End Sub
 End Class
