@@ -143,7 +143,7 @@ Partial Public Class ProtectPlus
             PremiumDetails.Append("<ServiceTax_2>" + Math.Round(ebiIcareOutput.ServiceTax_US).ToString + "</ServiceTax_2>")
             PremiumDetails.Append("<EduCess_2>" + Math.Round(ebiIcareOutput.EducationCess_US).ToString + "</EduCess_2>")
 
-            PremiumDetails.Append("<SalesChannel>" + ebiInput4.salesChannel.ToString().Replace("<", "&lt;").Replace(">", "&gt;").Replace("&", "&amp;") + "</SalesChannel>")
+            PremiumDetails.Append("<SalesChannel>" + ebiInput4.salesChannel.ToString().Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;") + "</SalesChannel>")
 
             PremiumDetails.Append("</PremiumSummary1>")
             '---------------------------------------------
@@ -257,8 +257,8 @@ Partial Public Class ProtectPlus
             '-----------------------------------------------------------------------------------------
             EBIResponse.Append("<EBIResponse>")
 
-            EBIResponse.Append("<FirstName>" + EbiInput.FirstName + "</FirstName>")
-            EBIResponse.Append("<LastName>" + EbiInput.LastName + "</LastName>")
+            EBIResponse.Append("<FirstName>" + System.Security.SecurityElement.Escape(EbiInput.FirstName) + "</FirstName>")
+            EBIResponse.Append("<LastName>" + System.Security.SecurityElement.Escape(EbiInput.LastName) + "</LastName>")
             EBIResponse.Append("<DateOfBirth>" + DateOfBirth + "</DateOfBirth>")
             EBIResponse.Append("<Gender>" + Gender + "</Gender>")
             EBIResponse.Append("<MaritalStatus>" + MaritalStatus + "</MaritalStatus>")
@@ -267,7 +267,7 @@ Partial Public Class ProtectPlus
             ' IIf returns Object, so the "1" or "0" is joined to the tags through late-bound
             ' string concatenation.
             EBIResponse.Append("<ServiceTaxNotApplicable>" + IIf(EbiInput.ServiceTaxNotApplicable, "1", "0") + "</ServiceTaxNotApplicable>")
-            EBIResponse.Append("<AgeProof>" + AgeProof.ToString.Replace("<", "&lt;").Replace(">", "&gt;").Replace("&", "&amp;") + "</AgeProof>")
+            EBIResponse.Append("<AgeProof>" + AgeProof.ToString.Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;") + "</AgeProof>")
             EBIResponse.Append(Data)
             EBIResponse.Append("<ErrorCode>E00</ErrorCode><ErrorMessage>Success</ErrorMessage>")
             EBIResponse.Append("</EBIResponse>")
