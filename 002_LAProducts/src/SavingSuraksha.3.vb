@@ -401,8 +401,8 @@ Partial Public Class SavingSuraksha
             rowProds.Item("comboSeqNo") = ComboSeqNo
             rowProds.Item("productTerm") = cmbPolicyTerm.Text
             rowProds.Item("productMaturityAge") = Age + Integer.Parse(cmbPolicyTerm.Text)
-            ' Appended rows leave the vesting age empty, while the first row stores it.
-            rowProds.Item("productVestingAge") = ""
+            ' Appended rows store the vesting age as the first row does.
+            rowProds.Item("productVestingAge") = Age + Integer.Parse(cmbPolicyTerm.Text)
             rowProds.Item("modalPremium") = dFinalPremium
             rowProds.Item("productFPD") = IIf(AgeProofType(AgeProof) = True, dTotalFirstPremXRT, dTotalFirstPremWOXRT)
             dt.Tables("products").Rows.Add(rowProds)
