@@ -254,7 +254,7 @@ Partial Public Class ShubhVivahSolution
             dr("products_Id") = ProductID
             dr("productCode") = strProductCode
             dr("productName") = "Shubh Vivah Solution"
-            dr("productSubName") = ""
+            dr("productSubName") = If(iTerm = 10, "AR01", If(iTerm = 15, "AS02", "AS03"))
             dr("basePlanSumAssured") = SKP_SumAssured
             dr("basePremium") = SKP_Premium
             dr("totalPremiumWOXRT") = SKP_Premium
