@@ -300,7 +300,7 @@ Partial Public Class RetirementBenefit
             Fund10 = "Maximiser V :" & EbiInput_PinSup.MaximizerPCT * 100
         ElseIf EbiInput_PinSup.MaximizerPCT > 0 And Len(Fund11) = 0 Then
             Fund11 = "Maximiser V :" & EbiInput_PinSup.MaximizerPCT * 100
-        ElseIf EbiInput_PinSup.MaximizerPCT > 0 Then
+        ElseIf EbiInput_PinSup.MaximizerPCT > 0 And Len(Fund12) = 0 Then
             Fund12 = "Maximiser V :" & EbiInput_PinSup.MaximizerPCT * 100
         ElseIf EbiInput_PinSup.MaximizerPCT > 0 Then
             Fund13 = "Maximiser V :" & EbiInput_PinSup.MaximizerPCT * 100
@@ -397,7 +397,7 @@ Partial Public Class RetirementBenefit
             Fund5_2 = "Maximiser V :" & EbiInput_PinSup.MaximizerPCT2 * 100
         ElseIf EbiInput_PinSup.MaximizerPCT2 > 0 And Len(Fund6_2) = 0 Then
             Fund6_2 = "Maximiser V :" & EbiInput_PinSup.MaximizerPCT2 * 100
-        ElseIf EbiInput_PinSup.MaximizerPCT2 > 0 Then
+        ElseIf EbiInput_PinSup.MaximizerPCT2 > 0 And Len(Fund7_2) = 0 Then
             Fund7_2 = "Maximiser V :" & EbiInput_PinSup.MaximizerPCT2 * 100
         ElseIf EbiInput_PinSup.MaximizerPCT2 > 0 Then
             Fund8_2 = "Maximiser V :" & EbiInput_PinSup.MaximizerPCT2 * 100
