@@ -271,8 +271,8 @@ Partial Public Class ShubhVivahSolution : Inherits Product
             Fund12 = "Return Guarantee Fund 10 :" & EbiInput_PinSup.RGF10PCT * 100
         End If
         ' The Maximiser check is last in the first set. Its first branch requires all of
-        ' Fund1..Fund13 to be empty before it uses Fund1. Its final plain ElseIf gives it Fund12
-        ' once Fund1..Fund11 are full.
+        ' Fund1..Fund13 to be empty before it uses Fund1. Once Fund1..Fund11 are full it takes
+        ' Fund12, or Fund13 when Fund12 is full too.
         If EbiInput_PinSup.MaximizerPCT > 0 And Len(Fund1) = 0 And Len(Fund2) = 0 And Len(Fund3) = 0 And Len(Fund4) = 0 And Len(Fund5) = 0 And Len(Fund6) = 0 And Len(Fund7) = 0 And Len(Fund8) = 0 And Len(Fund9) = 0 And Len(Fund10) = 0 And Len(Fund11) = 0 And Len(Fund12) = 0 And Len(Fund13) = 0 Then
             Fund1 = "Maximiser V :" & EbiInput_PinSup.MaximizerPCT * 100
         ElseIf EbiInput_PinSup.MaximizerPCT > 0 And Len(Fund2) = 0 Then
@@ -295,7 +295,7 @@ Partial Public Class ShubhVivahSolution : Inherits Product
             Fund10 = "Maximiser V :" & EbiInput_PinSup.MaximizerPCT * 100
         ElseIf EbiInput_PinSup.MaximizerPCT > 0 And Len(Fund11) = 0 Then
             Fund11 = "Maximiser V :" & EbiInput_PinSup.MaximizerPCT * 100
-        ElseIf EbiInput_PinSup.MaximizerPCT > 0 Then
+        ElseIf EbiInput_PinSup.MaximizerPCT > 0 And Len(Fund12) = 0 Then
             Fund12 = "Maximiser V :" & EbiInput_PinSup.MaximizerPCT * 100
         ElseIf EbiInput_PinSup.MaximizerPCT > 0 Then
             Fund13 = "Maximiser V :" & EbiInput_PinSup.MaximizerPCT * 100
@@ -378,7 +378,7 @@ Partial Public Class ShubhVivahSolution : Inherits Product
             Fund7_2 = "Money Market Fund :" & EbiInput_PinSup.MoneyMarketPCT2 * 100
         End If
         ' Maximiser V is the last fund in the second set. Its first branch checks only
-        ' Fund1_2..Fund6_2, and its plain ElseIf gives it Fund7_2 when Fund1_2..Fund6_2 are full.
+        ' Fund1_2..Fund6_2; when those are full it takes Fund7_2, or Fund8_2 when Fund7_2 is full too.
         If EbiInput_PinSup.MaximizerPCT2 > 0 And Len(Fund1_2) = 0 And Len(Fund2_2) = 0 And Len(Fund3_2) = 0 And Len(Fund4_2) = 0 And Len(Fund5_2) = 0 And Len(Fund6_2) = 0 Then
             Fund1_2 = "Maximiser V :" & EbiInput_PinSup.MaximizerPCT2 * 100
         ElseIf EbiInput_PinSup.MaximizerPCT2 > 0 And Len(Fund2_2) = 0 Then
@@ -391,7 +391,7 @@ Partial Public Class ShubhVivahSolution : Inherits Product
             Fund5_2 = "Maximiser V :" & EbiInput_PinSup.MaximizerPCT2 * 100
         ElseIf EbiInput_PinSup.MaximizerPCT2 > 0 And Len(Fund6_2) = 0 Then
             Fund6_2 = "Maximiser V :" & EbiInput_PinSup.MaximizerPCT2 * 100
-        ElseIf EbiInput_PinSup.MaximizerPCT2 > 0 Then
+        ElseIf EbiInput_PinSup.MaximizerPCT2 > 0 And Len(Fund7_2) = 0 Then
             Fund7_2 = "Maximiser V :" & EbiInput_PinSup.MaximizerPCT2 * 100
         ElseIf EbiInput_PinSup.MaximizerPCT2 > 0 Then
             Fund8_2 = "Maximiser V :" & EbiInput_PinSup.MaximizerPCT2 * 100
