@@ -248,11 +248,6 @@ Partial Public Class FutureSecure
                 txtFRDRiderCoverageAge1.Text = (iTerm + iAge)
                 If chkFRDRider1.Checked Then
                     If iAge > 65 Then
-                        If (iAge + iTerm) < 70 Then
-                            txtFRDRiderCoverageTerm1.Text = "Max Maturity"
-                        Else
-                            txtFRDRiderCoverageTerm1.Text = 65 - iAge
-                        End If
                         txtFRDRiderCoverageTerm1.Text = "OverAged"
                     End If
                 End If

@@ -129,11 +129,6 @@ Partial Public Class WholeLife
                 ' cover to age 50.
                 If chkFRDRider1.Checked Then
                     If vestingAge > 65 Then
-                        If (vestingAge + iTerm) < 70 Then
-                            txtFRDRiderCoverageTerm1.Text = "Max Maturity"
-                        Else
-                            txtFRDRiderCoverageTerm1.Text = 65 - vestingAge
-                        End If
                         txtFRDRiderCoverageTerm1.Text = "OverAged"
                     End If
                 End If
