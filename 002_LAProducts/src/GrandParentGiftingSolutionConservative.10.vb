@@ -123,6 +123,7 @@ Partial Public Class GrandParentGiftingSolutionConservative
                 End While
                 ' Close the Document
                 document.Close()
+                reader.Close()
                 strOutput = outputPath
             End If
         Catch ex As Exception
