@@ -119,6 +119,7 @@ Partial Public Class GrandParentGiftingSolutionModerate
                 ' Closing finishes the output file, and outputPath is returned only after that
                 ' succeeds.
                 docOutput.Close()
+                rdrCurrent.Close()
                 strResult = outputPath
             End If
         Catch ex As Exception
