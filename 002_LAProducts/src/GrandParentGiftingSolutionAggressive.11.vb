@@ -113,6 +113,7 @@ Partial Public Class GrandParentGiftingSolutionAggressive : Inherits Product
 
                 'Finally close the document to release the locks on the source and target files.
                 dcument.Close()
+                pfrReader.Close()
 
                 ' The output path is returned only after Close has written the file.
                 result = outputPath
