@@ -295,7 +295,7 @@ Partial Public Class GrandParentGiftingSolutionConservative
             PS1.Append("<PremiumSummary2>")
             PS1.Append("<ProductType>TRADITIONAL</ProductType>")
             PS1.Append("<ProductName>Savings Suraksha</ProductName>")
-            PS1.Append("<ProductCode>E11</ProductCode>")
+            PS1.Append("<ProductCode>E12</ProductCode>")
             PS1.Append("<StoryCode>BQ</StoryCode>")
             PS1.Append("<StoryName>OBTERO Prudential Grand Parent Gifting Solution- Conservative</StoryName>")
             PS1.Append("<ModalPremium>" + Math.Round(ebiInput5.ModalPremium).ToString + "</ModalPremium>")
