@@ -28,12 +28,12 @@ Partial Public Class GrandParentGiftingSolutionConservative
             If Staff Then
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE," & _
                             "FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values(" & _
-                            "'" & 1 & "','" & Date.Today & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & DateOfBirth & "#,'" & Replace(Gender & "", "'", "''") & "'," & _
+                            "'" & 1 & "','" & Date.Today & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Replace(Gender & "", "'", "''") & "'," & _
                             "" & Age & ",'" & Replace(AgeProof & "", "'", "''") & "','" & Replace(MaritalStatus & "", "'", "''") & "','Yes')"
             Else
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE," & _
                              "FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values(" & _
-                             "'" & 1 & "','" & Date.Today & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & DateOfBirth & "#,'" & Replace(Gender & "", "'", "''") & "'," & _
+                             "'" & 1 & "','" & Date.Today & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Replace(Gender & "", "'", "''") & "'," & _
                             "" & Age & ",'" & Replace(AgeProof & "", "'", "''") & "','" & Replace(MaritalStatus & "", "'", "''") & "','No')"
             End If
         ElseIf QPEorPQS = "PQS" Then
@@ -41,13 +41,13 @@ Partial Public Class GrandParentGiftingSolutionConservative
                 If Staff Then
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE," & _
                            "FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values(" & _
-                           "'" & Replace(AppNo & "", "'", "''") & "','" & Date.Today & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & DateOfBirth & "#,'" & Replace(Gender & "", "'", "''") & "'," & _
+                           "'" & Replace(AppNo & "", "'", "''") & "','" & Date.Today & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Replace(Gender & "", "'", "''") & "'," & _
                            "" & Age & ",'" & Replace(AgeProof & "", "'", "''") & "','" & Replace(MaritalStatus & "", "'", "''") & "','Yes')"
 
                 Else
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE," & _
                                          "FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values(" & _
-                                         "'" & Replace(AppNo & "", "'", "''") & "','" & Date.Today & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & DateOfBirth & "#,'" & Replace(Gender & "", "'", "''") & "'," & _
+                                         "'" & Replace(AppNo & "", "'", "''") & "','" & Date.Today & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Replace(Gender & "", "'", "''") & "'," & _
                                          "" & Age & ",'" & Replace(AgeProof & "", "'", "''") & "','" & Replace(MaritalStatus & "", "'", "''") & "','No')"
                 End If
             Else
@@ -66,7 +66,7 @@ Partial Public Class GrandParentGiftingSolutionConservative
             "WOPR_SA, ADBR_TERM, CIR_TERM, WOPR_TERM,SalesChannel,ECSCITY_UI, ECSCITY_NAME," + _
             "MAXIMISER2, BALANCER2, PROTECTOR2, PRESERVER2,MULTIPLIER2,RICH2,FLEXIBAL2,MAXIMISER5,MAXIMISER52,CHILDAGEATENTRY,PREMIUMARREAR,T_PREMIUM_INSTALLMENT,SERVICETAX,EDUCESS)" + _
             " values(" & _
-            "'" & 1 & "',0,0," & Convert.ToInt64(0) & ",'" & "Fixed" & "'," & ProdSeq & ",'" & "APP" & 1 & "','" & Replace(strProductCode & "", "'", "''") & "','Systematic Retirement Solution','" & Replace(strPaymentMode & "", "'", "''") & "'," & _
+            "'" & 1 & "',0,0," & Convert.ToInt64(0) & ",'" & "Fixed" & "'," & ProdSeq & ",'" & "APP" & 1 & "','" & Replace(strProductCode & "", "'", "''") & "','" & Replace(StrProductName & "", "'", "''") & "','" & Replace(strPaymentMode & "", "'", "''") & "'," & _
             "" & txtModalPremium.Text & "," & 0 & "," & 0 & "," & IncomeFundPer & "," & MoneyMarketPer & "," & _
             "" & 0 & "," & 0 & "," & 0 & "," & 0 & "," & _
             "" & 0 & "," & 0 & "," & 0 & "," & 0 & "," & _
