@@ -30,7 +30,7 @@ Partial Public Class GrandParentGiftingSolutionModerate
     End Function
     Private Sub generateInput()
 
-        ' If any parse in this block fails, the method ends at that step with no message. Fields
+        ' If any parse in this block fails, the error is passed on to the caller at that step. Fields
         ' set before the failure hold the new values, and later fields keep their previous ones.
         Try
 
