@@ -1484,6 +1484,22 @@ Public Class ProductsGroup2Tests
     End Sub
 
     <Fact>
+    Public Sub GrandParentGiftingSolutionModerate_InstaQuoteSavesItsOwnProductName()
+        OnOwnThread(Sub()
+            Dim p As GrandParentGiftingSolutionModerate = Nothing
+            Dim f = Host(p, 40)
+            Try
+                Enter(p, "txtFRDGrowth", "100")
+                InstaQuote(p)
+                ' The quote row names this product, not Systematic Retirement Solution.
+                Assert.StartsWith("Grand Parent Gifting Solution", CStr(DbScalar("select PROD_NAME from QPE_LA_PRODUCT_DETAILS")))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub GrandParentGiftingSolutionConservative_InstaQuoteSavesTheProduct()
         OnOwnThread(Sub()
             Dim p As GrandParentGiftingSolutionConservative = Nothing
