@@ -627,7 +627,7 @@ Partial Public Class GuaranteedWealthProtector
                     dblDeductUnitsF1At10 = dblDeductF1At10 / dblOpenNavF1At10
                 End If
                 dblClosingUnitsF1At10 = dblUnitsF1At10 - dblDeductUnitsF1At10
-                dblDeductF1At10PW1 = dblPolFee * dblValueF1At10 / dblTotFundAt10
+                dblDeductF1At10PW1 = dblPolFee * dblValueF1At10PW1 / dblTotFundAt10PW1
                 If dblDeductF1At10PW1 = 0 Then
                     dblDeductUnitsF1At10PW1 = 0
                 Else
@@ -752,7 +752,9 @@ Partial Public Class GuaranteedWealthProtector
                         ' years 9 and 10. Example: quarter-ends averaging 500000 give 10000,
                         ' credited at month 12 of year 10 only.
                         dblLoyaltyAt10 = dblLoyaltyRate * (dblQtrFundAt10 / 8)
-                        dblLoyaltyAt10PW1 = dblLoyaltyRate * (dblQtrFundAt10PW1 / 12)
+                        dblLoyaltyAt10PW1 = dblLoyaltyRate * (dblQtrFundAt10PW1 / 8)
+                        dblSwitchAmtAt10 = dblLoyaltyAt10 + dblFundValF2At10
+                        dblSwitchAmtAt10PW1 = dblLoyaltyAt10PW1 + dblFundValF2At10PW1
                     ElseIf intLoopIndex = 5 Then
                         dblSwitchAmtAt10 = dblLoyaltyAt10 + dblFundValF1At10
                         dblSwitchAmtAt10PW1 = dblLoyaltyAt10PW1 + dblFundValF1At10PW1
@@ -773,7 +775,7 @@ Partial Public Class GuaranteedWealthProtector
                 ' the PW1 fund value. This maturity figure is the final inflow of the cash
                 ' flows.
                 If i = 12 And intLoopIndex = intTerm Then
-                    dblLoyaltyAt10PW1 = dblLoyaltyRate * dblQtrFundAt10PW1 / 12
+                    dblLoyaltyAt10PW1 = dblLoyaltyRate * dblQtrFundAt10PW1 / 8
                     dblMaturityAt10PW1 = dblLoyaltyAt10PW1 + dblFundValueAt10PW1
                 End If
                 ' The month-end value plus any loyalty becomes the base of next month's total
@@ -957,7 +959,7 @@ Partial Public Class GuaranteedWealthProtector
                 End If
                 dblClosingUnitsF1At6 = dblUnitsF1At6 - dblDeductUnitsF1At6
 
-                dblDeductF2At6 = (dblPolFee + dblMortalityChargeAt6) * (1 + dblIBA) * dblValueF1At6 / dblTotFundAt6
+                dblDeductF2At6 = (dblPolFee + dblMortalityChargeAt6) * (1 + dblIBA) * dblValueF2At6 / dblTotFundAt6
                 If dblDeductF2At6 = 0 Then
                     dblDeductUnitsF2At6 = 0
                 Else
@@ -1071,17 +1073,17 @@ Partial Public Class GuaranteedWealthProtector
 
                 'Loyalty addition at 6%
                 If i = 12 Then
-                    dblLoyaltyAt6 = dblLoyaltyRate * (dblQtrFundAt6 / 12)
-                    dblLoyaltyAt6PW1 = dblLoyaltyRate * (dblQtrFundAt6PW1 / 12)
+                    dblLoyaltyAt6 = dblLoyaltyRate * (dblQtrFundAt6 / 8)
+                    dblLoyaltyAt6PW1 = dblLoyaltyRate * (dblQtrFundAt6PW1 / 8)
                     If intLoopIndex = 5 Then
                         dblSwitchAmtAt6 = dblLoyaltyAt6 + dblFundValF1At6
                         dblSwitchAmtAt6PW1 = dblLoyaltyAt6PW1 + dblFundValF1At6PW1
                     ElseIf intLoopIndex = 10 Then
                         dblSwitchAmtAt6 = dblLoyaltyAt6 + dblFundValF2At6
-                        dblSwitchAmtAt6PW1 = dblLoyaltyAt6PW1 + dblFundValF1At6PW1
+                        dblSwitchAmtAt6PW1 = dblLoyaltyAt6PW1 + dblFundValF2At6PW1
                     Else
                         dblSwitchAmtAt6 = dblLoyaltyAt6
-                        dblSwitchAmtAt6PW1 = dblLoyaltyAt6PW1 + dblFundValF1At6PW1
+                        dblSwitchAmtAt6PW1 = dblLoyaltyAt6PW1
                     End If
                 Else
                     dblLoyaltyAt6 = 0
@@ -1090,7 +1092,7 @@ Partial Public Class GuaranteedWealthProtector
                     dblSwitchAmtAt6PW1 = dblLoyaltyAt6PW1
                 End If
                 If i = 12 And intLoopIndex = intTerm Then
-                    dblLoyaltyAt6PW1 = dblLoyaltyRate * dblQtrFundAt6PW1 / 12
+                    dblLoyaltyAt6PW1 = dblLoyaltyRate * dblQtrFundAt6PW1 / 8
                     dblMaturityAt6PW1 = dblLoyaltyAt6PW1 + dblFundValueAt6PW1
                 End If
                 dblPrevFundAt6 = dblLoyaltyAt6 + dblFundValueAt6
