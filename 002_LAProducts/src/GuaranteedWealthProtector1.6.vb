@@ -608,7 +608,7 @@ Partial Public Class GuaranteedWealthProtector1
                 ' past its term.
                 If fund1DeductionHB = 0 Then fund1DeductUnitsHB = 0 Else fund1DeductUnitsHB = fund1DeductionHB / fund1StartPriceHB
                 fund1UnitsHB = fund1UnitsAllocHB - fund1DeductUnitsHB
-                fund1DeductionHN = NetAmtRisk * fund1ValueHB / TotalFundHB
+                fund1DeductionHN = NetAmtRisk * fund1ValueHN / TotalFundHN
                 If fund1DeductionHN = 0 Then fund1DeductUnitsHN = 0 Else fund1DeductUnitsHN = fund1DeductionHN / fund1StartPriceHN
                 fund1UnitsHN = fund1UnitsAllocHN - fund1DeductUnitsHN
 
@@ -696,7 +696,9 @@ Partial Public Class GuaranteedWealthProtector1
                 If intPolicyMonth = 12 Then
                     If intPolicyYear = 10 Then
                         GuarAdditionHB = ICR_MC2 * (SumQtrFundHB / 8)
-                        GuarAdditionHN = ICR_MC2 * (SumQtrFundHN / 12)
+                        GuarAdditionHN = ICR_MC2 * (SumQtrFundHN / 8)
+                        SwitchAmountHB = GuarAdditionHB + fund2EndValueHB
+                        SwitchAmountHN = GuarAdditionHN + fund2EndValueHN
                     ElseIf intPolicyYear = 5 Then
                         SwitchAmountHB = GuarAdditionHB + fund1EndValueHB
                         SwitchAmountHN = GuarAdditionHN + fund1EndValueHN
@@ -717,7 +719,7 @@ Partial Public Class GuaranteedWealthProtector1
                 ' The terminal value for the first cash-flow array is taken from the HN
                 ' quantities, not HB. It is placed at the last array index before the IRR is run.
                 If intPolicyMonth = 12 And intPolicyYear = TermVal Then
-                    GuarAdditionHN = ICR_MC2 * SumQtrFundHN / 12
+                    GuarAdditionHN = ICR_MC2 * SumQtrFundHN / 8
                     TerminalValueBTR = GuarAdditionHN + FundValueEndHN
                 End If
 
@@ -892,7 +894,7 @@ Partial Public Class GuaranteedWealthProtector1
                 fund1DeductionLB = (NetAmtRisk + MortalityChargeL) * (1 + UTFMgmtChargeGWP1) * fund1ValueLB / TotalFundLB
                 If fund1DeductionLB = 0 Then fund1DeductUnitsLB = 0 Else fund1DeductUnitsLB = fund1DeductionLB / fund1StartPriceLB
                 fund1UnitsLB = fund1UnitsAllocLB - fund1DeductUnitsLB
-                fund2DeductionLB = (NetAmtRisk + MortalityChargeL) * (1 + UTFMgmtChargeGWP1) * fund1ValueLB / TotalFundLB
+                fund2DeductionLB = (NetAmtRisk + MortalityChargeL) * (1 + UTFMgmtChargeGWP1) * fund2ValueLB / TotalFundLB
                 If fund2DeductionLB = 0 Then fund2DeductUnitsLB = 0 Else fund2DeductUnitsLB = fund2DeductionLB / fund2StartPriceLB
                 fund2UnitsLB = fund2UnitsAllocLB - fund2DeductUnitsLB
                 fund3DeductionLB = (NetAmtRisk + MortalityChargeL) * (1 + UTFMgmtChargeGWP1) * fund3ValueLB / TotalFundLB
@@ -964,17 +966,17 @@ Partial Public Class GuaranteedWealthProtector1
                 ' Additions are computed every year end, but ICR_MC2 makes them nonzero only in
                 ' year 10.
                 If intPolicyMonth = 12 Then
-                    GuarAdditionLB = ICR_MC2 * (SumQtrFundLB / 12)
-                    GuarAdditionLN = ICR_MC2 * (SumQtrFundLN / 12)
+                    GuarAdditionLB = ICR_MC2 * (SumQtrFundLB / 8)
+                    GuarAdditionLN = ICR_MC2 * (SumQtrFundLN / 8)
                     If intPolicyYear = 5 Then
                         SwitchAmountLB = GuarAdditionLB + fund1EndValueLB
                         SwitchAmountLN = GuarAdditionLN + fund1EndValueLN
                     ElseIf intPolicyYear = 10 Then
                         SwitchAmountLB = GuarAdditionLB + fund2EndValueLB
-                        SwitchAmountLN = GuarAdditionLN + fund1EndValueLN
+                        SwitchAmountLN = GuarAdditionLN + fund2EndValueLN
                     Else
                         SwitchAmountLB = GuarAdditionLB
-                        SwitchAmountLN = GuarAdditionLN + fund1EndValueLN
+                        SwitchAmountLN = GuarAdditionLN
                     End If
                 Else
                     GuarAdditionLB = 0
@@ -984,7 +986,7 @@ Partial Public Class GuaranteedWealthProtector1
                 End If
 
                 If intPolicyMonth = 12 And intPolicyYear = TermVal Then
-                    GuarAdditionLN = ICR_MC2 * SumQtrFundLN / 12
+                    GuarAdditionLN = ICR_MC2 * SumQtrFundLN / 8
                     TerminalValueNTR = GuarAdditionLN + FundValueEndLN
                 End If
 
