@@ -56,6 +56,9 @@ Partial Public Class GuaranteedWealthProtector : Inherits Product
         objTradInput.MultiCapGrowthPCT = 0.35
         objTradInput.IncomePCT = 0.65
         objTradInput.PortfolioStrategy = "Fixed"
+        EbiInput.MultiCapGrowthPCT = objTradInput.MultiCapGrowthPCT
+        EbiInput.IncomePCT = objTradInput.IncomePCT
+        EbiInput.PortfolioStrategy = objTradInput.PortfolioStrategy
         objTradInput.salesChannel = cmbSalesChannel.Text
         objTradInput.AnnualPremium = CDbl(txtPODAnnualPremium.Text)
         objTradInput.ServiceTaxNotApplicable = False
