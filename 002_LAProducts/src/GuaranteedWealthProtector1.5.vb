@@ -13,10 +13,10 @@ Partial Public Class GuaranteedWealthProtector1
         EbiInput.Age = Age
 
         ' Int32.Parse throws a FormatException on empty or non-numeric text. It also throws on
-        ' decimals, so a sum assured like "500000.5" fails.
+        ' decimals.
         EbiInput.Term = Int32.Parse(cmbPolicyTerm.Text)
 
-        EbiInput.DeathBenefit = Int32.Parse(txtSA.Text)
+        EbiInput.DeathBenefit = Double.Parse(txtSA.Text)
 
         ' Val reads only a leading number and gives 0 when there is none. The same field is parsed
         ' strictly at TradInput.PremiumPaymentTerm, so non-numeric text still throws there.
@@ -65,6 +65,9 @@ Partial Public Class GuaranteedWealthProtector1
         TradInput.MultiCapGrowthPCT = 0.35
         TradInput.IncomePCT = 0.65
         TradInput.PortfolioStrategy = "Fixed"
+        EbiInput.MultiCapGrowthPCT = TradInput.MultiCapGrowthPCT
+        EbiInput.IncomePCT = TradInput.IncomePCT
+        EbiInput.PortfolioStrategy = TradInput.PortfolioStrategy
         TradInput.salesChannel = cmbSalesChannel.Text
         TradInput.AnnualPremium = Convert.ToDouble(txtPODAnnualPremium.Text)
         TradInput.ServiceTaxNotApplicable = False
