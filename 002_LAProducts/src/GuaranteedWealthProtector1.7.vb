@@ -93,7 +93,7 @@ Partial Public Class GuaranteedWealthProtector1
             NewRow("products_Id") = ProductID
             NewRow("productCode") = strProductCode
             NewRow("productName") = StrProductName
-            NewRow("productSubName") = StrProductName
+            NewRow("productSubName") = strPrductsubname
             NewRow("basePlanSumAssured") = death_Benifit
             NewRow("basePremium") = ExcelRound(CDbl(txtPODTotalFirstPremium.Text))
             NewRow("totalPremiumWOXRT") = ExcelRound(CDbl(txtPODTotalFirstPremium.Text))
@@ -145,9 +145,9 @@ Partial Public Class GuaranteedWealthProtector1
             PinCode = OleDataReader("PIN_CODE")
             TotalFPD = OleDataReader("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(CType(OleDataReader("MODEOFPAYMENTFPD"), String), cmbLAPayModeFPD)
-            IsSignedBI = IIf(OleDataReader("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(OleDataReader("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(OleDataReader("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(OleDataReader("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(OleDataReader("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(OleDataReader("NOM_AP").ToString = "Submitted", True, False)
             ' The PAN column is trimmed and upper-cased before comparing, so at most one of these
             ' three flags can become True.
             IsPan = IIf(OleDataReader("PAN").ToString.Trim.ToUpper = "PAN", True, False)
