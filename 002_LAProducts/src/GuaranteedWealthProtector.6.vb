@@ -105,7 +105,7 @@ Partial Public Class GuaranteedWealthProtector
             drData("products_Id") = ProductID
             drData("productCode") = strProductCode
             drData("productName") = StrProductName
-            drData("productSubName") = StrProductName
+            drData("productSubName") = strPrductsubname
             drData("basePlanSumAssured") = death_Benifit
 
             drData("basePremium") = ExcelRound(txtPODTotalFirstPremium.Text)
@@ -161,9 +161,9 @@ Partial Public Class GuaranteedWealthProtector
             PinCode = objReader("PIN_CODE")
             TotalFPD = objReader("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(objReader("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
-            IsSignedBI = IIf(objReader("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(objReader("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(objReader("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(objReader("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(objReader("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(objReader("NOM_AP").ToString = "Submitted", True, False)
             ' The PAN text is trimmed and upper-cased before comparing, so case and outer spaces
             ' don't matter. The NRI text must still match character for character, including its
             ' apostrophe.
