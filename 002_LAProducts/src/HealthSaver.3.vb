@@ -46,19 +46,19 @@ Partial Public Class HealthSaver
                 ' Appending "" turns a Nothing name into an empty string before quotes are
                 ' doubled.
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF," _
-                 & "ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & DateOfBirth & "#,'" & EscapeSqlText(Gender) & "'," & Age & ",'" & EscapeSqlText(AgeProof) & "','" & EscapeSqlText(MaritalStatus) & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & flagDistMark & "')"
+                 & "ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & EscapeSqlText(Gender) & "'," & Age & ",'" & EscapeSqlText(AgeProof) & "','" & EscapeSqlText(MaritalStatus) & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & flagDistMark & "')"
             Else
                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF," _
-               & "ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & DateOfBirth & "#,'" & EscapeSqlText(Gender) & "'," & Age & ",'" & EscapeSqlText(AgeProof) & "','" & EscapeSqlText(MaritalStatus) & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & flagDistMark & "')"
+               & "ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & EscapeSqlText(Gender) & "'," & Age & ",'" & EscapeSqlText(AgeProof) & "','" & EscapeSqlText(MaritalStatus) & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & flagDistMark & "')"
             End If
         ElseIf QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
                 If Staff Then
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF," _
-                     & "ProposerNRI,DISTANCEMARKET) values('" & EscapeSqlText(AppNo) & "','" & Date.Today & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & DateOfBirth & "#,'" & EscapeSqlText(Gender) & "'," & Age & ",'" & EscapeSqlText(AgeProof) & "','" & EscapeSqlText(MaritalStatus) & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & flagDistMark & "')"
+                     & "ProposerNRI,DISTANCEMARKET) values('" & EscapeSqlText(AppNo) & "','" & Date.Today & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & EscapeSqlText(Gender) & "'," & Age & ",'" & EscapeSqlText(AgeProof) & "','" & EscapeSqlText(MaritalStatus) & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & flagDistMark & "')"
                 Else
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF," _
-                     & "ProposerNRI,DISTANCEMARKET) values('" & EscapeSqlText(AppNo) & "','" & Date.Today & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & DateOfBirth & "#,'" & EscapeSqlText(Gender) & "'," _
+                     & "ProposerNRI,DISTANCEMARKET) values('" & EscapeSqlText(AppNo) & "','" & Date.Today & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & EscapeSqlText(Gender) & "'," _
                      & Age & ",'" & EscapeSqlText(AgeProof) & "','" & EscapeSqlText(MaritalStatus) & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & flagDistMark & "')"
                 End If
             Else
@@ -127,24 +127,24 @@ Partial Public Class HealthSaver
             strInsertDataSQL(1) += Convert.ToDecimal(txtFRDProtecter.Text) & ","
             strInsertDataSQL(1) += Convert.ToDecimal(txtFRDPreserver.Text) & ","
             strInsertDataSQL(1) += bchkSpouse & ",'"
-            strInsertDataSQL(1) += Replace(strSpouseName & "", "'", "''") & " ','"
+            strInsertDataSQL(1) += Replace(strSpouseName & "", "'", "''") & "','"
             strInsertDataSQL(1) += EscapeSqlText(strSpouseGender) & "',#"
-            strInsertDataSQL(1) += dtSpouseDOB & "#,"
+            strInsertDataSQL(1) += dtSpouseDOB.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,"
             strInsertDataSQL(1) += intSpouseAge & ","
             strInsertDataSQL(1) += bchkChild1 & ",'"
             strInsertDataSQL(1) += Replace(strChild1Name & "", "'", "''") & "','"
             strInsertDataSQL(1) += EscapeSqlText(strChild1Gender) & "',#"
-            strInsertDataSQL(1) += dtChild1DOB & "#,"
+            strInsertDataSQL(1) += dtChild1DOB.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,"
             strInsertDataSQL(1) += intChild1Age & ","
             strInsertDataSQL(1) += bchkChild2 & ",'"
             strInsertDataSQL(1) += Replace(strChild2Name & "", "'", "''") & "','"
             strInsertDataSQL(1) += EscapeSqlText(strChild2Gender) & "',#"
-            strInsertDataSQL(1) += dtChild2DOB & "#,"
+            strInsertDataSQL(1) += dtChild2DOB.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,"
             strInsertDataSQL(1) += intChild2Age & ","
             strInsertDataSQL(1) += bchkChild3 & ",'"
             strInsertDataSQL(1) += Replace(strChild3Name & "", "'", "''") & "','"
             strInsertDataSQL(1) += EscapeSqlText(strChild3Gender) & "',#"
-            strInsertDataSQL(1) += dtChild3DOB & "#,"
+            strInsertDataSQL(1) += dtChild3DOB.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,"
             strInsertDataSQL(1) += intChild3Age & ",'" & EscapeSqlText(cmbSalesChannel.Text) & "','" & IIf(Me.chkRGF.Checked = True, "Yes", "No") & "')"
         Else
             If QPEorPQS = "PQS" Then
@@ -158,8 +158,8 @@ Partial Public Class HealthSaver
                 ' The ECS city is kept only for "Monthly-ECS"; every other mode stores an empty
                 ' string. Quotes store the combo text whatever the mode.
                 strInsertDataSQL(1) += "values(1,'" & EscapeSqlText(AppNo) & "'," & ProdSeq & ",'" & EscapeSqlText(AppNo) & "','" & EscapeSqlText(StrProductName) & "','" & EscapeSqlText(strProductCode) & "','" & EscapeSqlText(cmbPODPaymentMode.Text) & "','" & EscapeSqlText(IIf(cmbPODPaymentMode.Text = "Monthly-ECS", cmbPODECSCity.Text, "")) & "'," & Convert.ToDecimal(cmbPODAnnualLimit.Text) & ",'" & EscapeSqlText(txtPODTerm.Text) & "'," _
-                      & Convert.ToDecimal(txtPODAnnualPremium.Text) & "," & Convert.ToDecimal(txtPODModalPremium.Text) & "," & Convert.ToDecimal(txtPODTotalFirstPremium.Text) & ",'" & EscapeSqlText(cmbPODPortfolioStratergy.Text) & "'," & Convert.ToDecimal(txtFRDGrowth.Text) & "," & Convert.ToDecimal(txtFRDBalance.Text) & "," & Convert.ToDecimal(txtFRDProtecter.Text) & "," & Convert.ToDecimal(txtFRDPreserver.Text) & "," & bchkSpouse & ",'" & Replace(strSpouseName & "", "'", "''") & "','" & EscapeSqlText(strSpouseGender) & "',#" & dtSpouseDOB & "#," & intSpouseAge & "," & bchkChild1 & ",'" & Replace(strChild1Name & "", "'", "''") & "','" & EscapeSqlText(strChild1Gender) & "',#" & dtChild1DOB & "#," & intChild1Age & "," & bchkChild2 & ",'" & Replace(strChild2Name & "", "'", "''") & _
-                      "','" & EscapeSqlText(strChild2Gender) & "',#" & dtChild2DOB & "#," & intChild2Age & "," & bchkChild3 & ",'" & Replace(strChild3Name & "", "'", "''") & "','" & EscapeSqlText(strChild3Gender) & "',#" & dtChild3DOB & "#," & intChild3Age & ",'" & IIf(Me.chkRGF.Checked = True, "Yes", "No")
+                      & Convert.ToDecimal(txtPODAnnualPremium.Text) & "," & Convert.ToDecimal(txtPODModalPremium.Text) & "," & Convert.ToDecimal(txtPODTotalFirstPremium.Text) & ",'" & EscapeSqlText(cmbPODPortfolioStratergy.Text) & "'," & Convert.ToDecimal(txtFRDGrowth.Text) & "," & Convert.ToDecimal(txtFRDBalance.Text) & "," & Convert.ToDecimal(txtFRDProtecter.Text) & "," & Convert.ToDecimal(txtFRDPreserver.Text) & "," & bchkSpouse & ",'" & Replace(strSpouseName & "", "'", "''") & "','" & EscapeSqlText(strSpouseGender) & "',#" & dtSpouseDOB.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & intSpouseAge & "," & bchkChild1 & ",'" & Replace(strChild1Name & "", "'", "''") & "','" & EscapeSqlText(strChild1Gender) & "',#" & dtChild1DOB.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & intChild1Age & "," & bchkChild2 & ",'" & Replace(strChild2Name & "", "'", "''") & _
+                      "','" & EscapeSqlText(strChild2Gender) & "',#" & dtChild2DOB.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & intChild2Age & "," & bchkChild3 & ",'" & Replace(strChild3Name & "", "'", "''") & "','" & EscapeSqlText(strChild3Gender) & "',#" & dtChild3DOB.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & intChild3Age & ",'" & IIf(Me.chkRGF.Checked = True, "Yes", "No")
 
                 strInsertDataSQL(1) += "','" & EscapeSqlText(AddressPhotoProof) & "'"
 
