@@ -465,7 +465,7 @@ Partial Public Class HealthSaver
         Me.Label4.Location = New System.Drawing.Point(15, 302)
         Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(88, 16)
-        Me.Label4.TabIndex = intMaxApplicantAge
+        Me.Label4.TabIndex = 55
         Me.Label4.Text = "Annual Premium"
         '
         'lblChild3Month
