@@ -433,7 +433,7 @@ Partial Public Class HSFutureSecure
         Me.cmbPODPortfolioStratergy.Location = New System.Drawing.Point(599, 197)
         Me.cmbPODPortfolioStratergy.Name = "cmbPODPortfolioStratergy"
         Me.cmbPODPortfolioStratergy.Size = New System.Drawing.Size(159, 21)
-        Me.cmbPODPortfolioStratergy.TabIndex = intMaxApplicantAge
+        Me.cmbPODPortfolioStratergy.TabIndex = 60
         '
         'lblPODPortfolioStratergy
         '
@@ -724,7 +724,7 @@ Partial Public Class HSFutureSecure
         Me.cmbChild3Year.Location = New System.Drawing.Point(552, 153)
         Me.cmbChild3Year.Name = "cmbChild3Year"
         Me.cmbChild3Year.Size = New System.Drawing.Size(56, 21)
-        Me.cmbChild3Year.TabIndex = intMinVestingAge
+        Me.cmbChild3Year.TabIndex = 45
         '
         'cmbChild3Month
         '
@@ -961,7 +961,7 @@ Partial Public Class HSFutureSecure
         Me.cmbSpouseMonth.Location = New System.Drawing.Point(488, 90)
         Me.cmbSpouseMonth.Name = "cmbSpouseMonth"
         Me.cmbSpouseMonth.Size = New System.Drawing.Size(62, 21)
-        Me.cmbSpouseMonth.TabIndex = intMinApplicantAge
+        Me.cmbSpouseMonth.TabIndex = 18
         '
         'cmbSpouseDay
         '
@@ -1250,7 +1250,7 @@ Partial Public Class HSFutureSecure
         Me.lblLAApplicationNo.Location = New System.Drawing.Point(6, 434)
         Me.lblLAApplicationNo.Name = "lblLAApplicationNo"
         Me.lblLAApplicationNo.Size = New System.Drawing.Size(112, 14)
-        Me.lblLAApplicationNo.TabIndex = intMaxVestingAge
+        Me.lblLAApplicationNo.TabIndex = 65
         Me.lblLAApplicationNo.Text = "Application Form No."
         '
         'lblLAMain
