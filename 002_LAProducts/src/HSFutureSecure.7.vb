@@ -40,9 +40,9 @@ Partial Public Class HSFutureSecure
             PinCode = objReader("PIN_CODE")
             ' Only the exact, case-sensitive text "Submitted" counts as True; any other value,
             ' including an empty one, gives False.
-            IsSignedBI = IIf(objReader("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(objReader("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(objReader("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(objReader("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(objReader("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(objReader("NOM_AP").ToString = "Submitted", True, False)
             TotalFPD = objReader("COLLECTEDPRODUCTFPD")
             Me.cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(objReader("MODEOFPAYMENTFPD").ToString, Me.cmbLAPayModeFPD)
 
@@ -85,34 +85,34 @@ Partial Public Class HSFutureSecure
             Me.chkSpouse.Checked = objReader("MA_SPOUSE")
             Me.txtSpouse.Text = objReader("MA_SPOUSENAME")
             Me.cmbSpouseGender.SelectedIndex = Common.GetComboText(objReader("MA_SPOUSEGENDER").ToString, Me.cmbSpouseGender)
-            ' IIf is a function and evaluates both branches, so the date column is converted even
-            ' when the box is unchecked. It must always hold a value that converts to a date.
-            Me.cmbSpouseDay.SelectedIndex = IIf(Me.chkSpouse.Checked, Common.GetComboText(Convert.ToDateTime(objReader("MA_SPOUSEDOB")).Day, Me.cmbSpouseDay), 11)
-            Me.cmbSpouseMonth.SelectedIndex = IIf(Me.chkSpouse.Checked, Common.GetComboText(Convert.ToDateTime(objReader("MA_SPOUSEDOB")).Month, Me.cmbSpouseMonth), 4)
-            Me.cmbSpouseYear.SelectedIndex = IIf(Me.chkSpouse.Checked, Common.GetComboText(Convert.ToDateTime(objReader("MA_SPOUSEDOB")).Year, Me.cmbSpouseYear), 25)
+            ' If evaluates only the chosen branch, so the date column is converted only when the
+            ' box is checked.
+            Me.cmbSpouseDay.SelectedIndex = If(Me.chkSpouse.Checked, Common.GetComboText(Convert.ToDateTime(objReader("MA_SPOUSEDOB")).Day, Me.cmbSpouseDay), 11)
+            Me.cmbSpouseMonth.SelectedIndex = If(Me.chkSpouse.Checked, Common.GetComboText(Convert.ToDateTime(objReader("MA_SPOUSEDOB")).Month, Me.cmbSpouseMonth), 4)
+            Me.cmbSpouseYear.SelectedIndex = If(Me.chkSpouse.Checked, Common.GetComboText(Convert.ToDateTime(objReader("MA_SPOUSEDOB")).Year, Me.cmbSpouseYear), 25)
             ' A stored age of zero is shown as a blank box rather than "0". IIf reads the column
             ' in both branches, so it must not be null.
             Me.txtSpouseCurrentAge.Text = IIf(objReader("MA_SPOUSEAGE") <> 0, objReader("MA_SPOUSEAGE"), "")
             Me.chkChild1.Checked = objReader("MA_CHILD1")
             Me.txtChild1.Text = objReader("MA_CHILD1NAME")
             Me.cmbChild1Gender.SelectedIndex = Common.GetComboText(objReader("MA_CHILD1GENDER").ToString, Me.cmbChild1Gender)
-            Me.cmbChild1Day.SelectedIndex = IIf(Me.chkChild1.Checked, Common.GetComboText(Convert.ToDateTime(objReader("MA_CHILD1DOB")).Day, Me.cmbChild1Day), 11)
-            Me.cmbChild1Month.SelectedIndex = IIf(Me.chkChild1.Checked, Common.GetComboText(Convert.ToDateTime(objReader("MA_CHILD1DOB")).Month, Me.cmbChild1Month), 4)
-            Me.cmbChild1Year.SelectedIndex = IIf(Me.chkChild1.Checked, Common.GetComboText(Convert.ToDateTime(objReader("MA_CHILD1DOB")).Year, Me.cmbChild1Year), 7)
+            Me.cmbChild1Day.SelectedIndex = If(Me.chkChild1.Checked, Common.GetComboText(Convert.ToDateTime(objReader("MA_CHILD1DOB")).Day, Me.cmbChild1Day), 11)
+            Me.cmbChild1Month.SelectedIndex = If(Me.chkChild1.Checked, Common.GetComboText(Convert.ToDateTime(objReader("MA_CHILD1DOB")).Month, Me.cmbChild1Month), 4)
+            Me.cmbChild1Year.SelectedIndex = If(Me.chkChild1.Checked, Common.GetComboText(Convert.ToDateTime(objReader("MA_CHILD1DOB")).Year, Me.cmbChild1Year), 7)
             Me.txtChild1CurrentAge.Text = IIf(objReader("MA_CHILD1AGE") <> 0, objReader("MA_CHILD1AGE"), "")
             Me.chkChild2.Checked = objReader("MA_CHILD2")
             Me.txtChild2.Text = objReader("MA_CHILD2NAME")
             Me.cmbChild2Gender.SelectedIndex = Common.GetComboText(objReader("MA_CHILD2GENDER").ToString, Me.cmbChild2Gender)
-            Me.cmbChild2Day.SelectedIndex = IIf(Me.chkChild2.Checked, Common.GetComboText(Convert.ToDateTime(objReader("MA_CHILD2DOB")).Day, Me.cmbChild2Day), 11)
-            Me.cmbChild2Month.SelectedIndex = IIf(Me.chkChild2.Checked, Common.GetComboText(Convert.ToDateTime(objReader("MA_CHILD2DOB")).Month, Me.cmbChild2Month), 4)
-            Me.cmbChild2Year.SelectedIndex = IIf(Me.chkChild2.Checked, Common.GetComboText(Convert.ToDateTime(objReader("MA_CHILD2DOB")).Year, Me.cmbChild2Year), 6)
+            Me.cmbChild2Day.SelectedIndex = If(Me.chkChild2.Checked, Common.GetComboText(Convert.ToDateTime(objReader("MA_CHILD2DOB")).Day, Me.cmbChild2Day), 11)
+            Me.cmbChild2Month.SelectedIndex = If(Me.chkChild2.Checked, Common.GetComboText(Convert.ToDateTime(objReader("MA_CHILD2DOB")).Month, Me.cmbChild2Month), 4)
+            Me.cmbChild2Year.SelectedIndex = If(Me.chkChild2.Checked, Common.GetComboText(Convert.ToDateTime(objReader("MA_CHILD2DOB")).Year, Me.cmbChild2Year), 6)
             Me.txtChild2CurrentAge.Text = IIf(objReader("MA_CHILD2AGE") <> 0, objReader("MA_CHILD2AGE"), "")
             Me.chkChild3.Checked = objReader("MA_CHILD3")
             Me.txtChild3.Text = objReader("MA_CHILD3NAME")
             Me.cmbChild3Gender.SelectedIndex = Common.GetComboText(objReader("MA_CHILD3GENDER").ToString, Me.cmbChild3Gender)
-            Me.cmbChild3Day.SelectedIndex = IIf(Me.chkChild3.Checked, Common.GetComboText(Convert.ToDateTime(objReader("MA_CHILD3DOB")).Day, Me.cmbChild3Day), 11)
-            Me.cmbChild3Month.SelectedIndex = IIf(Me.chkChild3.Checked, Common.GetComboText(Convert.ToDateTime(objReader("MA_CHILD3DOB")).Month, Me.cmbChild3Month), 4)
-            Me.cmbChild3Year.SelectedIndex = IIf(Me.chkChild3.Checked, Common.GetComboText(Convert.ToDateTime(objReader("MA_CHILD3DOB")).Year, Me.cmbChild3Year), 5)
+            Me.cmbChild3Day.SelectedIndex = If(Me.chkChild3.Checked, Common.GetComboText(Convert.ToDateTime(objReader("MA_CHILD3DOB")).Day, Me.cmbChild3Day), 11)
+            Me.cmbChild3Month.SelectedIndex = If(Me.chkChild3.Checked, Common.GetComboText(Convert.ToDateTime(objReader("MA_CHILD3DOB")).Month, Me.cmbChild3Month), 4)
+            Me.cmbChild3Year.SelectedIndex = If(Me.chkChild3.Checked, Common.GetComboText(Convert.ToDateTime(objReader("MA_CHILD3DOB")).Year, Me.cmbChild3Year), 5)
             Me.txtChild3CurrentAge.Text = IIf(objReader("MA_CHILD3AGE") <> 0, objReader("MA_CHILD3AGE"), "")
 
         End While
