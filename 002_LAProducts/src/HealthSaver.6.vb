@@ -258,12 +258,12 @@ Partial Public Class HealthSaver
                 If chkRGF.Checked And j = 1 Then
                     DblFixJhvreg = 0
                 Else
-                    DblFixJhvreg = DblTotalCharges * (DblJhvwithoutregpp + DblPolicyPrem - DblTotalCharges) / (DblTotjhvreg + DblPolicyPrem - DblTotalCharges)
+                    DblFixJhvreg = DblTotalCharges * (IIf(j <= 5, DblJhvwithoutregpp, DblTotjhvreg) + DblPolicyPrem - DblTotalCharges) / (DblTotjhvreg + DblPolicyPrem - DblTotalCharges)
                 End If
 
                 ' With RGF in year 1 the whole premium goes to the RGF part, so the fixed part
                 ' gets no premium and no charges that year.
-                DblPjtregFundFmc = ((DblJhvwithoutregpp + IIf(chkRGF.Checked And j = 1, 0, DblPolicyPrem)) - DblFixJhvreg) * 1.06 * (FMC + FixRGF * FMCPercent)
+                DblPjtregFundFmc = ((IIf(j <= 5, DblJhvwithoutregpp, DblTotjhvreg) + IIf(chkRGF.Checked And j = 1, 0, DblPolicyPrem)) - DblFixJhvreg) * 1.06 * (FMC + FixRGF * FMCPercent)
 
                 DblFmaDN = IIf(chkRGF.Checked And j <= 5, DblRGFjhvreg + DblPjtregFundFmc, DblPjtregFundFmc)
                 arry(j - 1, 7) = Math.Round(DblFmaDN)
@@ -294,10 +294,10 @@ Partial Public Class HealthSaver
                 If chkRGF.Checked And j = 1 Then
                     DblFixJhvreg = 0
                 Else
-                    DblFixJhvreg = DblTotalCharges * (DblJhvwithoutpppp + DblPolicyPrem - DblTotalCharges) / (DblTotjhvpp + DblPolicyPrem - DblTotalCharges)
+                    DblFixJhvreg = DblTotalCharges * (IIf(j <= 5, DblJhvwithoutpppp, DblTotjhvpp) + DblPolicyPrem - DblTotalCharges) / (DblTotjhvpp + DblPolicyPrem - DblTotalCharges)
                 End If
 
-                DblPjtppFundFmc = ((DblJhvwithoutpppp + IIf(chkRGF.Checked And j = 1, 0, DblPolicyPrem)) - DblFixJhvreg) * 1.1 * (FMC + FixRGF * FMCPercent)
+                DblPjtppFundFmc = ((IIf(j <= 5, DblJhvwithoutpppp, DblTotjhvpp) + IIf(chkRGF.Checked And j = 1, 0, DblPolicyPrem)) - DblFixJhvreg) * 1.1 * (FMC + FixRGF * FMCPercent)
 
 
                 DblFmaNPP = IIf(chkRGF.Checked And j <= 5, DblRGFjhvpp + DblPjtppFundFmc, DblPjtppFundFmc)
@@ -538,7 +538,7 @@ Partial Public Class HealthSaver
             sarrdbsql(0) = sarrdbsql(0) & " '" & SqlText(cmbPODPaymentMode.Text) & "','" & SqlText(cmbPODPortfolioStratergy.Text) & "'," & Double.Parse(cmbPODAnnualLimit.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & intSustainableYears6 & "," & intSustainableYears10 & ",'" & SqlText(txtPODModalPremium.Text) & "','" & IIf(chkRGF.Checked, "Yes", "No") & "'," & arry(ni - 1, 15) & ",'" & SqlText(cmbSalesChannel.Text) & "')"
             objDB.ExecuteNonSql(sarrdbsql)
         Next
-        flgClosure = FMADeducInEveryPeriod Or FMADeducInEveryPeriod
+        flgClosure = FMADeducInEveryPeriod Or FMCDeducInEveryPeriod
 
 
     End Sub
