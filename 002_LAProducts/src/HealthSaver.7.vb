@@ -10,7 +10,7 @@ Partial Public Class HealthSaver
 
     ''' <summary>
     ''' Builds one row per policy year and sets intSustainableYears10 to the age at which the fund
-    ''' stops covering the next deposit. If it never fails, the result is 100.
+    ''' stops covering the next deposit. If it never fails, the result is Age plus the row count.
     ''' </summary>
     Private Sub CheckSustainbility10(ByVal e_HS_Sus As EBIParameters)
         Dim strClientName As String = FirstName & " " & LastName
@@ -39,8 +39,8 @@ Partial Public Class HealthSaver
         Dim arRGFFVs As Hashtable
 
         iInitialAge = Age
-        ' Row count comes from the applicant's age, taken before iInitialAge can switch to the
-        ' spouse's age.
+        ' Row count starts from the applicant's age and is set again once iInitialAge may switch
+        ' to the spouse's age.
         iLifeCoverTerm = 100 - iInitialAge
         ' Option Strict Off converts the text implicitly. Non-numeric text throws
         ' InvalidCastException.
@@ -85,14 +85,15 @@ Partial Public Class HealthSaver
         'Get the HS Plan Limit: 
         Dim AnnChargeConst_HS As Short
         SetFamilyMembersDetail()
-        ' Lookups use the older of applicant and spouse, but iLifeCoverTerm was already fixed from
-        ' the applicant. For example, applicant 40 and spouse 45 give 60 rows with column-1 ages
-        ' 45 to 104.
+        ' Lookups and the row count use the older of applicant and spouse. For example, applicant
+        ' 40 and spouse 45 give 55 rows with column-1 ages 45 to 99.
         If (chkSpouse.Checked = True) And (intSpouseAge > Age) Then
             iInitialAge = intSpouseAge
         Else
             iInitialAge = Age
         End If
+        iLifeCoverTerm = 100 - iInitialAge
+        ReDim dArrSustainability10(iLifeCoverTerm, 29)
 
 
         ' Double.Parse throws FormatException on empty or non-numeric text. Any limit other than
@@ -230,11 +231,11 @@ Partial Public Class HealthSaver
                 Else
                     ' The fixed part bears charges in proportion to its share of the total fund
                     ' plus the new deposit.
-                    PrevHSDeduction10 = (OtherCharges10 * (PrevFixedFV + Target - OtherCharges10) / (PrevRGFFV_FixedFV + Target - OtherCharges10))
+                    PrevHSDeduction10 = (OtherCharges10 * (IIf(iRow <= 5, PrevFixedFV, PrevRGFFV_FixedFV) + Target - OtherCharges10) / (PrevRGFFV_FixedFV + Target - OtherCharges10))
                 End If
 
                 'Fixed (9)
-                PrevFixedOnAvgFV = ((PrevFixedFV + IIf(chkRGF.Checked And (iRow = 1), 0, Target) - PrevHSDeduction10) * 1.1 * EvalFixedOnInvestmentAmtHS * dblPremiumMultiple)
+                PrevFixedOnAvgFV = ((IIf(iRow <= 5, PrevFixedFV, PrevRGFFV_FixedFV) + IIf(chkRGF.Checked And (iRow = 1), 0, Target) - PrevHSDeduction10) * 1.1 * EvalFixedOnInvestmentAmtHS * dblPremiumMultiple)
 
                 'Evaluated value - Fund Management Charge(7)
                 FMCDeduction10 = IIf(chkRGF.Checked And (iRow <= 5), PrevRGFInvestment10 + PrevFixedOnAvgFV, PrevFixedOnAvgFV)
