@@ -2,7 +2,7 @@ Imports LAProducts
 Partial Public Class HealthSaver
     Inherits Product
     ''' <summary>
-    ''' Projects the policy year by year from the applicant's age to 100 and stores in
+    ''' Projects the policy year by year from the older insured's age to 100 and stores in
     ''' intSustainableYears6 the first age at which the fund value can no longer carry the premium.
     ''' </summary>
     Private Sub CheckSustainbility6(ByVal e_HS_Sus As EBIParameters)
@@ -28,8 +28,7 @@ Partial Public Class HealthSaver
         strName = FirstName & " " & LastName
 
         intTempAge = Age
-        ' The term uses the applicant's age even if a spouse is older, so age 40 gives 60 yearly
-        ' rows.
+        ' The term starts from the applicant's age and is set again below if a spouse is older.
         intPolicyTerm = 100 - intTempAge
         dblPA = txtPODAnnualPremium.Text
         ' The rows run from 0 to intPolicyTerm, one more than the loop fills. The columns used are
@@ -79,13 +78,15 @@ Partial Public Class HealthSaver
         Dim intPolicyCount As Short
 
 
-        ' When a spouse is older, the spouse's age drives the ages in column 1 and the age-based
-        ' lookups. The term and the reported age still use the applicant's Age.
+        ' When a spouse is older, the spouse's age drives the term, the ages in column 1 and the
+        ' age-based lookups. The reported age still uses the applicant's Age.
         If chkSpouse.Checked And intSpouseAge > Age Then
             intTempAge = intSpouseAge
         Else
             intTempAge = Age
         End If
+        intPolicyTerm = 100 - intTempAge
+        ReDim dblArrayResults(intPolicyTerm, 29)
 
 
         ' Maps the annual limit to lookup index 1 to 5. Any other amount leaves intPODTemp at 0.
@@ -221,10 +222,10 @@ Partial Public Class HealthSaver
                 If chkRGF.Checked = True And intPolicyCount = 1 Then
                     dblV = 0
                 Else
-                    dblV = dblS * ((dblM) + (dblPA - dblS)) / (dblT + dblPA - dblS)
+                    dblV = dblS * ((IIf(intPolicyCount <= 5, dblM, dblT)) + (dblPA - dblS)) / (dblT + dblPA - dblS)
                 End If
 
-                dblU = (dblM + IIf(chkRGF.Checked = True And intPolicyCount = 1, 0, dblPA) - dblV) * 1.06 * dblOneLCBCostTemp * dblFMC
+                dblU = (IIf(intPolicyCount <= 5, dblM, dblT) + IIf(chkRGF.Checked = True And intPolicyCount = 1, 0, dblPA) - dblV) * 1.06 * dblOneLCBCostTemp * dblFMC
 
                 dblI = IIf(chkRGF.Checked = True And intPolicyCount <= 5, dblRGFFV1 + dblU, dblU)
 
@@ -320,7 +321,7 @@ Partial Public Class HealthSaver
 
         Next
         ' After the loop, intPolicyCount is intPolicyTerm + 1. If the fund never failed, this
-        ' stores Age + intPolicyTerm, which is 100.
+        ' stores Age + intPolicyTerm, which is 100 unless an older spouse sets the term.
         If intPolicyCount - 1 = intPolicyTerm And intSustainableYears6 = 0 Then
             intSustainableYears6 = intPolicyCount + Age - 1
         End If
