@@ -7,8 +7,8 @@ Partial Public Class HealthSaver
         ' expects all three combos to hold numbers.
         If blnLoadDateFirstTime = True Then
             If CheckDOB(CInt(cmbSpouseDay.Text), CInt(cmbSpouseMonth.Text), CInt(cmbSpouseYear.Text)) = True Then
-                ' The date string is built month first, so DateTime.Parse relies on the
-                ' current culture reading it as month/day/year.
+                ' The date string is built month first and read in the invariant culture's
+                ' month/day/year order.
                 txtSpouseCurrentAge.Text = ageCalculation(DateTime.Parse(cmbSpouseMonth.Text & "/" & cmbSpouseDay.Text & "/" & cmbSpouseYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
             Else
                 sender.Focus()
@@ -17,11 +17,11 @@ Partial Public Class HealthSaver
     End Sub
 
     Private Sub cmbChild1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbChild1Year.SelectedIndexChanged, cmbChild1Month.SelectedIndexChanged, cmbChild1Day.SelectedIndexChanged
-        ' The months label is hidden on every change, so picking a date that gives a
-        ' whole-year age switches the unit back to years.
-        Me.lblChild1Month.Visible = False
         If blnLoadDateFirstTime = True Then
             If CheckDOB(CInt(cmbChild1Day.Text), CInt(cmbChild1Month.Text), CInt(cmbChild1Year.Text)) = True Then
+                ' The months label is hidden only once the date is valid, so a whole-year age
+                ' switches the unit back to years while an invalid date keeps the old unit.
+                Me.lblChild1Month.Visible = False
                 txtChild1CurrentAge.Text = ageCalculation(DateTime.Parse(cmbChild1Month.Text & "/" & cmbChild1Day.Text & "/" & cmbChild1Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 ' The text is compared with 0 as a number. A child under one year shows its
                 ' age in months instead, e.g. born 5 months ago gives 0 years, so the field
@@ -38,9 +38,9 @@ Partial Public Class HealthSaver
     End Sub
 
     Private Sub cmbChild2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbChild2Year.SelectedIndexChanged, cmbChild2Month.SelectedIndexChanged, cmbChild2Day.SelectedIndexChanged
-        Me.lblChild2Month.Visible = False
         If blnLoadDateFirstTime = True Then
             If CheckDOB(CInt(cmbChild2Day.Text), CInt(cmbChild2Month.Text), CInt(cmbChild2Year.Text)) = True Then
+                Me.lblChild2Month.Visible = False
                 txtChild2CurrentAge.Text = ageCalculation(DateTime.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 If txtChild2CurrentAge.Text = 0 Then
                     lblChild2Month.Visible = True
@@ -53,9 +53,9 @@ Partial Public Class HealthSaver
     End Sub
 
     Private Sub cmbChild3_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbChild3Year.SelectedIndexChanged, cmbChild3Month.SelectedIndexChanged, cmbChild3Day.SelectedIndexChanged
-        Me.lblChild3Month.Visible = False
         If blnLoadDateFirstTime = True Then
             If CheckDOB(CInt(cmbChild3Day.Text), CInt(cmbChild3Month.Text), CInt(cmbChild3Year.Text)) = True Then
+                Me.lblChild3Month.Visible = False
                 txtChild3CurrentAge.Text = ageCalculation(DateTime.Parse(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 If txtChild3CurrentAge.Text = 0 Then
                     lblChild3Month.Visible = True
@@ -110,10 +110,10 @@ Partial Public Class HealthSaver
         If Integer.Parse(Val(Me.txtSpouseCurrentAge.Text)) <= (Integer.Parse(Val(Me.txtChild1CurrentAge.Text))) And Me.chkSpouse.Checked = True And Me.chkChild1.Checked = True Then
             MessageBox.Show("Primary Applicant Age and Spouse Age should be greater than Child1 Age", StrProductName, MessageBoxButtons.OK)
             Return False
-        ElseIf Integer.Parse(Val(Me.txtChild1CurrentAge.Text)) < Integer.Parse(Val(Me.txtChild2CurrentAge.Text)) And Me.chkChild1.Checked = True And Me.chkChild2.Checked = True And Me.lblChild2Month.Visible = False Then
+        ElseIf (Integer.Parse(Val(Me.txtChild1CurrentAge.Text)) < Integer.Parse(Val(Me.txtChild2CurrentAge.Text)) Or Me.lblChild1Month.Visible = True) And Me.chkChild1.Checked = True And Me.chkChild2.Checked = True And Me.lblChild2Month.Visible = False Then
             MessageBox.Show("Primary Applicant Age , Spouse Age and Child1 Age should be greater than Child2 Age", StrProductName, MessageBoxButtons.OK)
             Return False
-        ElseIf Integer.Parse(Val(Me.txtChild2CurrentAge.Text)) < Integer.Parse(Val(Me.txtChild3CurrentAge.Text)) And Me.chkChild1.Checked = True And Me.chkChild2.Checked = True And Me.chkChild3.Checked = True And Me.lblChild3Month.Visible = False Then
+        ElseIf (Integer.Parse(Val(Me.txtChild2CurrentAge.Text)) < Integer.Parse(Val(Me.txtChild3CurrentAge.Text)) Or Me.lblChild2Month.Visible = True) And Me.chkChild1.Checked = True And Me.chkChild2.Checked = True And Me.chkChild3.Checked = True And Me.lblChild3Month.Visible = False Then
             MessageBox.Show("Primary Applicant Age , Spouse Age , Child1 Age and Child2 Age should be greater than Child3 Age", StrProductName, MessageBoxButtons.OK)
             Return False
         ElseIf (Integer.Parse(Val(Me.txtChild1CurrentAge.Text)) < 3 And Me.chkChild1.Checked = True And Me.lblChild1Month.Visible = True) Or (Integer.Parse(Val(Me.txtChild1CurrentAge.Text)) < 0) Then
@@ -159,7 +159,7 @@ Partial Public Class HealthSaver
             txtChild3.Focus()
         End If
     End Function
-    Private Sub Names_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtChild1.KeyPress, txtChild2.KeyPress, txtChild3.KeyPress, txtSelf.KeyPress, chkSpouse.KeyPress
+    Private Sub Names_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtChild1.KeyPress, txtChild2.KeyPress, txtChild3.KeyPress, txtSelf.KeyPress, chkSpouse.KeyPress, txtSpouse.KeyPress
         'Show Error Message if invalid keys pressed.
         Dim ascKeyCode As Integer
         ascKeyCode = Asc(e.KeyChar)
