@@ -19,8 +19,8 @@ Partial Public Class HSFutureSecure
         If chkChild2.Checked Then
             chkChild3.Enabled = True
             If CheckDOB(cmbChild2Day.Text, cmbChild2Month.Text, cmbChild2Year.Text) Then
-                ' DateTime.Parse uses the current culture, so this month/day/year string depends
-                ' on a month-first date format.
+                ' DateTime.Parse reads this month/day/year string in the invariant culture's
+                ' month-first date format.
                 txtChild2CurrentAge.Text = Common.ageCalculation(DateTime.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 If CDbl(txtChild2CurrentAge.Text) = 0 Then
                     ' The label is made visible before the month count is written, so the
@@ -150,9 +150,9 @@ Partial Public Class HSFutureSecure
         End If
     End Sub
     Private Sub cmbChild1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbChild1Year.SelectedIndexChanged, cmbChild1Month.SelectedIndexChanged, cmbChild1Day.SelectedIndexChanged
-        lblChild1Month.Visible = False
         If blnLoadDateFirstTime = True Then
             If CheckDOB(cmbChild1Day.Text, cmbChild1Month.Text, cmbChild1Year.Text) Then
+                lblChild1Month.Visible = False
                 txtChild1CurrentAge.Text = Common.ageCalculation(DateTime.Parse(cmbChild1Month.Text & "/" & cmbChild1Day.Text & "/" & cmbChild1Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
 
                 If CDbl(txtChild1CurrentAge.Text) = 0 Then
@@ -165,9 +165,9 @@ Partial Public Class HSFutureSecure
         End If
     End Sub
     Private Sub cmbChild2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbChild2Year.SelectedIndexChanged, cmbChild2Month.SelectedIndexChanged, cmbChild2Day.SelectedIndexChanged
-        lblChild2Month.Visible = False
         If blnLoadDateFirstTime = True Then
             If CheckDOB(cmbChild2Day.Text, cmbChild2Month.Text, cmbChild2Year.Text) Then
+                lblChild2Month.Visible = False
                 txtChild2CurrentAge.Text = Common.ageCalculation(DateTime.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 If CDbl(txtChild2CurrentAge.Text) = 0 Then
                     lblChild2Month.Visible = True
@@ -179,9 +179,9 @@ Partial Public Class HSFutureSecure
         End If
     End Sub
     Private Sub cmbChild3_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbChild3Year.SelectedIndexChanged, cmbChild3Month.SelectedIndexChanged, cmbChild3Day.SelectedIndexChanged
-        lblChild3Month.Visible = False
         If blnLoadDateFirstTime = True Then
             If CheckDOB(cmbChild3Day.Text, cmbChild3Month.Text, cmbChild3Year.Text) Then
+                lblChild3Month.Visible = False
                 txtChild3CurrentAge.Text = Common.ageCalculation(DateTime.Parse(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 If CDbl(txtChild3CurrentAge.Text) = 0 Then
                     lblChild3Month.Visible = True
@@ -247,10 +247,10 @@ Partial Public Class HSFutureSecure
         If Int32.Parse(Val(txtSpouseCurrentAge.Text)) <= Int32.Parse(Val(txtChild1CurrentAge.Text)) And chkSpouse.Checked = True And chkChild1.Checked = True Then
             MessageBox.Show("Primary Applicant Age and Spouse Age should be greater than Child1 Age", StrProductName, MessageBoxButtons.OK)
             Return False
-        ElseIf Int32.Parse(Val(txtChild1CurrentAge.Text)) < Int32.Parse(Val(txtChild2CurrentAge.Text)) And chkChild1.Checked = True And chkChild2.Checked = True And lblChild2Month.Visible = False Then
+        ElseIf (Int32.Parse(Val(txtChild1CurrentAge.Text)) < Int32.Parse(Val(txtChild2CurrentAge.Text)) Or lblChild1Month.Visible = True) And chkChild1.Checked = True And chkChild2.Checked = True And lblChild2Month.Visible = False Then
             MessageBox.Show("Primary Applicant Age , Spouse Age and Child1 Age should be greater than Child2 Age", StrProductName, MessageBoxButtons.OK)
             Return False
-        ElseIf Int32.Parse(Val(txtChild2CurrentAge.Text)) < Int32.Parse(Val(txtChild3CurrentAge.Text)) And chkChild1.Checked = True And chkChild2.Checked = True And chkChild3.Checked = True And lblChild3Month.Visible = False Then
+        ElseIf (Int32.Parse(Val(txtChild2CurrentAge.Text)) < Int32.Parse(Val(txtChild3CurrentAge.Text)) Or lblChild2Month.Visible = True) And chkChild1.Checked = True And chkChild2.Checked = True And chkChild3.Checked = True And lblChild3Month.Visible = False Then
             MessageBox.Show("Primary Applicant Age , Spouse Age , Child1 Age and Child2 Age should be greater than Child3 Age", StrProductName, MessageBoxButtons.OK)
             Return False
         ElseIf Int32.Parse(Val(txtChild1CurrentAge.Text)) < 3 And chkChild1.Checked = True And lblChild1Month.Visible = True Or Int32.Parse(Val(txtChild1CurrentAge.Text)) < 0 Then
@@ -342,15 +342,15 @@ Partial Public Class HSFutureSecure
             If chkSpouse.Checked = True And txtSpouseCurrentAge.Text <> "" Then
                 If Int32.Parse(txtSpouseCurrentAge.Text) > Int32.Parse(txtSelfCurrentAge.Text) Then
 
-                    ' cmbVestingAge.Text must hold a number here, because this branch has no empty
-                    ' check.
-                    txtTerm.Text = Int32.Parse(cmbVestingAge.Text) - Int32.Parse(txtSpouseCurrentAge.Text)
+                    ' cmbVestingAge.Text is parsed only when it is not empty; otherwise the term
+                    ' keeps its previous value.
+                    If cmbVestingAge.Text <> "" Then txtTerm.Text = Int32.Parse(cmbVestingAge.Text) - Int32.Parse(txtSpouseCurrentAge.Text)
 
                 Else
-                    txtTerm.Text = Int32.Parse(cmbVestingAge.Text) - Age
+                    If cmbVestingAge.Text <> "" Then txtTerm.Text = Int32.Parse(cmbVestingAge.Text) - Age
                 End If
             Else
-                txtTerm.Text = Int32.Parse(cmbVestingAge.Text) - Age
+                If cmbVestingAge.Text <> "" Then txtTerm.Text = Int32.Parse(cmbVestingAge.Text) - Age
             End If
         Else
             txtAnnualLimit.Text = 0
