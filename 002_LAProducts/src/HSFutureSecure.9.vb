@@ -121,7 +121,7 @@ Partial Public Class HSFutureSecure
             ' year's 6% fund value (col 13) is at least 110% of premium. A premium of 20,000 needs
             ' 22,000 or more. Years 1 to 3 always run.
             If iAnn > 3 Then
-                If aEBI_HSFS(iAnn - 2, 13) >= dPM * 1.1 Then
+                If bContinue = True And aEBI_HSFS(iAnn - 2, 13) >= dPM * 1.1 Then
                     bContinue = True
                     iEndCnt = iAnn - 1
                 Else
@@ -134,7 +134,7 @@ Partial Public Class HSFutureSecure
             ' premium column and every charge gated on dPM <> 0 are zero, for the 6% series as
             ' well.
             If iAnn > 3 Then
-                If aEBI_HSFS(iAnn - 2, 16) >= dPM * 1.1 Then
+                If bContinueFull = True And aEBI_HSFS(iAnn - 2, 16) >= dPM * 1.1 Then
                     bContinueFull = True
                     iEndCntFull = iAnn - 1
                 Else
@@ -298,7 +298,7 @@ Partial Public Class HSFutureSecure
                 If chkRGF.Checked = True And iAnn = 1 Then
                     dEBI_FRD = 0
                 Else
-                    dEBI_FRD = (dFVTd + dPM - dFMC * (dFVTd + dPM - dFMC) / (dFVTdZ + dPM - dFMC)) * 1.06 * dFCTd * 1.103
+                    dEBI_FRD = (IIf(iAnn <= 5, dFVTd, dFVTdZ) + dPM - dFMC * (IIf(iAnn <= 5, dFVTd, dFVTdZ) + dPM - dFMC) / (dFVTdZ + dPM - dFMC)) * 1.06 * dFCTd * 1.103
                 End If
                 dRGF = IIf(chkRGF.Checked = True And iAnn <= 5, dEBI_FMD + dEBI_FRD, dEBI_FRD) 'HSFS_POLA_IRGF_FV
             Else
@@ -474,7 +474,7 @@ Partial Public Class HSFutureSecure
                 If chkRGF.Checked = True And iAnn = 1 Then
                     dEBI_FRD = 0
                 Else
-                    dEBI_FRD = (dFVTdch + dPM - dFMC * (dFVTdch + dPM - dFMC) / (dFVTdZch + dPM - dFMC)) * 1.1 * dFCTd * 1.103
+                    dEBI_FRD = (IIf(iAnn <= 5, dFVTdch, dFVTdZch) + dPM - dFMC * (IIf(iAnn <= 5, dFVTdch, dFVTdZch) + dPM - dFMC) / (dFVTdZch + dPM - dFMC)) * 1.1 * dFCTd * 1.103
                 End If
                 dRGF = IIf(chkRGF.Checked = True And iAnn <= 5, dEBI_FMD + dEBI_FRD, dEBI_FRD) 'HSFS_POLA_IRGF_FV
             Else
@@ -627,7 +627,7 @@ Partial Public Class HSFutureSecure
                 aEBI_HSFSNY(iAnn - 1) = -1 * aEBI_HSFS(iAnn - 1, 2)
                 aEBI_HSFSNY(iAnn) = aEBI_HSFS(iAnn - 1, 21)
             Else
-                aEBI_HSFSNY(iAnn - 1) = aEBI_HSFS(iAnn - 2, 21)
+                aEBI_HSFSNY(iAnn - 1) = If(iAnn > 1, aEBI_HSFS(iAnn - 2, 21), 0)
             End If
 
             If iAnn <> iMaxPeriod And aEBI_HSFS(iAnn - 1, 22) <> 0 Then
@@ -636,7 +636,7 @@ Partial Public Class HSFutureSecure
                 aEBI_HSFSNY_D(iAnn - 1) = -1 * aEBI_HSFS(iAnn - 1, 2)
                 aEBI_HSFSNY_D(iAnn) = aEBI_HSFS(iAnn - 1, 22)
             Else
-                aEBI_HSFSNY_D(iAnn - 1) = aEBI_HSFS(iAnn - 2, 22)
+                aEBI_HSFSNY_D(iAnn - 1) = If(iAnn > 1, aEBI_HSFS(iAnn - 2, 22), 0)
             End If
         Next iAnn
 
