@@ -319,7 +319,7 @@ Partial Public Class HSFutureSecure
 
                     Fund_FV1 = 0
                 Else
-                    Fund_FV1 = (AccFixedFundValue + quotePremium - totalCharges * (AccFixedFundValue + quotePremium - totalCharges) / (AccTotalFundValue + quotePremium - totalCharges)) * 1.06 * RGFPercentageChargeLifeCycle * 1.103
+                    Fund_FV1 = (IIf(year <= 5, AccFixedFundValue, AccTotalFundValue) + quotePremium - totalCharges * (IIf(year <= 5, AccFixedFundValue, AccTotalFundValue) + quotePremium - totalCharges) / (AccTotalFundValue + quotePremium - totalCharges)) * 1.06 * RGFPercentageChargeLifeCycle * 1.103
 
                 End If
                 ' The RGF part of the rider charge applies only in years 1-5 when RGF is chosen.
@@ -467,7 +467,7 @@ Partial Public Class HSFutureSecure
                     Fund_FV1 = 0
                 Else
 
-                    Fund_FV1 = (AccFixedFundValue2 + quotePremium - totalCharges * (AccFixedFundValue2 + quotePremium - totalCharges) / (AccTotalFundValue2 + quotePremium - totalCharges)) * 1.1 * RGFPercentageChargeLifeCycle * 1.103
+                    Fund_FV1 = (IIf(year <= 5, AccFixedFundValue2, AccTotalFundValue2) + quotePremium - totalCharges * (IIf(year <= 5, AccFixedFundValue2, AccTotalFundValue2) + quotePremium - totalCharges) / (AccTotalFundValue2 + quotePremium - totalCharges)) * 1.1 * RGFPercentageChargeLifeCycle * 1.103
 
                 End If
                 ITRiderCharges_FV1 = IIf(chkRGF.Checked = True And year <= 5, RGF_FV1 + Fund_FV1, Fund_FV1)
