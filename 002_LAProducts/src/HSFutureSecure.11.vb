@@ -203,7 +203,7 @@ Partial Public Class HSFutureSecure
                 If chkRGF.Checked = True And counter2 = 1 Then
                     rgf2 = (0) 'Changes For Nigeria
                 Else
-                    rgf2 = (rgf4 + CAPremium - ChargesOtherThanFMC * (rgf4 + CAPremium - ChargesOtherThanFMC) / (FundValRGF + CAPremium - ChargesOtherThanFMC)) * 1.06 * FundValuersGuralntedGrowth * 1.103 'rgf1 and rgf2 changed for nigeria (Omitted Interest Rate)
+                    rgf2 = (IIf(counter2 <= 5, rgf4, FundValRGF) + CAPremium - ChargesOtherThanFMC * (IIf(counter2 <= 5, rgf4, FundValRGF) + CAPremium - ChargesOtherThanFMC) / (FundValRGF + CAPremium - ChargesOtherThanFMC)) * 1.06 * FundValuersGuralntedGrowth * 1.103 'rgf1 and rgf2 changed for nigeria (Omitted Interest Rate)
                 End If
 
                 GrossRGFGrowth = IIf(chkRGF.Checked = True And counter2 <= 5, rgf1 + rgf2, rgf2)
@@ -298,7 +298,7 @@ Partial Public Class HSFutureSecure
                 If chkRGF.Checked = True And counter2 = 1 Then
                     rgf2 = (0) 'Changes For Nigeria
                 Else
-                    rgf2 = (rgf4_1 + CAPremium - ChargesOtherThanFMC * (rgf4_1 + CAPremium - ChargesOtherThanFMC) / (FundValRGF1 + CAPremium - ChargesOtherThanFMC)) * 1.1 * FundValuersGuralntedGrowth * 1.103 'rgf1 and rgf2 changed for nigeria (Omitted Interest Rate)
+                    rgf2 = (IIf(counter2 <= 5, rgf4_1, FundValRGF1) + CAPremium - ChargesOtherThanFMC * (IIf(counter2 <= 5, rgf4_1, FundValRGF1) + CAPremium - ChargesOtherThanFMC) / (FundValRGF1 + CAPremium - ChargesOtherThanFMC)) * 1.1 * FundValuersGuralntedGrowth * 1.103 'rgf1 and rgf2 changed for nigeria (Omitted Interest Rate)
                 End If
                 GrossRGFGrowth = IIf(chkRGF.Checked = True And counter2 <= 5, rgf1 + rgf2, rgf2)
 
