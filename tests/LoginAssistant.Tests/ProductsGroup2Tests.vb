@@ -415,6 +415,23 @@ Public Class ProductsGroup2Tests
     End Sub
 
     <Fact>
+    Public Sub GuaranteedWealthProtector_EbiStoresFundSplitProjected()
+        OnOwnThread(Sub()
+            Dim p As GuaranteedWealthProtector = Nothing
+            Dim f = Host(p, 30)
+            Try
+                ValidAndEbi(p)
+                ' The fixed 35/65 split and its strategy, as projected, in every row.
+                Assert.Equal(35.0, CDbl(DbScalar("select c19 from WBII where c71='1'")), 6)
+                Assert.Equal(65.0, CDbl(DbScalar("select c25 from WBII where c71='1'")), 6)
+                Assert.Equal("Fixed", CStr(DbScalar("select c52 from WBII where c71='1'")).Trim())
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub FamilyIncomeSolutionAggressive_RefusesAgeBelowMinimum()
         OnOwnThread(Sub()
             Dim p As FamilyIncomeSolutionAggressive = Nothing
