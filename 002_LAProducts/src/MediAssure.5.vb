@@ -33,8 +33,8 @@ Partial Public Class MediAssure
         ' With the year list above, this default date of birth falls 26 years before the current
         ' year. The spouse default is 25 years back and the children 7, 6 and 5.
         cmbSelfYear.SelectedIndex = 26
-        ' The text is only parsed once CheckDOB accepts the day, month and year. The string is
-        ' built month first, and Date.Parse reads it with the current culture.
+        ' The date is only built once CheckDOB accepts the day, month and year. It is built
+        ' from the numeric parts, so the current culture does not affect it.
         If CheckDOB(CInt(cmbSelfDay.Text), CInt(cmbSelfMonth.Text), CInt(cmbSelfYear.Text)) = True Then
             Me.txtSelfCurrentAge.Text = ageCalculation(New Date(Integer.Parse(cmbSelfYear.Text), Integer.Parse(cmbSelfMonth.Text), Integer.Parse(cmbSelfDay.Text))).ToString
             Me.Age = Me.txtSelfCurrentAge.Text
@@ -346,7 +346,7 @@ Partial Public Class MediAssure
         ' The index is kept before the list is repopulated, because repopulating replaces the
         ' items. SetPayModeIndex maps the old position into the new list.
         iMode = cmbPODPaymentMode.SelectedIndex
-        Me.PopulatePayModeRP(cmbPODPaymentMode, DropDownName.PayModeRP, blnShowDeleteButton)
+        Me.PopulatePayModeRP(cmbPODPaymentMode, DropDownName.Health, blnShowDeleteButton)
         cmbPODPaymentMode.SelectedIndex = SetPayModeIndex(iMode)
 
         cmbPODECSCity.Enabled = True
