@@ -128,8 +128,8 @@ Partial Public Class MediAssure
         ' worked out.
         If blnLoadDateFirstTime Then
             If CheckDOB(cmbSpouseDay.Text, cmbSpouseMonth.Text, cmbSpouseYear.Text) Then
-                ' The date string is built month first, so DateTime.Parse reads it correctly only
-                ' where the current culture parses M/d/yyyy.
+                ' The date is built from its year, month and day parts, so the current culture
+                ' does not affect how it is read.
                 txtSpouseCurrentAge.Text = ageCalculation(New Date(Integer.Parse(cmbSpouseYear.Text), Integer.Parse(cmbSpouseMonth.Text), Integer.Parse(cmbSpouseDay.Text))).ToString
                 CalcModalPremium(True)
             Else
@@ -139,11 +139,11 @@ Partial Public Class MediAssure
     End Sub
 
     Private Sub cmbChild1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbChild1Year.SelectedIndexChanged, cmbChild1Month.SelectedIndexChanged, cmbChild1Day.SelectedIndexChanged
-        ' The months label is hidden first so it does not stay visible after an invalid date or an
-        ' age of one year or more.
-        lblChild1Month.Visible = False
         If blnLoadDateFirstTime = True Then
             If CheckDOB(cmbChild1Day.Text, cmbChild1Month.Text, cmbChild1Year.Text) Then
+                ' Hidden first so an age now in years is not read as months; an invalid date keeps
+                ' the old age and its label together.
+                lblChild1Month.Visible = False
                 txtChild1CurrentAge.Text = ageCalculation(New Date(Integer.Parse(cmbChild1Year.Text), Integer.Parse(cmbChild1Month.Text), Integer.Parse(cmbChild1Day.Text))).ToString
                 ' Under one full year, the age box holds months instead of years, and the visible
                 ' label marks that. CheckValidAge reads the label to know which unit is in the
@@ -159,9 +159,9 @@ Partial Public Class MediAssure
     End Sub
 
     Private Sub cmbChild2_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbChild2Year.SelectedIndexChanged, cmbChild2Month.SelectedIndexChanged, cmbChild2Day.SelectedIndexChanged
-        lblChild2Month.Visible = False
         If blnLoadDateFirstTime = True Then
             If CheckDOB(cmbChild2Day.Text, cmbChild2Month.Text, cmbChild2Year.Text) Then
+                lblChild2Month.Visible = False
                 txtChild2CurrentAge.Text = ageCalculation(New Date(Integer.Parse(cmbChild2Year.Text), Integer.Parse(cmbChild2Month.Text), Integer.Parse(cmbChild2Day.Text))).ToString
                 If txtChild2CurrentAge.Text = 0 Then
                     lblChild2Month.Visible = True
@@ -174,9 +174,9 @@ Partial Public Class MediAssure
     End Sub
 
     Private Sub cmbChild3_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbChild3Year.SelectedIndexChanged, cmbChild3Month.SelectedIndexChanged, cmbChild3Day.SelectedIndexChanged
-        lblChild3Month.Visible = False
         If blnLoadDateFirstTime = True Then
             If CheckDOB(cmbChild3Day.Text, cmbChild3Month.Text, cmbChild3Year.Text) Then
+                lblChild3Month.Visible = False
                 txtChild3CurrentAge.Text = ageCalculation(New Date(Integer.Parse(cmbChild3Year.Text), Integer.Parse(cmbChild3Month.Text), Integer.Parse(cmbChild3Day.Text))).ToString
                 If txtChild3CurrentAge.Text = 0 Then
                     lblChild3Month.Visible = True
@@ -238,10 +238,10 @@ Partial Public Class MediAssure
         ElseIf Integer.Parse(Val(txtSpouseCurrentAge.Text)) <= Integer.Parse(Val(txtChild1CurrentAge.Text)) And chkSpouse.Checked = True And chkChild1.Checked = True Then
             MessageBox.Show("Primary Applicant Age and Spouse Age should be greater than Child1 Age", StrProductName, MessageBoxButtons.OK)
             blnValid = False
-        ElseIf Integer.Parse(Val(txtChild1CurrentAge.Text)) < Integer.Parse(Val(txtChild2CurrentAge.Text)) And chkChild1.Checked = True And chkChild2.Checked = True And lblChild2Month.Visible = False Then
+        ElseIf (Integer.Parse(Val(txtChild1CurrentAge.Text)) < Integer.Parse(Val(txtChild2CurrentAge.Text)) Or lblChild1Month.Visible = True) And chkChild1.Checked = True And chkChild2.Checked = True And lblChild2Month.Visible = False Then
             MessageBox.Show("Primary Applicant Age , Spouse Age and Child1 Age should be greater than Child2 Age", StrProductName, MessageBoxButtons.OK)
             blnValid = False
-        ElseIf Integer.Parse(Val(txtChild2CurrentAge.Text)) < Integer.Parse(Val(txtChild3CurrentAge.Text)) And chkChild1.Checked = True And chkChild2.Checked = True And chkChild3.Checked = True And lblChild3Month.Visible = False Then
+        ElseIf (Integer.Parse(Val(txtChild2CurrentAge.Text)) < Integer.Parse(Val(txtChild3CurrentAge.Text)) Or lblChild2Month.Visible = True) And chkChild1.Checked = True And chkChild2.Checked = True And chkChild3.Checked = True And lblChild3Month.Visible = False Then
             MessageBox.Show("Primary Applicant Age , Spouse Age , Child1 Age and Child2 Age should be greater than Child3 Age", StrProductName, MessageBoxButtons.OK)
             blnValid = False
             '------------------checking the Child Age
@@ -305,7 +305,7 @@ Partial Public Class MediAssure
     ''' Setting e.Handled to True discards the keystroke, so the name boxes accept only the keys
     ''' that onlystring lets through.
     ''' </summary>
-    Private Sub Names_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles chkSpouse.KeyPress, txtChild1.KeyPress, txtChild2.KeyPress, txtChild3.KeyPress, txtSelf.KeyPress
+    Private Sub Names_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtSpouse.KeyPress, txtChild1.KeyPress, txtChild2.KeyPress, txtChild3.KeyPress, txtSelf.KeyPress
         Dim intKey As Integer = Asc(e.KeyChar)
         e.Handled = onlystring(intKey)
     End Sub
