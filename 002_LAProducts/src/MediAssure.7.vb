@@ -412,7 +412,7 @@ Partial Public Class MediAssure
         If chkSpouse.Checked = True Then
             chkChild1.Enabled = True
             If CheckDOB(cmbSpouseDay.Text, cmbSpouseMonth.Text, cmbSpouseYear.Text) = True Then
-                ' DateTime.Parse reads the month/day/year string under the current culture.
+                ' The date is built from its year, month and day parts, so the culture does not matter.
                 txtSpouseCurrentAge.Text = Common.ageCalculation(New Date(Integer.Parse(cmbSpouseYear.Text), Integer.Parse(cmbSpouseMonth.Text), Integer.Parse(cmbSpouseDay.Text))).ToString()
             End If
         End If
