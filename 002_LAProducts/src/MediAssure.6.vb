@@ -57,16 +57,16 @@ Partial Public Class MediAssure
 
         If QPEorPQS = "QPE" Then
             If Staff = True Then
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & SqlQuote(FirstName) & "','" & SqlQuote(LastName) & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & IsDM & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & SqlQuote(FirstName) & "','" & SqlQuote(LastName) & "',#" & CDate(DateOfBirth).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & IsDM & "')"
             Else
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & SqlQuote(FirstName) & "','" & SqlQuote(LastName) & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & IsDM & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & SqlQuote(FirstName) & "','" & SqlQuote(LastName) & "',#" & CDate(DateOfBirth).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & IsDM & "')"
             End If
         ElseIf QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
                 If Staff = True Then
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & SqlQuote(AppNo) & "','" & Date.Today() & "','" & SqlQuote(FirstName) & "','" & SqlQuote(LastName) & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & IsDM & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & SqlQuote(AppNo) & "','" & Date.Today() & "','" & SqlQuote(FirstName) & "','" & SqlQuote(LastName) & "',#" & CDate(DateOfBirth).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & IsDM & "')"
                 Else
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & SqlQuote(AppNo) & "','" & Date.Today() & "','" & SqlQuote(FirstName) & "','" & SqlQuote(LastName) & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & IsDM & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & SqlQuote(AppNo) & "','" & Date.Today() & "','" & SqlQuote(FirstName) & "','" & SqlQuote(LastName) & "',#" & CDate(DateOfBirth).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & IsDM & "')"
                 End If
             Else
                 strInsertDataSQL(0) = ""
@@ -133,25 +133,25 @@ Partial Public Class MediAssure
             strInsertDataSQL(1) += bchkSpouse & ",'"
             strInsertDataSQL(1) += SqlQuote(strFirstNameMA) & " ','"
             strInsertDataSQL(1) += strGenderMA & "',#"
-            strInsertDataSQL(1) += dtDOBMA & "#,"
+            strInsertDataSQL(1) += dtDOBMA.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#,"
             strInsertDataSQL(1) += intAgeMA & ","
 
             strInsertDataSQL(1) += bchkChild1 & ",'"
             strInsertDataSQL(1) += SqlQuote(strChild1Name) & "','"
             strInsertDataSQL(1) += strChild1Gender & "',#"
-            strInsertDataSQL(1) += dtChild1DOB & "#,"
+            strInsertDataSQL(1) += dtChild1DOB.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#,"
             strInsertDataSQL(1) += intChild1Age & ","
 
             strInsertDataSQL(1) += bchkChild2 & ",'"
             strInsertDataSQL(1) += SqlQuote(strChild2Name) & "','"
             strInsertDataSQL(1) += strChild2Gender & "',#"
-            strInsertDataSQL(1) += dtChild2DOB & "#,"
+            strInsertDataSQL(1) += dtChild2DOB.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#,"
             strInsertDataSQL(1) += intChild2Age & ","
 
             strInsertDataSQL(1) += bchkChild3 & ",'"
             strInsertDataSQL(1) += SqlQuote(strChild3Name) & "','"
             strInsertDataSQL(1) += strChild3Gender & "',#"
-            strInsertDataSQL(1) += dtChild3DOB & "#,"
+            strInsertDataSQL(1) += dtChild3DOB.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#,"
             strInsertDataSQL(1) += intChild3Age & ",'"
             strInsertDataSQL(1) += strSilveGold & "',#"
             strInsertDataSQL(1) += strDOCI & "#,'"
@@ -187,25 +187,25 @@ Partial Public Class MediAssure
             strInsertDataSQL(1) += bchkSpouse & ",'"
             strInsertDataSQL(1) += SqlQuote(strFirstNameMA) & " ','"
             strInsertDataSQL(1) += strGenderMA & "',#"
-            strInsertDataSQL(1) += dtDOBMA & "#,"
+            strInsertDataSQL(1) += dtDOBMA.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#,"
             strInsertDataSQL(1) += intAgeMA & ","
 
             strInsertDataSQL(1) += bchkChild1 & ",'"
             strInsertDataSQL(1) += SqlQuote(strChild1Name) & "','"
             strInsertDataSQL(1) += strChild1Gender & "',#"
-            strInsertDataSQL(1) += dtChild1DOB & "#,"
+            strInsertDataSQL(1) += dtChild1DOB.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#,"
             strInsertDataSQL(1) += intChild1Age & ","
 
             strInsertDataSQL(1) += bchkChild2 & ",'"
             strInsertDataSQL(1) += SqlQuote(strChild2Name) & "','"
             strInsertDataSQL(1) += strChild2Gender & "',#"
-            strInsertDataSQL(1) += dtChild2DOB & "#,"
+            strInsertDataSQL(1) += dtChild2DOB.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#,"
             strInsertDataSQL(1) += intChild2Age & ","
 
             strInsertDataSQL(1) += bchkChild3 & ",'"
             strInsertDataSQL(1) += SqlQuote(strChild3Name) & "','"
             strInsertDataSQL(1) += strChild3Gender & "',#"
-            strInsertDataSQL(1) += dtChild3DOB & "#,"
+            strInsertDataSQL(1) += dtChild3DOB.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#,"
             strInsertDataSQL(1) += intChild3Age & ",'"
             strInsertDataSQL(1) += strSilveGold & "','"
             strInsertDataSQL(1) += chkMAServicing.Checked & "')"
@@ -221,7 +221,7 @@ Partial Public Class MediAssure
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & DsXml.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & DsXml.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & SqlQuote(DsXml.Tables("finalApplicationDecision").Rows(0)("comment")) & "', Requirement = '" & SqlQuote(DsXml.Tables("finalApplicationDecision").Rows(0)("requirement")) & "' Where APPLICATION_FORM_NO = '" & SqlQuote(AppNo) & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & SqlQuote(DsXml.Tables("finalApplicationDecision").Rows(0)("ruleName")) & "', Decision = '" & SqlQuote(DsXml.Tables("finalApplicationDecision").Rows(0)("decision")) & "', Comment ='" & SqlQuote(DsXml.Tables("finalApplicationDecision").Rows(0)("comment")) & "', Requirement = '" & SqlQuote(DsXml.Tables("finalApplicationDecision").Rows(0)("requirement")) & "' Where APPLICATION_FORM_NO = '" & SqlQuote(AppNo) & "'"
         End If
 
         If QPEorPQS = "QPE" Then
@@ -237,7 +237,7 @@ Partial Public Class MediAssure
             Else
                 strPanMA = ""
             End If
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPanMA & "',RuleName = '" & DsXml.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "', Decision = '" & DsXml.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "', Comment ='" & SqlQuote(DsXml.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment")) & "', Requirement = '" & SqlQuote(DsXml.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement")) & "', APPLICATION_NUMBER='" & SqlQuote(DsXml.Tables("products").Rows(ProdSeq - 1)("applicationNumber")) & "' Where APPLICATION_FORM_NO = '" & SqlQuote(AppNo) & "' and PROD_SEQUENCE = " & ProdSeq
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPanMA & "',RuleName = '" & SqlQuote(DsXml.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName")) & "', Decision = '" & SqlQuote(DsXml.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision")) & "', Comment ='" & SqlQuote(DsXml.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment")) & "', Requirement = '" & SqlQuote(DsXml.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement")) & "', APPLICATION_NUMBER='" & SqlQuote(DsXml.Tables("products").Rows(ProdSeq - 1)("applicationNumber")) & "' Where APPLICATION_FORM_NO = '" & SqlQuote(AppNo) & "' and PROD_SEQUENCE = " & ProdSeq
         End If
 
         objDB.ExecuteNonSql(strInsertDataSQL)
@@ -248,7 +248,7 @@ Partial Public Class MediAssure
 
             ElseIf QPEorPQS = "PQS" Then
                 If DsXml.Tables("ruleDecisions").Rows(intRuleDecisions)("products_Id") = ProdSeq - 1 Then
-                    strInsertBRE(0) = "Insert into PQS_BRE_DETAILS Values ('" & SqlQuote(DsXml.Tables("products").Rows(ProdSeq - 1)("applicationNumber")) & "','" & DsXml.Tables("ruleDecisions").Rows(intRuleDecisions)("ruleName") & "','" & DsXml.Tables("ruleDecisions").Rows(intRuleDecisions)("decision") & "','" & SqlQuote(DsXml.Tables("ruleDecisions").Rows(intRuleDecisions)("comment")) & "','" & SqlQuote(DsXml.Tables("ruleDecisions").Rows(intRuleDecisions)("requirement")) & "')"
+                    strInsertBRE(0) = "Insert into PQS_BRE_DETAILS Values ('" & SqlQuote(DsXml.Tables("products").Rows(ProdSeq - 1)("applicationNumber")) & "','" & SqlQuote(DsXml.Tables("ruleDecisions").Rows(intRuleDecisions)("ruleName")) & "','" & SqlQuote(DsXml.Tables("ruleDecisions").Rows(intRuleDecisions)("decision")) & "','" & SqlQuote(DsXml.Tables("ruleDecisions").Rows(intRuleDecisions)("comment")) & "','" & SqlQuote(DsXml.Tables("ruleDecisions").Rows(intRuleDecisions)("requirement")) & "')"
                 Else
                     strInsertBRE(0) = ""
                 End If
