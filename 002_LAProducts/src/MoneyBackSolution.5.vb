@@ -66,7 +66,7 @@ Partial Public Class MoneyBackSolution
         If ProductID = 0 Then
             dt.Tables("products").Rows(0)("productCode") = strProductCode
             dt.Tables("products").Rows(0)("productName") = StrProductName
-            dt.Tables("products").Rows(0)("productSubName") = "AT02"
+            dt.Tables("products").Rows(0)("productSubName") = "AT01"
 
             ' txtPODModalPremium must hold a number that Double.Parse accepts in the current
             ' culture, or this line throws before the rest of the row is filled. Math.Round rounds
@@ -250,9 +250,9 @@ Partial Public Class MoneyBackSolution
 
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(oleRdr("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
             ' Only the exact stored text "Submitted" sets the flag. Any other value clears it.
-            IsSignedBI = IIf(oleRdr("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(oleRdr("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(oleRdr("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(oleRdr("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(oleRdr("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(oleRdr("NOM_AP").ToString = "Submitted", True, False)
             cmbPODPaymentMode.SelectedIndex = Common.GetComboText(oleRdr("MODEOFPAYMENT").ToString, cmbPODPaymentMode)
 
 
