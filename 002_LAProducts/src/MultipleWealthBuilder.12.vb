@@ -345,7 +345,7 @@ Partial Public Class MultipleWealthBuilder
         End Sub
 
         Private Sub IPdfPCellEvent_CellLayout(ByVal cell As PdfPCell, ByVal position As iTextSharp.text.Rectangle, ByVal canvases As PdfContentByte()) Implements IPdfPCellEvent.CellLayout
-            CellLayout1(cell, position, canvases)
+            CellLayout(cell, position, canvases)
         End Sub
     End Class
 
