@@ -342,7 +342,7 @@ Partial Public Class MoneyBackSolution
         End Sub
 
         Public Sub CellLayout1(ByVal cell As PdfPCell, ByVal position As iTextSharp.text.Rectangle, ByVal canvases As PdfContentByte()) Implements IPdfPCellEvent.CellLayout
-
+            CellLayout(cell, position, canvases)
         End Sub
     End Class
 
