@@ -294,7 +294,7 @@ Partial Public Class MultipleWealthBuilder
             Fund10 = "Maximiser V :" & EbiInput.MaximizerPCT * 100
         ElseIf EbiInput.MaximizerPCT > 0 And Len(Fund11) = 0 Then
             Fund11 = "Maximiser V :" & EbiInput.MaximizerPCT * 100
-        ElseIf EbiInput.MaximizerPCT > 0 Then
+        ElseIf EbiInput.MaximizerPCT > 0 And Len(Fund12) = 0 Then
             Fund12 = "Maximiser V :" & EbiInput.MaximizerPCT * 100
         ElseIf EbiInput.MaximizerPCT > 0 Then
             Fund13 = "Maximiser V :" & EbiInput.MaximizerPCT * 100
@@ -379,7 +379,7 @@ Partial Public Class MultipleWealthBuilder
             Fund7_2 = "Money Market Fund :" & EbiInput.MoneyMarketPCT2 * 100
         End If
 
-        ' Maximiser V is the eighth fund in the second set. Its branches test slots up to Fund6_2.
+        ' Maximiser V is the eighth fund in the second set. Its branches test slots up to Fund7_2.
         If EbiInput.MaximizerPCT2 > 0 And Len(Fund1_2) = 0 And Len(Fund2_2) = 0 And Len(Fund3_2) = 0 And Len(Fund4_2) = 0 And Len(Fund5_2) = 0 And Len(Fund6_2) = 0 Then
             Fund1_2 = "Maximiser V :" & EbiInput.MaximizerPCT2 * 100
         ElseIf EbiInput.MaximizerPCT2 > 0 And Len(Fund2_2) = 0 Then
@@ -392,7 +392,7 @@ Partial Public Class MultipleWealthBuilder
             Fund5_2 = "Maximiser V :" & EbiInput.MaximizerPCT2 * 100
         ElseIf EbiInput.MaximizerPCT2 > 0 And Len(Fund6_2) = 0 Then
             Fund6_2 = "Maximiser V :" & EbiInput.MaximizerPCT2 * 100
-        ElseIf EbiInput.MaximizerPCT2 > 0 Then
+        ElseIf EbiInput.MaximizerPCT2 > 0 And Len(Fund7_2) = 0 Then
             Fund7_2 = "Maximiser V :" & EbiInput.MaximizerPCT2 * 100
         ElseIf EbiInput.MaximizerPCT2 > 0 Then
             Fund8_2 = "Maximiser V :" & EbiInput.MaximizerPCT2 * 100
