@@ -257,7 +257,7 @@ Partial Public Class PinnacleSuper
             Fund10 = "Maximiser V :" & EbiInput.MaximizerPCT * 100
         ElseIf EbiInput.MaximizerPCT > 0 And Len(Fund11) = 0 Then
             Fund11 = "Maximiser V :" & EbiInput.MaximizerPCT * 100
-        ElseIf EbiInput.MaximizerPCT > 0 Then
+        ElseIf EbiInput.MaximizerPCT > 0 And Len(Fund12) = 0 Then
             Fund12 = "Maximiser V :" & EbiInput.MaximizerPCT * 100
         ElseIf EbiInput.MaximizerPCT > 0 Then
             Fund13 = "Maximiser V :" & EbiInput.MaximizerPCT * 100
@@ -346,7 +346,7 @@ Partial Public Class PinnacleSuper
             Fund5_2 = "Maximiser V :" & EbiInput.MaximizerPCT2 * 100
         ElseIf EbiInput.MaximizerPCT2 > 0 And Len(Fund6_2) = 0 Then
             Fund6_2 = "Maximiser V :" & EbiInput.MaximizerPCT2 * 100
-        ElseIf EbiInput.MaximizerPCT2 > 0 Then
+        ElseIf EbiInput.MaximizerPCT2 > 0 And Len(Fund7_2) = 0 Then
             Fund7_2 = "Maximiser V :" & EbiInput.MaximizerPCT2 * 100
         ElseIf EbiInput.MaximizerPCT2 > 0 Then
             Fund8_2 = "Maximiser V :" & EbiInput.MaximizerPCT2 * 100
