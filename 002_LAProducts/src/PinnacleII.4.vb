@@ -89,10 +89,10 @@ Partial Public Class PinnacleII
                 dRider("products_Id") = ProductID
                 dRider("riderCode") = "WOPCI"
                 dRider("riderName") = "WAIVER OF PREMIUM ON CRITICAL ILLNESS RIDER"
-                dRider("riderSumAssured") = 0
+                dRider("riderSumAssured") = txtFRDRiderSA3.Text
                 dRider("riderTerm") = txtFRDRiderTerm3.Text
-                dRider("riderMaturityAge") = 0
-                dRider("riderVestingAge") = 0
+                dRider("riderMaturityAge") = Age + Integer.Parse(txtFRDRiderTerm3.Text)
+                dRider("riderVestingAge") = Age + Integer.Parse(txtFRDRiderTerm3.Text)
                 dt.Tables("riders").Rows.Add(dRider)
                 dt.Tables("riders").AcceptChanges()
             End If
