@@ -75,9 +75,9 @@ Partial Public Class PinnacleSuper
                 cmbLAPayModeFPD.SelectedIndex = GetComboText(.Item("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
 
                 'Assign DataBase values for Bank Intimation section
-                IsSignedBI = IIf(.Item("EBI_PROOF") = "Submitted", True, False)
-                IsHtWtSubmitted = IIf(.Item("HT_WT") = "Submitted", True, False)
-                IsNomPropAppointee = IIf(.Item("NOM_AP") = "Submitted", True, False)
+                IsSignedBI = IIf(.Item("EBI_PROOF").ToString = "Submitted", True, False)
+                IsHtWtSubmitted = IIf(.Item("HT_WT").ToString = "Submitted", True, False)
+                IsNomPropAppointee = IIf(.Item("NOM_AP").ToString = "Submitted", True, False)
 
                 ' Changing the index raises CmbPPo_SelectedIndexChanged, which recomputes the sum
                 ' assured from the annual premium loaded above and replaces the stored
@@ -144,9 +144,9 @@ Partial Public Class PinnacleSuper
                 cmbLAPayModeFPD.SelectedIndex = GetComboText(.Item("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
 
                 'Assign DataBase values for Bank Intimation section
-                IsSignedBI = IIf(.Item("EBI_PROOF") = "Submitted", True, False)
-                IsHtWtSubmitted = IIf(.Item("HT_WT") = "Submitted", True, False)
-                IsNomPropAppointee = IIf(.Item("NOM_AP") = "Submitted", True, False)
+                IsSignedBI = IIf(.Item("EBI_PROOF").ToString = "Submitted", True, False)
+                IsHtWtSubmitted = IIf(.Item("HT_WT").ToString = "Submitted", True, False)
+                IsNomPropAppointee = IIf(.Item("NOM_AP").ToString = "Submitted", True, False)
 
 
 
@@ -416,8 +416,8 @@ ByVal e As System.EventArgs) Handles txtPODSumAssured.TextChanged
         dNSAGERate = 0
         dNSAGE = 0
 
-        ' The fields are cleared first, so a rider outside the entry age range keeps an empty
-        ' term.
+        ' The fields are cleared first; a rider outside the entry age range is unchecked
+        ' below.
         txtFRDRiderSA3.Text = ""
         txtFRDRiderTerm3.Text = ""
 
@@ -427,6 +427,9 @@ ByVal e As System.EventArgs) Handles txtPODSumAssured.TextChanged
 
                 txtFRDRiderTerm3.Text = PopulateRiderTermWOP()
 
+            Else
+                chkFRDRider3.Checked = False
+                Exit Sub
             End If
 
 
