@@ -493,6 +493,20 @@ Public Class ProductsGroup3Tests
                                       End Sub)
     End Sub
 
+    ' The first plan's row, written over the template's first product row, is part AT01, and the
+    ' second plan's row that follows it AT02.
+    <Fact>
+    Public Sub MoneyBackSolution_PlanRowsCarryTheirOwnSubNames()
+        Run(Of MoneyBackSolution)(30, Sub(p)
+                                          Dim ds As New DataSet
+                                          ds.ReadXml(LAProducts.dbUtility.getWorkingFolderPath() & "Sample.xml")
+                                          p.WriteProductData(ds, 0, 1)
+                                          Dim t = ds.Tables("products")
+                                          Assert.Equal("AT01", t.Rows(0)("productSubName"))
+                                          Assert.Equal("AT02", t.Rows(t.Rows.Count - 1)("productSubName"))
+                                      End Sub)
+    End Sub
+
     <Fact>
     Public Sub MultipleWealthBuilder_IllustrationPdf()
         Run(Of MultipleWealthBuilder)(30, Sub(p) Assert.True(PdfWritten(p)))

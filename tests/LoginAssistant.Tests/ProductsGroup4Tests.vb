@@ -143,6 +143,33 @@ Public Class ProductsGroup4Tests
         End Sub)
     End Sub
 
+    ' A second waiver rider gets a row of its own, carrying the entered sum assured and entry age
+    ' plus rider term as maturity and vesting age, as the first rider's row does.
+    <Fact>
+    Public Sub PinnacleII_SecondRiderRowCarriesEnteredValues()
+        OnOwnThread(Sub()
+            Dim frm = Open("PinnacleII", 40)
+            Dim firstFilled = GetType(Product).GetField("blnIsFirstRiderDataFilled", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+            Try
+                Dim p = Prod(frm, "PinnacleII")
+                Ctl(Of CheckBox)(p, "chkFRDRider3").Checked = True
+                Application.DoEvents()
+                Dim ds As New DataSet
+                ds.ReadXml(dbUtility.getWorkingFolderPath() & "Sample.xml")
+                firstFilled.SetValue(Nothing, True)
+                p.WriteProductData(ds, 0)
+                Dim row = ds.Tables("riders").Rows(ds.Tables("riders").Rows.Count - 1)
+                Assert.Equal("WOPCI", CStr(row("riderCode")))
+                Assert.Equal(Ctl(Of TextBox)(p, "txtFRDRiderSA3").Text, CStr(row("riderSumAssured")))
+                Assert.Equal(CStr(CInt(p.Age) + CInt(Ctl(Of TextBox)(p, "txtFRDRiderTerm3").Text)), CStr(row("riderMaturityAge")))
+                Assert.Equal(CStr(row("riderMaturityAge")), CStr(row("riderVestingAge")))
+            Finally
+                firstFilled.SetValue(Nothing, False)
+                Shut(frm)
+            End Try
+        End Sub)
+    End Sub
+
     <Fact>
     Public Sub PinnacleSuper_ValidInputWritesIllustration()
         OnOwnThread(Sub()
