@@ -198,7 +198,7 @@ Partial Public Class PremierWealth
             End If
         End If
 
-        If strTOI <> "" Or strTOI <> "Select" Then
+        If strTOI <> "" And strTOI <> "Select" Then
             cmbPODTermofIllustration.SelectedIndex = GetComboText(strTOI, cmbPODTermofIllustration)
         Else
             cmbPODTermofIllustration.SelectedIndex = 0
