@@ -651,10 +651,10 @@ Partial Public Class PremierWealth
                     arrPW_Data(eachYear - 1, eachMonth).AdditionToFundScene1 = dblFixedFundValueForRGF1
                     arrPW_Data(eachYear - 1, eachMonth).AdditionToFundScene2 = dblFixedFundValueForRGF2
 
-                    ' Total fund = fixed fund after growth and charge, plus any addition. The RGF
-                    ' fund is carried separately in FundValueForRGFScene.
-                    arrPW_Data(eachYear - 1, eachMonth).FundValueScene1 = dblFundValueForFixedScene_Scene1 * FV_NME - arrPW_Data(eachYear - 1, eachMonth).FundManagementChargeScene1 + dblFixedFundValueForRGF1
-                    arrPW_Data(eachYear - 1, eachMonth).FundValueScene2 = dblFundValueForFixedScene_Scene2 * FV_NME_LC - arrPW_Data(eachYear - 1, eachMonth).FundManagementChargeScene2 + dblFixedFundValueForRGF2
+                    ' Total fund = fixed fund after growth and charge, plus the RGF fund, plus any
+                    ' addition. From year 6 the fixed fund continues from this total.
+                    arrPW_Data(eachYear - 1, eachMonth).FundValueScene1 = dblFundValueForFixedScene_Scene1 * FV_NME - arrPW_Data(eachYear - 1, eachMonth).FundManagementChargeScene1 + arrPW_Data(eachYear - 1, eachMonth).FundValueForRGFScene1 + dblFixedFundValueForRGF1
+                    arrPW_Data(eachYear - 1, eachMonth).FundValueScene2 = dblFundValueForFixedScene_Scene2 * FV_NME_LC - arrPW_Data(eachYear - 1, eachMonth).FundManagementChargeScene2 + arrPW_Data(eachYear - 1, eachMonth).FundValueForRGFScene2 + dblFixedFundValueForRGF2
 
                     ' The yield fund adds the RGF yield fund and the yield addition, so the IRR
                     ' includes the RGF money.
