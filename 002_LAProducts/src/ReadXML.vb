@@ -19,6 +19,7 @@ Public Class ReadXML
 
         cn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & System.AppDomain.CurrentDomain.BaseDirectory.ToString() & "\TALMERO.MDB; Persist Security Info=False"
         cn.Open()
+        Try
 
         'Export RuleDec Table
         daMdb = New OleDb.OleDbDataAdapter("Select * from RuleDec", cn)
@@ -35,10 +36,12 @@ Public Class ReadXML
         cbm = New OleDb.OleDbCommandBuilder(daMdb)
         daMdb.Update(dsxml, "finalProductDecision")
 
+        Finally
         cn.Close()
 
         'Close and Dispose connection
         cn.Dispose()
+        End Try
         'Close and Dispose Dataset
         dsMdb.Dispose()
         'Dispose XML dataset
