@@ -120,7 +120,10 @@ Partial Public Class RetirementBenefit
         dblAmountForInvestment2 = 0
 
         dblServicetaxPercentage = 0.1236
-        dblServiceTaxFactor = 1.1236
+        If EbiInput_PinSup.ServiceTaxNotApplicable = True Then
+            dblServicetaxPercentage = 0
+        End If
+        dblServiceTaxFactor = 1 + dblServicetaxPercentage
 
         dblMthRate_2_5_Int_Per = 1.004867550565343
         dblMthRate_2_5_Int_B1 = 1.0079741404289038
@@ -1019,8 +1022,8 @@ Partial Public Class RetirementBenefit
                         dblHighNAVCapitalAppreciationYield2 = (EbiOutputDetail(ntYr - 1, MonthNo - 1).HIGHNAVFVYLD2 - dblHighNAVLoyaltyYield2) * dblMthRate_2_5_Int_Per * dblHighNAVMonthlyFMC
                     End If
 
-                    dblHighNAVServiceTax1 = (dblHighNAVGuaranteeCharge1 + dblHighNAVCapitalAppreciation1) * 0.1236
-                    dblHighNAVServiceTax2 = (dblHighNAVGuaranteeCharge2 + dblHighNAVCapitalAppreciation2) * 0.1236
+                    dblHighNAVServiceTax1 = (dblHighNAVGuaranteeCharge1 + dblHighNAVCapitalAppreciation1) * dblServicetaxPercentage
+                    dblHighNAVServiceTax2 = (dblHighNAVGuaranteeCharge2 + dblHighNAVCapitalAppreciation2) * dblServicetaxPercentage
 
                     If ntYr = 1 And MonthNo = 1 Then
                         dblHighNAVAInterestFundValue1 = (dblGrowthAllocation(ntYr - 1, 3) - dblHighNAVLoyaltyUnits1) * dblMthRate_2_5_Int_B1 - dblHighNAVCapitalAppreciation1 - dblHighNAVGuaranteeCharge1 - dblHighNAVServiceTax1
@@ -1089,8 +1092,8 @@ Partial Public Class RetirementBenefit
                         dblMMLoyaltyYield1 = dblGrowthAllocation2(ntYr - 1, 5) * dblTotalFees / dblAmountForInvestment2
                         dblMMLoyaltyYield2 = dblGrowthAllocation2(ntYr - 1, 5) * dblTotalFees / dblAmountForInvestment2
                     ElseIf MonthNo = 1 Then
-                        dblMMLoyaltyUnits1 = (dblGrowthAllocation(ntYr - 1, 5) + EbiOutputDetail(ntYr - 2, 12).MoneyMarketFV1 + dblCapitalRetentionAllocation1) * (EbiOutputDetail(ntYr - 1, MonthNo).MortalityChargeScene1 + EbiOutputDetail(ntYr - 1, MonthNo).PolicyAdminCharge) / (EbiOutputDetail(ntYr - 1, MonthNo).AmountAvailableForInvestment + EbiOutputDetail(ntYr - 2, 12).FundValueScene1)
-                        dblMMLoyaltyUnits2 = (dblGrowthAllocation(ntYr - 1, 5) + EbiOutputDetail(ntYr - 2, 12).MoneyMarketFV2 + dblCapitalRetentionAllocation2) * (EbiOutputDetail(ntYr - 1, MonthNo).MortalityChargeScene2 + EbiOutputDetail(ntYr - 1, MonthNo).PolicyAdminCharge) / (EbiOutputDetail(ntYr - 1, MonthNo).AmountAvailableForInvestment + EbiOutputDetail(ntYr - 2, 12).FundValueScene2)
+                        dblMMLoyaltyUnits1 = (dblGrowthAllocation(ntYr - 1, 5) + EbiOutputDetail(ntYr - 2, 12).MoneyMarketFV1) * (EbiOutputDetail(ntYr - 1, MonthNo).MortalityChargeScene1 + EbiOutputDetail(ntYr - 1, MonthNo).PolicyAdminCharge) / (EbiOutputDetail(ntYr - 1, MonthNo).AmountAvailableForInvestment + EbiOutputDetail(ntYr - 2, 12).FundValueScene1)
+                        dblMMLoyaltyUnits2 = (dblGrowthAllocation(ntYr - 1, 5) + EbiOutputDetail(ntYr - 2, 12).MoneyMarketFV2) * (EbiOutputDetail(ntYr - 1, MonthNo).MortalityChargeScene2 + EbiOutputDetail(ntYr - 1, MonthNo).PolicyAdminCharge) / (EbiOutputDetail(ntYr - 1, MonthNo).AmountAvailableForInvestment + EbiOutputDetail(ntYr - 2, 12).FundValueScene2)
                         dblMMLoyaltyYield1 = (dblGrowthAllocation2(ntYr - 1, 5) + EbiOutputDetail(ntYr - 2, 12).MoneyMarketFVYLD1) * dblTotalFees / (dblAmountForInvestment2 + EbiOutputDetail(ntYr - 2, 12).FundValueForYieldScene1)
                         dblMMLoyaltyYield2 = (dblGrowthAllocation2(ntYr - 1, 5) + EbiOutputDetail(ntYr - 2, 12).MoneyMarketFVYLD2) * dblTotalFees / (dblAmountForInvestment2 + EbiOutputDetail(ntYr - 2, 12).FundValueForYieldScene2)
                     Else
@@ -1111,8 +1114,8 @@ Partial Public Class RetirementBenefit
                         dblMoneyMarketCapitalAppYield1 = (dblGrowthAllocation2(ntYr - 1, 5) - dblMMLoyaltyYield1) * dblMthRate_2_5_Int_B1 * dblMoneyMarketMonthlyFMC1
                         dblMoneyMarketCapitalAppYield2 = (dblGrowthAllocation2(ntYr - 1, 5) - dblMMLoyaltyYield2) * dblMthRate_2_5_Int_Per * dblMoneyMarketMonthlyFMC1
                     ElseIf MonthNo = 1 Then
-                        dblMoneyMarketCapitalApp1 = (dblCapitalRetentionAllocation1 + EbiOutputDetail(ntYr - 2, 12).MoneyMarketFV1 + dblGrowthAllocation(ntYr - 1, 5) - dblMMLoyaltyUnits1) * dblMthRate_2_5_Int_B1 * dblMoneyMarketMonthlyFMC1
-                        dblMoneyMarketCapitalApp2 = (dblCapitalRetentionAllocation2 + EbiOutputDetail(ntYr - 2, 12).MoneyMarketFV2 + dblGrowthAllocation(ntYr - 1, 5) - dblMMLoyaltyUnits2) * dblMthRate_2_5_Int_Per * dblMoneyMarketMonthlyFMC1
+                        dblMoneyMarketCapitalApp1 = (EbiOutputDetail(ntYr - 2, 12).MoneyMarketFV1 + dblGrowthAllocation(ntYr - 1, 5) - dblMMLoyaltyUnits1) * dblMthRate_2_5_Int_B1 * dblMoneyMarketMonthlyFMC1
+                        dblMoneyMarketCapitalApp2 = (EbiOutputDetail(ntYr - 2, 12).MoneyMarketFV2 + dblGrowthAllocation(ntYr - 1, 5) - dblMMLoyaltyUnits2) * dblMthRate_2_5_Int_Per * dblMoneyMarketMonthlyFMC1
                         dblMoneyMarketCapitalAppYield1 = (EbiOutputDetail(ntYr - 2, 12).MoneyMarketFVYLD1 + dblGrowthAllocation2(ntYr - 1, 5) - dblMMLoyaltyYield1) * dblMthRate_2_5_Int_B1 * dblMoneyMarketMonthlyFMC1
                         dblMoneyMarketCapitalAppYield2 = (EbiOutputDetail(ntYr - 2, 12).MoneyMarketFVYLD2 + dblGrowthAllocation2(ntYr - 1, 5) - dblMMLoyaltyYield2) * dblMthRate_2_5_Int_Per * dblMoneyMarketMonthlyFMC1
                     Else
@@ -1122,8 +1125,8 @@ Partial Public Class RetirementBenefit
                         dblMoneyMarketCapitalAppYield2 = (EbiOutputDetail(ntYr - 1, MonthNo - 1).MoneyMarketFVYLD2 - dblMMLoyaltyYield2) * dblMthRate_2_5_Int_Per * dblMoneyMarketMonthlyFMC1
                     End If
 
-                    dblMoneyMarketServiceTax1 = (dblMMGuaranteeCharge1 + dblMoneyMarketCapitalApp1) * 0.22248
-                    dblMoneyMarketServiceTax2 = (dblMMGuaranteeCharge2 + dblMoneyMarketCapitalApp2) * 0.22248
+                    dblMoneyMarketServiceTax1 = (dblMMGuaranteeCharge1 + dblMoneyMarketCapitalApp1) * dblServicetaxPercentage
+                    dblMoneyMarketServiceTax2 = (dblMMGuaranteeCharge2 + dblMoneyMarketCapitalApp2) * dblServicetaxPercentage
 
                     'Yield
                     If ntYr = 1 And MonthNo = 1 Then
@@ -1132,10 +1135,10 @@ Partial Public Class RetirementBenefit
                         dblMoneyMarketFundYield1 = (dblCapitalRetentionAllocationYield1 + dblGrowthAllocation2(ntYr - 1, 5) - dblMMLoyaltyYield1) * dblMthRate_2_5_Int_B1 - dblMoneyMarketCapitalAppYield1 - dblMMGuaranteeChargeYield1
                         dblMoneyMarketFundYield2 = (dblCapitalRetentionAllocationYield2 + dblGrowthAllocation2(ntYr - 1, 5) - dblMMLoyaltyYield2) * dblMthRate_2_5_Int_Per - dblMoneyMarketCapitalAppYield2 - dblMMGuaranteeChargeYield2
                     ElseIf MonthNo = 1 Then
-                        dblMoneyMarketFund1 = (dblCapitalRetentionAllocation1 + EbiOutputDetail(ntYr - 2, 12).MoneyMarketFV1 + dblGrowthAllocation(ntYr - 1, 5) - dblMMLoyaltyUnits1) * dblMthRate_2_5_Int_B1 - dblMoneyMarketCapitalApp1 - dblMMGuaranteeCharge1 - dblMoneyMarketServiceTax1
-                        dblMoneyMarketFund2 = (dblCapitalRetentionAllocation2 + EbiOutputDetail(ntYr - 2, 12).MoneyMarketFV2 + dblGrowthAllocation(ntYr - 1, 5) - dblMMLoyaltyUnits2) * dblMthRate_2_5_Int_Per - dblMoneyMarketCapitalApp2 - dblMMGuaranteeCharge2 - dblMoneyMarketServiceTax2
-                        dblMoneyMarketFundYield1 = (dblCapitalRetentionAllocationYield1 + EbiOutputDetail(ntYr - 2, 12).MoneyMarketFVYLD1 + dblGrowthAllocation2(ntYr - 1, 5) - dblMMLoyaltyYield1) * dblMthRate_2_5_Int_B1 - dblMoneyMarketCapitalAppYield1 - dblMMGuaranteeChargeYield1
-                        dblMoneyMarketFundYield2 = (dblCapitalRetentionAllocationYield2 + EbiOutputDetail(ntYr - 2, 12).MoneyMarketFVYLD2 + dblGrowthAllocation2(ntYr - 1, 5) - dblMMLoyaltyYield2) * dblMthRate_2_5_Int_Per - dblMoneyMarketCapitalAppYield2 - dblMMGuaranteeChargeYield2
+                        dblMoneyMarketFund1 = (EbiOutputDetail(ntYr - 2, 12).MoneyMarketFV1 + dblGrowthAllocation(ntYr - 1, 5) - dblMMLoyaltyUnits1) * dblMthRate_2_5_Int_B1 - dblMoneyMarketCapitalApp1 - dblMMGuaranteeCharge1 - dblMoneyMarketServiceTax1
+                        dblMoneyMarketFund2 = (EbiOutputDetail(ntYr - 2, 12).MoneyMarketFV2 + dblGrowthAllocation(ntYr - 1, 5) - dblMMLoyaltyUnits2) * dblMthRate_2_5_Int_Per - dblMoneyMarketCapitalApp2 - dblMMGuaranteeCharge2 - dblMoneyMarketServiceTax2
+                        dblMoneyMarketFundYield1 = (EbiOutputDetail(ntYr - 2, 12).MoneyMarketFVYLD1 + dblGrowthAllocation2(ntYr - 1, 5) - dblMMLoyaltyYield1) * dblMthRate_2_5_Int_B1 - dblMoneyMarketCapitalAppYield1 - dblMMGuaranteeChargeYield1
+                        dblMoneyMarketFundYield2 = (EbiOutputDetail(ntYr - 2, 12).MoneyMarketFVYLD2 + dblGrowthAllocation2(ntYr - 1, 5) - dblMMLoyaltyYield2) * dblMthRate_2_5_Int_Per - dblMoneyMarketCapitalAppYield2 - dblMMGuaranteeChargeYield2
                     Else
                         dblMoneyMarketFund1 = (dblCapitalRetentionAllocation1 + EbiOutputDetail(ntYr - 1, MonthNo - 1).MoneyMarketFV1 - dblMMLoyaltyUnits1) * dblMthRate_2_5_Int_B1 - dblMoneyMarketCapitalApp1 - dblMMGuaranteeCharge1 - dblMoneyMarketServiceTax1
                         dblMoneyMarketFund2 = (dblCapitalRetentionAllocation2 + EbiOutputDetail(ntYr - 1, MonthNo - 1).MoneyMarketFV2 - dblMMLoyaltyUnits2) * dblMthRate_2_5_Int_Per - dblMoneyMarketCapitalApp2 - dblMMGuaranteeCharge2 - dblMoneyMarketServiceTax2
@@ -1498,7 +1501,7 @@ Partial Public Class RetirementBenefit
 
         AnnutyPinsup.Append("<AnnuityPinSuper>")
         AnnutyPinsup.Append("<Age>" & (Age + EbiInput_PinSup.Term) & "</Age>")
-        If Not EbiInput_PinSup.MaritalStatus = "MARRIED" Then
+        If EbiInput_PinSup.MaritalStatus = "MARRIED" Then
             AnnutyPinsup.Append("<SpouseAge>" + CStr(intSpouseAge + EbiInput_PinSup.Term) + "</SpouseAge>")
         Else
             AnnutyPinsup.Append("<SpouseAge>" & (Age - 5) + EbiInput_PinSup.Term & "</SpouseAge>")
