@@ -167,7 +167,7 @@ Partial Public Class PureProtect
                 dVolumeDiscount = objParameterToRead.getValueRangeLookUp("PPE_VolumeDiscountFactor", 0, 1, 2, Int32.Parse(txtPODSumAssured.Text))
                 dPremium_Percent = System.Math.Round(objParameterToRead.getValueByRowColLookup("PPE_PremiumRatesBase", iAge, iTerm), 2) * 100
             End If
-            If txtPODRiderAmountCover2.Text <> "" Or Integer.Parse(txtPODRiderAmountCover2.Text) = 0 Then
+            If txtPODRiderAmountCover2.Text <> "" AndAlso Integer.Parse(txtPODRiderAmountCover2.Text) <> 0 Then
                 ' ADB rider premium = rider SA × (ADBR value × 100) × group / 100000. For example,
                 ' 500,000 × (0.5 × 100) × 1 / 100000 = 250.
                 dddd = ((Integer.Parse(txtPODRiderAmountCover2.Text) * (objParameterToRead.getValueForSArray("PPC_ADBR_Value", 0) * 100) * (dModalGroup / 100000)))
@@ -189,10 +189,11 @@ Partial Public Class PureProtect
             dPureProtectPremium = dTempPremium
             If chkPODRider3.Checked = True Then
                 ' This undoes the earlier female adjustment so the WOP table is read at the
-                ' entered age. For example, 30 goes to 28 and back to 30, while 19 stays at 18.
+                ' entered age. For example, 30 goes to 28 and back to 30, while 18 to 21 go back
+                ' to the entered age.
                 If Gender.ToUpper = "FEMALE" Then
                     If iAge < 20 Then
-                        iAge = 18
+                        iAge = Age
                     Else
                         iAge = iAge + 2
                     End If
