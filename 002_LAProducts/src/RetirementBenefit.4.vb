@@ -54,17 +54,17 @@ Partial Public Class RetirementBenefit
         If QPEorPQS = "QPE" Then
 
             If Staff Then
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & 1 & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & DistMrkt & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & 1 & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & DistMrkt & "')"
             Else
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & 1 & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & DistMrkt & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & 1 & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & DistMrkt & "')"
             End If
 
         ElseIf QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
                 If Staff Then
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & DistMrkt & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & DistMrkt & "')"
                 Else
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & DistMrkt & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & DistMrkt & "')"
                 End If
             Else
                 strInsertDataSQL(0) = ""
@@ -137,7 +137,7 @@ Partial Public Class RetirementBenefit
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & Replace(dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("comment") & "", "'", "''") & "', Requirement = '" & Replace(dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & Replace(dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("ruleName") & "", "'", "''") & "', Decision = '" & Replace(dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("decision") & "", "'", "''") & "', Comment ='" & Replace(dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("comment") & "", "'", "''") & "', Requirement = '" & Replace(dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
 
         End If
 
@@ -158,10 +158,10 @@ Partial Public Class RetirementBenefit
                 ChkPanValue = ""
             End If
 
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & ChkPanValue & "',RuleName = '" & dsBenefitRider.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "', " & _
-                                   "Decision = '" & dsBenefitRider.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "', " & _
-                                   "Comment ='" & Replace(dsBenefitRider.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") & "", "'", "''") & "', " & _
-                                   "Requirement = '" & Replace(dsBenefitRider.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & "", "'", "''") & "', " & _
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & ChkPanValue & "',RuleName = '" & Replace(dsBenefitRider.Tables("finalProductDecision").Rows(ProdSeq)("ruleName") & "", "'", "''") & "', " & _
+                                   "Decision = '" & Replace(dsBenefitRider.Tables("finalProductDecision").Rows(ProdSeq)("decision") & "", "'", "''") & "', " & _
+                                   "Comment ='" & Replace(dsBenefitRider.Tables("finalProductDecision").Rows(ProdSeq)("comment") & "", "'", "''") & "', " & _
+                                   "Requirement = '" & Replace(dsBenefitRider.Tables("finalProductDecision").Rows(ProdSeq)("requirement") & "", "'", "''") & "', " & _
                                    "APPLICATION_NUMBER='" & dsBenefitRider.Tables("products").Rows(ProdSeq)("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "' and PROD_SEQUENCE = " & ProdSeq
 
         End If
@@ -175,7 +175,7 @@ Partial Public Class RetirementBenefit
             ElseIf QPEorPQS = "PQS" Then
 
                 If dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("products_Id") = ProdSeq - 1 Then
-                    strInsertRuleData(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsBenefitRider.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','" & dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("ruleName") & "','" & dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("decision") & "','" & Replace(dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("comment") & "", "'", "''") & "','" & Replace(dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("requirement") & "", "'", "''") & "')"
+                    strInsertRuleData(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsBenefitRider.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','" & Replace(dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("ruleName") & "", "'", "''") & "','" & Replace(dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("decision") & "", "'", "''") & "','" & Replace(dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("comment") & "", "'", "''") & "','" & Replace(dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("requirement") & "", "'", "''") & "')"
                 Else
                     strInsertRuleData(0) = ""
                 End If
@@ -198,7 +198,7 @@ Partial Public Class RetirementBenefit
         ProdSeq = 1
 
         dtToday = Date.Now
-        dtPolicyCommence = dtToday.ToString("MM/dd/yyyy")
+        dtPolicyCommence = dtToday.Date
 
         If dsBenefitRider.Tables("applicant").Rows(0)("ageProofType") = "Standard" Then
             dAPCharges = 0
@@ -217,10 +217,10 @@ Partial Public Class RetirementBenefit
 
         strInsertDataSQL(0) = ""
         If QPEorPQS = "QPE" Then
-            strInsertDataSQL(1) = "insert into QPE_LA_PRODUCT_DETAILS (APPLICATION_FORM_NO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, BASEPLANSUMASSURED, PRODUCTTERM, T_AMOUNTOFCOVER, T_COVERAGETERM, CHILDAGEATENTRY, ADBR_SA, ADBR_TERM, T_ADBR_COVERAGE_TILL_AGE, ABR_SA, ABR_TERM, T_ABR_COVERAGE_TILL_AGE, CIR_SA, CIR_TERM, T_CIR_COVERAGE_TILL_AGE, POLICY_COMMENCE_DATE, BASEPREMIUM, T_ADBR_PREMIUM, T_ABR_PREMIUM, T_CIR_PREMIUM, NONSTDAGEPROOFEXTRA, T_PREMIUM_INSTALLMENT,SERVICETAX,EDUCESS,PREMIUMARREAR,STANDEDUCESSARREARS, INTERESTAMOUNT, TOTAL_FIRST_PREMIUM, ECSCITY_UI, SALESCHANNEL) values('" & 1 & "'," & ProdSeq & ",'APP" & 1 & "','E05','Retirement Benefit Solution(I)','Yearly'," & GSIP_SumAssured & "," & 15 & "," & GSIP_SumAssured & "," & 15 & "," & 7 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & ",#" & dtPolicyCommence & "#," & GSIP_Premium & "," & 0 & "," & 0 & "," & 0 & "," & dAPCharges & "," & GSIP_Premium & "," & dServiceTax & "," & dEduCess & "," & 0 & "," & 0 & "," & 0 & "," & GSIP_Premium & ",'','" & cmbSalesChannel.Text & "'"
+            strInsertDataSQL(1) = "insert into QPE_LA_PRODUCT_DETAILS (APPLICATION_FORM_NO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, BASEPLANSUMASSURED, PRODUCTTERM, T_AMOUNTOFCOVER, T_COVERAGETERM, CHILDAGEATENTRY, ADBR_SA, ADBR_TERM, T_ADBR_COVERAGE_TILL_AGE, ABR_SA, ABR_TERM, T_ABR_COVERAGE_TILL_AGE, CIR_SA, CIR_TERM, T_CIR_COVERAGE_TILL_AGE, POLICY_COMMENCE_DATE, BASEPREMIUM, T_ADBR_PREMIUM, T_ABR_PREMIUM, T_CIR_PREMIUM, NONSTDAGEPROOFEXTRA, T_PREMIUM_INSTALLMENT,SERVICETAX,EDUCESS,PREMIUMARREAR,STANDEDUCESSARREARS, INTERESTAMOUNT, TOTAL_FIRST_PREMIUM, ECSCITY_UI, SALESCHANNEL) values('" & 1 & "'," & ProdSeq & ",'APP" & 1 & "','E05','Retirement Benefit Solution(I)','Yearly'," & GSIP_SumAssured & "," & 15 & "," & GSIP_SumAssured & "," & 15 & "," & 7 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & ",#" & dtPolicyCommence.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & GSIP_Premium & "," & 0 & "," & 0 & "," & 0 & "," & dAPCharges & "," & GSIP_Premium & "," & dServiceTax & "," & dEduCess & "," & 0 & "," & 0 & "," & 0 & "," & GSIP_Premium & ",'','" & cmbSalesChannel.Text & "'"
 
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(1) = "insert into PQS_LA_PRODUCT_DETAILS (state,APPLICATION_FORM_NO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, BASEPLANSUMASSURED, PRODUCTTERM, T_AMOUNTOFCOVER, T_COVERAGETERM, CHILDAGEATENTRY, ADBR_SA, ADBR_TERM, T_ADBR_COVERAGE_TILL_AGE, ABR_SA, ABR_TERM, T_ABR_COVERAGE_TILL_AGE, CIR_SA, CIR_TERM, T_CIR_COVERAGE_TILL_AGE, POLICY_COMMENCE_DATE, BASEPREMIUM, T_ADBR_PREMIUM, T_ABR_PREMIUM, T_CIR_PREMIUM, NONSTDAGEPROOFEXTRA, T_PREMIUM_INSTALLMENT,SERVICETAX,EDUCESS,PREMIUMARREAR,STANDEDUCESSARREARS, INTERESTAMOUNT, TOTAL_FIRST_PREMIUM, ECSCITY_UI, SALESCHANNEL, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD) values(" & 1 & ",'" & Replace(AppNo, "'", "''") & "'," & 2 & ",'" & Replace(AppNo, "'", "''") & "','E05','Retirement Benefit Solution(I)','" & "Yearly" & "'," & GSIP_SumAssured & "," & 15 & "," & GSIP_SumAssured & "," & 15 & "," & 7 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & ",#" & dtPolicyCommence & "#," & GSIP_Premium & "," & 0 & "," & 0 & "," & 0 & "," & dAPCharges & "," & GSIP_Premium & "," & dServiceTax & "," & dEduCess & "," & 0 & "," & 0 & "," & 0 & "," & Math.Round(GSIP_Premium + dServiceTax + dEduCess) & ",'','" & cmbSalesChannel.Text & "'"
+            strInsertDataSQL(1) = "insert into PQS_LA_PRODUCT_DETAILS (state,APPLICATION_FORM_NO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, BASEPLANSUMASSURED, PRODUCTTERM, T_AMOUNTOFCOVER, T_COVERAGETERM, CHILDAGEATENTRY, ADBR_SA, ADBR_TERM, T_ADBR_COVERAGE_TILL_AGE, ABR_SA, ABR_TERM, T_ABR_COVERAGE_TILL_AGE, CIR_SA, CIR_TERM, T_CIR_COVERAGE_TILL_AGE, POLICY_COMMENCE_DATE, BASEPREMIUM, T_ADBR_PREMIUM, T_ABR_PREMIUM, T_CIR_PREMIUM, NONSTDAGEPROOFEXTRA, T_PREMIUM_INSTALLMENT,SERVICETAX,EDUCESS,PREMIUMARREAR,STANDEDUCESSARREARS, INTERESTAMOUNT, TOTAL_FIRST_PREMIUM, ECSCITY_UI, SALESCHANNEL, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD) values(" & 1 & ",'" & Replace(AppNo, "'", "''") & "'," & 2 & ",'" & Replace(AppNo, "'", "''") & "','E05','Retirement Benefit Solution(I)','" & "Yearly" & "'," & GSIP_SumAssured & "," & 15 & "," & GSIP_SumAssured & "," & 15 & "," & 7 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & ",#" & dtPolicyCommence.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & GSIP_Premium & "," & 0 & "," & 0 & "," & 0 & "," & dAPCharges & "," & GSIP_Premium & "," & dServiceTax & "," & dEduCess & "," & 0 & "," & 0 & "," & 0 & "," & Math.Round(GSIP_Premium + dServiceTax + dEduCess) & ",'','" & cmbSalesChannel.Text & "'"
 
         End If
 
@@ -253,7 +253,7 @@ Partial Public Class RetirementBenefit
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & Replace(dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("comment") & "", "'", "''") & "', Requirement = '" & Replace(dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & Replace(dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("ruleName") & "", "'", "''") & "', Decision = '" & Replace(dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("decision") & "", "'", "''") & "', Comment ='" & Replace(dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("comment") & "", "'", "''") & "', Requirement = '" & Replace(dsBenefitRider.Tables("finalApplicationDecision").Rows(0)("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
 
         End If
 
@@ -274,8 +274,8 @@ Partial Public Class RetirementBenefit
                 ChkPanValue = ""
             End If
 
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & ChkPanValue & "',RuleName = '" & dsBenefitRider.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "', " & _
-                                 "Decision = '" & dsBenefitRider.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "', " & _
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & ChkPanValue & "',RuleName = '" & Replace(dsBenefitRider.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "", "'", "''") & "', " & _
+                                 "Decision = '" & Replace(dsBenefitRider.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "", "'", "''") & "', " & _
                                  "Comment ='" & Replace(dsBenefitRider.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") & "", "'", "''") & "', " & _
                                  "Requirement = '" & Replace(dsBenefitRider.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & "", "'", "''") & "', " & _
                                  "APPLICATION_NUMBER='" & dsBenefitRider.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "' and  PROD_SEQUENCE = " & 2
@@ -289,8 +289,8 @@ Partial Public Class RetirementBenefit
             If QPEorPQS = "QPE" Then
             ElseIf QPEorPQS = "PQS" Then
 
-                If dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("products_Id") = ProdSeq - 1 Then
-                    strInsertRuleData(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsBenefitRider.Tables("products").Rows(ProdSeq)("applicationNumber") & "','" & dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("ruleName") & "','" & dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("decision") & "','" & Replace(dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("comment") & "", "'", "''") & "','" & Replace(dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("requirement") & "", "'", "''") & "')"
+                If dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("products_Id") = ProdSeq Then
+                    strInsertRuleData(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsBenefitRider.Tables("products").Rows(ProdSeq)("applicationNumber") & "','" & Replace(dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("ruleName") & "", "'", "''") & "','" & Replace(dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("decision") & "", "'", "''") & "','" & Replace(dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("comment") & "", "'", "''") & "','" & Replace(dsBenefitRider.Tables("ruleDecisions").Rows(ProdNo)("requirement") & "", "'", "''") & "')"
                 Else
                     strInsertRuleData(0) = ""
                 End If
