@@ -538,6 +538,25 @@ Public Class ProductsGroup4Tests
         End Sub)
     End Sub
 
+    ' A saved application with the Return Guarantee Fund (PREMIUM_TYPE Yes) ticks chkFRDRGF: the
+    ' first investment goes to the RGF fund, and the fund value shown counts it.
+    <Fact>
+    Public Sub PremierWealth_RgfFundCountsInFundValue()
+        OnOwnThread(Sub()
+            Dim frm = Open("Premier Wealth", 30)
+            Try
+                Dim p = Prod(frm, "Premier Wealth")
+                Ctl(Of CheckBox)(p, "chkFRDRGF").Checked = True
+                ValidAndEbi(p)
+                Dim invested = CDbl(Scalar("select C07 from PW where cast(C01 as integer) = 1 and cast(C35 as integer) = 10"))
+                Dim fund = CDbl(Scalar("select C17 from PW where cast(C01 as integer) = 1 and cast(C35 as integer) = 10"))
+                Assert.True(fund > invested / 2, fund & " of " & invested)
+            Finally
+                Shut(frm)
+            End Try
+        End Sub)
+    End Sub
+
     <Fact>
     Public Sub PinnacleSuper_TopUpScreenOpensWithTermYears()
         OnOwnThread(Sub()
