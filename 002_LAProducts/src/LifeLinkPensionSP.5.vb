@@ -72,10 +72,12 @@ Partial Public Class LifeLinkPensionSP
     End Sub
 
     Public Overrides Sub MaritalChange()
-        ' Joint options are cleared and disabled on every change, so an applicant who is not
-        ' married can never keep a joint annuity.
-        optFRDAnnuityJointWoRPP.Checked = False
-        optFRDAnnuityJointWRPP.Checked = False
+        ' Joint options are disabled on every change and cleared when the status is not married,
+        ' so an applicant who is not married can never keep a joint annuity.
+        If UCase(MaritalStatus) <> "MARRIED" Then
+            optFRDAnnuityJointWoRPP.Checked = False
+            optFRDAnnuityJointWRPP.Checked = False
+        End If
         optFRDAnnuityJointWRPP.Enabled = False
         optFRDAnnuityJointWoRPP.Enabled = False
         cmbFRDSpouseAge.Enabled = False
@@ -442,7 +444,7 @@ Partial Public Class LifeLinkPensionSP
 
     Public Function GetValueFromSustainabilityMatrix(ByVal iage As Integer, ByVal icol As Integer) As Integer
         Dim objParameterToRead As New EBIParameters
-        GetValueFromSustainabilityMatrix = Math.Round(objParameterToRead.getValueForDArray("PRLP_SustainabilityMatrix", CType(Age, Int16), CType(icol, Int16)))
+        GetValueFromSustainabilityMatrix = Math.Round(objParameterToRead.getValueForDArray("PRLP_SustainabilityMatrix", CType(iage, Int16), CType(icol, Int16)))
         Exit Function
 
     End Function
