@@ -656,6 +656,8 @@ Partial Public Class LifeLinkPensionSP
                     FundVAlue_LLPSP(year - 1).MortalityChargeScene2 = FundVAlue_LLPSP(year - 1).MortalityChargeScene2 + FundVAlueAMC_LLPSP(year - 1, monthCtr).MortalityChargeScene2
                     FundVAlue_LLPSP(year - 1).OtherChargeScene1 = FundVAlue_LLPSP(year - 1).OtherChargeScene1 + FundVAlueAMC_LLPSP(year - 1, monthCtr).OtherChargeScene1
                     FundVAlue_LLPSP(year - 1).OtherChargeScene2 = FundVAlue_LLPSP(year - 1).OtherChargeScene2 + FundVAlueAMC_LLPSP(year - 1, monthCtr).OtherChargeScene2
+                    FundVAlue_LLPSP(year - 1).TotalChargeScene1 = FundVAlue_LLPSP(year - 1).TotalChargeScene1 + FundVAlueAMC_LLPSP(year - 1, monthCtr).TotalChargeScene1
+                    FundVAlue_LLPSP(year - 1).TotalChargeScene2 = FundVAlue_LLPSP(year - 1).TotalChargeScene2 + FundVAlueAMC_LLPSP(year - 1, monthCtr).TotalChargeScene2
                     FundVAlue_LLPSP(year - 1).PolicyAdminCharge = FundVAlue_LLPSP(year - 1).PolicyAdminCharge + FundVAlueAMC_LLPSP(year - 1, monthCtr).PolicyAdminCharge
 
                     FundVAlue_LLPSP(year - 1).AdditionToFundScene1 = FundVAlue_LLPSP(year - 1).AdditionToFundScene1 + FundVAlueAMC_LLPSP(year - 1, monthCtr).AdditionToFundScene1
