@@ -23,22 +23,22 @@ Partial Public Class LifeLinkPensionSP
             If Staff Then
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS " & _
                                       "(APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
-                                      "values('" & 1 & "','" & Replace(CStr(FirstName), "'", "''") & "','" & Replace(CStr(LastName), "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & distm & "')"
+                                      "values('" & 1 & "','" & Replace(CStr(FirstName), "'", "''") & "','" & Replace(CStr(LastName), "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & distm & "')"
             Else
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS " & _
                         "(APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
-                        "values('" & 1 & "','" & Replace(CStr(FirstName), "'", "''") & "','" & Replace(CStr(LastName), "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & distm & "')"
+                        "values('" & 1 & "','" & Replace(CStr(FirstName), "'", "''") & "','" & Replace(CStr(LastName), "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & distm & "')"
             End If
         ElseIf QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
                 If Staff Then
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS " & _
                                    "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
-                                   "values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(CStr(FirstName), "'", "''") & "','" & Replace(CStr(LastName), "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & distm & "')"
+                                   "values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(CStr(FirstName), "'", "''") & "','" & Replace(CStr(LastName), "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & distm & "')"
                 Else
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS " & _
                                         "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
-                                        "values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(CStr(FirstName), "'", "''") & "','" & Replace(CStr(LastName), "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & distm & "')"
+                                        "values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(CStr(FirstName), "'", "''") & "','" & Replace(CStr(LastName), "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & distm & "')"
                 End If
             Else
                 strInsertDataSQL(0) = ""
@@ -115,8 +115,8 @@ Partial Public Class LifeLinkPensionSP
         ElseIf QPEorPQS = "PQS" Then
 
             strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set " & _
-            "RuleName = '" & dsTotal.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "', " & _
-            "Decision = '" & dsTotal.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', " & _
+            "RuleName = '" & Replace(dsTotal.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "", "'", "''") & "', " & _
+            "Decision = '" & Replace(dsTotal.Tables("finalApplicationDecision").Rows(0).Item("decision") & "", "'", "''") & "', " & _
             "Comment ='" & Replace(dsTotal.Tables("finalApplicationDecision").Rows(0).Item("comment") & "", "'", "''") & "', " & _
             "Requirement = '" & Replace(dsTotal.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
 
@@ -129,8 +129,8 @@ Partial Public Class LifeLinkPensionSP
         ElseIf QPEorPQS = "PQS" Then
 
             strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set " & _
-            "RuleName = '" & dsTotal.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "', " & _
-            "Decision = '" & dsTotal.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', " & _
+            "RuleName = '" & Replace(dsTotal.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "", "'", "''") & "', " & _
+            "Decision = '" & Replace(dsTotal.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "", "'", "''") & "', " & _
             "Comment ='" & Replace(dsTotal.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "", "'", "''") & "', " & _
             "Requirement = '" & Replace(dsTotal.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "", "'", "''") & "', " & _
             "APPLICATION_NUMBER='" & Replace(dsTotal.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "", "'", "''") & _
@@ -152,7 +152,7 @@ Partial Public Class LifeLinkPensionSP
                 If dsTotal.Tables("ruleDecisions").Rows(i).Item("products_Id") = ProdSeq - 1 Then
 
                     strnewsql(0) = "Insert into PQS_BRE_DETAILS Values ('" & Replace(dsTotal.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "", "'", "''") & "','" & _
-                            dsTotal.Tables("ruleDecisions").Rows(i).Item("ruleName") & "','" & dsTotal.Tables("ruleDecisions").Rows(i).Item("decision") & "','" & Replace(dsTotal.Tables("ruleDecisions").Rows(i).Item("comment") & "", "'", "''") & "','" & Replace(dsTotal.Tables("ruleDecisions").Rows(i).Item("requirement") & "", "'", "''") & "')"
+                            Replace(dsTotal.Tables("ruleDecisions").Rows(i).Item("ruleName") & "", "'", "''") & "','" & Replace(dsTotal.Tables("ruleDecisions").Rows(i).Item("decision") & "", "'", "''") & "','" & Replace(dsTotal.Tables("ruleDecisions").Rows(i).Item("comment") & "", "'", "''") & "','" & Replace(dsTotal.Tables("ruleDecisions").Rows(i).Item("requirement") & "", "'", "''") & "')"
                 Else
                     strnewsql(0) = ""
                 End If
