@@ -71,11 +71,14 @@ Partial Public Class LifeLinkSuperPension
     End Sub
 
     ''' <summary>
-    ''' Both joint options are cleared on every call and are enabled only for a married applicant.
+    ''' Both joint options are cleared unless the applicant is married, and are enabled only for a
+    ''' married applicant.
     ''' </summary>
     Public Overrides Sub MaritalChange()
-        optFRDAnnuityJointWoRPP.Checked = False
-        optFRDAnnuityJointWRPP.Checked = False
+        If UCase(MaritalStatus) <> "MARRIED" Then
+            optFRDAnnuityJointWoRPP.Checked = False
+            optFRDAnnuityJointWRPP.Checked = False
+        End If
         optFRDAnnuityJointWRPP.Enabled = False
         optFRDAnnuityJointWoRPP.Enabled = False
         cmbFRDSpouseAge.Enabled = False
