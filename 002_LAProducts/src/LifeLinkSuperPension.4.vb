@@ -15,21 +15,21 @@ Partial Public Class LifeLinkSuperPension
         If QPEorPQS = "QPE" Then
             If Staff Then
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) " & _
-                                    "values('" & 1 & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & _
+                                    "values('" & 1 & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & _
                                     AgeProof & "','" & MaritalStatus & "','" & "Yes" & "')"
             Else
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) " & _
-                                        "values('" & 1 & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & _
+                                        "values('" & 1 & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & _
                                         AgeProof & "','" & MaritalStatus & "','" & "No" & "')"
             End If
         ElseIf (QPEorPQS = "PQS") Then
             If (ProdSeq = 1) Then
                 If Staff Then
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) " & _
-                        "values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & _
+                        "values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & _
                         AgeProof & "','" & MaritalStatus & "','" & "Yes" & "')"
                 Else : strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) " & _
-                "values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & _
+                "values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & _
                 AgeProof & "','" & MaritalStatus & "','" & "No" & "')"
                 End If
 
@@ -83,16 +83,16 @@ Partial Public Class LifeLinkSuperPension
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsocr.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "'" & _
-                        ", Decision = '" & dsocr.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', Comment ='" & _
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & Replace(dsocr.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "", "'", "''") & "'" & _
+                        ", Decision = '" & Replace(dsocr.Tables("finalApplicationDecision").Rows(0).Item("decision") & "", "'", "''") & "', Comment ='" & _
                         Replace(dsocr.Tables("finalApplicationDecision").Rows(0).Item("comment") & "", "'", "''") & "', Requirement = '" & _
                         Replace(dsocr.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
         End If
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(3) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set RuleName = '" & dsocr.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "'" & _
-                        ", Decision = '" & dsocr.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', Comment ='" & _
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set RuleName = '" & Replace(dsocr.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "", "'", "''") & "'" & _
+                        ", Decision = '" & Replace(dsocr.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "", "'", "''") & "', Comment ='" & _
                         Replace(dsocr.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "", "'", "''") & "', Requirement = '" & _
                         Replace(dsocr.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "", "'", "''") & "', APPLICATION_NUMBER='" & Replace(dsocr.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & _
                         Replace(AppNo, "'", "''") & "' and PROD_SEQUENCE = " & ProdSeq
@@ -107,8 +107,8 @@ Partial Public Class LifeLinkSuperPension
                 If dsocr.Tables("ruleDecisions").Rows(counter).Item("products_Id") = ProdSeq - 1 Then
                     strInsertBRESQL(0) = "Insert into PQS_BRE_DETAILS Values (" _
                       & "'" & Replace(dsocr.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "", "'", "''") & "'" _
-                     & ",'" & dsocr.Tables("ruleDecisions").Rows(counter).Item("ruleName") & "'" _
-                  & ",'" & dsocr.Tables("ruleDecisions").Rows(counter).Item("decision") & "'" _
+                     & ",'" & Replace(dsocr.Tables("ruleDecisions").Rows(counter).Item("ruleName") & "", "'", "''") & "'" _
+                  & ",'" & Replace(dsocr.Tables("ruleDecisions").Rows(counter).Item("decision") & "", "'", "''") & "'" _
                         & ",'" & Replace(dsocr.Tables("ruleDecisions").Rows(counter).Item("comment") & "", "'", "''") & "'" _
                       & ",'" & Replace(dsocr.Tables("ruleDecisions").Rows(counter).Item("requirement") & "", "'", "''") & "')"
                 Else : strInsertBRESQL(0) = ""
