@@ -298,7 +298,7 @@ Partial Public Class LifeLinkWealthSP
         If EbiInput.ServiceTaxNotApplicable Then EbiInput.ULIPTaxPercent = 1.0# Else EbiInput.ULIPTaxPercent = 1.236
 
         EbiInput.RGF = IIf(chkFRDRGF.Checked, True, False)
-        EbiInput.ULIPTaxPercent = 0.1236
+        If EbiInput.ServiceTaxNotApplicable Then EbiInput.ULIPTaxPercent = 0 Else EbiInput.ULIPTaxPercent = 0.1236
         ' The RGF term is read only when the RGF box is ticked, and is 0 otherwise.
         If chkFRDRGF.Checked Then EbiInput.RGFTerm = Convert.ToInt32(cmbRGFTerm.Text) Else EbiInput.RGFTerm = 0
         ' The match is case-insensitive, and any gender other than MALE gets GenderID 2 and the
