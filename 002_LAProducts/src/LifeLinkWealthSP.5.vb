@@ -613,11 +613,11 @@ Partial Public Class LifeLinkWealthSP
                             End If
                         End If
 
-                        ObjEBIOutputs(i - 1, j).Final_FV1 = ObjEBIOutputs(i - 1, j).FinalUnits1 * ObjEBIOutputs(i - 1, j).ChargesInUnits1
-                        ObjEBIOutputs(i - 1, j).Final_FV2 = ObjEBIOutputs(i - 1, j).FinalUnits2 * ObjEBIOutputs(i - 1, j).ChargesInUnits2
+                        ObjEBIOutputs(i - 1, j).Final_FV1 = ObjEBIOutputs(i - 1, j).FinalUnits1 * ObjEBIOutputs(i - 1, j).ClosingNAV1
+                        ObjEBIOutputs(i - 1, j).Final_FV2 = ObjEBIOutputs(i - 1, j).FinalUnits2 * ObjEBIOutputs(i - 1, j).ClosingNAV2
 
-                        ObjEBIOutputs(i - 1, j).Final_FVYield1 = ObjEBIOutputs(i - 1, j).FinalUnitsYield1 * ObjEBIOutputs(i - 1, j).ChargesInUnitsYield1
-                        ObjEBIOutputs(i - 1, j).Final_FVYield2 = ObjEBIOutputs(i - 1, j).FinalUnitsYield2 * ObjEBIOutputs(i - 1, j).ChargesInUnitsYield2
+                        ObjEBIOutputs(i - 1, j).Final_FVYield1 = ObjEBIOutputs(i - 1, j).FinalUnitsYield1 * ObjEBIOutputs(i - 1, j).ClosingNAVYield1
+                        ObjEBIOutputs(i - 1, j).Final_FVYield2 = ObjEBIOutputs(i - 1, j).FinalUnitsYield2 * ObjEBIOutputs(i - 1, j).ClosingNAVYield2
 
                     End If
 
