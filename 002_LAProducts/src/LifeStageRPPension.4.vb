@@ -7,10 +7,12 @@ Partial Public Class LifeStageRPPension
     Public Overrides Sub MaritalChange()
 
         ' Unchecking a joint option raises its CheckedChanged handler, which runs AnnuityChange
-        ' before the rest of this method. The options are cleared first so a joint annuity cannot
-        ' stay selected once the status is no longer married.
-        optFRDAnnuityJointWoRPP.Checked = False
-        optFRDAnnuityJointWRPP.Checked = False
+        ' before the rest of this method. When the status is not married, the options are cleared
+        ' first so a joint annuity cannot stay selected once the status is no longer married.
+        If UCase(MaritalStatus) <> "MARRIED" Then
+            optFRDAnnuityJointWoRPP.Checked = False
+            optFRDAnnuityJointWRPP.Checked = False
+        End If
 
         optFRDAnnuityJointWRPP.Enabled = False
         optFRDAnnuityJointWoRPP.Enabled = False
