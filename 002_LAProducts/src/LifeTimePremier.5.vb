@@ -24,11 +24,11 @@ Partial Public Class LifeTimePremier
         If QPEorPQS = "QPE" Then
             If Staff Then
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & _
-                                        1 & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" _
+                                        1 & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" _
                                         & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & DistanceMarketNRI & "')"
             Else
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & _
-                                        1 & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" _
+                                        1 & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" _
                                         & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & DistanceMarketNRI & "')"
             End If
         ElseIf QPEorPQS = "PQS" Then
@@ -36,11 +36,11 @@ Partial Public Class LifeTimePremier
 
                 If Staff Then
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & _
-                                     Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" _
+                                     Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" _
                                      & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & DistanceMarketNRI & "')"
                 Else
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & _
-                                        Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" _
+                                        Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" _
                                         & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & DistanceMarketNRI & "')"
                 End If
 
@@ -109,8 +109,8 @@ Partial Public Class LifeTimePremier
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsFinalAppDecision.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & _
-                                                    "', Decision = '" & dsFinalAppDecision.Tables("finalApplicationDecision").Rows(0).Item("decision") & _
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & Replace(dsFinalAppDecision.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "", "'", "''") & _
+                                                    "', Decision = '" & Replace(dsFinalAppDecision.Tables("finalApplicationDecision").Rows(0).Item("decision") & "", "'", "''") & _
                                                     "', Comment ='" & Replace(dsFinalAppDecision.Tables("finalApplicationDecision").Rows(0).Item("comment") & "", "'", "''") & _
                                                     "', Requirement = '" & Replace(dsFinalAppDecision.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
         End If
@@ -129,8 +129,8 @@ Partial Public Class LifeTimePremier
                 strNriPan = ""
             End If
             strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strNriPan & _
-                                                    "',RuleName = '" & dsFinalAppDecision.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & _
-                                                    "', Decision = '" & dsFinalAppDecision.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & _
+                                                    "',RuleName = '" & Replace(dsFinalAppDecision.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "", "'", "''") & _
+                                                    "', Decision = '" & Replace(dsFinalAppDecision.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "", "'", "''") & _
                                                     "', Comment ='" & Replace(dsFinalAppDecision.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "", "'", "''") & _
                                                     "', Requirement = '" & Replace(dsFinalAppDecision.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "", "'", "''") & _
                                                     "', APPLICATION_NUMBER='" & Replace(dsFinalAppDecision.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "", "'", "''") & _
@@ -145,7 +145,7 @@ Partial Public Class LifeTimePremier
                 'No need of any update
             ElseIf QPEorPQS = "PQS" Then
                 If dsFinalAppDecision.Tables("ruleDecisions").Rows(i).Item("products_Id") = ProdSeq - 1 Then
-                    strInsertDataBRE(0) = "Insert into PQS_BRE_DETAILS Values ('" & Replace(dsFinalAppDecision.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "", "'", "''") & "','" & dsFinalAppDecision.Tables("ruleDecisions").Rows(i).Item("ruleName") & "','" & dsFinalAppDecision.Tables("ruleDecisions").Rows(i).Item("decision") & "','" & Replace(dsFinalAppDecision.Tables("ruleDecisions").Rows(i).Item("comment") & "", "'", "''") & "','" & Replace(dsFinalAppDecision.Tables("ruleDecisions").Rows(i).Item("requirement") & "", "'", "''") & "')"
+                    strInsertDataBRE(0) = "Insert into PQS_BRE_DETAILS Values ('" & Replace(dsFinalAppDecision.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "", "'", "''") & "','" & Replace(dsFinalAppDecision.Tables("ruleDecisions").Rows(i).Item("ruleName") & "", "'", "''") & "','" & Replace(dsFinalAppDecision.Tables("ruleDecisions").Rows(i).Item("decision") & "", "'", "''") & "','" & Replace(dsFinalAppDecision.Tables("ruleDecisions").Rows(i).Item("comment") & "", "'", "''") & "','" & Replace(dsFinalAppDecision.Tables("ruleDecisions").Rows(i).Item("requirement") & "", "'", "''") & "')"
                 Else
                     strInsertDataBRE(0) = ""
                 End If
