@@ -199,9 +199,8 @@ Partial Public Class LifestageWealthII
             dr("singlePremium") = ""
             dr("comboSeqNo") = ComboSeqNo
             dr("productTerm") = cmbTerm.Text
-            ' This branch adds the illustration term rather than cmbTerm, so the two branches can
-            ' give different maturity ages for the same form.
-            dr("productMaturityAge") = Age + Integer.Parse(cmbPODTermOfIllustration.Text)
+            ' Maturity age is entry age plus the selected term, as in the branch above.
+            dr("productMaturityAge") = Age + Integer.Parse(cmbTerm.Text)
             dr("productVestingAge") = ""
             dr("modalPremium") = txtPODModalPremium.Text
             dr("productFPD") = IIf(Common.AgeProofType(AgeProof), txtPODModalPremium.Text, txtPODModalPremium.Text)
