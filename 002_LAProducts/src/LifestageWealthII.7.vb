@@ -34,14 +34,14 @@ Partial Public Class LifestageWealthII
                                                     "FIRST_NAME,LAST_NAME,DOB,GENDER," & _
                                                     "AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values(" & _
                                                     "'" & 1 & "','" & Replace(FirstName, "'", "''") & "','" & _
-                                                    Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & _
+                                                    Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & _
                                                     Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & DistanceMarketting & "')"
             Else
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO," & _
                                                     "FIRST_NAME,LAST_NAME,DOB,GENDER," & _
                                                     "AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values(" & _
                                                     "'" & 1 & "','" & Replace(FirstName, "'", "''") & "','" & _
-                                                    Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & _
+                                                    Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & _
                                                     Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & DistanceMarketting & "')"
             End If
         ElseIf QPEorPQS = "PQS" Then
@@ -52,7 +52,7 @@ Partial Public Class LifestageWealthII
                                           "AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values(" & _
                                                         "'" & Replace(AppNo, "'", "''") & "','" & _
                                                          Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & _
-                                                        Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & _
+                                                        Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & _
                                                         Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & DistanceMarketting & "')"
                 Else
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO," & _
@@ -60,7 +60,7 @@ Partial Public Class LifestageWealthII
                                         "AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values(" & _
                                                        "'" & Replace(AppNo, "'", "''") & "','" & _
                                                         Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & _
-                                                       Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & _
+                                                       Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & _
                                                        Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & DistanceMarketting & "')"
                 End If
             Else
@@ -141,8 +141,8 @@ Partial Public Class LifestageWealthII
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
             strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set " & _
-                                     "RuleName = '" & ds.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "', " & _
-                                     "Decision = '" & ds.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', " & _
+                                     "RuleName = '" & Replace(ds.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "", "'", "''") & "', " & _
+                                     "Decision = '" & Replace(ds.Tables("finalApplicationDecision").Rows(0).Item("decision") & "", "'", "''") & "', " & _
                                      "Comment ='" & Replace(ds.Tables("finalApplicationDecision").Rows(0).Item("comment") & "", "'", "''") & "', " & _
                                      "Requirement = '" & Replace(ds.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
         End If
@@ -159,8 +159,8 @@ Partial Public Class LifestageWealthII
             Else
                 pan = ""
             End If
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & pan & "',RuleName = '" & ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "', " & _
-                                   "Decision = '" & ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', " & _
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & pan & "',RuleName = '" & Replace(ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "", "'", "''") & "', " & _
+                                   "Decision = '" & Replace(ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "", "'", "''") & "', " & _
                                    "Comment ='" & Replace(ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "", "'", "''") & "', " & _
                                    "Requirement = '" & Replace(ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "", "'", "''") & "', APPLICATION_NUMBER='" & Replace(ds.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "", "'", "''") & "'" & _
                                    " Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "' and PROD_SEQUENCE = " & ProdSeq
@@ -175,8 +175,8 @@ Partial Public Class LifestageWealthII
             ElseIf QPEorPQS = "PQS" Then
                 If ds.Tables("ruleDecisions").Rows(intRuleCount).Item("products_Id") = ProdSeq - 1 Then
                     strInsertRuleDecisionData(0) = "Insert into PQS_BRE_DETAILS Values ('" & Replace(ds.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "", "'", "''") & "','" & _
-                                                  ds.Tables("ruleDecisions").Rows(intRuleCount).Item("ruleName") & "','" & _
-                                                  ds.Tables("ruleDecisions").Rows(intRuleCount).Item("decision") & "','" & _
+                                                  Replace(ds.Tables("ruleDecisions").Rows(intRuleCount).Item("ruleName") & "", "'", "''") & "','" & _
+                                                  Replace(ds.Tables("ruleDecisions").Rows(intRuleCount).Item("decision") & "", "'", "''") & "','" & _
                                                   Replace(ds.Tables("ruleDecisions").Rows(intRuleCount).Item("comment") & "", "'", "''") & "','" & _
                                                   Replace(ds.Tables("ruleDecisions").Rows(intRuleCount).Item("requirement") & "", "'", "''") & "')"
                 Else
