@@ -41,18 +41,18 @@ Partial Public Class LoanProtect
             If Staff Then
                 ' The QPE row always uses form number 1. The staff and non-staff statements differ
                 ' only in the STAFF value. ProposerNRI is filled from NoServiceTax.
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & DateOfBirth & "#,'" & SqlLiteral(Gender) & "'," & Age & ",'" & SqlLiteral(AgeProof) & "','" & SqlLiteral(MaritalStatus) & "','Yes','" & (IIf(NoServiceTax = True, "Yes", "No")) & "','" & Distance & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & SqlLiteral(Gender) & "'," & Age & ",'" & SqlLiteral(AgeProof) & "','" & SqlLiteral(MaritalStatus) & "','Yes','" & (IIf(NoServiceTax = True, "Yes", "No")) & "','" & Distance & "')"
             Else
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & DateOfBirth & "#,'" & SqlLiteral(Gender) & "'," & Age & ",'" & SqlLiteral(AgeProof) & "','" & SqlLiteral(MaritalStatus) & "','No','" & (IIf(NoServiceTax = True, "Yes", "No")) & "','" & Distance & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & SqlLiteral(Gender) & "'," & Age & ",'" & SqlLiteral(AgeProof) & "','" & SqlLiteral(MaritalStatus) & "','No','" & (IIf(NoServiceTax = True, "Yes", "No")) & "','" & Distance & "')"
             End If
         ElseIf QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
                 If Staff Then
-                    ' APPLICATION_DATE and the #-delimited DOB are written as text in the format
-                    ' of the current culture.
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & SqlLiteral(AppNo) & "','" & Date.Today & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & DateOfBirth & "#,'" & SqlLiteral(Gender) & "'," & Age & ",'" & SqlLiteral(AgeProof) & "','" & SqlLiteral(MaritalStatus) & "','Yes','" & (IIf(NoServiceTax = True, "Yes", "No")) & "','" & Distance & "')"
+                    ' APPLICATION_DATE is written as text in the format of the current culture;
+                    ' the #-delimited DOB is written month first, as the database reads it.
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & SqlLiteral(AppNo) & "','" & Date.Today & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & SqlLiteral(Gender) & "'," & Age & ",'" & SqlLiteral(AgeProof) & "','" & SqlLiteral(MaritalStatus) & "','Yes','" & (IIf(NoServiceTax = True, "Yes", "No")) & "','" & Distance & "')"
                 Else
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & SqlLiteral(AppNo) & "','" & Date.Today & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & DateOfBirth & "#,'" & SqlLiteral(Gender) & "'," & Age & ",'" & SqlLiteral(AgeProof) & "','" & SqlLiteral(MaritalStatus) & "','No','" & (IIf(NoServiceTax = True, "Yes", "No")) & "','" & Distance & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & SqlLiteral(AppNo) & "','" & Date.Today & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & SqlLiteral(Gender) & "'," & Age & ",'" & SqlLiteral(AgeProof) & "','" & SqlLiteral(MaritalStatus) & "','No','" & (IIf(NoServiceTax = True, "Yes", "No")) & "','" & Distance & "')"
                 End If
             Else
                 ' The customer row belongs to the first product only, so later products leave slot
@@ -148,7 +148,7 @@ Partial Public Class LoanProtect
                                  & "0" & "," _
                                  & "0" & "," _
                                  & "0" & "," _
-                                 & "#" & Now.Date & "#" & "," _
+                                 & "#" & Now.Date.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#" & "," _
                                  & dBase_PremAmt & "," _
                                  & dADBR_PremAmt & "," _
                                  & dABR_PremAmt & "," _
