@@ -280,6 +280,24 @@ Public Class ProductsGroup3Tests
         Run(Of LifestageWealthII)(61, Sub(p) Refused(p, "Invalid Age, valid range 7-60"))
     End Sub
 
+    ' Added as a further product (its own products row), limited pay 5: the maturity age is the
+    ' entry age plus the policy term, not the paying term.
+    <Fact>
+    Public Sub LifestageWealthII_AddedProductRowMaturityAge()
+        Run(Of LifestageWealthII)(30, Sub(p)
+                                          Shown(Sub() CType(Ctl(p, "CmbPPo"), ComboBox).SelectedIndex = 1)
+                                          Assert.Equal("5", Ctl(p, "cmbPODTermOfIllustration").Text)
+                                          Dim term = CInt(Ctl(p, "cmbTerm").Text)
+                                          Assert.NotEqual(5, term)
+                                          Dim ds As New DataSet
+                                          ds.ReadXml(LAProducts.dbUtility.getWorkingFolderPath() & "Sample.xml")
+                                          Dim t = ds.Tables("products")
+                                          t.Clear()
+                                          p.WriteProductData(ds, 2, 1)
+                                          Assert.Equal(CStr(30 + term), CStr(t.Rows(0)("productMaturityAge")))
+                                      End Sub)
+    End Sub
+
     <Fact>
     Public Sub iCareII_PremiumFromRateTable()
         Run(Of iCareII)(30, Sub(p)
@@ -348,6 +366,25 @@ Public Class ProductsGroup3Tests
         Run(Of LoanProtect)(66, Sub(p) Refused(p, "Maximum Age should be 65 Years."))
     End Sub
 
+    ' Saved on a machine whose dates are written day first: the birth date keeps its day and month.
+    <Fact>
+    Public Sub LoanProtect_SavesBirthDateOnDayFirstMachine()
+        Run(Of LoanProtect)(30, Sub(p)
+                                    Dim born As New Date(Date.Today.Year - 31, 3, 5)
+                                    Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+                                    Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+                                    Try
+                                        p.DateOfBirth = born
+                                        Dim again As Product = Nothing
+                                        Using SaveAndReload(p, again)
+                                        End Using
+                                    Finally
+                                        Threading.Thread.CurrentThread.CurrentCulture = culture
+                                    End Try
+                                    Assert.Equal(born, CDate(DbScalar("select DOB from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='12345678'")))
+                                End Sub)
+    End Sub
+
     <Fact>
     Public Sub LifeTimePremier_SumAssuredAndIllustration()
         Run(Of LifeTimePremier)(30, Sub(p)
@@ -370,6 +407,16 @@ Public Class ProductsGroup3Tests
     <Fact>
     Public Sub LifeLinkPensionSP_Illustration()
         Run(Of LifeLinkPensionSP)(45, Sub(p) Assert.True(ValidThenIllustrate(p, "LLPSP") > 0))
+    End Sub
+
+    ' The yearly total of charges (C11) is stored for both scenarios; the first year carries the
+    ' premium allocation and policy administration charges.
+    <Fact>
+    Public Sub LifeLinkPensionSP_IllustrationStoresTotalCharges()
+        Run(Of LifeLinkPensionSP)(45, Sub(p)
+                                          Assert.True(ValidThenIllustrate(p, "LLPSP") > 0)
+                                          Assert.Equal(2, CInt(DbScalar("select count(*) from LLPSP where C1 = '1' and C11 + 0 > 0")))
+                                      End Sub)
     End Sub
 
     <Fact>
