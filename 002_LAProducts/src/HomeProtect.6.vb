@@ -72,10 +72,10 @@ Partial Public Class HomeProtect
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(objDR.Item("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
 
             ' Each flag is True only for the exact value "Submitted".
-            IsSignedBI = IIf(objDR.Item("EBI_PROOF") = "Submitted", True, False)
+            IsSignedBI = IIf(objDR.Item("EBI_PROOF").ToString = "Submitted", True, False)
 
-            IsHtWtSubmitted = IIf(objDR.Item("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(objDR.Item("NOM_AP") = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(objDR.Item("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(objDR.Item("NOM_AP").ToString = "Submitted", True, False)
 
             txtOutstandLoanAmt.Text = objDR.Item("BASEPLANSUMASSURED")
             txtLoanTenure.Text = objDR.Item("PRODUCTTYPE")
@@ -97,9 +97,14 @@ Partial Public Class HomeProtect
     ''' </summary>
     ''' <returns>True or False</returns>
     Public Overrides Function ValidateInputData() As Boolean
-        ' The tenure box must hold a whole number, because Convert.ToInt32 throws on empty or
-        ' non-numeric text.
-        Dim iTempTerm As Integer = Convert.ToInt32(txtLoanTenure.Text)
+        ' The tenure box must hold a whole number; empty or non-numeric text is reported and
+        ' fails validation.
+        Dim iTempTerm As Integer
+        If Not Integer.TryParse(txtLoanTenure.Text, iTempTerm) Then
+            MessageBox.Show("Please Enter a valid Loan Tenure", StrProductName, MessageBoxButtons.OK)
+            txtLoanTenure.Focus()
+            Return False
+        End If
         Dim iLoanTenure As Integer
         Dim bRetVal As Boolean = True
 
@@ -463,7 +468,7 @@ Partial Public Class HomeProtect
                                                              Math.Round(TradOuts_css_1(i - 1).AnnualPremium) & ",'" & _
                                                              Math.Round(TradOuts_css_1(i - 1).DeathBenefit) & "','" & _
                                                              Math.Round(TradOuts_css_1(i - 1).EstSurrenderValue6) & "',"
-            sarrdbsql(0) = sarrdbsql(0) & " #" & DateOfBirth & "#,'" & EbiTrad.PremiumPayOption & "','" & _
+            sarrdbsql(0) = sarrdbsql(0) & " #" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & EbiTrad.PremiumPayOption & "','" & _
                                                             IIf(EbiTrad.SAOption = "Level", "Fixed Cover", " Reducing Cover") & "','" & _
                                                             EbiTrad.PremiumPaymentFrequencyDesc & "'," & _
                                                             EbiTrad.LoanTenure & ")"
