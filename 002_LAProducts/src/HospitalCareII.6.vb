@@ -24,10 +24,10 @@ Partial Public Class HospitalCareII
             strLifeAssuredGender = strSpouseGender
             dtLifeAssuredDOB = dtSpouseDOB
             intLifeAssuredAge = intSpouseAge
-            strLifeAssuredQuotation = FirstName & " " & LastName
-            strLifeAssuredQuotationGender = Gender
-            dtLifeAssuredQuotationDOB = DateOfBirth
-            intLifeAssuredQuotationAge = Age
+            strLifeAssuredQuotation = strSpouseName
+            strLifeAssuredQuotationGender = strSpouseGender
+            dtLifeAssuredQuotationDOB = dtSpouseDOB
+            intLifeAssuredQuotationAge = intSpouseAge
         Else
             strLifeAssured = FirstName & " " & LastName
             strLifeAssuredGender = Gender
@@ -51,18 +51,18 @@ Partial Public Class HospitalCareII
         If QPEorPQS = "QPE" Then
             If CBool(Staff) = True Then
                 'Change as per New Requirement On 14th Dec 2009
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & DateOfBirth & "#,'" & SqlText(Gender) & "'," & Age & ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistanceMarket & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & SqlText(Gender) & "'," & Age & ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistanceMarket & "')"
             Else
                 'Change as per New Requirement On 14th Dec 2009
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & DateOfBirth & "#,'" & SqlText(Gender) & "'," & Age & ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistanceMarket & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & SqlText(Gender) & "'," & Age & ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistanceMarket & "')"
             End If
         ElseIf QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
                 If CBool(Staff) = True Then
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & SqlText(AppNo) & "','" & DateTime.Today & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & DateOfBirth & "#,'" & SqlText(Gender) & "'," & Age & ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistanceMarket & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & SqlText(AppNo) & "','" & DateTime.Today & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & Format(DateOfBirth, "MM\/dd\/yyyy") & "#,'" & SqlText(Gender) & "'," & Age & ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistanceMarket & "')"
                     'Change as per New Requirement On 14th Dec 2009
                 Else
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & SqlText(AppNo) & "','" & DateTime.Today & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & DateOfBirth & "#,'" & SqlText(Gender) & "'," & Age & ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistanceMarket & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & SqlText(AppNo) & "','" & DateTime.Today & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & Format(DateOfBirth, "MM\/dd\/yyyy") & "#,'" & SqlText(Gender) & "'," & Age & ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistanceMarket & "')"
                     'Change as per New Requirement On 14th Dec 2009
                 End If
             Else
@@ -141,25 +141,25 @@ Partial Public Class HospitalCareII
 
             strInsertDataSQL(1) = strInsertDataSQL(1) + Replace(strLifeAssuredQuotation, "'", "''") & " " & "','"
             strInsertDataSQL(1) = strInsertDataSQL(1) + SqlText(strLifeAssuredQuotationGender) + "',#"
-            strInsertDataSQL(1) = strInsertDataSQL(1) & dtLifeAssuredQuotationDOB & "#,"
+            strInsertDataSQL(1) = strInsertDataSQL(1) & dtLifeAssuredQuotationDOB.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,"
             strInsertDataSQL(1) = strInsertDataSQL(1) & intLifeAssuredQuotationAge & ","
             strInsertDataSQL(1) = strInsertDataSQL(1) & bchkChild1 & ",'"
 
             strInsertDataSQL(1) = strInsertDataSQL(1) + Replace(strChild1Name, "'", "''") + "','"
             strInsertDataSQL(1) = strInsertDataSQL(1) + SqlText(strChild1Gender) + "',#"
-            strInsertDataSQL(1) = strInsertDataSQL(1) & dtChild1DOB & "#,"
+            strInsertDataSQL(1) = strInsertDataSQL(1) & dtChild1DOB.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,"
             strInsertDataSQL(1) = strInsertDataSQL(1) & intChild1Age & ","
             strInsertDataSQL(1) = strInsertDataSQL(1) & bchkChild2 & ",'"
 
             strInsertDataSQL(1) = strInsertDataSQL(1) + Replace(strChild2Name, "'", "''") + "','"
             strInsertDataSQL(1) = strInsertDataSQL(1) + SqlText(strChild2Gender) + "',#"
-            strInsertDataSQL(1) = strInsertDataSQL(1) & dtChild2DOB & "#,"
+            strInsertDataSQL(1) = strInsertDataSQL(1) & dtChild2DOB.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,"
             strInsertDataSQL(1) = strInsertDataSQL(1) & intChild2Age & ","
             strInsertDataSQL(1) = strInsertDataSQL(1) & bchkChild3 & ",'"
 
             strInsertDataSQL(1) = strInsertDataSQL(1) + Replace(strChild3Name, "'", "''") + "','"
             strInsertDataSQL(1) = strInsertDataSQL(1) + SqlText(strChild3Gender) + "',#"
-            strInsertDataSQL(1) = strInsertDataSQL(1) & dtChild3DOB & "#,"
+            strInsertDataSQL(1) = strInsertDataSQL(1) & dtChild3DOB.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,"
             strInsertDataSQL(1) = strInsertDataSQL(1) & intChild3Age & ",'"
             strInsertDataSQL(1) = strInsertDataSQL(1) + SqlText(strPlan) & "','"
             strInsertDataSQL(1) = strInsertDataSQL(1) + SqlText(strADHB) & "','"
@@ -196,25 +196,25 @@ Partial Public Class HospitalCareII
 
             strInsertDataSQL(1) = strInsertDataSQL(1) + Replace(strLifeAssuredQuotation, "'", "''") & " " & "','"
             strInsertDataSQL(1) = strInsertDataSQL(1) + SqlText(strLifeAssuredQuotationGender) + "',#"
-            strInsertDataSQL(1) = strInsertDataSQL(1) & dtLifeAssuredQuotationDOB & "#,"
+            strInsertDataSQL(1) = strInsertDataSQL(1) & dtLifeAssuredQuotationDOB.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,"
             strInsertDataSQL(1) = strInsertDataSQL(1) & intLifeAssuredQuotationAge & ","
             strInsertDataSQL(1) = strInsertDataSQL(1) & bchkChild1 & ",'"
 
             strInsertDataSQL(1) = strInsertDataSQL(1) + Replace(strChild1Name, "'", "''") + "','"
             strInsertDataSQL(1) = strInsertDataSQL(1) + SqlText(strChild1Gender) + "',#"
-            strInsertDataSQL(1) = strInsertDataSQL(1) & dtChild1DOB & "#,"
+            strInsertDataSQL(1) = strInsertDataSQL(1) & dtChild1DOB.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,"
             strInsertDataSQL(1) = strInsertDataSQL(1) & intChild1Age & ","
             strInsertDataSQL(1) = strInsertDataSQL(1) & bchkChild2 & ",'"
 
             strInsertDataSQL(1) = strInsertDataSQL(1) + Replace(strChild2Name, "'", "''") + "','"
             strInsertDataSQL(1) = strInsertDataSQL(1) + SqlText(strChild2Gender) + "',#"
-            strInsertDataSQL(1) = strInsertDataSQL(1) & dtChild2DOB & "#,"
+            strInsertDataSQL(1) = strInsertDataSQL(1) & dtChild2DOB.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,"
             strInsertDataSQL(1) = strInsertDataSQL(1) & intChild2Age & ","
             strInsertDataSQL(1) = strInsertDataSQL(1) & bchkChild3 & ",'"
 
             strInsertDataSQL(1) = strInsertDataSQL(1) + Replace(strChild3Name, "'", "''") + "','"
             strInsertDataSQL(1) = strInsertDataSQL(1) + SqlText(strChild3Gender) + "',#"
-            strInsertDataSQL(1) = strInsertDataSQL(1) & dtChild3DOB & "#,"
+            strInsertDataSQL(1) = strInsertDataSQL(1) & dtChild3DOB.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,"
             strInsertDataSQL(1) = strInsertDataSQL(1) & intChild3Age & ",'"
             strInsertDataSQL(1) = strInsertDataSQL(1) & SqlText(strPlan) & "','"
             strInsertDataSQL(1) = strInsertDataSQL(1) & SqlText(strADHB) & "','"
