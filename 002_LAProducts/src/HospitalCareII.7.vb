@@ -31,9 +31,9 @@ Partial Public Class HospitalCareII
 
             ' Only the exact text "Submitted" sets a flag; any other value, including a different
             ' letter case, gives False.
-            IsSignedBI = IIf(dt("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(dt("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(dt("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(dt("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(dt("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(dt("NOM_AP").ToString = "Submitted", True, False)
             TotalFPD = dt("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(dt("MODEOFPAYMENTFPD").ToString, cmbLAPayModeFPD)
 
@@ -50,37 +50,36 @@ Partial Public Class HospitalCareII
             chkSpouse.Checked = dt("MA_SPOUSE")
             txtSpouse.Text = dt("MA_SPOUSENAME")
             cmbSpouseGender.SelectedIndex = Common.GetComboText(dt("MA_SPOUSEGENDER").ToString, cmbSpouseGender)
-            ' IIf evaluates both arguments, so the DOB column is converted even when the member is
-            ' unchecked and must hold a convertible value. The fixed indices apply only when
-            ' unchecked.
-            cmbSpouseDay.SelectedIndex = IIf(chkSpouse.Checked, Common.GetComboText(Convert.ToDateTime(dt("MA_SPOUSEDOB")).Day, cmbSpouseDay), 11)
-            cmbSpouseMonth.SelectedIndex = IIf(chkSpouse.Checked, Common.GetComboText(Convert.ToDateTime(dt("MA_SPOUSEDOB")).Month, cmbSpouseMonth), 4)
-            cmbSpouseYear.SelectedIndex = IIf(chkSpouse.Checked, Common.GetComboText(Convert.ToDateTime(dt("MA_SPOUSEDOB")).Year, cmbSpouseYear), 25)
+            ' If evaluates only the chosen branch, so the DOB column is converted only when the
+            ' member is checked. The fixed indices apply when unchecked.
+            cmbSpouseDay.SelectedIndex = If(chkSpouse.Checked, Common.GetComboText(Convert.ToDateTime(dt("MA_SPOUSEDOB")).Day, cmbSpouseDay), 11)
+            cmbSpouseMonth.SelectedIndex = If(chkSpouse.Checked, Common.GetComboText(Convert.ToDateTime(dt("MA_SPOUSEDOB")).Month, cmbSpouseMonth), 4)
+            cmbSpouseYear.SelectedIndex = If(chkSpouse.Checked, Common.GetComboText(Convert.ToDateTime(dt("MA_SPOUSEDOB")).Year, cmbSpouseYear), 25)
             ' An age of zero is shown as a blank box.
             txtSpouseCurrentAge.Text = IIf(dt("MA_SPOUSEAGE") <> 0, dt("MA_SPOUSEAGE"), "")
 
             chkChild1.Checked = dt("MA_CHILD1")
             txtChild1.Text = dt("MA_CHILD1NAME")
             cmbChild1Gender.SelectedIndex = Common.GetComboText(dt("MA_CHILD1GENDER").ToString, cmbChild1Gender)
-            cmbChild1Day.SelectedIndex = IIf(chkChild1.Checked, Common.GetComboText(Convert.ToDateTime(dt("MA_CHILD1DOB")).Day, cmbChild1Day), 11)
-            cmbChild1Month.SelectedIndex = IIf(chkChild1.Checked, Common.GetComboText(Convert.ToDateTime(dt("MA_CHILD1DOB")).Month, cmbChild1Month), 4)
-            cmbChild1Year.SelectedIndex = IIf(chkChild1.Checked, Common.GetComboText(Convert.ToDateTime(dt("MA_CHILD1DOB")).Year, cmbChild1Year), 7)
+            cmbChild1Day.SelectedIndex = If(chkChild1.Checked, Common.GetComboText(Convert.ToDateTime(dt("MA_CHILD1DOB")).Day, cmbChild1Day), 11)
+            cmbChild1Month.SelectedIndex = If(chkChild1.Checked, Common.GetComboText(Convert.ToDateTime(dt("MA_CHILD1DOB")).Month, cmbChild1Month), 4)
+            cmbChild1Year.SelectedIndex = If(chkChild1.Checked, Common.GetComboText(Convert.ToDateTime(dt("MA_CHILD1DOB")).Year, cmbChild1Year), 7)
             txtChild1CurrentAge.Text = IIf(dt("MA_CHILD1AGE") <> 0, dt("MA_CHILD1AGE"), "")
 
             chkChild2.Checked = dt("MA_CHILD2")
             txtChild2.Text = dt("MA_CHILD2NAME")
             cmbChild2Gender.SelectedIndex = Common.GetComboText(dt("MA_CHILD2GENDER").ToString, cmbChild2Gender)
-            cmbChild2Day.SelectedIndex = IIf(chkChild2.Checked, Common.GetComboText(Convert.ToDateTime(dt("MA_CHILD2DOB")).Day, cmbChild2Day), 11)
-            cmbChild2Month.SelectedIndex = IIf(chkChild2.Checked, Common.GetComboText(Convert.ToDateTime(dt("MA_CHILD2DOB")).Month, cmbChild2Month), 4)
-            cmbChild2Year.SelectedIndex = IIf(chkChild2.Checked, Common.GetComboText(Convert.ToDateTime(dt("MA_CHILD2DOB")).Year, cmbChild2Year), 6)
+            cmbChild2Day.SelectedIndex = If(chkChild2.Checked, Common.GetComboText(Convert.ToDateTime(dt("MA_CHILD2DOB")).Day, cmbChild2Day), 11)
+            cmbChild2Month.SelectedIndex = If(chkChild2.Checked, Common.GetComboText(Convert.ToDateTime(dt("MA_CHILD2DOB")).Month, cmbChild2Month), 4)
+            cmbChild2Year.SelectedIndex = If(chkChild2.Checked, Common.GetComboText(Convert.ToDateTime(dt("MA_CHILD2DOB")).Year, cmbChild2Year), 6)
             txtChild2CurrentAge.Text = IIf(dt("MA_CHILD2AGE") <> 0, dt("MA_CHILD2AGE"), "")
 
             chkChild3.Checked = dt("MA_CHILD3")
             txtChild3.Text = dt("MA_CHILD3NAME")
             cmbChild3Gender.SelectedIndex = Common.GetComboText(dt("MA_CHILD3GENDER").ToString, cmbChild3Gender)
-            cmbChild3Day.SelectedIndex = IIf(chkChild3.Checked, Common.GetComboText(Convert.ToDateTime(dt("MA_CHILD3DOB")).Day, cmbChild3Day), 11)
-            cmbChild3Month.SelectedIndex = IIf(chkChild3.Checked, Common.GetComboText(Convert.ToDateTime(dt("MA_CHILD3DOB")).Month, cmbChild3Month), 4)
-            cmbChild3Year.SelectedIndex = IIf(chkChild3.Checked, Common.GetComboText(Convert.ToDateTime(dt("MA_CHILD3DOB")).Year, cmbChild3Year), 5)
+            cmbChild3Day.SelectedIndex = If(chkChild3.Checked, Common.GetComboText(Convert.ToDateTime(dt("MA_CHILD3DOB")).Day, cmbChild3Day), 11)
+            cmbChild3Month.SelectedIndex = If(chkChild3.Checked, Common.GetComboText(Convert.ToDateTime(dt("MA_CHILD3DOB")).Month, cmbChild3Month), 4)
+            cmbChild3Year.SelectedIndex = If(chkChild3.Checked, Common.GetComboText(Convert.ToDateTime(dt("MA_CHILD3DOB")).Year, cmbChild3Year), 5)
             txtChild3CurrentAge.Text = IIf(dt("MA_CHILD3AGE") <> 0, dt("MA_CHILD3AGE"), "")
 
             cmbPODADHBOption.SelectedIndex = Common.GetComboText(dt("MA_ZONE").ToString, cmbPODADHBOption)
