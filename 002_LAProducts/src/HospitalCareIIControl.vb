@@ -102,10 +102,10 @@ Partial Public Class HospitalCareII
     End Sub
 
     Private Sub cmbChild1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbChild1Year.SelectedIndexChanged, cmbChild1Month.SelectedIndexChanged, cmbChild1Day.SelectedIndexChanged
-        ' Hidden first so an age now in years is not read as months by CheckValidAge.
-        lblChild1Month.Visible = False
         If (blnLoadDateFirstTime) Then
             If CheckDOB(CInt(cmbChild1Day.Text), CInt(cmbChild1Month.Text), CInt(cmbChild1Year.Text)) = True Then
+                ' Hidden first so an age now in years is not read as months by CheckValidAge.
+                lblChild1Month.Visible = False
                 txtChild1CurrentAge.Text = ageCalculation(Date.Parse(cmbChild1Month.Text & "/" & cmbChild1Day.Text & "/" & cmbChild1Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 ' A child under one year gets 0 here, so the age is replaced by whole months and
                 ' the label marks the text as months; for example, a child born five months ago
@@ -123,9 +123,9 @@ Partial Public Class HospitalCareII
     End Sub
 
     Private Sub cmbChild2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbChild2Year.SelectedIndexChanged, cmbChild2Month.SelectedIndexChanged, cmbChild2Day.SelectedIndexChanged
-        lblChild2Month.Visible = False
         If blnLoadDateFirstTime Then
             If CheckDOB(CInt(cmbChild2Day.Text), CInt(cmbChild2Month.Text), CInt(cmbChild2Year.Text)) = True Then
+                lblChild2Month.Visible = False
                 txtChild2CurrentAge.Text = ageCalculation(Date.Parse(cmbChild2Month.Text & "/" & cmbChild2Day.Text & "/" & cmbChild2Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 If txtChild2CurrentAge.Text = 0 Then
                     lblChild2Month.Visible = True
@@ -138,9 +138,9 @@ Partial Public Class HospitalCareII
     End Sub
 
     Private Sub cmbChild3_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbChild3Year.SelectedIndexChanged, cmbChild3Month.SelectedIndexChanged, cmbChild3Day.SelectedIndexChanged
-        lblChild3Month.Visible = False
         If blnLoadDateFirstTime Then
             If CheckDOB(CInt(cmbChild3Day.Text), CInt(cmbChild3Month.Text), CInt(cmbChild3Year.Text)) = True Then
+                lblChild3Month.Visible = False
                 txtChild3CurrentAge.Text = ageCalculation(Date.Parse(cmbChild3Month.Text & "/" & cmbChild3Day.Text & "/" & cmbChild3Year.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 If txtChild3CurrentAge.Text = 0 Then
                     lblChild3Month.Visible = True
@@ -201,10 +201,10 @@ Partial Public Class HospitalCareII
         If Int32.Parse(Val(txtSpouseCurrentAge.Text)) <= Int32.Parse(Val(txtChild1CurrentAge.Text)) And chkSpouse.Checked = True And chkChild1.Checked = True Then
             MessageBox.Show("Primary Applicant Age and Spouse Age should be greater than Child1 Age", StrProductName, MessageBoxButtons.OK)
             CheckOK = False
-        ElseIf Int32.Parse(Val(txtChild1CurrentAge.Text)) < Int32.Parse(Val(txtChild2CurrentAge.Text)) And chkChild1.Checked = True And chkChild2.Checked = True And lblChild2Month.Visible = False Then
+        ElseIf ((lblChild1Month.Visible = True And Int32.Parse(Val(txtChild2CurrentAge.Text)) > 0) Or (lblChild1Month.Visible = False And Int32.Parse(Val(txtChild1CurrentAge.Text)) < Int32.Parse(Val(txtChild2CurrentAge.Text)))) And chkChild1.Checked = True And chkChild2.Checked = True And lblChild2Month.Visible = False Then
             MessageBox.Show("Primary Applicant Age , Spouse Age and Child1 Age should be greater than Child2 Age", StrProductName, MessageBoxButtons.OK)
             CheckOK = False
-        ElseIf Int32.Parse(Val(txtChild2CurrentAge.Text)) < Int32.Parse(Val(txtChild3CurrentAge.Text)) And chkChild1.Checked = True And chkChild2.Checked = True And chkChild3.Checked = True And lblChild3Month.Visible = False Then
+        ElseIf ((lblChild2Month.Visible = True And Int32.Parse(Val(txtChild3CurrentAge.Text)) > 0) Or (lblChild2Month.Visible = False And Int32.Parse(Val(txtChild2CurrentAge.Text)) < Int32.Parse(Val(txtChild3CurrentAge.Text)))) And chkChild1.Checked = True And chkChild2.Checked = True And chkChild3.Checked = True And lblChild3Month.Visible = False Then
             MessageBox.Show("Primary Applicant Age , Spouse Age , Child1 Age and Child2 Age should be greater than Child3 Age", StrProductName, MessageBoxButtons.OK)
             CheckOK = False
             'For Child 1 Start
@@ -272,9 +272,9 @@ Partial Public Class HospitalCareII
             blnCheckSel = False
             blnInstitutionalSales = False
         End If
-        ' This runs after the staff branch, so the flag ends up following the selected index
-        ' alone.
-        If cmbPODInstitutionalSales.SelectedIndex = 0 Then
+        ' This runs after the staff branch, so the flag follows the selected index unless the
+        ' staff branch has already cleared it.
+        If blnCheckSel And cmbPODInstitutionalSales.SelectedIndex = 0 Then
             blnInstitutionalSales = True
         Else
             blnInstitutionalSales = False
