@@ -700,19 +700,19 @@ Partial Public Class IncomeForever2
         Else
             If SALES_CHNL = "CA" Then
                 If iYEAR = 1 Then
-                    COMM = 5.0
+                    COMM = 0.05
                 Else
                     COMM = 0.05
                 End If
             ElseIf SALES_CHNL = "BR" Then
                 If iYEAR = 1 Then
-                    COMM = 5.0
+                    COMM = 0.05
                 Else
                     COMM = 0.05
                 End If
             Else
                 If iYEAR = 1 Then
-                    COMM = 5.0
+                    COMM = 0.05
                 Else
                     COMM = 0.05
                 End If
