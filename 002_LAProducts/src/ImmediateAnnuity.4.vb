@@ -61,9 +61,9 @@ Partial Public Class ImmediateAnnuity
                 TotalFPD = .Item("COLLECTEDPRODUCTFPD")
                 cmbLAPayModeFPD.SelectedIndex = GetComboText(.Item("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
                 ' Only the exact text "Submitted" counts as True.
-                IsSignedBI = IIf(.Item("EBI_PROOF") = "Submitted", True, False)
-                IsHtWtSubmitted = IIf(.Item("HT_WT") = "Submitted", True, False)
-                IsNomPropAppointee = IIf(.Item("NOM_AP") = "Submitted", True, False)
+                IsSignedBI = IIf(.Item("EBI_PROOF").ToString = "Submitted", True, False)
+                IsHtWtSubmitted = IIf(.Item("HT_WT").ToString = "Submitted", True, False)
+                IsNomPropAppointee = IIf(.Item("NOM_AP").ToString = "Submitted", True, False)
             End With
         Loop
         LoadComplete = True
@@ -135,11 +135,14 @@ Partial Public Class ImmediateAnnuity
         ' Nothing changes until the form has loaded and LoadEXE is True.
         If Not LoadComplete Or LoadEXE = False Then
         Else
-            ' Each marital change resets the choice to the single-life option checked here. The
-            ' joint options are enabled only for "MARRIED".
-            optFRDAnnuityLifeWoRPP.Checked = True
-            optFRDAnnuityJointWoRPP.Checked = False
-            optFRDAnnuityJointWRPP.Checked = False
+            ' A change to any status but "MARRIED" resets the choice to the single-life option
+            ' checked here; a married applicant keeps the chosen option. The joint options are
+            ' enabled only for "MARRIED".
+            If UCase(MaritalStatus) <> "MARRIED" Then
+                optFRDAnnuityLifeWoRPP.Checked = True
+                optFRDAnnuityJointWoRPP.Checked = False
+                optFRDAnnuityJointWRPP.Checked = False
+            End If
 
             optFRDAnnuityJointWRPP.Enabled = False
             optFRDAnnuityJointWoRPP.Enabled = False
