@@ -222,9 +222,9 @@ Partial Public Class IncomeForever
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(drAdoReader("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
 
             ' Only the exact value "Submitted" sets the flag. Any other value clears it.
-            IsSignedBI = IIf(drAdoReader("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(drAdoReader("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(drAdoReader("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(drAdoReader("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(drAdoReader("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(drAdoReader("NOM_AP").ToString = "Submitted", True, False)
 
         End While
 
