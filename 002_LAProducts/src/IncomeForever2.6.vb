@@ -241,9 +241,9 @@ Partial Public Class IncomeForever2
             TotalFPD = rdr("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(rdr("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
             ' Only the exact stored text "Submitted" sets the flag.
-            IsSignedBI = IIf(rdr("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(rdr("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(rdr("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(rdr("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(rdr("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(rdr("NOM_AP").ToString = "Submitted", True, False)
             ' The stored total first premium goes into the modal premium box, which drives every
             ' premium split and sum assured above.
             txtPODModalPremium.Text = rdr("TOTAL_FIRST_PREMIUM")
