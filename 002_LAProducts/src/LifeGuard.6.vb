@@ -314,9 +314,9 @@ Partial Public Class LifeGuard
             PinCode = rsData("PIN_CODE")
             TotalFPD = rsData("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(rsData("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
-            IsSignedBI = IIf(rsData("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(rsData("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(rsData("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(rsData("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(rsData("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(rsData("NOM_AP").ToString = "Submitted", True, False)
             ' The PAN column holds at most one of these values, so at most one of the three flags
             ' is set. The comparison is trimmed and case-insensitive, and the NRI text must also
             ' match its typographic apostrophe.
