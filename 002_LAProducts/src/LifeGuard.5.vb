@@ -79,14 +79,13 @@ Partial Public Class LifeGuard
         '++++++++++++++++++++++++++++++++++++++
         'Validating Age, & Sum Assured against the Min & Max values
         '++++++++++++++++++++++++++++++++++++++
-        'both the below conditioms are wrong because there is an & condition between two values
 
         Dim iMinAPRecurringLGWR As Integer
         Dim iMinAPRecurringLGWRHalf As Integer
 
         iMinAPRecurringLGWRHalf = CInt(objParameterToRead.getValueForSArray("LGWR_MinHalfYearlyPremium", 0))
         iMinAPRecurringLGWR = CInt(objParameterToRead.getValueForSArray("LGWR_MinMonthlyPremium", 0))
-        If iAge < iMinAge And iAge > iMaxAge Then
+        If iAge < iMinAge Or iAge > iMaxAge Then
             If bShowMessage Then
                 MessageBox.Show("Age should be between " & iMinAge & " and " & iMaxAge, Me.StrProductName)
                 Return False
