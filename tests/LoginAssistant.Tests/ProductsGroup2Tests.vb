@@ -337,6 +337,20 @@ Public Class ProductsGroup2Tests
     End Sub
 
     <Fact>
+    Public Sub HomeProtect_RefusesEmptyLoanTenure()
+        OnOwnThread(Sub()
+            Dim p As HomeProtect = Nothing
+            Dim f = Host(p, 30)
+            Try
+                Enter(p, "txtLoanTenure", "")
+                Assert.Contains("HomeProtect (T33)|Please Enter a valid Loan Tenure", Refused(p))
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub HealthSaver_EbiWritesOneRowPerYearToAgeHundred()
         OnOwnThread(Sub()
             Dim p As HealthSaver = Nothing
@@ -844,6 +858,43 @@ Public Class ProductsGroup2Tests
                 Dim again = SaveAndReload(p, 30, s2)
                 Assert.Equal("400002003", CStr(again.MicrCode))
                 Assert.Equal("400001", CStr(again.PinCode))
+            Finally
+                If s2 IsNot Nothing Then s2.Dispose()
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
+    ' A spouse older than the proposer is saved in the spouse columns and comes back as the spouse;
+    ' a saved row whose proof flags are empty (NULL) still loads, with the flags cleared.
+    <Fact>
+    Public Sub HospitalCareII_OlderSpouseSavedAsSpouse()
+        OnOwnThread(Sub()
+            Dim p As HospitalCareII = Nothing
+            Dim f = Host(p, 30)
+            Dim s2 As Session = Nothing
+            Try
+                Dim born = Date.Today.AddYears(-40).AddDays(-10)
+                Using New MessageCatcher
+                    p.MaritalStatus = "Married"
+                    CType(Ctl(p, "chkSpouse"), CheckBox).Checked = True
+                    Ctl(p, "txtSpouse").Text = "Mary"
+                    CType(Ctl(p, "cmbSpouseYear"), ComboBox).Text = born.Year.ToString()
+                    CType(Ctl(p, "cmbSpouseMonth"), ComboBox).Text = born.Month.ToString()
+                    CType(Ctl(p, "cmbSpouseDay"), ComboBox).Text = born.Day.ToString()
+                    Application.DoEvents()
+                End Using
+                Assert.Equal("40", Ctl(p, "txtSpouseCurrentAge").Text)
+                Dim again = SaveAndReload(p, 30, s2)
+                Assert.Equal("Mary", CStr(DbScalar("select MA_SPOUSENAME from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='12345678'")).Trim())
+                Assert.Equal(40, CInt(DbScalar("select MA_SPOUSEAGE from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='12345678'")))
+                Assert.Equal("Mary", Ctl(again, "txtSpouse").Text.Trim())
+                Call New LAProducts.DBSQL().ExecuteNonSql({"Update PQS_LA_PRODUCT_DETAILS set EBI_PROOF = Null, HT_WT = Null, NOM_AP = Null where APPLICATION_FORM_NO='12345678'"})
+                again.IsSignedBI = True
+                Using New MessageCatcher
+                    again.LoadDataonProduct(CStr(DbScalar("select APPLICATION_NUMBER from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='12345678'")))
+                End Using
+                Assert.False(CBool(again.IsSignedBI))
             Finally
                 If s2 IsNot Nothing Then s2.Dispose()
                 f.Dispose()
