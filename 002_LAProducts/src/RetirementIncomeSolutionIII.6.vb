@@ -354,12 +354,12 @@ Partial Public Class RetirementIncomeSolutionIII
             'now we use the PdfContentByte int the Rectangle class       
             'to draw a round rectangle with a line width of 1 points      
 
-            cb.RoundRectangle(rect.Left, rect.Bottom, rect.Width, rect.Height, 5)
-            ' Line width and colour take effect at Stroke, so they may follow the path.
+            ' Line width and colour are set before the path is begun.
             cb.SetLineWidth(1)
 
             ' we set the stroke color to black     
             cb.SetCMYKColorStrokeF(0, 0, 0, 255)
+            cb.RoundRectangle(rect.Left, rect.Bottom, rect.Width, rect.Height, 5)
             cb.Stroke()
         End Sub
 
