@@ -427,9 +427,9 @@ Partial Public Class RetirementIncomeSolutionIV
         ''' </summary>
         Public Sub CellLayout(ByVal cell As PdfPCell, ByVal rect As iTextSharp.text.Rectangle, ByVal canvas As PdfContentByte())
             Dim cb As PdfContentByte = canvas(PdfPTable.LINECANVAS)
-            cb.RoundRectangle(rect.Left, rect.Bottom, rect.Width, rect.Height, 5)
             cb.SetLineWidth(1)
             cb.SetCMYKColorStrokeF(0, 0, 0, 255)
+            cb.RoundRectangle(rect.Left, rect.Bottom, rect.Width, rect.Height, 5)
             cb.Stroke()
 
         End Sub
