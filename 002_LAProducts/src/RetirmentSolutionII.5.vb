@@ -180,7 +180,7 @@ Partial Public Class RetirmentSolutionII
             MessageBox.Show("Please select Mode of Payment", StrProductName, MessageBoxButtons.OK)
             cmbPODPaymentMode.Focus()
             Return False
-        ElseIf cmbPlannedAge.Items.Count < 0 Then
+        ElseIf cmbPlannedAge.Items.Count = 0 OrElse cmbPlannedAge.SelectedIndex = -1 Then
             MessageBox.Show("Invalid Age", StrProductName, MessageBoxButtons.OK)
             Return False
         ElseIf CalcPrem() = False Then
