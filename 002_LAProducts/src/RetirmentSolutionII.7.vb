@@ -245,10 +245,12 @@ Partial Public Class RetirmentSolutionII
         dEstimatedTotalVestingAmt_SnPR1 = EbiInput.DeathBenefit + dGACalc_SnPR + lEstimatedTerminalBonus1 + (dEstimatedAccumBonus_SnPR6 - dGACalc_SnPR - lEstimatedTerminalBonus1)
         dEstimatedTotalVestingAmt_SnPR2 = EbiInput.DeathBenefit + dGACalc_SnPR + lEstimatedTerminalBonus2 + (dEstimatedAccumBonus_SnPR10 - dGACalc_SnPR - lEstimatedTerminalBonus2)
 
+        dYield6 = 0
+        dYield10 = 0
         Try
             ' This solves for the annual rate at which Term level premiums, paid at the start of
             ' each year, grow to the vesting amount. 0.1 is the starting guess. If Rate throws,
-            ' the yields keep the values they held before.
+            ' the failed yield stays at zero.
             dYield6 = Rate(EbiInput.Term, -1 * dAnnualPremium_SnPR, 0, dEstimatedTotalVestingAmt_SnPR1, DueDate.BegOfPeriod, 0.1)
             dYield10 = Rate(EbiInput.Term, -1 * dAnnualPremium_SnPR, 0, dEstimatedTotalVestingAmt_SnPR2, DueDate.BegOfPeriod, 0.1)
         Catch ex As Exception
