@@ -242,8 +242,10 @@ Partial Public Class SaveNProtect
         dEstimatedTotalVestingAmt_SnPR1 = EbiInput.DeathBenefit + dGACalc_SnPR + dblTEmpTermBonus + (dEstimatedAccumBonus_SnPR6 - dGACalc_SnPR - dblTEmpTermBonus)
         dEstimatedTotalVestingAmt_SnPR2 = EbiInput.DeathBenefit + dGACalc_SnPR + dblTEmpTermBonus10 + (dEstimatedAccumBonus_SnPR10 - dGACalc_SnPR - dblTEmpTermBonus10)
         ' Rate solves for the yield over Term beginning-of-period payments of the annual premium,
-        ' starting from a 0.1 guess. If it fails, the exception is swallowed and dYield6/dYield10
-        ' keep their previous values.
+        ' starting from a 0.1 guess. If it fails, the exception is swallowed and the failed yield
+        ' stays at zero.
+        dYield6 = 0
+        dYield10 = 0
         Try
             'Generate IRR Code
             Dim dTempYield6 As Double
@@ -292,7 +294,7 @@ Partial Public Class SaveNProtect
             strSQL(0) = strSQL(0) & "'" & objTrado(lYear - 1).AccumulatedGuaranteedAdditionScene1 & "','" & objTrado(lYear - 1).AccumulatedGuaranteedAdditionScene2 & "','" & objTrado(lYear - 1).EstimatedGuaranteedSurrenderValue1 & "','" & objTrado(lYear - 1).EstimatedGuaranteedSurrenderValue2 & "','" & objTrado(lYear - 1).EstimatedLoanAvailable1 & "','" & objTrado(lYear - 1).EstimatedLoanAvailable2 & "',"
             strSQL(0) = strSQL(0) + "'" + EbiInput.PremiumPaymentFrequencyDesc + "',"
             strSQL(0) = strSQL(0) & "'" & EbiInput.DeathBenefit & "','" & EbiInput.ADBRSumAssured & "',"
-            strSQL(0) = strSQL(0) & "'" & dADBRPre_SnPR & "','" & EbiInput.IBRSumAssured & "','" & dABRPre_SnPR & "','" & EbiInput.CIRSumAssured & "','" & dCIRPremDouble & "',"
+            strSQL(0) = strSQL(0) & "'" & dADBRPre_SnPR & "','" & EbiInput.IBRSumAssured & "','" & dABRPre_SnPR & "','" & EbiInput.CIRSumAssured & "','" & dCIRPre_SnPR & "',"
             ' The "%" format multiplies by 100, so 0.0523 becomes "5.23%". A yield under 1% has no
             ' leading digit, so 0.005 becomes ".50%".
             strSQL(0) = strSQL(0) & "'" & EbiInput.Term & "','" & strProductCode & "','" & StrProductName & "','" & Replace(strSalesChannel.ToString(), "'", "''") & "','" & dTotFirstPrem & "','" & dPremInstallment & "','" & dServiceTax & "','" & dEduCess & "','" & Format(dYield6, "###.00%") & "','" & Format(dYield10, "###.00%") & "')"
