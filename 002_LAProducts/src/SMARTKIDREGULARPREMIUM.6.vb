@@ -39,14 +39,14 @@ Partial Public Class SmartKidRegularPremium
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO," &
                                         "FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" &
                                         1 & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") &
-                                        "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" &
+                                        "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" &
                                         AgeProof & "','" & MaritalStatus & "','Yes','" &
                                  IIf(NoServiceTax = True, "Yes", "No") & "','" & istaffval & "')"  '----POO CR-30062014----
             Else
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO," &
                                        "FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" &
                                        1 & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") &
-                                       "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" &
+                                       "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" &
                                        AgeProof & "','" & MaritalStatus & "','No','" &
                                  IIf(NoServiceTax = True, "Yes", "No") & "','" & istaffval & "')"
             End If
@@ -56,14 +56,14 @@ Partial Public Class SmartKidRegularPremium
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE," &
                                            "FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" &
                                             AppNo & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") &
-                                          "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" &
+                                          "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" &
                                          AgeProof & "','" & MaritalStatus & "','Yes','" &
                                     IIf(NoServiceTax = True, "Yes", "No") & "','" & istaffval & "')"  '----POO CR-30062014----
                 Else                                                        'Insert data into database for LA_CustomerDetails Table
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE," &
                                           "FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" &
                                             AppNo & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") &
-                                          "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" &
+                                          "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" &
                                         AgeProof & "','" & MaritalStatus & "','No','" &
                                         IIf(NoServiceTax = True, "Yes", "No") & "','" & istaffval & "')"
                 End If
@@ -134,7 +134,7 @@ Partial Public Class SmartKidRegularPremium
                    "," & txtFRDRiderSumAssured4.Text & "," &
                    txtFRDRiderCoverageTerm4.Text &
                   "," & txtFRDRiderCoverageAge4.Text & ",#" &
-                   dtePolicyCommenceDt & "#," & dPremiumAmount & "," &
+                   dtePolicyCommenceDt.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & dPremiumAmount & "," &
                    dAdbrAmount & "," & dAbrAmount & "," &
                    dIbrAmount & "," & intAgeProof & "," &
                    intTotalFirstPrem & "," &
@@ -171,7 +171,7 @@ Partial Public Class SmartKidRegularPremium
                     "," & txtFRDRiderSumAssured4.Text & "," &
                     txtFRDRiderCoverageTerm4.Text &
                    "," & txtFRDRiderCoverageAge4.Text & ",#" &
-                    dtePolicyCommenceDt & "#," & dPremiumAmount & "," &
+                    dtePolicyCommenceDt.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & dPremiumAmount & "," &
                     dAdbrAmount & "," & dAbrAmount & "," &
                     dIbrAmount & "," & intAgeProof & "," &
                     intTotalFirstPrem & "," &
@@ -197,8 +197,8 @@ Partial Public Class SmartKidRegularPremium
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
             strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set " &
-                            "RuleName = '" & dsApplicant.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', " &
-                            "Decision = '" & dsApplicant.Tables("finalApplicationDecision").Rows(0)("decision") & "', " &
+                            "RuleName = '" & Replace(dsApplicant.Tables("finalApplicationDecision").Rows(0)("ruleName").ToString(), "'", "''") & "', " &
+                            "Decision = '" & Replace(dsApplicant.Tables("finalApplicationDecision").Rows(0)("decision").ToString(), "'", "''") & "', " &
                             "Comment ='" & Replace(dsApplicant.Tables("finalApplicationDecision").Rows(0)("comment").ToString(), "'", "''") & "', " &
                             "Requirement = '" & Replace(dsApplicant.Tables("finalApplicationDecision").Rows(0)("requirement").ToString(), "'", "''") & "'" &
                             " Where APPLICATION_FORM_NO = '" & AppNo & "'"
@@ -219,8 +219,8 @@ Partial Public Class SmartKidRegularPremium
                 vpan = ""
             End If
             strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & vpan & "'," &
-                                  "RuleName = '" & dsApplicant.Tables("finalProductDecision").Rows((ProdSeq - 1))("ruleName") & "', " &
-                                  "Decision = '" & dsApplicant.Tables("finalProductDecision").Rows((ProdSeq - 1))("decision") & "', " &
+                                  "RuleName = '" & Replace(dsApplicant.Tables("finalProductDecision").Rows((ProdSeq - 1))("ruleName").ToString(), "'", "''") & "', " &
+                                  "Decision = '" & Replace(dsApplicant.Tables("finalProductDecision").Rows((ProdSeq - 1))("decision").ToString(), "'", "''") & "', " &
                                   "Comment ='" & Replace(dsApplicant.Tables("finalProductDecision").Rows((ProdSeq - 1))("comment").ToString(), "'", "''") & "', " &
                                   "Requirement = '" & Replace(dsApplicant.Tables("finalProductDecision").Rows((ProdSeq - 1))("requirement").ToString(), "'", "''") & "', " &
                                   "APPLICATION_NUMBER='" & dsApplicant.Tables("products").Rows((ProdSeq - 1))("applicationNumber") & "'" &
@@ -240,8 +240,8 @@ Partial Public Class SmartKidRegularPremium
 
                     strArrAppProdRules(0) = "Insert into PQS_BRE_DETAILS Values ('" &
                         dsApplicant.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','" &
-                        dsApplicant.Tables("ruleDecisions").Rows(i)("ruleName") & "','" &
-                        dsApplicant.Tables("ruleDecisions").Rows(i)("decision") & "','" &
+                        Replace(dsApplicant.Tables("ruleDecisions").Rows(i)("ruleName").ToString(), "'", "''") & "','" &
+                        Replace(dsApplicant.Tables("ruleDecisions").Rows(i)("decision").ToString(), "'", "''") & "','" &
                         Replace(dsApplicant.Tables("ruleDecisions").Rows(i)("comment").ToString(), "'", "''") & "','" &
                         Replace(dsApplicant.Tables("ruleDecisions").Rows(i)("requirement").ToString(), "'", "''") & "')"
 
