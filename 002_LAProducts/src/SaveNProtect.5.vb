@@ -65,7 +65,7 @@ Partial Public Class SaveNProtect
         ' Rider 1 mirrors the base sum assured.
         txtFRDRiderSumAssured1.Text = txtPODSumAssured.Text
         txtFRDRiderCoverageTerm1.Text = iTerm.ToString
-        txtFRDRiderCoverageAge1.Text = iTerm.ToString
+        txtFRDRiderCoverageAge1.Text = (iTerm + CInt(Age)).ToString
         Set_AnnualPremium()
 
         ' Set only after every default is in place, so change handlers fired during load skip
