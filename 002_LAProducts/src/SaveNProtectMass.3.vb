@@ -193,7 +193,7 @@ Partial Public Class SaveNProtectMass
             If (nTotalMonthsDiff <> 0) Then
                 dPremiumArrear = PremiumArear(cmbPODPaymentMode.Text, dFinalPremium, cmbPODPCDay.Text, cmbPODPCMonth.Text, cmbPODPCYear.Text)
                 If (dPremiumArrear <> 0) Then
-                    If (cmbPODPaymentMode.Text <> "HALF-YEARLY") Then
+                    If (cmbPODPaymentMode.Text.ToUpper <> "HALF-YEARLY") Then
                         ' The tax arrear is one instalment's tax times the backdated months. For
                         ' example, 185 × 3 = 555.
                         dSTEduCessArrear = Math.Round(dServiceTax + dEduCess) * nTotalMonthsDiff
