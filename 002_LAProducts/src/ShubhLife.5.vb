@@ -69,6 +69,8 @@ Partial Public Class ShubhLife
         ' The two fund shares add up to 1.0 (0.35 + 0.65) under the fixed portfolio strategy.
         TradInput.MultiCapGrowthPCT = 0.35
         TradInput.IncomePCT = 0.65
+        EbiInput.MultiCapGrowthPCT = TradInput.MultiCapGrowthPCT
+        EbiInput.IncomePCT = TradInput.IncomePCT
         TradInput.PortfolioStrategy = "Fixed"
         TradInput.salesChannel = cmbSalesChannel.Text
         TradInput.AnnualPremium = Convert.ToDouble(txtPODAnnualPremium.Text)
