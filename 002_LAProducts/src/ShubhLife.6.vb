@@ -124,7 +124,7 @@ Partial Public Class ShubhLife
             NewRow("products_Id") = ProductID
             NewRow("productCode") = strProductCode
             NewRow("productName") = StrProductName
-            NewRow("productSubName") = StrProductName
+            NewRow("productSubName") = strPrductsubname
             NewRow("basePlanSumAssured") = death_Benifit
             NewRow("basePremium") = ExcelRound(txtPODTotalFirstPremium.Text)
 
@@ -180,9 +180,9 @@ Partial Public Class ShubhLife
             PinCode = myOleDbDataReader.Item("PIN_CODE")
             TotalFPD = myOleDbDataReader.Item("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(myOleDbDataReader("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
-            IsSignedBI = IIf(myOleDbDataReader.Item("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(myOleDbDataReader.Item("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(myOleDbDataReader.Item("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(myOleDbDataReader.Item("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(myOleDbDataReader.Item("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(myOleDbDataReader.Item("NOM_AP").ToString = "Submitted", True, False)
             ' The PAN column is trimmed and upper-cased before comparing. Only one of the three
             ' flags can be true, and together they mirror the choice made in WriteApplicantData.
             IsPan = IIf(myOleDbDataReader.Item("PAN").ToString.Trim.ToUpper = "PAN", True, False)
