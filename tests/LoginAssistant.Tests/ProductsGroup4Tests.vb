@@ -249,6 +249,29 @@ Public Class ProductsGroup4Tests
         End Sub)
     End Sub
 
+    ' The critical illness rider premium of a half-yearly policy goes into SNP annualised, as the
+    ' accident riders' premiums do.
+    <Fact>
+    Public Sub SaveNProtect_HalfYearlyCriticalIllnessPremiumStoredAnnualised()
+        OnOwnThread(Sub()
+            Dim frm = Open("Save N Protect", 36)
+            Try
+                Dim p = Prod(frm, "Save N Protect")
+                Ctl(Of TextBox)(p, "txtPODSumAssured").Text = "500000"
+                Dim mode = Ctl(Of ComboBox)(p, "cmbPODPaymentMode")
+                mode.SelectedIndex = mode.Items.IndexOf("Half-Yearly")
+                Ctl(Of CheckBox)(p, "chkFRDRider4").Checked = True
+                Ctl(Of TextBox)(p, "txtFRDRiderSumAssured4").Text = "100000"
+                ValidAndEbi(p)
+                Dim cir = CDbl(GetType(SaveNProtect).GetField("dCIRPremDouble", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(p))
+                Assert.True(cir > 0)
+                Assert.Equal(CDbl(CInt(cir * 2)), CDbl(Scalar("select C33 from SNP limit 1")))
+            Finally
+                Shut(frm)
+            End Try
+        End Sub)
+    End Sub
+
     ' Combos that write their illustration as a PDF.
     Private Sub IllustrationPdf(name As String, Optional box As String = "")
         Dim frm = Open(name, 36)
@@ -331,6 +354,43 @@ Public Class ProductsGroup4Tests
             Try
                 ValidAndEbi(Prod(frm, "Shubh Life"))
                 Assert.True(CInt(Scalar("select count(*) from ELII")) > 0)
+            Finally
+                Shut(frm)
+            End Try
+        End Sub)
+    End Sub
+
+    ' The illustration rows show the fixed 35/65 split between the multi-cap and income funds
+    ' that the calculation uses.
+    <Fact>
+    Public Sub ShubhLife_IllustrationRowsShowTheFundSplit()
+        OnOwnThread(Sub()
+            Dim frm = Open("Shubh Life", 36)
+            Try
+                ValidAndEbi(Prod(frm, "Shubh Life"))
+                Assert.Equal(35.0, CDbl(Scalar("select MultiCapGrowthPCT from ELII limit 1")), 6)
+                Assert.Equal(65.0, CDbl(Scalar("select IncomePCT from ELII limit 1")), 6)
+            Finally
+                Shut(frm)
+            End Try
+        End Sub)
+    End Sub
+
+    ' Written as a later product of a combo, the products row carries the same sub-name as when
+    ' written as the first product (the rules engine builds the application number from it).
+    <Fact>
+    Public Sub ShubhLife_ComboRowKeepsTheFirstRowsSubName()
+        OnOwnThread(Sub()
+            Dim frm = Open("Shubh Life", 36)
+            Try
+                Dim p = Prod(frm, "Shubh Life")
+                Assert.True(p.ValidateInputData())
+                Dim ds As New DataSet
+                ds.ReadXml(LAProducts.dbUtility.getWorkingFolderPath() & "Sample.xml")
+                Dim t = ds.Tables("products")
+                p.WriteProductData(ds, 0)
+                p.WriteProductData(ds, 1)
+                Assert.Equal(t.Rows(0)("productSubName"), t.Rows(t.Rows.Count - 1)("productSubName"))
             Finally
                 Shut(frm)
             End Try
