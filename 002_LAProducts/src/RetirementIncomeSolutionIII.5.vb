@@ -148,9 +148,9 @@ Partial Public Class RetirementIncomeSolutionIII
             TotalFPD = reader.Item("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(reader.Item("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
             ' Only the exact text "Submitted" sets the flag. Any other value clears it.
-            IsSignedBI = IIf(reader.Item("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(reader.Item("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(reader.Item("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(reader.Item("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(reader.Item("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(reader.Item("NOM_AP").ToString = "Submitted", True, False)
         End While
         Finally
         If reader IsNot Nothing Then reader.Close()
