@@ -50,9 +50,9 @@ Partial Public Class RetirmentSolutionII
             Me.TotalFPD = objGNData("COLLECTEDPRODUCTFPD")
             Me.cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(objGNData("MODEOFPAYMENTFPD"), Me.cmbLAPayModeFPD)
             ' The match is exact and case-sensitive; any other text means not submitted.
-            Me.IsSignedBI = IIf(objGNData("EBI_PROOF") = "Submitted", True, False)
-            Me.IsHtWtSubmitted = IIf(objGNData("HT_WT") = "Submitted", True, False)
-            Me.IsNomPropAppointee = IIf(objGNData("NOM_AP") = "Submitted", True, False)
+            Me.IsSignedBI = IIf(objGNData("EBI_PROOF").ToString = "Submitted", True, False)
+            Me.IsHtWtSubmitted = IIf(objGNData("HT_WT").ToString = "Submitted", True, False)
+            Me.IsNomPropAppointee = IIf(objGNData("NOM_AP").ToString = "Submitted", True, False)
             'Proposer Details
             Me.cmbPODPaymentMode.SelectedIndex = Common.GetComboText(objGNData("MODEOFPAYMENT"), Me.cmbPODPaymentMode)
         End While
