@@ -73,9 +73,9 @@ Partial Public Class SaveNProtect
             TotalFPD = dr("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(dr("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
 
-            IsSignedBI = IIf(dr("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(dr("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(dr("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(dr("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(dr("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(dr("NOM_AP").ToString = "Submitted", True, False)
             ' The PAN value is trimmed and upper-cased before comparing, so at most one of these
             ' three flags is true.
             IsPan = IIf(dr("PAN").ToString.Trim.ToUpper = "PAN", True, False)
