@@ -44,9 +44,9 @@ Partial Public Class SaveNProtectMass
             PinCode = drLoadData("PIN_CODE")
             TotalFPD = drLoadData("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(drLoadData("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
-            IsSignedBI = IIf(drLoadData("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(drLoadData("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(drLoadData("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(drLoadData("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(drLoadData("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(drLoadData("NOM_AP").ToString = "Submitted", True, False)
             ' The PAN column is trimmed and upper-cased before comparison, so at most one of these
             ' three flags ends up True.
             IsPan = IIf(drLoadData("PAN").ToString().Trim.ToUpper = "PAN", True, False)
