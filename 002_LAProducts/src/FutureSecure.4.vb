@@ -209,7 +209,7 @@ Partial Public Class FutureSecure
         Me.chkFRDRider_CheckedChanged(sender, e)
         Me.txtFRDRiderSumAssured1.Text = Me.txtPODSumAssured.Text
         Me.txtFRDRiderCoverageTerm1.Text = iTerm.ToString
-        Me.txtFRDRiderCoverageAge1.Text = iTerm.ToString
+        Me.txtFRDRiderCoverageAge1.Text = (iTerm + CInt(Age)).ToString
         cmbSalesChannel.SelectedIndex = 0
         ' LoadComplete must be True before Set_AnnualPremium runs.
         LoadComplete = True
