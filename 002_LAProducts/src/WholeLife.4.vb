@@ -91,7 +91,7 @@ Partial Public Class WholeLife
         ' txtFRDRiderSumAssured2, txtFRDRiderSumAssured3, txtFRDRiderSumAssured4 have to be dynammically Entered in Open Stare base
 
         txtFRDRiderCoverageTerm1.Text = iTerm.ToString
-        txtFRDRiderCoverageAge1.Text = iTerm.ToString
+        txtFRDRiderCoverageAge1.Text = (iTerm + CInt(Age)).ToString
         ' Called directly so the rider 2 to 4 boxes match their checkbox state before the form is
         ' used.
         chkFRDRider_CheckedChanged(sender, e)
