@@ -94,7 +94,7 @@ Partial Public Class SmartKidRegularPremium
         txtPODSumAssured.Text = "200000"
         txtFRDRiderSumAssured1.Text = txtPODSumAssured.Text
         txtFRDRiderCoverageTerm1.Text = iTerm.ToString()
-        txtFRDRiderCoverageAge1.Text = iTerm.ToString()
+        txtFRDRiderCoverageAge1.Text = (iTerm + CInt(Age)).ToString()
 
         LoadComplete = True
 
