@@ -33,16 +33,16 @@ Partial Public Class CrisisCover
         If QPEorPQS = "QPE" Then
             'Customer Table
             If Staff Then
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strProposerNRI & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strProposerNRI & "')"
             Else
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strProposerNRI & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strProposerNRI & "')"
             End If
         ElseIf QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
                 If Staff Then
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strProposerNRI & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strProposerNRI & "')"
                 Else
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strProposerNRI & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strProposerNRI & "')"
                 End If
             Else
                 strInsertDataSQL(0) = ""
@@ -170,7 +170,7 @@ Partial Public Class CrisisCover
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsRuleBre.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "', Decision = '" & dsRuleBre.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', Comment ='" & Replace(dsRuleBre.Tables("finalApplicationDecision").Rows(0).Item("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(dsRuleBre.Tables("finalApplicationDecision").Rows(0).Item("requirement").ToString(), "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & Replace(dsRuleBre.Tables("finalApplicationDecision").Rows(0).Item("ruleName").ToString(), "'", "''") & "', Decision = '" & Replace(dsRuleBre.Tables("finalApplicationDecision").Rows(0).Item("decision").ToString(), "'", "''") & "', Comment ='" & Replace(dsRuleBre.Tables("finalApplicationDecision").Rows(0).Item("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(dsRuleBre.Tables("finalApplicationDecision").Rows(0).Item("requirement").ToString(), "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
 
         End If
 
@@ -187,7 +187,7 @@ Partial Public Class CrisisCover
                 strPanFormStatus = ""
             End If
 
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPanFormStatus & "',RuleName = '" & dsRuleBre.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "', Decision = '" & dsRuleBre.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', Comment ='" & Replace(dsRuleBre.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(dsRuleBre.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement").ToString(), "'", "''") & "', APPLICATION_NUMBER='" & dsRuleBre.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "' and PROD_SEQUENCE = " & ProdSeq
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPanFormStatus & "',RuleName = '" & Replace(dsRuleBre.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName").ToString(), "'", "''") & "', Decision = '" & Replace(dsRuleBre.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision").ToString(), "'", "''") & "', Comment ='" & Replace(dsRuleBre.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(dsRuleBre.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement").ToString(), "'", "''") & "', APPLICATION_NUMBER='" & dsRuleBre.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "' and PROD_SEQUENCE = " & ProdSeq
 
         End If
 
@@ -200,7 +200,7 @@ Partial Public Class CrisisCover
 
             ElseIf QPEorPQS = "PQS" Then
                 If dsRuleBre.Tables("ruleDecisions").Rows(intRuleCtr).Item("products_Id") = ProdSeq - 1 Then
-                    strInsertBreStaticData(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsRuleBre.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & dsRuleBre.Tables("ruleDecisions").Rows(intRuleCtr).Item("ruleName") & "','" & dsRuleBre.Tables("ruleDecisions").Rows(intRuleCtr).Item("decision") & "','" & Replace(dsRuleBre.Tables("ruleDecisions").Rows(intRuleCtr).Item("comment").ToString(), "'", "''") & "','" & Replace(dsRuleBre.Tables("ruleDecisions").Rows(intRuleCtr).Item("requirement").ToString(), "'", "''") & "')"
+                    strInsertBreStaticData(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsRuleBre.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & Replace(dsRuleBre.Tables("ruleDecisions").Rows(intRuleCtr).Item("ruleName").ToString(), "'", "''") & "','" & Replace(dsRuleBre.Tables("ruleDecisions").Rows(intRuleCtr).Item("decision").ToString(), "'", "''") & "','" & Replace(dsRuleBre.Tables("ruleDecisions").Rows(intRuleCtr).Item("comment").ToString(), "'", "''") & "','" & Replace(dsRuleBre.Tables("ruleDecisions").Rows(intRuleCtr).Item("requirement").ToString(), "'", "''") & "')"
                 Else
                     strInsertBreStaticData(0) = ""
                 End If
