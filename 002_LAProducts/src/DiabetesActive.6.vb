@@ -30,11 +30,11 @@ Partial Public Class DiabetesActive
             If Staff Then
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS " & _
                         "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) " & _
-                        "values('" & 1 & "','" & Date.Today & "','" & VB.Replace(FirstName, "'", "''") & "','" & VB.Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes')"
+                        "values('" & 1 & "','" & Date.Today & "','" & VB.Replace(FirstName, "'", "''") & "','" & VB.Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes')"
             Else
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS " & _
                                         "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) " & _
-                                        "values('" & 1 & "','" & Date.Today & "','" & VB.Replace(FirstName, "'", "''") & "','" & VB.Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No')"
+                                        "values('" & 1 & "','" & Date.Today & "','" & VB.Replace(FirstName, "'", "''") & "','" & VB.Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No')"
             End If
         Else
             If QPEorPQS = "PQS" Then
@@ -42,11 +42,11 @@ Partial Public Class DiabetesActive
                     If Staff Then
                         strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS " & _
                               "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) " & _
-                              "values('" & VB.Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & VB.Replace(FirstName, "'", "''") & "','" & VB.Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes')"
+                              "values('" & VB.Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & VB.Replace(FirstName, "'", "''") & "','" & VB.Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes')"
                     Else
                         strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS " & _
                                                 "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) " & _
-                                                "values('" & VB.Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & VB.Replace(FirstName, "'", "''") & "','" & VB.Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No')"
+                                                "values('" & VB.Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & VB.Replace(FirstName, "'", "''") & "','" & VB.Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No')"
                     End If
                 End If
             End If
@@ -118,8 +118,8 @@ Partial Public Class DiabetesActive
             strInsertDataSQL(2) = "Update QPE_LA_CUSTOMER_DETAILS set AGE_PROOF_TYPE = '" & VB.IIf(AgeProofType(AgeProof), "Non Standard", "Standard") & "'"
         Else
             If QPEorPQS = "PQS" Then
-                strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & QPEorPQSDs.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & _
-                 QPEorPQSDs.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & _
+                strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & VB.Replace(QPEorPQSDs.Tables("finalApplicationDecision").Rows(0)("ruleName").ToString(), "'", "''") & "', Decision = '" & _
+                 VB.Replace(QPEorPQSDs.Tables("finalApplicationDecision").Rows(0)("decision").ToString(), "'", "''") & "', Comment ='" & _
                  VB.Replace(QPEorPQSDs.Tables("finalApplicationDecision").Rows(0)("comment").ToString(), "'", "''") & "', Requirement = '" & _
                  VB.Replace(QPEorPQSDs.Tables("finalApplicationDecision").Rows(0)("requirement").ToString(), "'", "''") & "', AGE_PROOF_TYPE = '" & _
                  QPEorPQSDs.Tables("applicant").Rows(0)("ageProofType") & "' Where APPLICATION_FORM_NO = '" & VB.Replace(AppNo, "'", "''") & "'"
@@ -134,8 +134,8 @@ Partial Public Class DiabetesActive
                 QPEorPQSDs.Tables("products").Rows(ProdSeq - 1)("productFPD") & "', NONSTDAGEPROOFEXTRA = '" & dNSAPCharges & "' Where PROD_SEQUENCE = " & ProdSeq
         Else
             If QPEorPQS = "PQS" Then
-                strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set RuleName = '" & QPEorPQSDs.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "', Decision = '" & _
-                    QPEorPQSDs.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "', Comment ='" & _
+                strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set RuleName = '" & VB.Replace(QPEorPQSDs.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName").ToString(), "'", "''") & "', Decision = '" & _
+                    VB.Replace(QPEorPQSDs.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision").ToString(), "'", "''") & "', Comment ='" & _
                     VB.Replace(QPEorPQSDs.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment").ToString(), "'", "''") & "', Requirement = '" & _
                     VB.Replace(QPEorPQSDs.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement").ToString(), "'", "''") & "', APPLICATION_NUMBER='" & _
                     QPEorPQSDs.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "', TOTALPREMIUM = '" & _
@@ -157,8 +157,8 @@ Partial Public Class DiabetesActive
                     If QPEorPQSDs.Tables("ruleDecisions").Rows(i)("products_Id") = ProdSeq - 1 Then
                         insertRuleDecisionPQS(0) = "Insert into PQS_BRE_DETAILS Values ('" & _
                             QPEorPQSDs.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','" & _
-                            QPEorPQSDs.Tables("ruleDecisions").Rows(i)("ruleName") & "','" & _
-                            QPEorPQSDs.Tables("ruleDecisions").Rows(i)("decision") & "','" & _
+                            VB.Replace(QPEorPQSDs.Tables("ruleDecisions").Rows(i)("ruleName").ToString(), "'", "''") & "','" & _
+                            VB.Replace(QPEorPQSDs.Tables("ruleDecisions").Rows(i)("decision").ToString(), "'", "''") & "','" & _
                             VB.Replace(QPEorPQSDs.Tables("ruleDecisions").Rows(i)("comment").ToString(), "'", "''") & "','" & _
                             VB.Replace(QPEorPQSDs.Tables("ruleDecisions").Rows(i)("requirement").ToString(), "'", "''") & "')"
                     Else
