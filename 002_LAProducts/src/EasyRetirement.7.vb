@@ -55,7 +55,7 @@ Partial Public Class EasyRetirement
                                         "'" & 1 & "'," & _
                                         "'" & SqlText(FirstName) & "'," & _
                                         "'" & SqlText(LastName) & "'," & _
-                                        "#" & DateOfBirth & "#," & _
+                                        "#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & _
                                         "'" & SqlText(Gender) & "'," & _
                                         "" & Age & "," & _
                                         "'" & SqlText(AgeProof) & "'," & _
@@ -78,7 +78,7 @@ Partial Public Class EasyRetirement
                                         "'" & 1 & "'," & _
                                         "'" & SqlText(FirstName) & "'," & _
                                         "'" & SqlText(LastName) & "'," & _
-                                        "#" & DateOfBirth & "#," & _
+                                        "#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & _
                                         "'" & SqlText(Gender) & "'," & _
                                         "" & Age & "," & _
                                         "'" & SqlText(AgeProof) & "'," & _
@@ -108,7 +108,7 @@ Partial Public Class EasyRetirement
                                             "'" & Date.Today & "'," & _
                                             "'" & SqlText(FirstName) & "'," & _
                                             "'" & SqlText(LastName) & "'," & _
-                                            "#" & DateOfBirth & "#," & _
+                                            "#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & _
                                             "'" & SqlText(Gender) & "'," & _
                                             "" & Age & "," & _
                                             "'" & SqlText(AgeProof) & "'," & _
@@ -133,7 +133,7 @@ Partial Public Class EasyRetirement
                                         "'" & Date.Today & "'," & _
                                         "'" & SqlText(FirstName) & "'," & _
                                         "'" & SqlText(LastName) & "'," & _
-                                        "#" & DateOfBirth & "#," & _
+                                        "#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & _
                                         "'" & SqlText(Gender) & "'," & _
                                         "" & Age & "," & _
                                         "'" & SqlText(AgeProof) & "'," & _
