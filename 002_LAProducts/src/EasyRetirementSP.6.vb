@@ -27,13 +27,13 @@ Partial Public Class EasyRetirementSP
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO," & _
                                             "FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & _
                                             1 & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & _
-                                            DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & _
+                                            CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & _
                                             AgeProof & "','" & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & NRIFlag & "')"
             Else
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO," & _
                                          "FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & _
                                          1 & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & _
-                                         DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & _
+                                         CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & _
                                          AgeProof & "','" & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & NRIFlag & "')"
             End If
 
@@ -43,13 +43,13 @@ Partial Public Class EasyRetirementSP
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO," & _
                                             "APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & _
                                             Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & _
-                                            DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & _
+                                            CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & _
                                             AgeProof & "','" & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & NRIFlag & "')"
                 Else
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO," & _
                                             "APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & _
                                             Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & _
-                                            DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & _
+                                            CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & _
                                             AgeProof & "','" & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & NRIFlag & "')"
                 End If
             Else
@@ -134,7 +134,7 @@ Partial Public Class EasyRetirementSP
             strInsertDataSQL(2) = ""
         Else
             If QPEorPQS = "PQS" Then
-                strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & DsPqs.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "', Decision = '" & DsPqs.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', Comment ='" & Replace(DsPqs.Tables("finalApplicationDecision").Rows(0).Item("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(DsPqs.Tables("finalApplicationDecision").Rows(0).Item("requirement").ToString(), "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
+                strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & Replace(DsPqs.Tables("finalApplicationDecision").Rows(0).Item("ruleName").ToString(), "'", "''") & "', Decision = '" & Replace(DsPqs.Tables("finalApplicationDecision").Rows(0).Item("decision").ToString(), "'", "''") & "', Comment ='" & Replace(DsPqs.Tables("finalApplicationDecision").Rows(0).Item("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(DsPqs.Tables("finalApplicationDecision").Rows(0).Item("requirement").ToString(), "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
             End If
         End If
 
@@ -152,7 +152,7 @@ Partial Public Class EasyRetirementSP
                 Else
                     PanType = ""
                 End If
-                strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & PanType & "',RuleName = '" & DsPqs.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "', Decision = '" & DsPqs.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', Comment ='" & Replace(DsPqs.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(DsPqs.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement").ToString(), "'", "''") & "', APPLICATION_NUMBER='" & DsPqs.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "' and PROD_SEQUENCE = " & ProdSeq
+                strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & PanType & "',RuleName = '" & Replace(DsPqs.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName").ToString(), "'", "''") & "', Decision = '" & Replace(DsPqs.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision").ToString(), "'", "''") & "', Comment ='" & Replace(DsPqs.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(DsPqs.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement").ToString(), "'", "''") & "', APPLICATION_NUMBER='" & DsPqs.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "' and PROD_SEQUENCE = " & ProdSeq
 
             End If
         End If
@@ -165,7 +165,7 @@ Partial Public Class EasyRetirementSP
             If QPEorPQS = "QPE" Then
             ElseIf QPEorPQS = "PQS" Then
                 If DsPqs.Tables("ruleDecisions").Rows(i).Item("products_Id") = ProdSeq - 1 Then
-                    strBREInsertSql(0) = "Insert into PQS_BRE_DETAILS Values ('" & DsPqs.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & DsPqs.Tables("ruleDecisions").Rows(i).Item("ruleName") & "','" & DsPqs.Tables("ruleDecisions").Rows(i).Item("decision") & "','" & Replace(DsPqs.Tables("ruleDecisions").Rows(i).Item("comment").ToString(), "'", "''") & "','" & Replace(DsPqs.Tables("ruleDecisions").Rows(i).Item("requirement").ToString(), "'", "''") & "')"
+                    strBREInsertSql(0) = "Insert into PQS_BRE_DETAILS Values ('" & DsPqs.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & Replace(DsPqs.Tables("ruleDecisions").Rows(i).Item("ruleName").ToString(), "'", "''") & "','" & Replace(DsPqs.Tables("ruleDecisions").Rows(i).Item("decision").ToString(), "'", "''") & "','" & Replace(DsPqs.Tables("ruleDecisions").Rows(i).Item("comment").ToString(), "'", "''") & "','" & Replace(DsPqs.Tables("ruleDecisions").Rows(i).Item("requirement").ToString(), "'", "''") & "')"
                 Else
                     strBREInsertSql(0) = ""
                 End If
