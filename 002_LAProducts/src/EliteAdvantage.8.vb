@@ -34,16 +34,16 @@ Partial Public Class EliteAdvantage
 
         If QPEorPQS = "QPE" Then
             If Staff Then
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & EscapeSqlText(FirstName) & "','" & EscapeSqlText(LastName) & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & DistMarket & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & EscapeSqlText(FirstName) & "','" & EscapeSqlText(LastName) & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & DistMarket & "')"
             Else
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & EscapeSqlText(FirstName) & "','" & EscapeSqlText(LastName) & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & DistMarket & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & EscapeSqlText(FirstName) & "','" & EscapeSqlText(LastName) & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & DistMarket & "')"
             End If
         ElseIf QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
                 If Staff Then
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & EscapeSqlText(AppNo) & "','" & Date.Today & "','" & EscapeSqlText(FirstName) & "','" & EscapeSqlText(LastName) & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & DistMarket & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & EscapeSqlText(AppNo) & "','" & Date.Today & "','" & EscapeSqlText(FirstName) & "','" & EscapeSqlText(LastName) & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & DistMarket & "')"
                 Else
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & EscapeSqlText(AppNo) & "','" & Date.Today & "','" & EscapeSqlText(FirstName) & "','" & EscapeSqlText(LastName) & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & DistMarket & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & EscapeSqlText(AppNo) & "','" & Date.Today & "','" & EscapeSqlText(FirstName) & "','" & EscapeSqlText(LastName) & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & DistMarket & "')"
                 End If
             Else : strInsertDataSQL(0) = ""
             End If
@@ -101,7 +101,7 @@ Partial Public Class EliteAdvantage
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & ds.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "', Decision = '" & ds.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', Comment ='" & EscapeSqlText(ds.Tables("finalApplicationDecision").Rows(0).Item("comment")) & "', Requirement = '" & EscapeSqlText(ds.Tables("finalApplicationDecision").Rows(0).Item("requirement")) & "' Where APPLICATION_FORM_NO = '" & EscapeSqlText(AppNo) & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & EscapeSqlText(ds.Tables("finalApplicationDecision").Rows(0).Item("ruleName")) & "', Decision = '" & EscapeSqlText(ds.Tables("finalApplicationDecision").Rows(0).Item("decision")) & "', Comment ='" & EscapeSqlText(ds.Tables("finalApplicationDecision").Rows(0).Item("comment")) & "', Requirement = '" & EscapeSqlText(ds.Tables("finalApplicationDecision").Rows(0).Item("requirement")) & "' Where APPLICATION_FORM_NO = '" & EscapeSqlText(AppNo) & "'"
         End If
 
         Dim PanNo_Name As String
@@ -117,7 +117,7 @@ Partial Public Class EliteAdvantage
             Else
                 PanNo_Name = ""
             End If
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & PanNo_Name & "',RuleName = '" & ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "', Decision = '" & ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', Comment ='" & EscapeSqlText(ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment")) & "', Requirement = '" & EscapeSqlText(ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement")) & "', APPLICATION_NUMBER='" & ds.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & PanNo_Name & "',RuleName = '" & EscapeSqlText(ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName")) & "', Decision = '" & EscapeSqlText(ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision")) & "', Comment ='" & EscapeSqlText(ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment")) & "', Requirement = '" & EscapeSqlText(ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement")) & "', APPLICATION_NUMBER='" & ds.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
         End If
 
         objDB.ExecuteNonSql(strInsertDataSQL)
@@ -129,7 +129,7 @@ Partial Public Class EliteAdvantage
             If QPEorPQS = "QPE" Then
             ElseIf QPEorPQS = "PQS" Then
                 If ds.Tables("ruleDecisions").Rows(j).Item("products_Id") = ProdSeq - 1 Then
-                    strInsertRuleData(0) = "Insert into PQS_BRE_DETAILS Values ('" & ds.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & ds.Tables("ruleDecisions").Rows(j).Item("ruleName") & "','" & ds.Tables("ruleDecisions").Rows(j).Item("decision") & "','" & EscapeSqlText(ds.Tables("ruleDecisions").Rows(j).Item("comment")) & "','" & EscapeSqlText(ds.Tables("ruleDecisions").Rows(j).Item("requirement")) & "')"
+                    strInsertRuleData(0) = "Insert into PQS_BRE_DETAILS Values ('" & ds.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & EscapeSqlText(ds.Tables("ruleDecisions").Rows(j).Item("ruleName")) & "','" & EscapeSqlText(ds.Tables("ruleDecisions").Rows(j).Item("decision")) & "','" & EscapeSqlText(ds.Tables("ruleDecisions").Rows(j).Item("comment")) & "','" & EscapeSqlText(ds.Tables("ruleDecisions").Rows(j).Item("requirement")) & "')"
                 Else
                     strInsertRuleData(0) = ""
                 End If
