@@ -45,16 +45,16 @@ Partial Public Class EliteRetirementSolutionII
 		
 		If QPEorPQS = "QPE" Then
 			If CBool(Staff) Then
-				strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & 1 & "','" & CStr(System.DateTime.Today) & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & strStaff & "')"
+				strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & 1 & "','" & CStr(System.DateTime.Today) & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & strStaff & "')"
 			Else
-				strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & 1 & "','" & CStr(System.DateTime.Today) & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & strStaff & "')"
+				strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & 1 & "','" & CStr(System.DateTime.Today) & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & strStaff & "')"
 			End If
 		ElseIf QPEorPQS = "PQS" Then 'insert the record in LA customer details for PQS for the first time. After that all ancilliaries will be updated.
 			If ProdSeq = 1 Then
 				If CBool(Staff) Then
-					strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & AppNo & "','" & System.DateTime.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & strStaff & "')"
+					strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & AppNo & "','" & System.DateTime.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & strStaff & "')"
 				Else
-					strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & AppNo & "','" & System.DateTime.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & strStaff & "')"
+					strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & AppNo & "','" & System.DateTime.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & strStaff & "')"
 				End If
 			Else
 				strInsertDataSQL(0) = ""
@@ -101,7 +101,7 @@ Partial Public Class EliteRetirementSolutionII
 		If QPEorPQS = "QPE" Then
 			strInsertDataSQL(2) = ""
 		ElseIf QPEorPQS = "PQS" Then
-			strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsInsertDecision.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "', Decision = '" & dsInsertDecision.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', Comment ='" & Replace(dsInsertDecision.Tables("finalApplicationDecision").Rows(0).Item("comment") & "", "'", "''") & "', Requirement = '" & Replace(dsInsertDecision.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "", "'", "''") & "'"
+			strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & Replace(dsInsertDecision.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "", "'", "''") & "', Decision = '" & Replace(dsInsertDecision.Tables("finalApplicationDecision").Rows(0).Item("decision") & "", "'", "''") & "', Comment ='" & Replace(dsInsertDecision.Tables("finalApplicationDecision").Rows(0).Item("comment") & "", "'", "''") & "', Requirement = '" & Replace(dsInsertDecision.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "", "'", "''") & "'"
 			strInsertDataSQL(2) = strInsertDataSQL(2) & " Where APPLICATION_FORM_NO = '" & AppNo & "'"
 		End If
 		'End of insertion
@@ -118,7 +118,7 @@ Partial Public Class EliteRetirementSolutionII
 			Else
 				ArrPAN = ""
 			End If
-			strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & ArrPAN & "'," & "RuleName = '" & dsInsertDecision.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "', Decision = '" & dsInsertDecision.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', Comment ='" & Replace(dsInsertDecision.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "", "'", "''") & "', Requirement = '" & Replace(dsInsertDecision.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "", "'", "''") & "', APPLICATION_NUMBER='" & dsInsertDecision.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+			strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & ArrPAN & "'," & "RuleName = '" & Replace(dsInsertDecision.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "", "'", "''") & "', Decision = '" & Replace(dsInsertDecision.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "", "'", "''") & "', Comment ='" & Replace(dsInsertDecision.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "", "'", "''") & "', Requirement = '" & Replace(dsInsertDecision.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "", "'", "''") & "', APPLICATION_NUMBER='" & dsInsertDecision.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
 		End If
 		objDB.ExecuteNonSql(strInsertDataSQL)
 		'End of Insertion
@@ -129,7 +129,7 @@ Partial Public Class EliteRetirementSolutionII
 			If QPEorPQS = "QPE" Then
 			ElseIf QPEorPQS = "PQS" Then
 				If (dsInsertDecision.Tables("ruleDecisions").Rows(intRow).Item("products_Id") = ProdSeq - 1) Then
-					sParam(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsInsertDecision.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & dsInsertDecision.Tables("ruleDecisions").Rows(intRow).Item("ruleName") & "','" & dsInsertDecision.Tables("ruleDecisions").Rows(intRow).Item("decision") & "','" & Replace(dsInsertDecision.Tables("ruleDecisions").Rows(intRow).Item("comment") & "", "'", "''") & "','" & Replace(dsInsertDecision.Tables("ruleDecisions").Rows(intRow).Item("requirement") & "", "'", "''") & "')"
+					sParam(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsInsertDecision.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & Replace(dsInsertDecision.Tables("ruleDecisions").Rows(intRow).Item("ruleName") & "", "'", "''") & "','" & Replace(dsInsertDecision.Tables("ruleDecisions").Rows(intRow).Item("decision") & "", "'", "''") & "','" & Replace(dsInsertDecision.Tables("ruleDecisions").Rows(intRow).Item("comment") & "", "'", "''") & "','" & Replace(dsInsertDecision.Tables("ruleDecisions").Rows(intRow).Item("requirement") & "", "'", "''") & "')"
 				Else
 					sParam(0) = ""
 				End If
