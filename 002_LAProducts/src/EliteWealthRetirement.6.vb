@@ -34,18 +34,18 @@ Partial Public Class EliteWealthRetirement
         If QPEorPQS = "QPE" Then
             If Staff Then
 
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & 1 & "','" & System.DateTime.Today & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & istr & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & 1 & "','" & System.DateTime.Today & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & istr & "')"
             Else
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & 1 & "','" & System.DateTime.Today & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & istr & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & 1 & "','" & System.DateTime.Today & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & istr & "')"
 
             End If
 
         ElseIf QPEorPQS = "PQS" Then 'str
             If ProdSeq = 1 Then
                 If Staff Then
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & AppNo & "','" & System.DateTime.Today & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & istr & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & AppNo & "','" & System.DateTime.Today & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & istr & "')"
                 Else
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & AppNo & "','" & System.DateTime.Today & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & istr & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & AppNo & "','" & System.DateTime.Today & "','" & Replace(FirstName & "", "'", "''") & "','" & Replace(LastName & "", "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & istr & "')"
                 End If
 
             Else
@@ -112,7 +112,7 @@ Partial Public Class EliteWealthRetirement
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsRule.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & dsRule.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & Replace(dsRule.Tables("finalApplicationDecision").Rows(0)("comment") & "", "'", "''") & "', Requirement = '" & Replace(dsRule.Tables("finalApplicationDecision").Rows(0)("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & AppNo & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & Replace(dsRule.Tables("finalApplicationDecision").Rows(0)("ruleName") & "", "'", "''") & "', Decision = '" & Replace(dsRule.Tables("finalApplicationDecision").Rows(0)("decision") & "", "'", "''") & "', Comment ='" & Replace(dsRule.Tables("finalApplicationDecision").Rows(0)("comment") & "", "'", "''") & "', Requirement = '" & Replace(dsRule.Tables("finalApplicationDecision").Rows(0)("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & AppNo & "'"
         End If
         Dim sPanDec As String
 
@@ -128,7 +128,7 @@ Partial Public Class EliteWealthRetirement
             Else
                 sPanDec = ""
             End If
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & sPanDec & "',RuleName = '" & dsRule.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "', Decision = '" & dsRule.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "', Comment ='" & Replace(dsRule.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") & "", "'", "''") & "', Requirement = '" & Replace(dsRule.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & "", "'", "''") & "', APPLICATION_NUMBER='" & dsRule.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & sPanDec & "',RuleName = '" & Replace(dsRule.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "", "'", "''") & "', Decision = '" & Replace(dsRule.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "", "'", "''") & "', Comment ='" & Replace(dsRule.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") & "", "'", "''") & "', Requirement = '" & Replace(dsRule.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & "", "'", "''") & "', APPLICATION_NUMBER='" & dsRule.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
         End If
 
         objDB.ExecuteNonSql(strInsertDataSQL)
@@ -140,7 +140,7 @@ Partial Public Class EliteWealthRetirement
             If QPEorPQS = "QPE" Then
             ElseIf QPEorPQS = "PQS" Then
                 If dsRule.Tables("ruleDecisions").Rows(k)("products_Id") = (ProdSeq - 1) Then
-                    strapplicantProposerRulesInsertCmd(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsRule.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','" & dsRule.Tables("ruleDecisions").Rows(k)("ruleName") & "','" & dsRule.Tables("ruleDecisions").Rows(k)("decision") & "','" & Replace(dsRule.Tables("ruleDecisions").Rows(k)("comment") & "", "'", "''") & "','" & Replace(dsRule.Tables("ruleDecisions").Rows(k)("requirement") & "", "'", "''") & "')"
+                    strapplicantProposerRulesInsertCmd(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsRule.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','" & Replace(dsRule.Tables("ruleDecisions").Rows(k)("ruleName") & "", "'", "''") & "','" & Replace(dsRule.Tables("ruleDecisions").Rows(k)("decision") & "", "'", "''") & "','" & Replace(dsRule.Tables("ruleDecisions").Rows(k)("comment") & "", "'", "''") & "','" & Replace(dsRule.Tables("ruleDecisions").Rows(k)("requirement") & "", "'", "''") & "')"
                 Else
                     strapplicantProposerRulesInsertCmd(0) = ""
                 End If
