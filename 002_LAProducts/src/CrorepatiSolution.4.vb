@@ -54,22 +54,22 @@ Partial Public Class CrorepatiSolution
                 ' Quick quotes always use application form number 1.
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF," _
                                        & "MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & 1 & "','" & Date.Today & "','" & Convert.ToString(FirstName).Replace("'", "''") & "','" & Convert.ToString(LastName).Replace("'", "''") & "',#" & _
-                                       DateOfBirth & "#,'" & SqlText(Gender) & "'," & Age & ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','Yes','" & strDistanceMarket & "')"
+                                       CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & SqlText(Gender) & "'," & Age & ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','Yes','" & strDistanceMarket & "')"
             Else
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF," _
                                        & "MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & 1 & "','" & Date.Today & "','" & Convert.ToString(FirstName).Replace("'", "''") & "','" & Convert.ToString(LastName).Replace("'", "''") & "',#" & _
-                                       DateOfBirth & "#,'" & SqlText(Gender) & "'," & Age & ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','No','" & strDistanceMarket & "')"
+                                       CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & SqlText(Gender) & "'," & Age & ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','No','" & strDistanceMarket & "')"
             End If
         ElseIf QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
                 If CBool(Staff) = True Then
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF," _
                                            & "MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & SqlText(AppNo) & "','" & Date.Today & "','" & Convert.ToString(FirstName).Replace("'", "''") & "','" & Convert.ToString(LastName).Replace("'", "''") & "',#" & _
-                                           DateOfBirth & "#,'" & SqlText(Gender) & "'," & Age & ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','Yes','" & strDistanceMarket & "')"
+                                           CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & SqlText(Gender) & "'," & Age & ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','Yes','" & strDistanceMarket & "')"
                 Else
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF," _
                                            & "MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & SqlText(AppNo) & "','" & Date.Today & "','" & Convert.ToString(FirstName).Replace("'", "''") & "','" & Convert.ToString(LastName).Replace("'", "''") & "',#" & _
-                                           DateOfBirth & "#,'" & SqlText(Gender) & "'," & Age & ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','No','" & strDistanceMarket & "')"
+                                           CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & SqlText(Gender) & "'," & Age & ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','No','" & strDistanceMarket & "')"
                 End If
             Else
                 ' The customer row is inserted only with the first product; later products only
@@ -118,7 +118,7 @@ Partial Public Class CrorepatiSolution
                                   "TOTAL_FIRST_PREMIUM, ECSCITY_UI, SALESCHANNEL, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD) " & _
                                    "values('" & SqlText(AppNo) & "'," & ProdSeq & ",'" & SqlText(AppNo) & "','AJ','Crorepati Solution','" & SqlText(cmbPODPaymentMode.Text) & "'," & SUM_Assured & "," & Convert.ToInt32(cmbPODTermofIllustration.Text) & "," & _
                                    SUM_Assured & "," & Convert.ToInt32(cmbPODTermofIllustration.Text) & "," & Age + Convert.ToInt32(cmbPODTermofIllustration.Text) & ",0,0,0,0,0," & 0 & "," & 0 & "," & 0 & "," & 0 & ",#" & _
-                                   DateToInsert & "#," & dSNPPremDouble & "," & dADBRPremDouble & "," & dABRPremDouble & "," & dCIRPremDouble & "," & sFinalPremium & "," & sFullPremium & "," & dServiceTax & "," & dEduCess & "," & dPremiumArrear & "," & dSTEduCessArrear & "," & dInterestAmount & "," & sFPD & ",'" & SqlText(cmbPODECSCity.Text) & "','" & SqlText(strSalesChannel) & "'"
+                                   DateToInsert.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & dSNPPremDouble & "," & dADBRPremDouble & "," & dABRPremDouble & "," & dCIRPremDouble & "," & sFinalPremium & "," & sFullPremium & "," & dServiceTax & "," & dEduCess & "," & dPremiumArrear & "," & dSTEduCessArrear & "," & dInterestAmount & "," & sFPD & ",'" & SqlText(cmbPODECSCity.Text) & "','" & SqlText(strSalesChannel) & "'"
         End If
         ''' Capturing Address Proof & Identity Proof
         If QPEorPQS = "PQS" Then
