@@ -51,22 +51,22 @@ Partial Public Class CashBak
         If QPEorPQS = "QPE" Then
             If Staff Then
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values(" _
-            & "'" & 1 & "','" & SqlText(FirstName) & "','" & SqlText(LastName) & "',#" & DateOfBirth & "#,'" & SqlText(Gender) & "'," & Age & ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) _
+            & "'" & 1 & "','" & SqlText(FirstName) & "','" & SqlText(LastName) & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & SqlText(Gender) & "'," & Age & ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) _
             & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistanceMarket & "')"
             Else
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values(" _
-                & "'" & 1 & "','" & SqlText(FirstName) & "','" & SqlText(LastName) & "',#" & DateOfBirth & "#,'" & SqlText(Gender) & "'," & Age & ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) _
+                & "'" & 1 & "','" & SqlText(FirstName) & "','" & SqlText(LastName) & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & SqlText(Gender) & "'," & Age & ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) _
                 & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistanceMarket & "')"
             End If
         ElseIf QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
                 If Staff Then
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & SqlText(AppNo) & "','" & Date.Today _
-                & "','" & SqlText(FirstName) & "','" & SqlText(LastName) & "',#" & DateOfBirth & "#,'" & SqlText(Gender) & "'," & Age & ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) _
+                & "','" & SqlText(FirstName) & "','" & SqlText(LastName) & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & SqlText(Gender) & "'," & Age & ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) _
                 & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistanceMarket & "')"
                 Else
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & SqlText(AppNo) & "','" & Date.Today _
-                & "','" & SqlText(FirstName) & "','" & SqlText(LastName) & "',#" & DateOfBirth & "#,'" & SqlText(Gender) & "'," & Age & ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) _
+                & "','" & SqlText(FirstName) & "','" & SqlText(LastName) & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & SqlText(Gender) & "'," & Age & ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) _
                 & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistanceMarket & "')"
                 End If
             Else
@@ -83,9 +83,9 @@ Partial Public Class CashBak
 
         'Mantis Item # 000-1362
         Dim strDateSQL() As String = {cmbPODPCMonth.Text, "/", cmbPODPCDay.Text, "/", cmbPODPCYear.Text}
-        ' The date is built as month/day/year, for example 3/15/2014. CDate throws if the combos
-        ' do not make a valid date.
-        Dim dateSQL As Date = CDate(String.Concat(strDateSQL))
+        ' The date is built as month/day/year, for example 3/15/2014, and read month first
+        ' whatever the culture. Date.Parse throws if the combos do not make a valid date.
+        Dim dateSQL As Date = Date.Parse(String.Concat(strDateSQL), System.Globalization.CultureInfo.InvariantCulture)
 
         ' Only the first applicant row is checked. For a non-standard proof with dFinalPremium
         ' 10000 and dNSAPCharges 250, the installment becomes 10250.
@@ -129,7 +129,7 @@ Partial Public Class CashBak
             & "," & CDbl(txtFRDRiderSumAssured4.Text) _
             & "," & CDbl(txtFRDRiderCoverageTerm4.Text) _
             & "," & CDbl(txtFRDRiderCoverageAge4.Text) _
-            & ",#" & dateSQL & "#," & dBase_PremAmt _
+            & ",#" & dateSQL.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & dBase_PremAmt _
              & "," & dADBR_PremAmt _
              & "," & dABR_PremAmt _
              & "," & dCIBR_PremAmt _
@@ -172,7 +172,7 @@ Partial Public Class CashBak
              & "," & CDbl(txtFRDRiderSumAssured4.Text) _
              & "," & CDbl(txtFRDRiderCoverageTerm4.Text) _
              & "," & CDbl(txtFRDRiderCoverageAge4.Text) _
-             & ",#" & dateSQL & "#," & dBase_PremAmt _
+             & ",#" & dateSQL.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & dBase_PremAmt _
              & "," & dADBR_PremAmt _
              & "," & dABR_PremAmt _
              & "," & dCIBR_PremAmt _
