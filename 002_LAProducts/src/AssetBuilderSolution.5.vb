@@ -51,12 +51,12 @@ Partial Public Class AssetBuilderSolution
     End Sub
     Public Overrides Sub WriteProductData(ByRef dt As System.Data.DataSet, ByVal ProductID As Integer, Optional ByVal ComboSeqNo As Integer = 1)
         Dim drproduct As DataRow
-        ' ProductID 0 overwrites the existing first products row as part AT02. Any other ID
+        ' ProductID 0 overwrites the existing first products row as part AT01. Any other ID
         ' appends a new AT01 row under that ID. The first row must already exist.
         If ProductID = 0 Then
             dt.Tables("products").Rows(0)("productCode") = strProductCode
             dt.Tables("products").Rows(0)("productName") = StrProductName
-            dt.Tables("products").Rows(0)("productSubName") = "AT02"
+            dt.Tables("products").Rows(0)("productSubName") = "AT01"
             ' Sum assured is half the modal premium, rounded to a whole number, times 7.
             ' Math.Round rounds halves to the even number, so a premium of 10001 gives 5000.5,
             ' then 5000, then 35000. Double.Parse throws on text that is not a number, while the
@@ -229,9 +229,9 @@ Partial Public Class AssetBuilderSolution
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(CType(dr("MODEOFPAYMENTFPD"), String), cmbLAPayModeFPD)
             ' Only the exact text "Submitted" sets the flag. Any other value, including an empty
             ' one, clears it.
-            IsSignedBI = IIf(dr("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(dr("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(dr("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(dr("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(dr("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(dr("NOM_AP").ToString = "Submitted", True, False)
             cmbPODPaymentMode.SelectedIndex = Common.GetComboText(dr("MODEOFPAYMENT").ToString, cmbPODPaymentMode)
         Loop
         Finally
