@@ -70,7 +70,7 @@ Partial Public Class CashrichWealthSolution
             ' Expects the products table to already hold at least one row.
             dt.Tables("products").Rows(0)("productCode") = strProductCode
             dt.Tables("products").Rows(0)("productName") = StrProductName
-            dt.Tables("products").Rows(0)("productSubName") = "AT02"
+            dt.Tables("products").Rows(0)("productSubName") = "AT01"
             ' Sum assured is seven times the rounded half-premium. Math.Round rounds halves to
             ' even, so a premium of 10001 gives 5000.5, then 5000, then 35000, while 10003 gives
             ' 5001.5, then 5002, then 35014. Double.Parse throws on empty or non-numeric text,
@@ -232,9 +232,9 @@ Partial Public Class CashrichWealthSolution
 
 
             ' Only the exact stored text "Submitted" sets the flag, and any other value clears it.
-            IsSignedBI = IIf(dr("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(dr("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(dr("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(dr("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(dr("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(dr("NOM_AP").ToString = "Submitted", True, False)
         End While
         Finally
             If dr IsNot Nothing Then dr.Close()
