@@ -81,9 +81,9 @@ Partial Public Class Ace : Inherits Product
 
             cmbLAPayModeFPD.SelectedIndex = GetComboText(objDataReader.Item("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
             ' These flags are true only for the exact, case-sensitive text "Submitted".
-            IsSignedBI = IIf(objDataReader.Item("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(objDataReader.Item("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(objDataReader.Item("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(objDataReader.Item("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(objDataReader.Item("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(objDataReader.Item("NOM_AP").ToString = "Submitted", True, False)
 
         End While
         Finally
