@@ -68,9 +68,9 @@ Partial Public Class AnmolBachat
             TotalFPD = dr("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(CStr(dr("MODEOFPAYMENTFPD")), cmbLAPayModeFPD)
             ' These flags are true only for the exact text "Submitted".
-            IsSignedBI = IIf(dr("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(dr("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(dr("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(dr("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(dr("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(dr("NOM_AP").ToString = "Submitted", True, False)
             ' A stored payment term of 5 selects payment option index 1. Any other term
             ' selects index 0.
             If Convert.ToDouble(dr("PAYMENTTERM")) = 5 Then
@@ -89,9 +89,9 @@ Partial Public Class AnmolBachat
             TotalFPD = dr("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(CStr(dr("MODEOFPAYMENTFPD")), cmbLAPayModeFPD)
 
-            IsSignedBI = IIf(dr("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(dr("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(dr("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(dr("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(dr("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(dr("NOM_AP").ToString = "Submitted", True, False)
             ' The PAN column is compared trimmed and in upper case. At most one of the three
             ' flags can be true.
             IsPan = IIf(dr("PAN").ToString.Trim.ToUpper = "PAN", True, False)
