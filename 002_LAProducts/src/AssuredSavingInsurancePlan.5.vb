@@ -79,9 +79,9 @@ Partial Public Class AssuredSavingInsurancePlan
 
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(oReader("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
 
-            Me.IsSignedBI = IIf(oReader("EBI_PROOF") = "Submitted", True, False)
-            Me.IsHtWtSubmitted = IIf(oReader("HT_WT") = "Submitted", True, False)
-            Me.IsNomPropAppointee = IIf(oReader("NOM_AP") = "Submitted", True, False)
+            Me.IsSignedBI = IIf(oReader("EBI_PROOF").ToString = "Submitted", True, False)
+            Me.IsHtWtSubmitted = IIf(oReader("HT_WT").ToString = "Submitted", True, False)
+            Me.IsNomPropAppointee = IIf(oReader("NOM_AP").ToString = "Submitted", True, False)
 
             ' PAYMENTTERM 5 selects the second CmbPPo entry and any other value the first. This
             ' runs after the modal premium text is loaded, so the recalculation in
@@ -106,9 +106,9 @@ Partial Public Class AssuredSavingInsurancePlan
 
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(oReader("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
 
-            Me.IsSignedBI = IIf(oReader("EBI_PROOF") = "Submitted", True, False)
-            Me.IsHtWtSubmitted = IIf(oReader("HT_WT") = "Submitted", True, False)
-            Me.IsNomPropAppointee = IIf(oReader("NOM_AP") = "Submitted", True, False)
+            Me.IsSignedBI = IIf(oReader("EBI_PROOF").ToString = "Submitted", True, False)
+            Me.IsHtWtSubmitted = IIf(oReader("HT_WT").ToString = "Submitted", True, False)
+            Me.IsNomPropAppointee = IIf(oReader("NOM_AP").ToString = "Submitted", True, False)
 
             Me.IsPan = IIf(oReader("PAN").ToString.Trim.ToUpper = "PAN", True, False)
             Me.IsForm60 = IIf(oReader("PAN").ToString.Trim.ToUpper = "FORM60/61", True, False)
