@@ -42,9 +42,9 @@ Partial Public Class CashAdvantage
             TotalFPD = Rs("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(Rs("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
             ' These flags are True only when the column holds exactly "Submitted".
-            IsSignedBI = IIf(Rs("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(Rs("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(Rs("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(Rs("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(Rs("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(Rs("NOM_AP").ToString = "Submitted", True, False)
         Loop
         Finally
         If Rs IsNot Nothing Then Rs.Close()
