@@ -84,9 +84,9 @@ Partial Public Class CashBak
             TotalFPD = MyDataReader.Item("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(MyDataReader.Item("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
             '' TKT-6637
-            IsSignedBI = IIf(MyDataReader.Item("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(MyDataReader.Item("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(MyDataReader.Item("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(MyDataReader.Item("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(MyDataReader.Item("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(MyDataReader.Item("NOM_AP").ToString = "Submitted", True, False)
 
 
             '' TKT-6637
