@@ -260,9 +260,9 @@ Partial Public Class CashrichRetirementSolution
             TotalFPD = LAPenOptDataReader.Item("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(LAPenOptDataReader.Item("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
             ' Only the exact text "Submitted" sets the flag. Any other value clears it.
-            IsSignedBI = IIf(LAPenOptDataReader.Item("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(LAPenOptDataReader.Item("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(LAPenOptDataReader.Item("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(LAPenOptDataReader.Item("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(LAPenOptDataReader.Item("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(LAPenOptDataReader.Item("NOM_AP").ToString = "Submitted", True, False)
             txtPODModalPremium.Text = LAPenOptDataReader.Item("TOTAL_FIRST_PREMIUM")
         End While
         Finally
