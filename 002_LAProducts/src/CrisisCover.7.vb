@@ -50,9 +50,9 @@ Partial Public Class CrisisCover
 
             ' Only the exact text "Submitted" sets these flags; any other value, including
             ' different casing, clears them.
-            IsSignedBI = IIf(rdrInputData("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(rdrInputData("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(rdrInputData("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(rdrInputData("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(rdrInputData("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(rdrInputData("NOM_AP").ToString = "Submitted", True, False)
 
             TotalFPD = rdrInputData("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(rdrInputData("MODEOFPAYMENTFPD").ToString, cmbLAPayModeFPD)
