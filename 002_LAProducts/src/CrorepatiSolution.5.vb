@@ -57,9 +57,9 @@ Partial Public Class CrorepatiSolution
             TotalFPD = dtrCrorPati("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(dtrCrorPati("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
             ' Only the exact text "Submitted" gives True.
-            IsSignedBI = IIf(dtrCrorPati("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(dtrCrorPati("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(dtrCrorPati("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(dtrCrorPati("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(dtrCrorPati("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(dtrCrorPati("NOM_AP").ToString = "Submitted", True, False)
         Loop
         Finally
             If dtrCrorPati IsNot Nothing Then dtrCrorPati.Close()
