@@ -41,9 +41,9 @@ Partial Public Class DiabetesActive
             MicrCode = OleDbReaderGET.Item("MICR_CODE")
             PinCode = OleDbReaderGET.Item("PIN_CODE")
             ' Only the exact text "Submitted" counts as provided. Any other value gives False.
-            IsSignedBI = IIf(OleDbReaderGET.Item("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(OleDbReaderGET.Item("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(OleDbReaderGET.Item("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(OleDbReaderGET.Item("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(OleDbReaderGET.Item("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(OleDbReaderGET.Item("NOM_AP").ToString = "Submitted", True, False)
             TotalFPD = OleDbReaderGET.Item("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(OleDbReaderGET.Item("MODEOFPAYMENTFPD").ToString, cmbLAPayModeFPD)
             ' The ECS city is shown only for monthly ECS, with case ignored. For other modes its
