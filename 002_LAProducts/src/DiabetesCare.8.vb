@@ -48,9 +48,9 @@ Partial Public Class DiabetesCare
             PinCode = dsda("PIN_CODE")
             ' The comparison is exact, so a stored value of "submitted" or " Submitted" reads as
             ' not submitted.
-            IsSignedBI = IIf(dsda("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(dsda("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(dsda("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(dsda("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(dsda("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(dsda("NOM_AP").ToString = "Submitted", True, False)
 
             TotalFPD = dsda("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(dsda("MODEOFPAYMENTFPD").ToString(), cmbLAPayModeFPD)
