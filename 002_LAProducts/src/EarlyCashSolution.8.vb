@@ -272,9 +272,9 @@ Partial Public Class EarlyCashSolution
             TotalFPD = LoadRdr("COLLECTEDPRODUCTFPD")
             Me.cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(LoadRdr("MODEOFPAYMENTFPD"), Me.cmbLAPayModeFPD)
             ' Only the exact text "Submitted" sets these flags. Any other text clears them.
-            IsSignedBI = IIf(LoadRdr("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(LoadRdr("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(LoadRdr("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(LoadRdr("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(LoadRdr("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(LoadRdr("NOM_AP").ToString = "Submitted", True, False)
 
 
             Me.cmbPODPaymentMode.SelectedIndex = Common.GetComboText(LoadRdr("MODEOFPAYMENT"), Me.cmbPODPaymentMode)
