@@ -190,9 +190,9 @@ Partial Public Class EasyRetirement
 
             ' Only the exact text "Submitted" sets the flag, so any other value or casing gives
             ' False.
-            IsSignedBI = IIf(oleDbReader("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(oleDbReader("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(oleDbReader("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(oleDbReader("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(oleDbReader("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(oleDbReader("NOM_AP").ToString = "Submitted", True, False)
 
             ' PAN is trimmed and uppercased before comparing, so at most one of the three flags
             ' can be True.
