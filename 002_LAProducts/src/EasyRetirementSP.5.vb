@@ -131,9 +131,9 @@ Partial Public Class EasyRetirementSP
             TotalFPD = dr("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(dr("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
             ' Only the exact text "Submitted" sets these flags; any other value clears them.
-            IsSignedBI = IIf(dr("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(dr("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(dr("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(dr("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(dr("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(dr("NOM_AP").ToString = "Submitted", True, False)
             ' PAN text is trimmed and upper-cased before comparing, so at most one of the three
             ' flags is set. A value matching none of them leaves all three false.
             IsPan = IIf(dr("PAN").ToString.Trim.ToUpper = "PAN", True, False)
