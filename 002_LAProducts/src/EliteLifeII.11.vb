@@ -49,9 +49,9 @@ Partial Public Class EliteLifeII
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(myReader("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
             ' Only the exact, case-sensitive text "Submitted" counts as provided. Any other value,
             ' including a differently cased one, reads as False.
-            Me.IsSignedBI = IIf(myReader("EBI_PROOF") = "Submitted", True, False)
-            Me.IsHtWtSubmitted = IIf(myReader("HT_WT") = "Submitted", True, False)
-            Me.IsNomPropAppointee = IIf(myReader("NOM_AP") = "Submitted", True, False)
+            Me.IsSignedBI = IIf(myReader("EBI_PROOF").ToString = "Submitted", True, False)
+            Me.IsHtWtSubmitted = IIf(myReader("HT_WT").ToString = "Submitted", True, False)
+            Me.IsNomPropAppointee = IIf(myReader("NOM_AP").ToString = "Submitted", True, False)
             ' A payment term of 5 selects the second entry of CmbPPo. Any other term selects the
             ' first.
             If Convert.ToDouble(myReader("PAYMENTTERM")) = 5 Then
@@ -80,9 +80,9 @@ Partial Public Class EliteLifeII
             Me.TotalFPD = myReader("COLLECTEDPRODUCTFPD")
 
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(myReader("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
-            Me.IsSignedBI = IIf(myReader("EBI_PROOF") = "Submitted", True, False)
-            Me.IsHtWtSubmitted = IIf(myReader("HT_WT") = "Submitted", True, False)
-            Me.IsNomPropAppointee = IIf(myReader("NOM_AP") = "Submitted", True, False)
+            Me.IsSignedBI = IIf(myReader("EBI_PROOF").ToString = "Submitted", True, False)
+            Me.IsHtWtSubmitted = IIf(myReader("HT_WT").ToString = "Submitted", True, False)
+            Me.IsNomPropAppointee = IIf(myReader("NOM_AP").ToString = "Submitted", True, False)
             cmbPortfolio.SelectedIndex = Common.GetComboText(myReader("LSRP_PORTFOLIO").ToString(), cmbPortfolio)
 
             ' The PAN column is trimmed and upper-cased before comparison. A value matching none
