@@ -40,9 +40,9 @@ Partial Public Class EliteRetirementSolutionII
             TotalFPD = Reader("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(CStr(Reader("MODEOFPAYMENTFPD")), cmbLAPayModeFPD)
             ' These flags are True only when the column holds exactly "Submitted".
-            IsSignedBI = IIf(Reader("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(Reader("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(Reader("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(Reader("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(Reader("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(Reader("NOM_AP").ToString = "Submitted", True, False)
             cmbPODPaymentMode.SelectedIndex = Common.GetComboText(CStr(Reader("MODEOFPAYMENT")), cmbPODPaymentMode)
         End While
         Finally
