@@ -60,13 +60,13 @@ Partial Public Class EliteWealthII
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(objDataReader.Item("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
             cmbTerm.Text = objDataReader.Item("PRODUCTTERM")
             '6.    EBI Proof Submitted
-            IsSignedBI = IIf(objDataReader.Item("EBI_PROOF") = "Submitted", True, False)
+            IsSignedBI = IIf(objDataReader.Item("EBI_PROOF").ToString = "Submitted", True, False)
 
             '7.    HT-WT
-            IsHtWtSubmitted = IIf(objDataReader.Item("HT_WT") = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(objDataReader.Item("HT_WT").ToString = "Submitted", True, False)
 
             '8.    Nom/Proposer/Appointee
-            IsNomPropAppointee = IIf(objDataReader.Item("NOM_AP") = "Submitted", True, False)
+            IsNomPropAppointee = IIf(objDataReader.Item("NOM_AP").ToString = "Submitted", True, False)
             ' A stored PAYMENTTERM of 5 selects the second CmbPPo item. Any other number selects
             ' the first.
             If Convert.ToDouble(objDataReader.Item("PAYMENTTERM")) = 5 Then
@@ -106,11 +106,11 @@ Partial Public Class EliteWealthII
             TotalFPD = objDataReader.Item("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(objDataReader.Item("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
             '6.    EBI Proof Submitted
-            IsSignedBI = IIf(objDataReader.Item("EBI_PROOF") = "Submitted", True, False)
+            IsSignedBI = IIf(objDataReader.Item("EBI_PROOF").ToString = "Submitted", True, False)
             '7.    HT-WT
-            IsHtWtSubmitted = IIf(objDataReader.Item("HT_WT") = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(objDataReader.Item("HT_WT").ToString = "Submitted", True, False)
             '8.    Nom/Proposer/Appointee
-            IsNomPropAppointee = IIf(objDataReader.Item("NOM_AP") = "Submitted", True, False)
+            IsNomPropAppointee = IIf(objDataReader.Item("NOM_AP").ToString = "Submitted", True, False)
 
             ' The PAN column is trimmed and upper-cased before comparing, so at most one of these
             ' three flags ends up True. An unrecognised value clears all three.
