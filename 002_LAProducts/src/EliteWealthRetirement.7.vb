@@ -39,9 +39,9 @@ Partial Public Class EliteWealthRetirement : Inherits Product
             PinCode = ord("PIN_CODE")
             TotalFPD = ord("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(ord("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
-            IsSignedBI = IIf(ord("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(ord("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(ord("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(ord("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(ord("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(ord("NOM_AP").ToString = "Submitted", True, False)
             cmbPODPaymentMode.SelectedIndex = GetComboText(ord("MODEOFPAYMENT"), cmbPODPaymentMode)
         Loop
         Finally
