@@ -293,9 +293,9 @@ Partial Public Class EllitePension2
             ' Each flag is true only for an exact match. Any other text, including an empty value,
             ' gives False.
             chkFRDRGF.Checked = IIf(objDataReader("PREMIUM_TYPE") = "Yes", True, False)
-            IsSignedBI = IIf(objDataReader("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(objDataReader("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(objDataReader("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(objDataReader("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(objDataReader("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(objDataReader("NOM_AP").ToString = "Submitted", True, False)
 
         Loop
 
