@@ -265,9 +265,9 @@ Partial Public Class CrisisCover
     Public Sub UpdateMode()
         Dim i16ModeIndex As Int16
         i16ModeIndex = cmbPODPaymentMode.SelectedIndex
-        ' The list is refilled with the PayModeRP set, which can change its entries.
+        ' The list is refilled with the Health set, as at load.
         ' SetPayModeIndex maps the old index onto the new list.
-        PopulatePayModeRP(cmbPODPaymentMode, DropDownName.PayModeRP, blnShowDeleteButton)
+        PopulatePayModeRP(cmbPODPaymentMode, DropDownName.Health, blnShowDeleteButton)
         cmbPODPaymentMode.SelectedIndex = SetPayModeIndex(i16ModeIndex)
         ' The city is enabled first and locked again only when the base plan uses Monthly-ECS.
         cmbPODECSCity.Enabled = True
