@@ -345,7 +345,7 @@ Partial Public Class DiabetesActive
         ' The selected index is saved before the list is refilled, and SetPayModeIndex maps it
         ' onto the new list.
         iSelectedIndex = cmbPODPaymentMode.SelectedIndex
-        PopulatePayModeRP(cmbPODPaymentMode, DropDownName.PayModeRP, blnShowDeleteButton)
+        PopulatePayModeRP(cmbPODPaymentMode, DropDownName.Health, blnShowDeleteButton)
         cmbPODPaymentMode.SelectedIndex = SetPayModeIndex(iSelectedIndex)
 
         cmbPODECSCity.Enabled = True
