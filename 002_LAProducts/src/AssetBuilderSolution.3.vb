@@ -740,7 +740,7 @@ Partial Public Class AssetBuilderSolution
 
     ''' <summary>
     ''' The rate depends only on premium term and whether iYEAR is 1; every channel gets the same
-    ''' figures. Year 1 returns 0.1351, 0.1892 and 0.2705 for terms 5, 7 and 10, and 5 for any other
+    ''' figures. Year 1 returns 0.1351, 0.1892 and 0.2705 for terms 5, 7 and 10, and 0.05 for any other
     ''' term; later years return 0.05.
     ''' </summary>
     Public Shared Function COMM(ByVal SALES_CHNL As String, ByVal iPPT As Integer, ByVal iYEAR As Integer) As Double
@@ -808,19 +808,19 @@ Partial Public Class AssetBuilderSolution
         Else
             If SALES_CHNL = "CA" Then
                 If iYEAR = 1 Then
-                    COMM = 5
+                    COMM = 0.05
                 Else
                     COMM = 0.05
                 End If
             ElseIf SALES_CHNL = "BR" Then
                 If iYEAR = 1 Then
-                    COMM = 5
+                    COMM = 0.05
                 Else
                     COMM = 0.05
                 End If
             Else
                 If iYEAR = 1 Then
-                    COMM = 5
+                    COMM = 0.05
                 Else
                     COMM = 0.05
                 End If
