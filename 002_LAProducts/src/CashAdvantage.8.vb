@@ -646,7 +646,7 @@ Partial Public Class CashAdvantage
 
     ''' <summary>
     ''' The year-1 rate depends only on PPT; every later year is 0.05. The channel never changes the
-    ''' result, and PPTs other than 5, 7 or 10 give 5.0 in year 1.
+    ''' result, and PPTs other than 5, 7 or 10 give 0.05 in year 1.
     ''' </summary>
     Public Overloads Shared Function COMM(ByVal SALES_CHNL As String, ByVal iPPT As Integer, ByVal iYEAR As Integer) As Double
 
@@ -716,13 +716,13 @@ Partial Public Class CashAdvantage
         Else
             If SALES_CHNL = "CA" Then
                 If iYEAR = 1 Then
-                    COMM = 5.0
+                    COMM = 0.05
                 Else
                     COMM = 0.05
                 End If
             ElseIf SALES_CHNL = "BR" Then
                 If iYEAR = 1 Then
-                    COMM = 5.0
+                    COMM = 0.05
                 Else
                     COMM = 0.05
                 End If
@@ -730,7 +730,7 @@ Partial Public Class CashAdvantage
             Else
 
                 If iYEAR = 1 Then
-                    COMM = 5.0
+                    COMM = 0.05
                 Else
                     COMM = 0.05
                 End If
