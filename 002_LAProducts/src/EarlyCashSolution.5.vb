@@ -707,19 +707,19 @@ Partial Public Class EarlyCashSolution
         Else
             If (SALES_CHNL = "CA") Then
                 If (iYEAR = 1) Then
-                    COMM = 5
+                    COMM = 0.05
                 Else
                     COMM = 0.05
                 End If
             ElseIf (SALES_CHNL = "BR") Then
                 If (iYEAR = 1) Then
-                    COMM = 5
+                    COMM = 0.05
                 Else
                     COMM = 0.05
                 End If
             Else
                 If (iYEAR = 1) Then
-                    COMM = 5
+                    COMM = 0.05
                 Else
                     COMM = 0.05
                 End If
