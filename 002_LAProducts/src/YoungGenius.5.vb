@@ -596,7 +596,7 @@ Partial Public Class YoungGenius
 
     ''' <summary>
     ''' Every sales channel returns the same rates and the comparisons are case-sensitive, so "TIED"
-    ''' takes the last branch with the same outcome. Year 1 uses the term's rate, and 5 for any term
+    ''' takes the last branch with the same outcome. Year 1 uses the term's rate, and 0.05 for any term
     ''' other than 5, 7 or 10. Any other year returns 0.05.
     ''' </summary>
     Public Shared Function COMM(ByVal SALES_CHNL As String, ByVal iPPT As Integer, ByVal iYEAR As Integer) As Double
@@ -655,17 +655,17 @@ Partial Public Class YoungGenius
         Else
             If SALES_CHNL = "CA" Then
                 If iYEAR = 1 Then
-                    COMM = 5
+                    COMM = 0.05
                 Else : COMM = 0.05
                 End If
             ElseIf SALES_CHNL = "BR" Then
                 If iYEAR = 1 Then
-                    COMM = 5
+                    COMM = 0.05
                 Else : COMM = 0.05
                 End If
             Else
                 If iYEAR = 1 Then
-                    COMM = 5
+                    COMM = 0.05
                 Else : COMM = 0.05
                 End If
             End If
