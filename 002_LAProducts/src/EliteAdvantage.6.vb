@@ -387,9 +387,7 @@ Partial Public Class EliteAdvantage
                     fmc8T4 = navGrow8T4 * fmcRate4
                     gchg8T4 = navGrow8T4 * chgRate4
                     chg8T4 = fmc8T4 + gchg8T4
-                    ' Fund 4 uses 0.22248 where the other funds use 0.1236. taxFmc8 repeats
-                    ' the same factor per fund, so both places must change together.
-                    navNew8T4 = navGrow8T4 - chg8T4 * 0.22247999999999998 - chg8T4
+                    navNew8T4 = navGrow8T4 - chg8T4 * 0.1236 - chg8T4
                     nav8T4 = navNew8T4
                     navOpen8N4 = nav8N4
                     navGrow8N4 = navOpen8N4 * Pow(1 + AnnualCOCRate, 1 / 12)
@@ -536,7 +534,7 @@ Partial Public Class EliteAdvantage
                 taxChr8 = TaxRate * mortChr8 + TaxRate * dblMaxUWAge + TaxRate * dblMatBnfRate + TaxRate * (cCIC + eCBI + dblPolicyAdminChr)
                 ' The extra deduction on fund charges is counted on the units left after this
                 ' month's redemptions.
-                taxFmc8 = units8T1 * (chg8T1 * 0.1236) + units8T2 * (chg8T2 * 0.1236) + units8T3 * (chg8T3 * 0.1236) + units8T4 * (chg8T4 * 0.22247999999999998) + units8T5 * (chg8T5 * 0.1236)
+                taxFmc8 = units8T1 * (chg8T1 * 0.1236) + units8T2 * (chg8T2 * 0.1236) + units8T3 * (chg8T3 * 0.1236) + units8T4 * (chg8T4 * 0.1236) + units8T5 * (chg8T5 * 0.1236)
                 tax8 = taxChr8 + taxFmc8
                 tTax8 += tax8
                 fmcTot8 = fmc8T1 * units8T1 + fmc8T2 * units8T2 + fmc8T3 * units8T3 + fmc8T4 * units8T4 + fmc8T5 * units8T5
@@ -722,7 +720,7 @@ Partial Public Class EliteAdvantage
                     fmc4T4 = navGrow4T4 * fmcRate4
                     gchg4T4 = navGrow4T4 * chgRate4
                     chg4T4 = fmc4T4 + gchg4T4
-                    navNew4T4 = navGrow4T4 - chg4T4 * 0.22247999999999998 - chg4T4
+                    navNew4T4 = navGrow4T4 - chg4T4 * 0.1236 - chg4T4
                     nav4T4 = navNew4T4
                     navOpen4N4 = nav4N4
                     navGrow4N4 = navOpen4N4 * Pow(1 + MonthlyCOCRate, 1 / 12)
@@ -854,7 +852,7 @@ Partial Public Class EliteAdvantage
 
                 tMort4 = tMort4 + mortChr4 + dblMaxUWAge + dblMatBnfRate
                 taxChr4 = TaxRate * mortChr4 + TaxRate * dblMaxUWAge + TaxRate * dblMatBnfRate + TaxRate * (cCIC + eCBI + dblPolicyAdminChr)
-                taxFmc4 = units4T1 * chg4T1 * 0.1236 + units4T2 * chg4T2 * 0.1236 + units4T3 * chg4T3 * 0.1236 + units4T4 * chg4T4 * 0.22247999999999998 + units4T5 * chg4T5 * 0.1236
+                taxFmc4 = units4T1 * chg4T1 * 0.1236 + units4T2 * chg4T2 * 0.1236 + units4T3 * chg4T3 * 0.1236 + units4T4 * chg4T4 * 0.1236 + units4T5 * chg4T5 * 0.1236
                 tax4 = taxChr4 + taxFmc4
                 tTax4 += tax4
                 fmcTot4 = fmc4T1 * units4T1 + fmc4T2 * units4T2 + fmc4T3 * units4T3 + fmc4T4 * units4T4 + fmc4T5 * units4T5
