@@ -1323,8 +1323,8 @@ Partial Public Class ShubhVivahSolution
                         End If
                     End If
 
-                    MMServiceTax1 = (MMGuarantee1 + MMFMC1) * 0.22248
-                    MMServiceTax2 = (MMGuarantee2 + MMFMC2) * 0.22248
+                    MMServiceTax1 = (MMGuarantee1 + MMFMC1) * ServiceTaxRate
+                    MMServiceTax2 = (MMGuarantee2 + MMFMC2) * ServiceTaxRate
 
                     If intYear = 1 And intMonth = 1 Then
                         MMFund1 = (RGF5Matured1 + PremiumAllocationCharge(intYear - 1, 5) - MMCharge1) * MonthlyGrowth10 - MMFMC1 - MMGuarantee1 - MMServiceTax1
