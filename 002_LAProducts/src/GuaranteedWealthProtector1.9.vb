@@ -201,6 +201,9 @@ Partial Public Class GuaranteedWealthProtector1
             End If
             If Age >= intMinRiderEntryAge And Age <= intMaxRiderEntryAge Then
                 txtFRDRiderTerm3.Text = PopulateRiderTermWOP()
+            Else
+                chkFRDRider3.Checked = False
+                Exit Sub
             End If
 
             ' The rider sum assured is the modal premium itself, so the rider covers the premium
@@ -353,7 +356,7 @@ Partial Public Class GuaranteedWealthProtector1
 
     ''' <summary>
     ''' Sets the allowed sum-assured multiples. One Pay is fixed at 1.25. Five Pay is fixed at 10
-    ''' under age 45, offers 7 or 10 (defaulting to 7) for ages 45 to 54, and is fixed at 7 above
+    ''' under age 45, offers 7 or 10 (defaulting to 7) for ages 45 to 54, and is fixed at 7 from
     ''' 55. The combo is locked whenever only one choice exists.
     ''' </summary>
     Public Sub Fill_SumAssuredMultiple()
@@ -383,7 +386,7 @@ Partial Public Class GuaranteedWealthProtector1
 
             Exit Sub
         End If
-        If cmbPremPayOption.SelectedItem = "Five Pay" And Age > 55 Then
+        If cmbPremPayOption.SelectedItem = "Five Pay" And Age >= 55 Then
             cmbSumAssuredMultiple.Items.Clear()
             cmbSumAssuredMultiple.Items.Add(7)
             cmbSumAssuredMultiple.SelectedIndex = 0
