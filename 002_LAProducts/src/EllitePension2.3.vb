@@ -66,10 +66,13 @@ Partial Public Class EllitePension2
     End Sub
 
     Public Overrides Sub MaritalChange()
-        ' Joint-life options are cleared and disabled first and re-enabled only for a married
-        ' applicant. A change away from married therefore cannot leave a joint option selected.
-        optFRDAnnuityJointWoRPP.Checked = False
-        optFRDAnnuityJointWRPP.Checked = False
+        ' Joint-life options are cleared unless the applicant is married, disabled first and
+        ' re-enabled only for a married applicant. A change away from married therefore cannot
+        ' leave a joint option selected.
+        If UCase(MaritalStatus) <> "MARRIED" Then
+            optFRDAnnuityJointWoRPP.Checked = False
+            optFRDAnnuityJointWRPP.Checked = False
+        End If
         optFRDAnnuityJointWRPP.Enabled = False
         optFRDAnnuityJointWoRPP.Enabled = False
         cmbFRDSpouseAge.Enabled = False
