@@ -390,10 +390,12 @@ Partial Public Class ForeverLife
 
     End Sub
     Public Overrides Sub MaritalChange()
-        ' The joint options are cleared before the status is checked, so a joint choice does not
+        ' The joint options are cleared unless the status is married, so a joint choice does not
         ' survive a change away from married.
-        optFRDAnnuityJointWoRPP.Checked = False
-        optFRDAnnuityJointWRPP.Checked = False
+        If MaritalStatus.ToUpper <> "MARRIED" Then
+            optFRDAnnuityJointWoRPP.Checked = False
+            optFRDAnnuityJointWRPP.Checked = False
+        End If
         optFRDAnnuityJointWRPP.Enabled = False
         optFRDAnnuityJointWoRPP.Enabled = False
         cmbFRDSpouseAge.Enabled = False
