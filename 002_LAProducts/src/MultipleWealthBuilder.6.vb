@@ -40,9 +40,9 @@ Partial Public Class MultipleWealthBuilder
             TotalFPD = DataReaderNew.Item("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(DataReaderNew.Item("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
             ' Any value other than exactly "Submitted" gives False.
-            IsSignedBI = IIf(DataReaderNew.Item("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(DataReaderNew.Item("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(DataReaderNew.Item("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(DataReaderNew.Item("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(DataReaderNew.Item("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(DataReaderNew.Item("NOM_AP").ToString = "Submitted", True, False)
         End While
         Finally
         If DataReaderNew IsNot Nothing Then DataReaderNew.Close()
