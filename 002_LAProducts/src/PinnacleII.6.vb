@@ -90,7 +90,7 @@ Partial Public Class PinnacleII
                                 "'" & 1 & "','" & _
                                 Date.Today & "','" & _
                                 SqlText(FirstName) & "','" & SqlText(LastName) & "'," & _
-                                "#" & DateOfBirth & "#,'" & SqlText(Gender) & "'," & Age & ",'" & _
+                                "#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & SqlText(Gender) & "'," & Age & ",'" & _
                                 SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','" & "Yes" & "')"
 
             Else
@@ -100,7 +100,7 @@ Partial Public Class PinnacleII
                                 "values(" & _
                                 "'" & 1 & "','" & Date.Today & "','" & _
                                 SqlText(FirstName) & "','" & SqlText(LastName) & "'," & _
-                                "#" & DateOfBirth & "#,'" & SqlText(Gender) & "'," & Age & ",'" & _
+                                "#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & SqlText(Gender) & "'," & Age & ",'" & _
                                 SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','" & "No" & "')"
 
             End If
@@ -118,7 +118,7 @@ Partial Public Class PinnacleII
                                     "'" & SqlText(AppNo) & "','" & _
                                     Date.Today & "','" & _
                                     SqlText(FirstName) & "','" & SqlText(LastName) & "'," & _
-                                    "#" & DateOfBirth & "#,'" & SqlText(Gender) & "'," & Age & ",'" & _
+                                    "#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & SqlText(Gender) & "'," & Age & ",'" & _
                                     SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','" & "Yes" & "')"
                 Else
 
@@ -127,7 +127,7 @@ Partial Public Class PinnacleII
                                     "values(" & _
                                     "'" & SqlText(AppNo) & "','" & Date.Today & "','" & _
                                     SqlText(FirstName) & "','" & SqlText(LastName) & "'," & _
-                                    "#" & DateOfBirth & "#,'" & SqlText(Gender) & "'," & Age & ",'" & _
+                                    "#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & SqlText(Gender) & "'," & Age & ",'" & _
                                     SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','" & "No" & "')"
                 End If
 
