@@ -63,9 +63,9 @@ Partial Public Class PinnacleII
             TotalFPD = Dr("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(Dr("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
             ' Only the exact text "Submitted" counts as true.
-            IsSignedBI = IIf(Dr("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(Dr("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(Dr("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(Dr("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(Dr("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(Dr("NOM_AP").ToString = "Submitted", True, False)
         Loop
         Finally
         If Dr IsNot Nothing Then Dr.Close()
