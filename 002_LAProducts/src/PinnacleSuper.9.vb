@@ -35,16 +35,16 @@ Partial Public Class PinnacleSuper
 
         If QPEorPQS = "QPE" Then
             If CBool(Staff) = True Then
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & 1 & "','" & Date.Today & "','" & SqlLiteral(FirstName) & "','" & SqlLiteral(LastName) & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & Distance & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & 1 & "','" & Date.Today & "','" & SqlLiteral(FirstName) & "','" & SqlLiteral(LastName) & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & Distance & "')"
             Else
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & 1 & "','" & Date.Today & "','" & SqlLiteral(FirstName) & "','" & SqlLiteral(LastName) & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & Distance & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & 1 & "','" & Date.Today & "','" & SqlLiteral(FirstName) & "','" & SqlLiteral(LastName) & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & Distance & "')"
             End If
         ElseIf QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
                 If CBool(Staff) = True Then
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & SqlLiteral(AppNo) & "','" & Date.Today & "','" & SqlLiteral(FirstName) & "','" & SqlLiteral(LastName) & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & Distance & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & SqlLiteral(AppNo) & "','" & Date.Today & "','" & SqlLiteral(FirstName) & "','" & SqlLiteral(LastName) & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & Distance & "')"
                 Else
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & SqlLiteral(AppNo) & "','" & Date.Today & "','" & SqlLiteral(FirstName) & "','" & SqlLiteral(LastName) & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & Distance & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values('" & SqlLiteral(AppNo) & "','" & Date.Today & "','" & SqlLiteral(FirstName) & "','" & SqlLiteral(LastName) & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & Distance & "')"
                 End If
             Else
                 strInsertDataSQL(0) = ""
@@ -113,7 +113,7 @@ Partial Public Class PinnacleSuper
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsQPEorPQS.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & dsQPEorPQS.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & SqlLiteral(dsQPEorPQS.Tables("finalApplicationDecision").Rows(0)("comment")) & "', Requirement = '" & SqlLiteral(dsQPEorPQS.Tables("finalApplicationDecision").Rows(0)("requirement")) & "' Where APPLICATION_FORM_NO = '" & SqlLiteral(AppNo) & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & SqlLiteral(dsQPEorPQS.Tables("finalApplicationDecision").Rows(0)("ruleName")) & "', Decision = '" & SqlLiteral(dsQPEorPQS.Tables("finalApplicationDecision").Rows(0)("decision")) & "', Comment ='" & SqlLiteral(dsQPEorPQS.Tables("finalApplicationDecision").Rows(0)("comment")) & "', Requirement = '" & SqlLiteral(dsQPEorPQS.Tables("finalApplicationDecision").Rows(0)("requirement")) & "' Where APPLICATION_FORM_NO = '" & SqlLiteral(AppNo) & "'"
         End If
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(3) = ""
@@ -133,7 +133,7 @@ Partial Public Class PinnacleSuper
                 End If
             End If
 
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPan & "',RuleName = '" & dsQPEorPQS.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "', Decision = '" & dsQPEorPQS.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "', Comment ='" & SqlLiteral(dsQPEorPQS.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment")) & "', Requirement = '" & SqlLiteral(dsQPEorPQS.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement")) & "', APPLICATION_NUMBER='" & SqlLiteral(dsQPEorPQS.Tables("products").Rows(ProdSeq - 1)("applicationNumber")) & "' Where APPLICATION_FORM_NO = '" & SqlLiteral(AppNo) & "' and PROD_SEQUENCE = " & ProdSeq
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPan & "',RuleName = '" & SqlLiteral(dsQPEorPQS.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName")) & "', Decision = '" & SqlLiteral(dsQPEorPQS.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision")) & "', Comment ='" & SqlLiteral(dsQPEorPQS.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment")) & "', Requirement = '" & SqlLiteral(dsQPEorPQS.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement")) & "', APPLICATION_NUMBER='" & SqlLiteral(dsQPEorPQS.Tables("products").Rows(ProdSeq - 1)("applicationNumber")) & "' Where APPLICATION_FORM_NO = '" & SqlLiteral(AppNo) & "' and PROD_SEQUENCE = " & ProdSeq
         End If
 
         objDB.ExecuteNonSql(strInsertDataSQL)
@@ -143,7 +143,7 @@ Partial Public Class PinnacleSuper
             If QPEorPQS = "QPE" Then
             ElseIf QPEorPQS = "PQS" Then
                 If dsQPEorPQS.Tables("ruleDecisions").Rows(k)("products_Id") = ProdSeq - 1 Then
-                    strInsertIntoBRE(0) = "Insert into PQS_BRE_DETAILS Values ('" & SqlLiteral(dsQPEorPQS.Tables("products").Rows(ProdSeq - 1)("applicationNumber")) & "','" & dsQPEorPQS.Tables("ruleDecisions").Rows(k)("ruleName") & "','" & dsQPEorPQS.Tables("ruleDecisions").Rows(k)("decision") & "','" & SqlLiteral(dsQPEorPQS.Tables("ruleDecisions").Rows(k)("comment")) & "','" & SqlLiteral(dsQPEorPQS.Tables("ruleDecisions").Rows(k)("requirement")) & "')"
+                    strInsertIntoBRE(0) = "Insert into PQS_BRE_DETAILS Values ('" & SqlLiteral(dsQPEorPQS.Tables("products").Rows(ProdSeq - 1)("applicationNumber")) & "','" & SqlLiteral(dsQPEorPQS.Tables("ruleDecisions").Rows(k)("ruleName")) & "','" & SqlLiteral(dsQPEorPQS.Tables("ruleDecisions").Rows(k)("decision")) & "','" & SqlLiteral(dsQPEorPQS.Tables("ruleDecisions").Rows(k)("comment")) & "','" & SqlLiteral(dsQPEorPQS.Tables("ruleDecisions").Rows(k)("requirement")) & "')"
 
                 Else
                     strInsertIntoBRE(0) = ""
