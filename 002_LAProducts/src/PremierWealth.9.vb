@@ -83,9 +83,9 @@ Partial Public Class PremierWealth
             cmbLAPayModeFPD.SelectedIndex = GetComboText(objDataReader("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
 
             ' Each flag is True only for the exact text "Submitted".
-            IsSignedBI = IIf(objDataReader("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(objDataReader("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(objDataReader("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(objDataReader("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(objDataReader("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(objDataReader("NOM_AP").ToString = "Submitted", True, False)
         End While
         Finally
         If objDataReader IsNot Nothing Then objDataReader.Close()
