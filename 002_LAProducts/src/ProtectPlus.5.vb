@@ -35,9 +35,9 @@ Partial Public Class ProtectPlus
             PinCode = objdr("PIN_CODE")
             TotalFPD = objdr("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(objdr("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
-            IsSignedBI = IIf(objdr("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(objdr("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(objdr("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(objdr("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(objdr("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(objdr("NOM_AP").ToString = "Submitted", True, False)
         End While
         Finally
         If objdr IsNot Nothing Then objdr.Close()
