@@ -72,9 +72,9 @@ Partial Public Class PureProtect
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(drOleDB("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
 
             ' Only the exact text "Submitted" sets these flags.
-            IsSignedBI = IIf(drOleDB("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(drOleDB("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(drOleDB("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(drOleDB("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(drOleDB("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(drOleDB("NOM_AP").ToString = "Submitted", True, False)
             ' The PAN value is trimmed and upper-cased first, so " form60/61" sets IsForm60. At
             ' most one of these three flags ends up True.
             IsPan = IIf(drOleDB("PAN").ToString.Trim.ToUpper = "PAN", True, False)
