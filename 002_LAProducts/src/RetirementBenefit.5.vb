@@ -39,9 +39,9 @@ Partial Public Class RetirementBenefit
             TotalFPD = OleDbRead.Item("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(CType(OleDbRead.Item("MODEOFPAYMENTFPD"), String), cmbLAPayModeFPD)
             ' Only the exact text "Submitted" counts as true, and any other value is false.
-            IsSignedBI = IIf(OleDbRead("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(OleDbRead("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(OleDbRead("NOM_AP") = "Submitted", True, False)                     'addition of field
+            IsSignedBI = IIf(OleDbRead("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(OleDbRead("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(OleDbRead("NOM_AP").ToString = "Submitted", True, False)                     'addition of field
             cmbPODPaymentMode.SelectedIndex = GetComboText(CType(OleDbRead.Item("MODEOFPAYMENT"), String), cmbPODPaymentMode)
         End While
         ' The reader is closed before the connection it uses.
