@@ -60,7 +60,7 @@ Partial Public Class SavingSuraksha : Inherits Product
                     & 1 & "','" _
                     & Replace(FirstName, "'", "''") & "','" _
                     & Replace(LastName, "'", "''") & "',#" _
-                        & DateOfBirth & "#,'" _
+                        & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" _
                         & Gender & "'," _
                         & Age & ",'" _
                         & AgeProof & "','" _
@@ -86,7 +86,7 @@ Partial Public Class SavingSuraksha : Inherits Product
                 & 1 & "','" _
                 & Replace(FirstName, "'", "''") & "','" _
                 & Replace(LastName, "'", "''") & "',#" _
-                    & DateOfBirth & "#,'" _
+                    & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" _
                     & Gender & "'," _
                     & Age & ",'" _
                     & AgeProof & "','" _
@@ -117,7 +117,7 @@ Partial Public Class SavingSuraksha : Inherits Product
                         & Date.Today & "','" _
                         & Replace(FirstName, "'", "''") & "','" _
                         & Replace(LastName, "'", "''") & "',#" _
-                            & DateOfBirth & "#,'" _
+                            & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" _
                             & Gender & "'," _
                             & Age & ",'" _
                             & AgeProof & "','" _
@@ -145,7 +145,7 @@ Partial Public Class SavingSuraksha : Inherits Product
                     & Date.Today & "','" _
                     & Replace(FirstName, "'", "''") & "','" _
                     & Replace(LastName, "'", "''") & "',#" _
-                        & DateOfBirth & "#,'" _
+                        & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" _
                         & Gender & "'," _
                         & Age & ",'" _
                         & AgeProof & "','" _
@@ -260,7 +260,7 @@ Partial Public Class SavingSuraksha : Inherits Product
              & 0 & "," _
              & 0 & "," _
              & 0 & ",#" _
-             & strToday & "#," _
+             & strToday.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," _
              & txtModalPremium.Text & "," _
              & 0 & "," _
              & 0 & "," _
@@ -352,7 +352,7 @@ Partial Public Class SavingSuraksha : Inherits Product
                 & 0 & "," _
                 & 0 & "," _
                 & 0 & ",#" _
-                & strToday & "#," _
+                & strToday.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," _
                 & txtModalPremium.Text & "," _
                 & 0 & "," _
                 & 0 & "," _
@@ -388,8 +388,8 @@ Partial Public Class SavingSuraksha : Inherits Product
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
             strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS " _
-                & "set RuleName = '" & dsCAR.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "', " _
-                & "Decision = '" & dsCAR.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', " _
+                & "set RuleName = '" & Replace(dsCAR.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "", "'", "''") & "', " _
+                & "Decision = '" & Replace(dsCAR.Tables("finalApplicationDecision").Rows(0).Item("decision") & "", "'", "''") & "', " _
                 & "Comment ='" & Replace(dsCAR.Tables("finalApplicationDecision").Rows(0).Item("comment") & "", "'", "''") & "', " _
                 & "Requirement = '" & Replace(dsCAR.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "", "'", "''") & "'" _
                 & " Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
@@ -412,8 +412,8 @@ Partial Public Class SavingSuraksha : Inherits Product
 
             strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS " _
                 & "set Pan='" & Pan & "'" _
-                & ",RuleName = '" & dsCAR.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "', " _
-                & "Decision = '" & dsCAR.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', " _
+                & ",RuleName = '" & Replace(dsCAR.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "", "'", "''") & "', " _
+                & "Decision = '" & Replace(dsCAR.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "", "'", "''") & "', " _
                 & "Comment ='" & Replace(dsCAR.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "", "'", "''") & "', " _
                 & "Requirement = '" & Replace(dsCAR.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "", "'", "''") & "', " _
                 & "APPLICATION_NUMBER='" & dsCAR.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "'" _
@@ -430,7 +430,7 @@ Partial Public Class SavingSuraksha : Inherits Product
             If QPEorPQS = "QPE" Then
             ElseIf QPEorPQS = "PQS" Then
                 If dsCAR.Tables("ruleDecisions").Rows(i).Item("products_Id") = ProdSeq - 1 Then
-                    strRuleDecision(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsCAR.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & dsCAR.Tables("ruleDecisions").Rows(i).Item("ruleName") & "','" & dsCAR.Tables("ruleDecisions").Rows(i).Item("decision") & "','" & Replace(dsCAR.Tables("ruleDecisions").Rows(i).Item("comment") & "", "'", "''") & "','" & Replace(dsCAR.Tables("ruleDecisions").Rows(i).Item("requirement") & "", "'", "''") & "')"
+                    strRuleDecision(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsCAR.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & Replace(dsCAR.Tables("ruleDecisions").Rows(i).Item("ruleName") & "", "'", "''") & "','" & Replace(dsCAR.Tables("ruleDecisions").Rows(i).Item("decision") & "", "'", "''") & "','" & Replace(dsCAR.Tables("ruleDecisions").Rows(i).Item("comment") & "", "'", "''") & "','" & Replace(dsCAR.Tables("ruleDecisions").Rows(i).Item("requirement") & "", "'", "''") & "')"
                 Else
                     strRuleDecision(0) = ""
                 End If
