@@ -200,9 +200,9 @@ Partial Public Class ShubhRetirement
                 cmbAnnuityOption.SelectedIndex = GetComboText(objread("LSRP_PORTFOLIO"), cmbAnnuityOption)
             End If
 
-            IsSignedBI = IIf(objread("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(objread("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(objread("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(objread("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(objread("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(objread("NOM_AP").ToString = "Submitted", True, False)
 
             ' All three flags test the same trimmed, upper-cased value, so at most one of them
             ' ends up true.
