@@ -153,11 +153,11 @@ Partial Public Class ShubhRetirementSP
             cmbLAPayModeFPD.SelectedIndex = GetComboText(drLoadDataonProduct("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
 
             ' Any value other than exactly "Submitted" clears the flag.
-            IsSignedBI = IIf(drLoadDataonProduct("EBI_PROOF") = "Submitted", True, False)
+            IsSignedBI = IIf(drLoadDataonProduct("EBI_PROOF").ToString = "Submitted", True, False)
 
-            IsHtWtSubmitted = IIf(drLoadDataonProduct("HT_WT") = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(drLoadDataonProduct("HT_WT").ToString = "Submitted", True, False)
 
-            IsNomPropAppointee = IIf(drLoadDataonProduct("NOM_AP") = "Submitted", True, False)
+            IsNomPropAppointee = IIf(drLoadDataonProduct("NOM_AP").ToString = "Submitted", True, False)
 
             ' The PAN column is trimmed and upper-cased before comparing, so at most one of the
             ' three flags ends up True. The NRI label must match exactly, including its
