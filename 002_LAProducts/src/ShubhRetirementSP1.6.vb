@@ -145,9 +145,9 @@ Partial Public Class ShubhRetirementSP1
             TotalFPD = dbdataread.Item("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(dbdataread.Item("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
             ' Only the exact stored text "Submitted" sets these flags to True.
-            IsSignedBI = IIf(dbdataread.Item("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(dbdataread.Item("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(dbdataread.Item("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(dbdataread.Item("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(dbdataread.Item("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(dbdataread.Item("NOM_AP").ToString = "Submitted", True, False)
         End While
         ' The reader is closed before the connection that it uses.
         Finally
