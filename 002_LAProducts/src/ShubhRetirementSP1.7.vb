@@ -43,14 +43,14 @@ Partial Public Class ShubhRetirementSP1
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS " _
                 & "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values(" _
                 & "'" & 1 & "','" & Date.Today & "','" & Replace(CStr(FirstName), "'", "''") _
-                & "','" & Replace(CStr(LastName), "'", "''") & "',#" & DateOfBirth _
+                & "','" & Replace(CStr(LastName), "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) _
                 & "#,'" & SqlText(Gender) & "'," & Age & _
                 ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','Yes','" & DistanceMarketData & "')"
             Else
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS " _
                 & "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values(" _
                 & "'" & 1 & "','" & Date.Today & "','" & Replace(CStr(FirstName), "'", "''") _
-                & "','" & Replace(CStr(LastName), "'", "''") & "',#" & DateOfBirth _
+                & "','" & Replace(CStr(LastName), "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) _
                 & "#,'" & SqlText(Gender) & "'," & Age & _
                 ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','No','" & DistanceMarketData & "')"
             End If
@@ -60,14 +60,14 @@ Partial Public Class ShubhRetirementSP1
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS " _
                     & "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values(" _
                     & "'" & SqlText(AppNo) & "','" & Date.Today & "','" & Replace(CStr(FirstName), "'", "''") _
-                    & "','" & Replace(CStr(LastName), "'", "''") & "',#" & DateOfBirth _
+                    & "','" & Replace(CStr(LastName), "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) _
                     & "#,'" & SqlText(Gender) & "'," & Age & _
                     ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','Yes','" & DistanceMarketData & "')"
                 Else
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS " _
                     & "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,DISTANCEMARKET) values(" _
                     & "'" & SqlText(AppNo) & "','" & Date.Today & "','" & Replace(CStr(FirstName), "'", "''") _
-                     & "','" & Replace(CStr(LastName), "'", "''") & "',#" & DateOfBirth _
+                     & "','" & Replace(CStr(LastName), "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) _
                      & "#,'" & SqlText(Gender) & "'," & Age & _
                      ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','No','" & DistanceMarketData & "')"
                 End If
