@@ -298,14 +298,14 @@ Partial Public Class ShubhRetirementSolution
     End Sub
 
     ''' <summary>
-    ''' ProductID 0 overwrites products row 0 as AT02. Any other ID appends an AT01 row under that
+    ''' ProductID 0 overwrites products row 0 as AT01. Any other ID appends an AT01 row under that
     ''' ID. Both paths then append a further AT02 row through WriteProductData1.
     ''' </summary>
     Public Overrides Sub WriteProductData(ByRef dt As DataSet, ByVal ProductID As Integer, Optional ByVal ComboSeqNo As Integer = 1)
         If ProductID = 0 Then
             dt.Tables("products").Rows(0).Item("productCode") = strProductCode
             dt.Tables("products").Rows(0).Item("productName") = StrProductName
-            dt.Tables("products").Rows(0).Item("productSubName") = "AT02"
+            dt.Tables("products").Rows(0).Item("productSubName") = "AT01"
             ' The premium is halved and rounded, then multiplied by 7. Math.Round rounds halves to
             ' even, so 100001 gives 50000, and then 350000. Double.Parse throws on blank or
             ' non-numeric text, whereas the Val calls below would read such text as 0.
@@ -472,9 +472,9 @@ Partial Public Class ShubhRetirementSolution
             cmbLAPayModeFPD.SelectedIndex = GetComboText(DBReader("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
 
             ' Only the exact text "Submitted" sets these flags to True.
-            IsSignedBI = IIf(DBReader("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(DBReader("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(DBReader("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(DBReader("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(DBReader("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(DBReader("NOM_AP").ToString = "Submitted", True, False)
         End While
 
         Finally
