@@ -42,7 +42,7 @@ Partial Public Class SmartKidPremier
                                      "values('" & _
                                          1 & "','" & _
                                          Replace(FirstName, "\'", "\'\'") & "','" & Replace(LastName, "\'", "\'\'") & "',#" & _
-                                         DateOfBirth & "#,'" & _
+                                         CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                          Gender & "'," & Age & ",'" & AgeProof & "','" & _
                                          MaritalStatus & "','Yes','" & _
                                          IIf(NoServiceTax = True, "Yes", "No") & "','" & _
@@ -55,7 +55,7 @@ Partial Public Class SmartKidPremier
                                      "values('" & _
                                          1 & "','" & _
                                          Replace(FirstName, "\'", "\'\'") & "','" & Replace(LastName, "\'", "\'\'") & "',#" & _
-                                         DateOfBirth & "#,'" & _
+                                         CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                          Gender & "'," & Age & ",'" & AgeProof & "','" & _
                                          MaritalStatus & "','No','" & _
                                          IIf(NoServiceTax = True, "Yes", "No") & "','" & _
@@ -71,7 +71,7 @@ Partial Public Class SmartKidPremier
                                                 Date.Today & "','" & _
                                                 Replace(FirstName, "\'", "\'\'") & "','" & _
                                                 Replace(LastName, "\'", "\'\'") & "',#" & _
-                                                DateOfBirth & "#,'" & _
+                                                CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                                 Gender & "'," & _
                                                 Age & ",'" & _
                                                 AgeProof & "','" & _
@@ -86,7 +86,7 @@ Partial Public Class SmartKidPremier
                                                 Date.Today & "','" & _
                                                 Replace(FirstName, "\'", "\'\'") & "','" & _
                                                 Replace(LastName, "\'", "\'\'") & "',#" & _
-                                                DateOfBirth & "#,'" & _
+                                                CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                                 Gender & "'," & _
                                                 Age & ",'" & _
                                                 AgeProof & "','" & _
@@ -208,7 +208,7 @@ Partial Public Class SmartKidPremier
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsdata.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & dsdata.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & Replace(dsdata.Tables("finalApplicationDecision").Rows(0)("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(dsdata.Tables("finalApplicationDecision").Rows(0)("requirement").ToString(), "'", "''") & "' Where APPLICATION_FORM_NO = '" & AppNo & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & Replace(dsdata.Tables("finalApplicationDecision").Rows(0)("ruleName").ToString(), "'", "''") & "', Decision = '" & Replace(dsdata.Tables("finalApplicationDecision").Rows(0)("decision").ToString(), "'", "''") & "', Comment ='" & Replace(dsdata.Tables("finalApplicationDecision").Rows(0)("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(dsdata.Tables("finalApplicationDecision").Rows(0)("requirement").ToString(), "'", "''") & "' Where APPLICATION_FORM_NO = '" & AppNo & "'"
         End If
 
         If QPEorPQS = "QPE" Then
@@ -225,7 +225,7 @@ Partial Public Class SmartKidPremier
                 strPan = ""
             End If
 
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPan & "',RuleName = '" & dsdata.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "', Decision = '" & dsdata.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "', Comment ='" & Replace(dsdata.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(dsdata.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement").ToString(), "'", "''") & "', APPLICATION_NUMBER='" & dsdata.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPan & "',RuleName = '" & Replace(dsdata.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName").ToString(), "'", "''") & "', Decision = '" & Replace(dsdata.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision").ToString(), "'", "''") & "', Comment ='" & Replace(dsdata.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(dsdata.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement").ToString(), "'", "''") & "', APPLICATION_NUMBER='" & dsdata.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
         End If
 
         objDB.ExecuteNonSql(strInsertDataSQL)
@@ -235,7 +235,7 @@ Partial Public Class SmartKidPremier
             If QPEorPQS = "QPE" Then
             ElseIf QPEorPQS = "PQS" Then
                 If dsdata.Tables("ruleDecisions").Rows(iloop)("products_Id") = ProdSeq - 1 Then
-                    strInsertDataSQL1(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsdata.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','" & dsdata.Tables("ruleDecisions").Rows(iloop)("ruleName") & "','" & dsdata.Tables("ruleDecisions").Rows(iloop)("decision") & "','" & Replace(dsdata.Tables("ruleDecisions").Rows(iloop)("comment").ToString(), "'", "''") & "','" & Replace(dsdata.Tables("ruleDecisions").Rows(iloop)("requirement").ToString(), "'", "''") & "')"
+                    strInsertDataSQL1(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsdata.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','" & Replace(dsdata.Tables("ruleDecisions").Rows(iloop)("ruleName").ToString(), "'", "''") & "','" & Replace(dsdata.Tables("ruleDecisions").Rows(iloop)("decision").ToString(), "'", "''") & "','" & Replace(dsdata.Tables("ruleDecisions").Rows(iloop)("comment").ToString(), "'", "''") & "','" & Replace(dsdata.Tables("ruleDecisions").Rows(iloop)("requirement").ToString(), "'", "''") & "')"
                 Else
                     strInsertDataSQL1(0) = ""
                 End If
