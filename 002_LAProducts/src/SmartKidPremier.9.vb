@@ -66,9 +66,9 @@ Partial Public Class SmartKidPremier
             PinCode = drProduct.Item("PIN_CODE")
             TotalFPD = drProduct.Item("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(drProduct.Item("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
-            IsSignedBI = IIf(drProduct.Item("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(drProduct.Item("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(drProduct.Item("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(drProduct.Item("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(drProduct.Item("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(drProduct.Item("NOM_AP").ToString = "Submitted", True, False)
             ' Setting the portfolio raises cmbPortfolio_SelectedIndexChanged, and any portfolio
             ' other than "Fixed" sets all seven fund boxes to 0. So the fund split loaded above
             ' survives only for a Fixed portfolio, and it must be loaded before this line.
