@@ -89,9 +89,9 @@ Partial Public Class SmartKidRegularPremium
             PinCode = objRdr("PIN_CODE")
             TotalFPD = objRdr("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(objRdr("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
-            IsSignedBI = IIf(objRdr("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(objRdr("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(objRdr("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(objRdr("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(objRdr("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(objRdr("NOM_AP").ToString = "Submitted", True, False)
             ' The PAN column is trimmed and upper-cased before comparing, so at most one of these
             ' three flags is true; any other value leaves all three false.
             IsPan = IIf(objRdr("PAN").ToString.Trim.ToUpper = "PAN", True, False)
