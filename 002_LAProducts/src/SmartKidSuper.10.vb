@@ -48,9 +48,9 @@ Partial Public Class SmartKidSuper
             TotalFPD = drJade("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(CStr(drJade.Item("MODEOFPAYMENTFPD")), cmbLAPayModeFPD)
             ' Only the text "Submitted" sets a flag. Any other stored value clears it.
-            IsSignedBI = IIf(drJade.Item("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(drJade.Item("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(drJade.Item("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(drJade.Item("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(drJade.Item("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(drJade.Item("NOM_AP").ToString = "Submitted", True, False)
 
             ' The premium option is saved as the list's own text (One Pay or Regular Pay).
             CmbPPo.SelectedIndex = GetComboText(drJade("Premium_Option").ToString, CmbPPo)
@@ -78,9 +78,9 @@ Partial Public Class SmartKidSuper
             PinCode = drJade("PIN_CODE")
             TotalFPD = drJade("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(CStr(drJade.Item("MODEOFPAYMENTFPD")), cmbLAPayModeFPD)
-            IsSignedBI = IIf(drJade.Item("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(drJade.Item("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(drJade.Item("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(drJade.Item("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(drJade.Item("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(drJade.Item("NOM_AP").ToString = "Submitted", True, False)
             cmbPortfolio.SelectedIndex = GetComboText(drJade.Item("LSRP_PORTFOLIO").ToString, cmbPortfolio)
 
             'End New
