@@ -76,9 +76,9 @@ Partial Public Class SmartkidNewULRP
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(CStr(objdr.Item("MODEOFPAYMENTFPD")), cmbLAPayModeFPD)
             ' These flags are true only for the exact text "Submitted". Any other value gives
             ' False.
-            IsSignedBI = IIf(objdr.Item("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(objdr.Item("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(objdr.Item("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(objdr.Item("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(objdr.Item("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(objdr.Item("NOM_AP").ToString = "Submitted", True, False)
         End While
         Finally
             If objdr IsNot Nothing Then objdr.Close()
