@@ -42,7 +42,7 @@ Partial Public Class SmartkidNewULRP
                         "values('" & 1 & "','" & _
                         Replace(FirstName, "\'", "\'\'") & "','" & _
                         Replace(LastName, "\'", "\'\'") & "',#" & _
-                        DateOfBirth & "#,'" & _
+                        CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                         Gender & "'," & _
                         Age & ",'" & _
                         AgeProof & "','" & _
@@ -61,7 +61,7 @@ Partial Public Class SmartkidNewULRP
                         "values('" & 1 & "','" & _
                         Replace(FirstName, "\'", "\'\'") & "','" & _
                         Replace(LastName, "\'", "\'\'") & "',#" & _
-                        DateOfBirth & "#,'" & _
+                        CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                         Gender & "'," & _
                         Age & ",'" & _
                         AgeProof & "','" & _
@@ -85,7 +85,7 @@ Partial Public Class SmartkidNewULRP
                             AppNo & "','" & Date.Today & "','" & _
                             Replace(FirstName, "\'", "\'\'") & "','" & _
                             Replace(LastName, "\'", "\'\'") & "',#" & _
-                            DateOfBirth & "#,'" & _
+                            CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                             Gender & "'," & _
                             Age & ",'" & _
                             AgeProof & "','" & _
@@ -106,7 +106,7 @@ Partial Public Class SmartkidNewULRP
                             AppNo & "','" & Date.Today & "','" & _
                             Replace(FirstName, "\'", "\'\'") & "','" & _
                             Replace(LastName, "\'", "\'\'") & "',#" & _
-                            DateOfBirth & "#,'" & _
+                            CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                             Gender & "'," & _
                             Age & ",'" & _
                             AgeProof & "','" & _
@@ -254,14 +254,14 @@ Partial Public Class SmartkidNewULRP
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsTemp.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "', Decision = '" & dsTemp.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', Comment ='" & Replace(dsTemp.Tables("finalApplicationDecision").Rows(0).Item("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(dsTemp.Tables("finalApplicationDecision").Rows(0).Item("requirement").ToString(), "'", "''") & "' Where APPLICATION_FORM_NO = '" & AppNo & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & Replace(dsTemp.Tables("finalApplicationDecision").Rows(0).Item("ruleName").ToString(), "'", "''") & "', Decision = '" & Replace(dsTemp.Tables("finalApplicationDecision").Rows(0).Item("decision").ToString(), "'", "''") & "', Comment ='" & Replace(dsTemp.Tables("finalApplicationDecision").Rows(0).Item("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(dsTemp.Tables("finalApplicationDecision").Rows(0).Item("requirement").ToString(), "'", "''") & "' Where APPLICATION_FORM_NO = '" & AppNo & "'"
         End If
 
         'Update into Product with BRE record
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(3) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set RuleName = '" & dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "', Decision = '" & dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', Comment ='" & Replace(dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement").ToString(), "'", "''") & "', APPLICATION_NUMBER='" & dsTemp.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set RuleName = '" & Replace(dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName").ToString(), "'", "''") & "', Decision = '" & Replace(dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision").ToString(), "'", "''") & "', Comment ='" & Replace(dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement").ToString(), "'", "''") & "', APPLICATION_NUMBER='" & dsTemp.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
         End If
 
         objDB.ExecuteNonSql(strInsertDataSQL)
@@ -275,7 +275,7 @@ Partial Public Class SmartkidNewULRP
                 'check with product sequence and then insert
                 'Insert into BRE Table with record
                 If dsTemp.Tables("ruleDecisions").Rows(rowNum).Item("products_Id") = ProdSeq - 1 Then
-                    strInsertBRESQL(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsTemp.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & dsTemp.Tables("ruleDecisions").Rows(rowNum).Item("ruleName") & "','" & dsTemp.Tables("ruleDecisions").Rows(rowNum).Item("decision") & "','" & Replace(dsTemp.Tables("ruleDecisions").Rows(rowNum).Item("comment").ToString(), "'", "''") & "','" & Replace(dsTemp.Tables("ruleDecisions").Rows(rowNum).Item("requirement").ToString(), "'", "''") & "')"
+                    strInsertBRESQL(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsTemp.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & Replace(dsTemp.Tables("ruleDecisions").Rows(rowNum).Item("ruleName").ToString(), "'", "''") & "','" & Replace(dsTemp.Tables("ruleDecisions").Rows(rowNum).Item("decision").ToString(), "'", "''") & "','" & Replace(dsTemp.Tables("ruleDecisions").Rows(rowNum).Item("comment").ToString(), "'", "''") & "','" & Replace(dsTemp.Tables("ruleDecisions").Rows(rowNum).Item("requirement").ToString(), "'", "''") & "')"
                 Else
                     strInsertBRESQL(0) = ""
                 End If
