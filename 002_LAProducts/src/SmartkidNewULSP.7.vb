@@ -13,19 +13,19 @@ Partial Public Class SmartkidNewULSP
         End If
         If QPEorPQS = "QPE" Then
             If Staff Then
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & 1 & "','" & Replace(CStr(FirstName), "'", "''") & "','" & Replace(CStr(LastName), "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & 1 & "','" & Replace(CStr(FirstName), "'", "''") & "','" & Replace(CStr(LastName), "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes')"
             Else
 
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & 1 & "','" & Replace(CStr(FirstName), "'", "''") & "','" & Replace(CStr(LastName), "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & 1 & "','" & Replace(CStr(FirstName), "'", "''") & "','" & Replace(CStr(LastName), "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No')"
 
             End If
         ElseIf QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
                 If Staff Then
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & AppNo & "','" & Date.Today & "','" & Replace(CStr(FirstName), "'", "''") & "','" & Replace(CStr(LastName), "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & AppNo & "','" & Date.Today & "','" & Replace(CStr(FirstName), "'", "''") & "','" & Replace(CStr(LastName), "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes')"
                 Else
 
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & AppNo & "','" & Date.Today & "','" & Replace(CStr(FirstName), "'", "''") & "','" & Replace(CStr(LastName), "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & AppNo & "','" & Date.Today & "','" & Replace(CStr(FirstName), "'", "''") & "','" & Replace(CStr(LastName), "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No')"
 
                 End If
             Else
@@ -100,13 +100,13 @@ TraceInsertionOnProductTable:
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & ds.Tables.Item("finalApplicationDecision").Rows.Item(0).Item("ruleName") & "', Decision = '" & ds.Tables.Item("finalApplicationDecision").Rows.Item(0).Item("decision") & "', Comment ='" & Replace(ds.Tables.Item("finalApplicationDecision").Rows.Item(0).Item("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(ds.Tables.Item("finalApplicationDecision").Rows.Item(0).Item("requirement").ToString(), "'", "''") & "' Where APPLICATION_FORM_NO = '" & AppNo & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & Replace(ds.Tables.Item("finalApplicationDecision").Rows.Item(0).Item("ruleName").ToString(), "'", "''") & "', Decision = '" & Replace(ds.Tables.Item("finalApplicationDecision").Rows.Item(0).Item("decision").ToString(), "'", "''") & "', Comment ='" & Replace(ds.Tables.Item("finalApplicationDecision").Rows.Item(0).Item("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(ds.Tables.Item("finalApplicationDecision").Rows.Item(0).Item("requirement").ToString(), "'", "''") & "' Where APPLICATION_FORM_NO = '" & AppNo & "'"
         End If
 
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(3) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set RuleName = '" & ds.Tables.Item("finalProductDecision").Rows.Item(ProdSeq - 1).Item("ruleName") & "', Decision = '" & ds.Tables.Item("finalProductDecision").Rows.Item(ProdSeq - 1).Item("decision") & "', Comment ='" & Replace(ds.Tables.Item("finalProductDecision").Rows.Item(ProdSeq - 1).Item("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(ds.Tables.Item("finalProductDecision").Rows.Item(ProdSeq - 1).Item("requirement").ToString(), "'", "''") & "', APPLICATION_NUMBER='" & ds.Tables.Item("products").Rows.Item(ProdSeq - 1).Item("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set RuleName = '" & Replace(ds.Tables.Item("finalProductDecision").Rows.Item(ProdSeq - 1).Item("ruleName").ToString(), "'", "''") & "', Decision = '" & Replace(ds.Tables.Item("finalProductDecision").Rows.Item(ProdSeq - 1).Item("decision").ToString(), "'", "''") & "', Comment ='" & Replace(ds.Tables.Item("finalProductDecision").Rows.Item(ProdSeq - 1).Item("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(ds.Tables.Item("finalProductDecision").Rows.Item(ProdSeq - 1).Item("requirement").ToString(), "'", "''") & "', APPLICATION_NUMBER='" & ds.Tables.Item("products").Rows.Item(ProdSeq - 1).Item("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
         End If
         objDB.ExecuteNonSql(strInsertDataSQL)
 
@@ -117,7 +117,7 @@ TraceInsertionOnProductTable:
             If QPEorPQS = "QPE" Then
             ElseIf QPEorPQS = "PQS" Then
                 If ds.Tables.Item("ruleDecisions").Rows(cntBRE).Item("products_Id") = ProdSeq - 1 Then
-                    SQLInsertAllBRE(0) = "Insert into PQS_BRE_DETAILS Values ('" & ds.Tables.Item("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & ds.Tables.Item("ruleDecisions").Rows(cntBRE).Item("ruleName") & "','" & ds.Tables.Item("ruleDecisions").Rows(cntBRE).Item("decision") & "','" & Replace(ds.Tables.Item("ruleDecisions").Rows(cntBRE).Item("comment").ToString(), "'", "''") & "','" & Replace(ds.Tables.Item("ruleDecisions").Rows(cntBRE).Item("requirement").ToString(), "'", "''") & "')"
+                    SQLInsertAllBRE(0) = "Insert into PQS_BRE_DETAILS Values ('" & ds.Tables.Item("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & Replace(ds.Tables.Item("ruleDecisions").Rows(cntBRE).Item("ruleName").ToString(), "'", "''") & "','" & Replace(ds.Tables.Item("ruleDecisions").Rows(cntBRE).Item("decision").ToString(), "'", "''") & "','" & Replace(ds.Tables.Item("ruleDecisions").Rows(cntBRE).Item("comment").ToString(), "'", "''") & "','" & Replace(ds.Tables.Item("ruleDecisions").Rows(cntBRE).Item("requirement").ToString(), "'", "''") & "')"
                 Else
                     SQLInsertAllBRE(0) = ""
                 End If
