@@ -62,9 +62,9 @@ Partial Public Class SmartkidNewULSP
             cmbLAPayModeFPD.SelectedIndex = GetComboText(objOleDbDataReader("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
             ' These flags are True only for the exact text "Submitted". Any other text, including
             ' a different letter case, gives False.
-            IsSignedBI = IIf(objOleDbDataReader("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(objOleDbDataReader("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(objOleDbDataReader("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(objOleDbDataReader("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(objOleDbDataReader("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(objOleDbDataReader("NOM_AP").ToString = "Submitted", True, False)
         Loop
         Finally
             If objOleDbDataReader IsNot Nothing Then objOleDbDataReader.Close()
