@@ -34,9 +34,9 @@ Partial Public Class SystematicRetirementSolutionI : Inherits Product
             TotalFPD = objDR.Item("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(CStr(objDR.Item("MODEOFPAYMENTFPD")), cmbLAPayModeFPD)
             ' Any value other than "Submitted" sets the flag to False.
-            IsSignedBI = IIf(objDR.Item("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(objDR.Item("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(objDR.Item("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(objDR.Item("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(objDR.Item("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(objDR.Item("NOM_AP").ToString = "Submitted", True, False)
         Loop
         Finally
             If objDR IsNot Nothing Then objDR.Close()
