@@ -41,9 +41,9 @@ Partial Public Class SystematicRetirementSolutionII
             TotalFPD = FundReader("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(CStr(FundReader("MODEOFPAYMENTFPD")), cmbLAPayModeFPD)
 
-            IsSignedBI = IIf(FundReader("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(FundReader("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(FundReader("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(FundReader("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(FundReader("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(FundReader("NOM_AP").ToString = "Submitted", True, False)
 
         End While
         Finally
