@@ -32,9 +32,9 @@ Partial Public Class TaxFreeIncomeSolution
             TotalFPD = dr("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(dr("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
             ' Only the exact text "Submitted" counts as true.
-            IsSignedBI = IIf(dr("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(dr("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(dr("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(dr("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(dr("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(dr("NOM_AP").ToString = "Submitted", True, False)
         End While
 
         Finally
