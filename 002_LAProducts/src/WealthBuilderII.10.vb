@@ -46,7 +46,7 @@ Partial Public Class WealthBuilderII
                 & "values('" & 1 & "','" _
                 & Replace(FirstName, "\'", "\'\'") & "','" _
                 & Replace(LastName, "\'", "\'\'") & "'," _
-                & "#" & DateOfBirth & "#" & ",'" _
+                & "#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#" & ",'" _
                 & Gender & "'," _
                 & Age & ",'" _
                 & AgeProof & "','" _
@@ -68,7 +68,7 @@ Partial Public Class WealthBuilderII
                 & "values('" & 1 & "','" _
                 & Replace(FirstName, "\'", "\'\'") & "','" _
                 & Replace(LastName, "\'", "\'\'") & "'," _
-                & "#" & DateOfBirth & "#" & ",'" _
+                & "#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#" & ",'" _
                 & Gender & "'," _
                 & Age & ",'" _
                 & AgeProof & "','" _
@@ -97,7 +97,7 @@ Partial Public Class WealthBuilderII
                             & "','" & Date.Today _
                             & "','" & Replace(FirstName, "\'", "\'\'") & "','" _
                             & Replace(LastName, "\'", "\'\'") & "'," _
-                            & "#" & DateOfBirth & "#" & ",'" _
+                            & "#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#" & ",'" _
                             & Gender & "'," _
                             & Age & ",'" _
                             & AgeProof & "','" _
@@ -121,7 +121,7 @@ Partial Public Class WealthBuilderII
                             & "','" & Date.Today _
                             & "','" & Replace(FirstName, "\'", "\'\'") & "','" _
                             & Replace(LastName, "\'", "\'\'") & "'," _
-                            & "#" & DateOfBirth & "#" & ",'" _
+                            & "#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#" & ",'" _
                             & Gender & "'," _
                             & Age & ",'" _
                             & AgeProof & "','" _
@@ -341,8 +341,8 @@ Partial Public Class WealthBuilderII
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
             strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" _
-                & dsTemp.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "', Decision = '" _
-                & dsTemp.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', Comment ='" _
+                & Replace(dsTemp.Tables("finalApplicationDecision").Rows(0).Item("ruleName").ToString(), "'", "''") & "', Decision = '" _
+                & Replace(dsTemp.Tables("finalApplicationDecision").Rows(0).Item("decision").ToString(), "'", "''") & "', Comment ='" _
                 & Replace(dsTemp.Tables("finalApplicationDecision").Rows(0).Item("comment").ToString(), "'", "''") & "', Requirement = '" _
                 & Replace(dsTemp.Tables("finalApplicationDecision").Rows(0).Item("requirement").ToString(), "'", "''") & "' Where APPLICATION_FORM_NO = '" & AppNo & "'"
         End If
@@ -362,8 +362,8 @@ Partial Public Class WealthBuilderII
             End If
 
             strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & str & "',RuleName = '" _
-                & dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "', Decision = '" _
-                & dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', Comment ='" _
+                & Replace(dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName").ToString(), "'", "''") & "', Decision = '" _
+                & Replace(dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision").ToString(), "'", "''") & "', Comment ='" _
                 & Replace(dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment").ToString(), "'", "''") & "', Requirement = '" _
                 & Replace(dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement").ToString(), "'", "''") & "', APPLICATION_NUMBER='" _
                 & dsTemp.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "' Where APPLICATION_FORM_NO = '" _
@@ -381,8 +381,8 @@ Partial Public Class WealthBuilderII
                 If dsTemp.Tables("ruleDecisions").Rows(j).Item("products_Id") = ProdSeq - 1 Then
                     strSummarySQL(0) = "Insert into PQS_BRE_DETAILS Values ('" _
                      & dsTemp.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" _
-                     & dsTemp.Tables("ruleDecisions").Rows(j).Item("ruleName") & "','" _
-                     & dsTemp.Tables("ruleDecisions").Rows(j).Item("decision") & "','" _
+                     & Replace(dsTemp.Tables("ruleDecisions").Rows(j).Item("ruleName").ToString(), "'", "''") & "','" _
+                     & Replace(dsTemp.Tables("ruleDecisions").Rows(j).Item("decision").ToString(), "'", "''") & "','" _
                      & Replace(dsTemp.Tables("ruleDecisions").Rows(j).Item("comment").ToString(), "'", "''") & "','" _
                      & Replace(dsTemp.Tables("ruleDecisions").Rows(j).Item("requirement").ToString(), "'", "''") & "')"
                 Else
