@@ -45,9 +45,9 @@ Partial Public Class WealthBuilderII
             PinCode = drApplicationDetails("PIN_CODE")
             TotalFPD = drApplicationDetails("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(drApplicationDetails("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
-            IsSignedBI = IIf(drApplicationDetails("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(drApplicationDetails("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(drApplicationDetails("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(drApplicationDetails("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(drApplicationDetails("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(drApplicationDetails("NOM_AP").ToString = "Submitted", True, False)
 
             ' Maps to CmbPPo by index, in the list's order: "One Pay" is index 0 and "Regular Pay"
             ' index 1; a limited pay is found by the text the save wrote (CmbPPo.Text).
@@ -83,9 +83,9 @@ Partial Public Class WealthBuilderII
             PinCode = drApplicationDetails("PIN_CODE")
             TotalFPD = drApplicationDetails("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(drApplicationDetails("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
-            IsSignedBI = IIf(drApplicationDetails("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(drApplicationDetails("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(drApplicationDetails("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(drApplicationDetails("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(drApplicationDetails("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(drApplicationDetails("NOM_AP").ToString = "Submitted", True, False)
             cmbPortfolio.SelectedIndex = Common.GetComboText(drApplicationDetails("LSRP_PORTFOLIO").ToString(), cmbPortfolio)
             ' PAN is compared after Trim and ToUpper, so case and surrounding spaces do not
             ' matter. At most one of the three flags ends up True, and any other value leaves all
