@@ -46,9 +46,9 @@ Partial Public Class WealthBuilderII1
             PinCode = objDataReader("PIN_CODE")
             TotalFPD = objDataReader("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(objDataReader("MODEOFPAYMENTFPD"), Me.cmbLAPayModeFPD)
-            IsSignedBI = IIf(objDataReader("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(objDataReader("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(objDataReader("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(objDataReader("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(objDataReader("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(objDataReader("NOM_AP").ToString = "Submitted", True, False)
 
 
             ' "Regular pay" maps to index 0. Any other option maps to index 1 when the stored
@@ -90,9 +90,9 @@ Partial Public Class WealthBuilderII1
             PinCode = objDataReader("PIN_CODE")
             TotalFPD = objDataReader("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(objDataReader("MODEOFPAYMENTFPD"), Me.cmbLAPayModeFPD)
-            IsSignedBI = IIf(objDataReader("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(objDataReader("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(objDataReader("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(objDataReader("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(objDataReader("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(objDataReader("NOM_AP").ToString = "Submitted", True, False)
 
             cmbPortfolio.SelectedIndex = GetComboText(objDataReader("LSRP_PORTFOLIO").ToString, Me.cmbPortfolio)
 
