@@ -70,9 +70,9 @@ Partial Public Class WholeLife
             cmbLAPayModeFPD.SelectedIndex = GetComboText(objRecord.Item("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
 
             ' These flags are true only for the exact stored text "Submitted".
-            IsSignedBI = IIf(objRecord.Item("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(objRecord.Item("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(objRecord.Item("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(objRecord.Item("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(objRecord.Item("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(objRecord.Item("NOM_AP").ToString = "Submitted", True, False)
             ' The PAN column is trimmed and uppercased, then compared against three distinct
             ' values, so at most one of these flags is true.
             IsPan = IIf(objRecord.Item("PAN").ToString.Trim.ToUpper = "PAN", True, False)
