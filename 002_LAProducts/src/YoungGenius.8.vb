@@ -62,7 +62,7 @@ Partial Public Class YoungGenius
 
             dt.Tables("products").Rows(0)("productCode") = strProductCode
             dt.Tables("products").Rows(0)("productName") = StrProductName
-            dt.Tables("products").Rows(0)("productSubName") = "AT02"
+            dt.Tables("products").Rows(0)("productSubName") = "AT01"
             ' Premium is half the entered amount, rounded to even, and sum assured is seven times
             ' that. For example, 10001 gives 5000.5, which rounds to 5000, so sum assured is
             ' 35000. Double.Parse throws on empty or non-numeric text, whereas Val in the premium
@@ -239,9 +239,9 @@ Partial Public Class YoungGenius
             TotalFPD = rs.Item("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(rs.Item("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
             ' Only the exact text "Submitted" sets the flag. Any other stored value clears it.
-            IsSignedBI = IIf(rs.Item("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(rs.Item("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(rs.Item("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(rs.Item("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(rs.Item("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(rs.Item("NOM_AP").ToString = "Submitted", True, False)
 
         Loop
         Finally
