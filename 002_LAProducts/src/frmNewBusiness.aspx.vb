@@ -50,9 +50,9 @@ Partial Public Class MediAssure
             PinCode = drLoadPOD("PIN_CODE")
             ' The match against Submitted is exact and case-sensitive, so any other text gives
             ' False.
-            IsSignedBI = IIf(drLoadPOD("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(drLoadPOD("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(drLoadPOD("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(drLoadPOD("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(drLoadPOD("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(drLoadPOD("NOM_AP").ToString = "Submitted", True, False)
 
             TotalFPD = drLoadPOD("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(drLoadPOD("MODEOFPAYMENTFPD").ToString, cmbLAPayModeFPD)
