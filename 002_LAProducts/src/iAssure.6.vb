@@ -37,13 +37,13 @@ Partial Public Class iAssure
                 strInsertDataSQL(0) = "insert into " & QPEorPQS & "_LA_CUSTOMER_DETAILS " & _
                       "(APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
                       "values(" & "'" & 1 _
-                      & "','" & Replace(CStr(FirstName), "'", "''") & "','" & Replace(CStr(LastName), "'", "''") & "',#" & DateOfBirth & "#,'" & QuoteSqlText(Gender) & "'," & Age & ",'" & QuoteSqlText(AgeProof) _
+                      & "','" & Replace(CStr(FirstName), "'", "''") & "','" & Replace(CStr(LastName), "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & QuoteSqlText(Gender) & "'," & Age & ",'" & QuoteSqlText(AgeProof) _
                       & "','" & QuoteSqlText(MaritalStatus) & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & DistanceMarketYesorNo & "')"
             Else
                 strInsertDataSQL(0) = "insert into " & QPEorPQS & "_LA_CUSTOMER_DETAILS " & _
                                           "(APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
                                           "values(" & "'" & 1 _
-                                          & "','" & Replace(CStr(FirstName), "'", "''") & "','" & Replace(CStr(LastName), "'", "''") & "',#" & DateOfBirth & "#,'" & QuoteSqlText(Gender) & "'," & Age & ",'" & QuoteSqlText(AgeProof) _
+                                          & "','" & Replace(CStr(FirstName), "'", "''") & "','" & Replace(CStr(LastName), "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & QuoteSqlText(Gender) & "'," & Age & ",'" & QuoteSqlText(AgeProof) _
                                           & "','" & QuoteSqlText(MaritalStatus) & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & DistanceMarketYesorNo & "')"
             End If
         ElseIf QPEorPQS = "PQS" Then
@@ -52,13 +52,13 @@ Partial Public Class iAssure
                     strInsertDataSQL(0) = "insert into " & QPEorPQS & "_LA_CUSTOMER_DETAILS " & _
                      "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
                      "values(" & "'" & QuoteSqlText(AppNo) & "','" & Date.Today _
-                     & "','" & Replace(CStr(FirstName), "'", "''") & "','" & Replace(CStr(LastName), "'", "''") & "',#" & DateOfBirth & "#,'" & QuoteSqlText(Gender) & "'," & Age & ",'" & QuoteSqlText(AgeProof) _
+                     & "','" & Replace(CStr(FirstName), "'", "''") & "','" & Replace(CStr(LastName), "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & QuoteSqlText(Gender) & "'," & Age & ",'" & QuoteSqlText(AgeProof) _
                      & "','" & QuoteSqlText(MaritalStatus) & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & DistanceMarketYesorNo & "')"
                 Else
                     strInsertDataSQL(0) = "insert into " & QPEorPQS & "_LA_CUSTOMER_DETAILS " & _
                                              "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
                                              "values(" & "'" & QuoteSqlText(AppNo) & "','" & Date.Today _
-                                             & "','" & Replace(CStr(FirstName), "'", "''") & "','" & Replace(CStr(LastName), "'", "''") & "',#" & DateOfBirth & "#,'" & QuoteSqlText(Gender) & "'," & Age & ",'" & QuoteSqlText(AgeProof) _
+                                             & "','" & Replace(CStr(FirstName), "'", "''") & "','" & Replace(CStr(LastName), "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & QuoteSqlText(Gender) & "'," & Age & ",'" & QuoteSqlText(AgeProof) _
                                              & "','" & QuoteSqlText(MaritalStatus) & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & DistanceMarketYesorNo & "')"
                 End If
             Else
