@@ -49,9 +49,9 @@ Partial Public Class iAssure
             PinCode = DbRead1("PIN_CODE")
             TotalFPD = DbRead1("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(DbRead1("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
-            IsSignedBI = IIf(DbRead1("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(DbRead1("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(DbRead1("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(DbRead1("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(DbRead1("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(DbRead1("NOM_AP").ToString = "Submitted", True, False)
             ' The PAN column is trimmed and upper-cased before comparing. The NRI text must still
             ' match exactly, including its typographic apostrophe.
             IsPan = IIf(DbRead1("PAN").ToString().Trim().ToUpper() = "PAN", True, False)
