@@ -54,9 +54,9 @@ Partial Public Class iCareII
 
 
             'Rule for EBI Calculate
-            IsSignedBI = IIf(objOLEDR.Item("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(objOLEDR.Item("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(objOLEDR.Item("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(objOLEDR.Item("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(objOLEDR.Item("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(objOLEDR.Item("NOM_AP").ToString = "Submitted", True, False)
 
             txtAnnualPremium.Text = objOLEDR("BASEPREMIUM")
 
@@ -254,7 +254,7 @@ Partial Public Class iCareII
         sarrdbsql(0) = sarrdbsql(0) & " values('" & Replace(EbiTrad.FirstName, "'", "''") & "',' " & Replace(EbiTrad.LastName, "'", "''") & "','" & EbiTrad.Age & "','" & EbiTrad.Term & "','" & Replace(EbiTrad.PremiumOption, "'", "''") & "',"
         sarrdbsql(0) = sarrdbsql(0) & " '" & Replace(EbiTrad.Gender, "'", "''") & "'," & System.Math.Round(EbiTrad.SumAssured) & "," & System.Math.Round(EbiTrad.ModalPremium) & ",'" & System.Math.Round(EbiTrad.AnnualPremium) & "','" & System.Math.Round(EbiTrad.ADBRSumAssured) & "',"
         ' The birth date goes in as a #...# date literal. The last two columns are always 0.
-        sarrdbsql(0) = sarrdbsql(0) & " #" & DateOfBirth & "#,'" & Replace(EbiTrad.PremiumPayOption, "'", "''") & "','" & EbiTrad.ServiceTaxFirstYear & "','" & EbiTrad.SinglePremium & "','" & EbiTrad.AnnualIncome_R1 & "','" & Replace(cmbCoverageOption.Text, "'", "''") & "','" & 0 & "','" & 0 & "')"
+        sarrdbsql(0) = sarrdbsql(0) & " #" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Replace(EbiTrad.PremiumPayOption, "'", "''") & "','" & EbiTrad.ServiceTaxFirstYear & "','" & EbiTrad.SinglePremium & "','" & EbiTrad.AnnualIncome_R1 & "','" & Replace(cmbCoverageOption.Text, "'", "''") & "','" & 0 & "','" & 0 & "')"
         objDB.ExecuteNonSql(sarrdbsql)
     End Sub
 
