@@ -46,7 +46,7 @@ Inherits Product
                                         2 & "','" & _
                                         Replace(Me.FirstName, "\'", "\'\'") & "','" & _
                                         Replace(Me.LastName, "\'", "\'\'") & "',#" & _
-                                        Me.DateOfBirth & "#,'" & _
+                                        CDate(Me.DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                         Me.Gender & "'," & _
                                         Me.Age & ",'" & _
                                         Me.AgeProof & "','" & _
@@ -61,7 +61,7 @@ Inherits Product
                                         2 & "','" & _
                                         Replace(Me.FirstName, "\'", "\'\'") & "','" & _
                                         Replace(Me.LastName, "\'", "\'\'") & "',#" & _
-                                        Me.DateOfBirth & "#,'" & _
+                                        CDate(Me.DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                         Me.Gender & "'," & _
                                         Me.Age & ",'" & _
                                         Me.AgeProof & "','" & _
@@ -81,7 +81,7 @@ Inherits Product
                                             Date.Today & "','" & _
                                             Replace(Me.FirstName, "\'", "\'\'") & "','" & _
                                             Replace(Me.LastName, "\'", "\'\'") & "',#" & _
-                                            Me.DateOfBirth & "#,'" & _
+                                            CDate(Me.DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                             Me.Gender & "'," & _
                                             Me.Age & ",'" & _
                                             Me.AgeProof & "','" & _
@@ -97,7 +97,7 @@ Inherits Product
                                              Date.Today & "','" & _
                                             Replace(Me.FirstName, "\'", "\'\'") & "','" & _
                                             Replace(Me.LastName, "\'", "\'\'") & "',#" & _
-                                            Me.DateOfBirth & "#,'" & _
+                                            CDate(Me.DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                             Me.Gender & "'," & _
                                             Me.Age & ",'" & _
                                             Me.AgeProof & "','" & _
@@ -153,7 +153,7 @@ Inherits Product
                                     "0" & "," & _
                                     "0" & "," & _
                                     "0" & ",#" & _
-                                    Now.Date & "#," & _
+                                    Now.Date.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & _
                                     dBase_PremAmt & "," & _
                                     dADBR_PremAmt & "," & _
                                     dABR_PremAmt & "," & _
@@ -180,7 +180,7 @@ Inherits Product
                                     " BASEPREMIUM, T_ADBR_PREMIUM, T_ABR_PREMIUM, T_CIR_PREMIUM, " & _
                                     "NONSTDAGEPROOFEXTRA, T_PREMIUM_INSTALLMENT,SERVICETAX,EDUCESS," & _
                                     "PREMIUMARREAR,STANDEDUCESSARREARS, INTERESTAMOUNT, TOTAL_FIRST_PREMIUM, ECSCITY_UI,PRODUCTTYPE, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD,SALESCHANNEL) values(#" & _
-                                    Now.Date & "#,'" & _
+                                    Now.Date.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                     cmbPremFreq.Text & "','" & _
                                     txtADB.Text & "','" & _
                                     cmbCoverageOption.Text & "','" & _
@@ -242,8 +242,8 @@ Inherits Product
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
             strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & _
-                                    dsTemp.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "', Decision = '" & _
-                                    dsTemp.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', Comment ='" & _
+                                    Replace(dsTemp.Tables("finalApplicationDecision").Rows(0).Item("ruleName").ToString(), "'", "''") & "', Decision = '" & _
+                                    Replace(dsTemp.Tables("finalApplicationDecision").Rows(0).Item("decision").ToString(), "'", "''") & "', Comment ='" & _
                                     Replace(dsTemp.Tables("finalApplicationDecision").Rows(0).Item("comment").ToString(), "'", "''") & "', Requirement = '" & _
                                     Replace(dsTemp.Tables("finalApplicationDecision").Rows(0).Item("requirement").ToString(), "'", "''") & "' Where APPLICATION_FORM_NO = '" & AppNo & "'"
         End If
@@ -261,8 +261,8 @@ Inherits Product
             End If
             strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & _
                                 PanNumber & "',RuleName = '" & _
-                                    dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "', Decision = '" & _
-                                    dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', Comment ='" & _
+                                    Replace(dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName").ToString(), "'", "''") & "', Decision = '" & _
+                                    Replace(dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision").ToString(), "'", "''") & "', Comment ='" & _
                                     Replace(dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment").ToString(), "'", "''") & "', Requirement = '" & _
                                     Replace(dsTemp.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement").ToString(), "'", "''") & "', APPLICATION_NUMBER='" & _
                                     dsTemp.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & _
@@ -281,7 +281,7 @@ Inherits Product
             If QPEorPQS = "QPE" Then
             ElseIf QPEorPQS = "PQS" Then
                 If dsTemp.Tables("ruleDecisions").Rows(i).Item("products_Id") = ProdSeq - 1 Then
-                    strBreRules(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsTemp.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & dsTemp.Tables("ruleDecisions").Rows(i).Item("ruleName") & "','" & dsTemp.Tables("ruleDecisions").Rows(i).Item("decision") & "','" & Replace(dsTemp.Tables("ruleDecisions").Rows(i).Item("comment").ToString(), "'", "''") & "','" & Replace(dsTemp.Tables("ruleDecisions").Rows(i).Item("requirement").ToString(), "'", "''") & "')"
+                    strBreRules(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsTemp.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & Replace(dsTemp.Tables("ruleDecisions").Rows(i).Item("ruleName").ToString(), "'", "''") & "','" & Replace(dsTemp.Tables("ruleDecisions").Rows(i).Item("decision").ToString(), "'", "''") & "','" & Replace(dsTemp.Tables("ruleDecisions").Rows(i).Item("comment").ToString(), "'", "''") & "','" & Replace(dsTemp.Tables("ruleDecisions").Rows(i).Item("requirement").ToString(), "'", "''") & "')"
                 Else
                     strBreRules(0) = ""
                 End If
