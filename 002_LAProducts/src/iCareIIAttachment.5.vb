@@ -43,9 +43,9 @@ Partial Public Class iCareIIAttachment
             cmbLAPayModeFPD.SelectedIndex = GetComboText(oDR("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
             ' These flags are True only for the exact text "Submitted". Any other value, including
             ' different case, gives False.
-            IsSignedBI = IIf(oDR("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(oDR("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(oDR("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(oDR("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(oDR("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(oDR("NOM_AP").ToString = "Submitted", True, False)
             txtAnnualPremium.Text = oDR("BASEPREMIUM")
             txtADB.Text = oDR("T_BENEFITILLUSTRATION")
             ' The PAN column is trimmed and upper-cased first, so " pan " counts as PAN. A value
@@ -243,7 +243,7 @@ Partial Public Class iCareIIAttachment
         sarrdbsql(0) += " '" & EbiTrad.Gender.Replace("'", "''") & "'," & Math.Round(EbiTrad.SumAssured) & "," & Math.Round(EbiTrad.ModalPremium) & ",'" & Math.Round(EbiTrad.AnnualPremium) & "','" & Math.Round(EbiTrad.ADBRSumAssured) & "',"
         ' DateOfBirth is written as a Jet date literal between # signs, so its text form must be
         ' one Jet can parse.
-        sarrdbsql(0) += " #" & DateOfBirth & "#,'" & EbiTrad.PremiumPayOption.Replace("'", "''") & "','" & EbiTrad.ServiceTaxFirstYear & "','" & EbiTrad.SinglePremium & "','" & EbiTrad.AnnualIncome_R1 & "','" & cmbCoverageOption.Text.Replace("'", "''") & "','" & Convert.ToInt64(txtCombinedPrem.Text) & "','0')"
+        sarrdbsql(0) += " #" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & EbiTrad.PremiumPayOption.Replace("'", "''") & "','" & EbiTrad.ServiceTaxFirstYear & "','" & EbiTrad.SinglePremium & "','" & EbiTrad.AnnualIncome_R1 & "','" & cmbCoverageOption.Text.Replace("'", "''") & "','" & Convert.ToInt64(txtCombinedPrem.Text) & "','0')"
         objDB.ExecuteNonSql(sarrdbsql)
 
     End Sub
