@@ -51,16 +51,16 @@ Partial Public Class iProtect
 		'To write the New generated records into Database
         If QPEorPQS = "QPE" Then
             If Staff Then
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS " & "(APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & "values(" & "'" & 1 & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "'," & "'Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & LA_DistanceMarketing & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS " & "(APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & "values(" & "'" & 1 & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "'," & "'Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & LA_DistanceMarketing & "')"
             Else
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS " & "(APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & "values(" & "'" & 1 & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "'," & "'No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & LA_DistanceMarketing & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS " & "(APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & "values(" & "'" & 1 & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "'," & "'No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & LA_DistanceMarketing & "')"
             End If
 		ElseIf QPEorPQS = "PQS" Then
 			If ProdSeq = 1 Then
 				If Staff Then
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS " & "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & "values('" & AppNo & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "'," & "'Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & LA_DistanceMarketing & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS " & "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & "values('" & AppNo & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "'," & "'Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & LA_DistanceMarketing & "')"
 				Else
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS " & "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & "values('" & AppNo & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "'," & "'No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & LA_DistanceMarketing & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS " & "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & "values('" & AppNo & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "'," & "'No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & LA_DistanceMarketing & "')"
 				End If
 			Else
 				strInsertDataSQL(0) = ""
@@ -86,7 +86,7 @@ Partial Public Class iProtect
 		Dim abc As Double
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(1) = "insert into QPE_LA_PRODUCT_DETAILS " & "(APPLICATION_FORM_NO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, BASEPLANSUMASSURED, " & "PRODUCTTERM, T_AMOUNTOFCOVER, T_COVERAGETERM, T_COVERAGETILLAGE, " & " ABR_SA, ABR_TERM, T_ABR_COVERAGE_TILL_AGE, " & "CIR_SA, CIR_TERM, T_CIR_COVERAGE_TILL_AGE, " & "POLICY_COMMENCE_DATE, " & "BASEPREMIUM, " & "T_ADBR_PREMIUM, " & "T_ABR_PREMIUM, " & "T_CIR_PREMIUM, " & "NONSTDAGEPROOFEXTRA, " & "T_PREMIUM_INSTALLMENT," & "SERVICETAX,EDUCESS,PREMIUMARREAR,STANDEDUCESSARREARS, INTERESTAMOUNT, TOTAL_FIRST_PREMIUM, ECSCITY_UI,PRODUCTTYPE,SALESCHANNEL,PREMIUM_TYPE,PAYMENT_MODE) " &
-          "values(" & "'" & 1 & "'," & ProdSeq & ",'APP" & 1 & "','" & strProductCode & "','iProtect','" & cmbPayOption.Text & "'," & txtPODSumAssured.Text & "," & ProductTerm & "," & txtPODSumAssured.Text & "," & cmbPODTermofIllustration.Text & "," & txtFRDRiderCoverageAge1.Text & "," & "0" & "," & "0" & "," & "0" & "," & "0" & "," & "0" & "," & "0" & ",#" & Now.Date & "#," & dBase_PremAmt & "," & dADBR_PremAmt & "," & dABR_PremAmt & "," & dCIBR_PremAmt & "," & abc & "," & dBase_PremAmt & "," & dServiceTaxOnMP & "," & dEduCessOnMP & "," & dPremiumArrear & "," & System.Math.Round(dServiceTaxOnMP + dEduCessOnMP) & "," & dInterestAmount & "," & txtTotFirstPrem.Text & ",'" & cmbPODECSCity.Text & "','" & txtADB.Text & "','" & strSalesChannel & "','" & cmbCoverageOption.Text & "','" & IIf(Not cmbPremFreq.Visible, txtPPo.Text, cmbPremFreq.Text) & "'"
+          "values(" & "'" & 1 & "'," & ProdSeq & ",'APP" & 1 & "','" & strProductCode & "','iProtect','" & cmbPayOption.Text & "'," & txtPODSumAssured.Text & "," & ProductTerm & "," & txtPODSumAssured.Text & "," & cmbPODTermofIllustration.Text & "," & txtFRDRiderCoverageAge1.Text & "," & "0" & "," & "0" & "," & "0" & "," & "0" & "," & "0" & "," & "0" & ",#" & Now.Date.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & dBase_PremAmt & "," & dADBR_PremAmt & "," & dABR_PremAmt & "," & dCIBR_PremAmt & "," & abc & "," & dBase_PremAmt & "," & dServiceTaxOnMP & "," & dEduCessOnMP & "," & dPremiumArrear & "," & System.Math.Round(dServiceTaxOnMP + dEduCessOnMP) & "," & dInterestAmount & "," & txtTotFirstPrem.Text & ",'" & cmbPODECSCity.Text & "','" & txtADB.Text & "','" & strSalesChannel & "','" & cmbCoverageOption.Text & "','" & IIf(Not cmbPremFreq.Visible, txtPPo.Text, cmbPremFreq.Text) & "'"
         ElseIf QPEorPQS = "PQS" Then
             strInsertDataSQL(1) = "insert into PQS_LA_PRODUCT_DETAILS " &
           "(state,POLICY_COMMENCE_DATE,FREQUENCYOFPENSION,T_BENEFITILLUSTRATION,PREMIUM_TYPE,PAYMENT_MODE,APPLICATION_FORM_NO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, BASEPLANSUMASSURED, " &
@@ -100,7 +100,7 @@ Partial Public Class iProtect
           "NONSTDAGEPROOFEXTRA, " &
           "T_PREMIUM_INSTALLMENT," &
           "SERVICETAX,EDUCESS,PREMIUMARREAR,STANDEDUCESSARREARS, INTERESTAMOUNT, TOTAL_FIRST_PREMIUM, ECSCITY_UI,PRODUCTTYPE, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD,SALESCHANNEL) " &
-          "values(" & 1 & ",#" & Now.Date & "#,'" & cmbPremFreq.Text & "','" & txtADB.Text & "','" & cmbCoverageOption.Text & "','" & IIf(Not cmbPremFreq.Visible, txtPPo.Text, cmbPremFreq.Text) & "','" & AppNo & "'," & ProdSeq & ",'" & AppNo & "','" & strProductCode & "','iProtect','" & cmbPayOption.Text & "'," & txtPODSumAssured.Text & "," & ProductTerm & "," & txtPODSumAssured.Text & "," & cmbPODTermofIllustration.Text & "," & txtFRDRiderCoverageAge1.Text & "," & "0" & "," & "0" & "," & "0" & "," & "0" & "," & "0" & "," & "0" & "," & dBase_PremAmt & "," & dADBR_PremAmt & "," & dABR_PremAmt & "," & dCIBR_PremAmt & "," & abc & "," & dTotFirstPremAmt & "," & dServiceTaxOnMP & "," & dEduCessOnMP & "," & dPremiumArrear & "," & System.Math.Round(dServiceTaxOnMP + dEduCessOnMP) & "," & dInterestAmount & "," & txtTotFirstPrem.Text & ",'" & cmbPODECSCity.Text & "','" & txtADB.Text & "'"
+          "values(" & 1 & ",#" & Now.Date.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & cmbPremFreq.Text & "','" & txtADB.Text & "','" & cmbCoverageOption.Text & "','" & IIf(Not cmbPremFreq.Visible, txtPPo.Text, cmbPremFreq.Text) & "','" & AppNo & "'," & ProdSeq & ",'" & AppNo & "','" & strProductCode & "','iProtect','" & cmbPayOption.Text & "'," & txtPODSumAssured.Text & "," & ProductTerm & "," & txtPODSumAssured.Text & "," & cmbPODTermofIllustration.Text & "," & txtFRDRiderCoverageAge1.Text & "," & "0" & "," & "0" & "," & "0" & "," & "0" & "," & "0" & "," & "0" & "," & dBase_PremAmt & "," & dADBR_PremAmt & "," & dABR_PremAmt & "," & dCIBR_PremAmt & "," & abc & "," & dTotFirstPremAmt & "," & dServiceTaxOnMP & "," & dEduCessOnMP & "," & dPremiumArrear & "," & System.Math.Round(dServiceTaxOnMP + dEduCessOnMP) & "," & dInterestAmount & "," & txtTotFirstPrem.Text & ",'" & cmbPODECSCity.Text & "','" & txtADB.Text & "'"
         End If
 		If Not Common.B_OBTERO_SaleChannel Then
 			strSalesChannel = cmbSalesChannel.Text
@@ -128,8 +128,8 @@ Partial Public Class iProtect
 			strInsertDataSQL(2) = ""
 		ElseIf QPEorPQS = "PQS" Then
 			strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS" & " set " & "RuleName = '" & _
-			RuleSet.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "', " & _
-			"Decision = '" & RuleSet.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', " & _
+			Replace(RuleSet.Tables("finalApplicationDecision").Rows(0).Item("ruleName").ToString(), "'", "''") & "', " & _
+			"Decision = '" & Replace(RuleSet.Tables("finalApplicationDecision").Rows(0).Item("decision").ToString(), "'", "''") & "', " & _
 			"Comment ='" & Replace(RuleSet.Tables("finalApplicationDecision").Rows(0).Item("comment").ToString(), "'", "''") & "', " & _
 			"Requirement = '" & Replace(RuleSet.Tables("finalApplicationDecision").Rows(0).Item("requirement").ToString(), "'", "''") & "' Where APPLICATION_FORM_NO = '" & AppNo & "'"
 		End If
@@ -148,8 +148,8 @@ Partial Public Class iProtect
 			End If
 
 			strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS" & " set " & "Pan='" & strPan & "'," & "RuleName = '" & _
-			RuleSet.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "', " & _
-			"Decision = '" & RuleSet.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', " & _
+			Replace(RuleSet.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName").ToString(), "'", "''") & "', " & _
+			"Decision = '" & Replace(RuleSet.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision").ToString(), "'", "''") & "', " & _
 			"Comment ='" & Replace(RuleSet.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment").ToString(), "'", "''") & "', " & _
 			"Requirement = '" & Replace(RuleSet.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement").ToString(), "'", "''") & "', " & _
 			"APPLICATION_NUMBER='" & RuleSet.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "' " & _
@@ -164,7 +164,7 @@ Partial Public Class iProtect
             If QPEorPQS = "QPE" Then
             ElseIf QPEorPQS = "PQS" Then
                 If RuleSet.Tables("ruleDecisions").Rows(RDCount).Item("products_Id") = ProdSeq - 1 Then
-                    strRule(0) = "Insert into PQS_BRE_DETAILS Values (" & "'" & RuleSet.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & RuleSet.Tables("ruleDecisions").Rows(RDCount).Item("ruleName") & "','" & RuleSet.Tables("ruleDecisions").Rows(RDCount).Item("decision") & "','" & Replace(RuleSet.Tables("ruleDecisions").Rows(RDCount).Item("comment").ToString(), "'", "''") & "','" & Replace(RuleSet.Tables("ruleDecisions").Rows(RDCount).Item("requirement").ToString(), "'", "''") & "'" & ")"
+                    strRule(0) = "Insert into PQS_BRE_DETAILS Values (" & "'" & RuleSet.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & Replace(RuleSet.Tables("ruleDecisions").Rows(RDCount).Item("ruleName").ToString(), "'", "''") & "','" & Replace(RuleSet.Tables("ruleDecisions").Rows(RDCount).Item("decision").ToString(), "'", "''") & "','" & Replace(RuleSet.Tables("ruleDecisions").Rows(RDCount).Item("comment").ToString(), "'", "''") & "','" & Replace(RuleSet.Tables("ruleDecisions").Rows(RDCount).Item("requirement").ToString(), "'", "''") & "'" & ")"
                 Else
                     strRule(0) = ""
                 End If 'check prod id
