@@ -56,9 +56,9 @@ Partial Public Class iProtect
 
             ' Only the exact text "Submitted" sets these flags. Any other value, or an empty one,
             ' gives False.
-            IsSignedBI = IIf(objReader("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(objReader("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(objReader("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(objReader("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(objReader("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(objReader("NOM_AP").ToString = "Submitted", True, False)
             txtAnnualPremium.Text = objReader("BASEPREMIUM")
 
             txtADB.Text = objReader("T_BENEFITILLUSTRATION")
@@ -265,7 +265,7 @@ Partial Public Class iProtect
         sarrdbsql(0) = sarrdbsql(0) & " '" & EbiTrad.Gender & "'," & Math.Round(EbiTrad.SumAssured) & "," & Math.Round(EbiTrad.ModalPremium) & ",'" & Math.Round(EbiTrad.AnnualPremium) & "','" & Math.Round(EbiTrad.ADBRSumAssured) & "',"
         ' DateOfBirth sits inside # delimiters as a Jet date literal, so its string form must be a
         ' date Jet can read.
-        sarrdbsql(0) = sarrdbsql(0) & " #" & DateOfBirth & "#,'" & EbiTrad.PremiumPayOption & "','" & EbiTrad.ServiceTaxFirstYear & "','" & EbiTrad.SinglePremium & "','" & EbiTrad.AnnualIncome_R1 & "','" & Me.cmbCoverageOption.Text & "','" & isStaff & "','" & TobbacoStatus & "')"
+        sarrdbsql(0) = sarrdbsql(0) & " #" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & EbiTrad.PremiumPayOption & "','" & EbiTrad.ServiceTaxFirstYear & "','" & EbiTrad.SinglePremium & "','" & EbiTrad.AnnualIncome_R1 & "','" & Me.cmbCoverageOption.Text & "','" & isStaff & "','" & TobbacoStatus & "')"
 
         objDB.ExecuteNonSql(sarrdbsql)
     End Sub
