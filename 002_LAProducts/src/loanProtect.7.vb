@@ -44,9 +44,9 @@ Partial Public Class LoanProtect
             TotalFPD = rs("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(CType(rs("MODEOFPAYMENTFPD"), String), CType(cmbLAPayModeFPD, ComboBox))
             ' Only the exact text "Submitted" counts as provided.
-            IsSignedBI = IIf(rs("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(rs("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(rs("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(rs("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(rs("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(rs("NOM_AP").ToString = "Submitted", True, False)
             txtOutstandLoanAmt.Text = rs("T_AMOUNTOFCOVER")
             ' PAN holds either "PAN" or "FORM60/61", so at most one flag is set. Any other value
             ' leaves both flags False.
@@ -220,8 +220,8 @@ Partial Public Class LoanProtect
             ' literals.
             sarrdbsql(0) = sarrdbsql(0) & " values('" & CStr(counterY) & "','" & Replace(EbiTrad.FirstName, "'", "''") & " " & Replace(EbiTrad.LastName, "'", "''") & "','" & EbiTrad.Age & "','" & EbiTrad.Term & "','" & EbiTrad.PremiumPaymentTerm & "',"
             sarrdbsql(0) = sarrdbsql(0) & " '" & Replace(EbiTrad.Gender, "'", "''") & "'," & RoundOFF(EbiTrad.SumAssured) & "," & RoundOFF(premium) & ",'" & RoundOFF(dblDBRate) & "','" & RoundOFF(0.0) & "',"
-            ' Jet date literals are delimited by #, so any # is stripped from the value first.
-            sarrdbsql(0) = sarrdbsql(0) & " #" & Replace(CStr(DateOfBirth), "#", "") & "#,'" & Replace(EbiTrad.PremiumPayOption, "'", "''") & "','" & Replace(cmbDeathBenefit.Text, "'", "''") & "','" & Replace(EbiTrad.PremiumPaymentFrequencyDesc, "'", "''") & "',"
+            ' Jet date literals are delimited by # and read month first.
+            sarrdbsql(0) = sarrdbsql(0) & " #" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Replace(EbiTrad.PremiumPayOption, "'", "''") & "','" & Replace(cmbDeathBenefit.Text, "'", "''") & "','" & Replace(EbiTrad.PremiumPaymentFrequencyDesc, "'", "''") & "',"
             ' Age + (counterY - 1) is the age at the start of each policy year. The last column is
             ' 14 when service tax applies and 0 when it does not.
             sarrdbsql(0) = sarrdbsql(0) & EbiTrad.LoanTenure & "," & NoServiceTax & "," & Age + (counterY - 1) & ",'" & Replace(cmbLoantype.Text, "'", "''") & "','" & Replace(cmbDeathBenefit.Text, "'", "''") & "','" & dServiceTax & "','" & dEduCess & "','" & IIf(NoServiceTax, 0, 14) & "')"
