@@ -37,7 +37,7 @@ Partial Public Class FamilyIncomeSolution2Aggressive
 										"'" & Date.Today & "'," & _
 										"'" & Replace(Convert.ToString(FirstName), "'", "''") & "'," & _
 										"'" & Replace(Convert.ToString(LastName), "'", "''") & "'," & _
-										"#" & DateOfBirth & "#," & _
+										"#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & _
 										"'" & EscapeSqlLiteral(Gender) & "'," & _
 										"" & Age & "," & _
 										"'" & EscapeSqlLiteral(AgeProof) & "'," & _
@@ -61,7 +61,7 @@ Partial Public Class FamilyIncomeSolution2Aggressive
 										"'" & Date.Today & "'," & _
 										"'" & Replace(Convert.ToString(FirstName), "'", "''") & "'," & _
 										"'" & Replace(Convert.ToString(LastName), "'", "''") & "'," & _
-										"#" & DateOfBirth & "#," & _
+										"#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & _
 										"'" & EscapeSqlLiteral(Gender) & "'," & _
 										"" & Age & "," & _
 										"'" & EscapeSqlLiteral(AgeProof) & "'," & _
@@ -90,7 +90,7 @@ Partial Public Class FamilyIncomeSolution2Aggressive
 										"'" & Date.Today & "'," & _
 										"'" & Replace(Convert.ToString(FirstName), "'", "''") & "'," & _
 										"'" & Replace(Convert.ToString(LastName), "'", "''") & "'," & _
-										"#" & DateOfBirth & "#," & _
+										"#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & _
 										"'" & EscapeSqlLiteral(Gender) & "'," & _
 										"" & Age & "," & _
 										"'" & EscapeSqlLiteral(AgeProof) & "'," & _
@@ -114,7 +114,7 @@ Partial Public Class FamilyIncomeSolution2Aggressive
 										"'" & Date.Today & "'," & _
 										"'" & Replace(Convert.ToString(FirstName), "'", "''") & "'," & _
 										"'" & Replace(Convert.ToString(LastName), "'", "''") & "'," & _
-										"#" & DateOfBirth & "#," & _
+										"#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & _
 										"'" & EscapeSqlLiteral(Gender) & "'," & _
 										"" & Age & "," & _
 										"'" & EscapeSqlLiteral(AgeProof) & "'," & _
@@ -185,7 +185,7 @@ Partial Public Class FamilyIncomeSolution2Aggressive
 										"" & ProdSeq & "," & _
 										"'APP" & 1 & "'," & _
 										"'" & EscapeSqlLiteral(strProductCode) & "'," & _
-										"'Systematic Retirement Solution'," & _
+										"'" & EscapeSqlLiteral(StrProductName) & "'," & _
 										"'" & EscapeSqlLiteral(paymode) & "'," & _
 										"" & txtModalPremium.Text & "," & _
 										"" & 0 & "," & _
