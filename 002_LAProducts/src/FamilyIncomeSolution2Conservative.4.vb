@@ -21,22 +21,22 @@ Partial Public Class FamilyIncomeSolution2Conservative
             If Staff Then
                 strInsertDataSQL(0) = "insert into " & QPEorPQS & "_LA_CUSTOMER_DETAILS " + _
                         "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) " & _
-                        "values('" & 1 & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & (Age) & ",'" & AgeProof & "','" & MaritalStatus & "','Yes')"
+                        "values('" & 1 & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & (Age) & ",'" & AgeProof & "','" & MaritalStatus & "','Yes')"
             Else
                 strInsertDataSQL(0) = "insert into " & QPEorPQS & "_LA_CUSTOMER_DETAILS " + _
                         "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) " & _
-                        "values('" & 1 & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & (Age) & ",'" & AgeProof & "','" & MaritalStatus & "','No')"
+                        "values('" & 1 & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & (Age) & ",'" & AgeProof & "','" & MaritalStatus & "','No')"
             End If
         ElseIf QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
                 If Staff Then
                     strInsertDataSQL(0) = "insert into " & QPEorPQS & "_LA_CUSTOMER_DETAILS " + _
                             "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) " & _
-                            "values('" & Replace(AppNo, "'", "''") & "','" & CStr(Date.Today) & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & (Age) & ",'" & AgeProof & "','" & MaritalStatus & "','Yes')"
+                            "values('" & Replace(AppNo, "'", "''") & "','" & CStr(Date.Today) & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & (Age) & ",'" & AgeProof & "','" & MaritalStatus & "','Yes')"
                 Else
                     strInsertDataSQL(0) = "insert into " & QPEorPQS & "_LA_CUSTOMER_DETAILS " + _
                             "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) " & _
-                            "values('" & Replace(AppNo, "'", "''") & "','" & CStr(Date.Today) & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & "'," & (Age) & ",'" & AgeProof & "','" & MaritalStatus & "','No')"
+                            "values('" & Replace(AppNo, "'", "''") & "','" & CStr(Date.Today) & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & (Age) & ",'" & AgeProof & "','" & MaritalStatus & "','No')"
                 End If
 
             Else
@@ -92,7 +92,7 @@ Partial Public Class FamilyIncomeSolution2Conservative
                 "FLEXIBAL2," + _
                 "MAXIMISER5," + _
                 "MAXIMISER52,CHILDAGEATENTRY,PREMIUMARREAR,T_PREMIUM_INSTALLMENT,SERVICETAX,EDUCESS) " + _
-                "values('" & 1 & "',0,0," & CStr(0) & ",'Fixed'," & ProdSeq & ",'APP" & 1 & "','" & strProductCode & "','Systematic Retirement Solution','" & strPayModeforFPDTable & "'," & txtModalPremium.Text & "," & (0) & "," & (0) & "," & (IncomeFundPer) & "," & (MoneyMarketPer) & "," & (0) & "," & (0) & "," & (0) & "," & (0) & "," & (0) & "," & (0) & "," & (0) & "," & (0) & "," & txtModalPremium.Text & "," & Integer.Parse(ppt) & "," & (0)
+                "values('" & 1 & "',0,0," & CStr(0) & ",'Fixed'," & ProdSeq & ",'APP" & 1 & "','" & strProductCode & "','" & StrProductName & "','" & strPayModeforFPDTable & "'," & txtModalPremium.Text & "," & (0) & "," & (0) & "," & (IncomeFundPer) & "," & (MoneyMarketPer) & "," & (0) & "," & (0) & "," & (0) & "," & (0) & "," & (0) & "," & (0) & "," & (0) & "," & (0) & "," & txtModalPremium.Text & "," & Integer.Parse(ppt) & "," & (0)
         ElseIf QPEorPQS = "PQS" Then
             strInsertDataSQL(1) = "insert into " & QPEorPQS & "_LA_PRODUCT_DETAILS (" + _
                 "state," & _
@@ -240,8 +240,8 @@ Partial Public Class FamilyIncomeSolution2Conservative
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
             strInsertDataSQL(2) = "Update " & QPEorPQS & "_LA_CUSTOMER_DETAILS set " & _
-                    "RuleName = '" & ds.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "', " & _
-                    "Decision = '" & ds.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', " & _
+                    "RuleName = '" & Replace(ds.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "", "'", "''") & "', " & _
+                    "Decision = '" & Replace(ds.Tables("finalApplicationDecision").Rows(0).Item("decision") & "", "'", "''") & "', " & _
                     "Comment ='" & Replace(ds.Tables("finalApplicationDecision").Rows(0).Item("comment") & "", "'", "''") & "', " & _
                     "Requirement = '" & Replace(ds.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "", "'", "''") & "' " & _
                     "Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
@@ -261,8 +261,8 @@ Partial Public Class FamilyIncomeSolution2Conservative
                 pan = ""
             End If
             strInsertDataSQL(3) = "Update " + QPEorPQS + "_LA_PRODUCT_DETAILS set Pan='" & pan & "'," & _
-                    "RuleName = '" & ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "', " & _
-                    "Decision = '" & ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', " & _
+                    "RuleName = '" & Replace(ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "", "'", "''") & "', " & _
+                    "Decision = '" & Replace(ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "", "'", "''") & "', " & _
                     "Comment ='" & Replace(ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "", "'", "''") & "', " & _
                     "Requirement = '" & Replace(ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "", "'", "''") & "', " & _
                     "APPLICATION_NUMBER='" & ds.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "' " & _
@@ -279,8 +279,8 @@ Partial Public Class FamilyIncomeSolution2Conservative
                 If ds.Tables("ruleDecisions").Rows(i).Item("products_Id") = ProdSeq - 1 Then
                     operation(0) = "Insert into PQS_BRE_DETAILS Values " & _
                     "('" & ds.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & _
-                    "','" & ds.Tables("ruleDecisions").Rows(i).Item("ruleName") & _
-                    "','" & ds.Tables("ruleDecisions").Rows(i).Item("decision") & _
+                    "','" & Replace(ds.Tables("ruleDecisions").Rows(i).Item("ruleName") & "", "'", "''") & _
+                    "','" & Replace(ds.Tables("ruleDecisions").Rows(i).Item("decision") & "", "'", "''") & _
                     "','" & Replace(ds.Tables("ruleDecisions").Rows(i).Item("comment") & "", "'", "''") & _
                     "','" & Replace(ds.Tables("ruleDecisions").Rows(i).Item("requirement") & "", "'", "''") & "')"
                 Else
