@@ -35,7 +35,7 @@ Partial Public Class FamilyIncomeSolutionModerate
                                   "'" & Date.Today & "'," & _
                                   "'" & Replace(FirstName, "'", "''") & "'," & _
                                   "'" & Replace(LastName, "'", "''") & "'," & _
-                                  "#" & DateOfBirth & "#," & _
+                                  "#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & _
                                   "'" & Gender & "'," & _
                                   Age & "," & _
                                   "'" & AgeProof & "'," & _
@@ -58,7 +58,7 @@ Partial Public Class FamilyIncomeSolutionModerate
                                   "'" & Date.Today & "'," & _
                                   "'" & Replace(FirstName, "'", "''") & "'," & _
                                   "'" & Replace(LastName, "'", "''") & "'," & _
-                                  "#" & DateOfBirth & "#," & _
+                                  "#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & _
                                   "'" & Gender & "'," & _
                                   Age & "," & _
                                   "'" & AgeProof & "'," & _
@@ -84,7 +84,7 @@ Partial Public Class FamilyIncomeSolutionModerate
                                   "'" & Date.Today & "'," & _
                                   "'" & Replace(FirstName, "'", "''") & "'," & _
                                   "'" & Replace(LastName, "'", "''") & "'," & _
-                                  "#" & DateOfBirth & "#," & _
+                                  "#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & _
                                   "'" & Gender & "'," & _
                                   Age & "," & _
                                   "'" & AgeProof & "'," & _
@@ -107,7 +107,7 @@ Partial Public Class FamilyIncomeSolutionModerate
                                       "'" & Date.Today & "'," & _
                                       "'" & Replace(FirstName, "'", "''") & "'," & _
                                       "'" & Replace(LastName, "'", "''") & "'," & _
-                                      "#" & DateOfBirth & "#," & _
+                                      "#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & _
                                       "'" & Gender & "'," & _
                                       Age & "," & _
                                       "'" & AgeProof & "'," & _
