@@ -35,7 +35,7 @@ Partial Public Class GuaranteedWealthProtector
                                       "'" & 1 & "','" & _
                                        EscapeSqlText(FirstName) & "','" & _
                                        EscapeSqlText(LastName) & "'," & _
-                                       "#" & DateOfBirth & "#,'" & _
+                                       "#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                        EscapeSqlText(Gender) & "'," & _
                                        Age & ",'" & _
                                        EscapeSqlText(AgeProof) & "','" & _
@@ -61,7 +61,7 @@ Partial Public Class GuaranteedWealthProtector
                                       "'" & 1 & "','" & _
                                        EscapeSqlText(FirstName) & "','" & _
                                        EscapeSqlText(LastName) & "'," & _
-                                       "#" & DateOfBirth & "#,'" & _
+                                       "#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                        EscapeSqlText(Gender) & "'," & _
                                        Age & ",'" & _
                                        EscapeSqlText(AgeProof) & "','" & _
@@ -92,7 +92,7 @@ Partial Public Class GuaranteedWealthProtector
                                             System.DateTime.Today & "','" & _
                                             EscapeSqlText(FirstName) & "','" & _
                                             EscapeSqlText(LastName) & "'," & _
-                                            "#" & DateOfBirth & "#,'" & _
+                                            "#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                             EscapeSqlText(Gender) & "'," & _
                                             Age & ",'" & _
                                             EscapeSqlText(AgeProof) & "','" & _
@@ -120,7 +120,7 @@ Partial Public Class GuaranteedWealthProtector
                                            System.DateTime.Today & "','" & _
                                            EscapeSqlText(FirstName) & "','" & _
                                            EscapeSqlText(LastName) & "'," & _
-                                           "#" & DateOfBirth & "#,'" & _
+                                           "#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                            EscapeSqlText(Gender) & "'," & _
                                            Age & ",'" & _
                                            EscapeSqlText(AgeProof) & "','" & _
