@@ -25,16 +25,16 @@ Partial Public Class ImmediateAnnuity
         'First time build strInsertDataSQL(0) for calculation of updation of PQS_LA_CUSTOMER_DETAILS Table....
         If QPEorPQS = "QPE" Then
             If Staff Then
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS " & "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET)" & " values(" & "'" & 1 & "','" & Date.Today & "','" & EscapeSqlText(FirstName) & "','" & EscapeSqlText(LastName) & "'," & "#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strIsNRI & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS " & "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET)" & " values(" & "'" & 1 & "','" & Date.Today & "','" & EscapeSqlText(FirstName) & "','" & EscapeSqlText(LastName) & "'," & "#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strIsNRI & "')"
             Else
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS " & "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET)" & " values(" & "'" & 1 & "','" & Date.Today & "','" & EscapeSqlText(FirstName) & "','" & EscapeSqlText(LastName) & "'," & "#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strIsNRI & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS " & "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET)" & " values(" & "'" & 1 & "','" & Date.Today & "','" & EscapeSqlText(FirstName) & "','" & EscapeSqlText(LastName) & "'," & "#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strIsNRI & "')"
             End If
         ElseIf QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
                 If Staff Then
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS " & "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET)" & " values(" & "'" & EscapeSqlText(AppNo) & "','" & Date.Today & "','" & EscapeSqlText(FirstName) & "','" & EscapeSqlText(LastName) & "'," & "#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strIsNRI & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS " & "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET)" & " values(" & "'" & EscapeSqlText(AppNo) & "','" & Date.Today & "','" & EscapeSqlText(FirstName) & "','" & EscapeSqlText(LastName) & "'," & "#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strIsNRI & "')"
                 Else
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS " & "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET)" & " values(" & "'" & EscapeSqlText(AppNo) & "','" & Date.Today & "','" & EscapeSqlText(FirstName) & "','" & EscapeSqlText(LastName) & "'," & "#" & DateOfBirth & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strIsNRI & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS " & "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET)" & " values(" & "'" & EscapeSqlText(AppNo) & "','" & Date.Today & "','" & EscapeSqlText(FirstName) & "','" & EscapeSqlText(LastName) & "'," & "#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strIsNRI & "')"
                 End If
             Else
                 strInsertDataSQL(0) = ""
@@ -79,7 +79,7 @@ Partial Public Class ImmediateAnnuity
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsInsertData.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & dsInsertData.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & EscapeSqlText(dsInsertData.Tables("finalApplicationDecision").Rows(0)("comment").ToString()) & "', Requirement = '" & EscapeSqlText(dsInsertData.Tables("finalApplicationDecision").Rows(0)("requirement").ToString()) & "' Where APPLICATION_FORM_NO = '" & EscapeSqlText(AppNo) & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & EscapeSqlText(dsInsertData.Tables("finalApplicationDecision").Rows(0)("ruleName").ToString()) & "', Decision = '" & EscapeSqlText(dsInsertData.Tables("finalApplicationDecision").Rows(0)("decision").ToString()) & "', Comment ='" & EscapeSqlText(dsInsertData.Tables("finalApplicationDecision").Rows(0)("comment").ToString()) & "', Requirement = '" & EscapeSqlText(dsInsertData.Tables("finalApplicationDecision").Rows(0)("requirement").ToString()) & "' Where APPLICATION_FORM_NO = '" & EscapeSqlText(AppNo) & "'"
         End If
 
         Dim strpan As String
@@ -98,7 +98,7 @@ Partial Public Class ImmediateAnnuity
                 strpan = ""
             End If
 
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strpan & "',RuleName = '" & dsInsertData.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "', Decision = '" & dsInsertData.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "', Comment ='" & EscapeSqlText(dsInsertData.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment").ToString()) & "', Requirement = '" & EscapeSqlText(dsInsertData.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement").ToString()) & "', APPLICATION_NUMBER='" & dsInsertData.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & EscapeSqlText(AppNo) & "' and PROD_SEQUENCE = " & ProdSeq
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strpan & "',RuleName = '" & EscapeSqlText(dsInsertData.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName").ToString()) & "', Decision = '" & EscapeSqlText(dsInsertData.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision").ToString()) & "', Comment ='" & EscapeSqlText(dsInsertData.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment").ToString()) & "', Requirement = '" & EscapeSqlText(dsInsertData.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement").ToString()) & "', APPLICATION_NUMBER='" & dsInsertData.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & EscapeSqlText(AppNo) & "' and PROD_SEQUENCE = " & ProdSeq
         End If
 
         objDB.ExecuteNonSql(strInsertDataSQL)
@@ -110,7 +110,7 @@ Partial Public Class ImmediateAnnuity
                 'Do Nothing
             ElseIf QPEorPQS = "PQS" Then
                 If dsInsertData.Tables("ruleDecisions").Rows(bre)("products_Id") = ProdSeq - 1 Then
-                    strBreDetail(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsInsertData.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','" & dsInsertData.Tables("ruleDecisions").Rows(bre)("ruleName") & "','" & dsInsertData.Tables("ruleDecisions").Rows(bre)("decision") & "','" & EscapeSqlText(dsInsertData.Tables("ruleDecisions").Rows(bre)("comment").ToString()) & "','" & EscapeSqlText(dsInsertData.Tables("ruleDecisions").Rows(bre)("requirement").ToString()) & "')"
+                    strBreDetail(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsInsertData.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','" & EscapeSqlText(dsInsertData.Tables("ruleDecisions").Rows(bre)("ruleName").ToString()) & "','" & EscapeSqlText(dsInsertData.Tables("ruleDecisions").Rows(bre)("decision").ToString()) & "','" & EscapeSqlText(dsInsertData.Tables("ruleDecisions").Rows(bre)("comment").ToString()) & "','" & EscapeSqlText(dsInsertData.Tables("ruleDecisions").Rows(bre)("requirement").ToString()) & "')"
                 Else
                     strBreDetail(0) = ""
                 End If
