@@ -20,19 +20,19 @@ Partial Public Class LifeStageRPPension
 
             If Me.Staff Then
 
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & 1 & "','" & Replace(Me.FirstName & "", "'", "''") & "','" & Replace(Me.LastName & "", "'", "''") & "',#" & Me.DateOfBirth & "#,'" & Me.Gender & "'," & Me.Age & ",'" & Me.AgeProof & "','" & Me.MaritalStatus & "','Yes')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & 1 & "','" & Replace(Me.FirstName & "", "'", "''") & "','" & Replace(Me.LastName & "", "'", "''") & "',#" & CDate(Me.DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Me.Gender & "'," & Me.Age & ",'" & Me.AgeProof & "','" & Me.MaritalStatus & "','Yes')"
             Else
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & 1 & "','" & Replace(Me.FirstName & "", "'", "''") & "','" & Replace(Me.LastName & "", "'", "''") & "',#" & Me.DateOfBirth & "#,'" & Me.Gender & "'," & Me.Age & ",'" & Me.AgeProof & "','" & Me.MaritalStatus & "','No')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & 1 & "','" & Replace(Me.FirstName & "", "'", "''") & "','" & Replace(Me.LastName & "", "'", "''") & "',#" & CDate(Me.DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Me.Gender & "'," & Me.Age & ",'" & Me.AgeProof & "','" & Me.MaritalStatus & "','No')"
             End If
         ElseIf QPEorPQS = "PQS" Then
 
             If ProdSeq = 1 Then
                 If Me.Staff Then
 
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & Replace(Me.AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(Me.FirstName & "", "'", "''") & "','" & Replace(Me.LastName & "", "'", "''") & "',#" & Me.DateOfBirth & "#,'" & Me.Gender & "'," & Me.Age & ",'" & Me.AgeProof & "','" & Me.MaritalStatus & "','Yes')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & Replace(Me.AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(Me.FirstName & "", "'", "''") & "','" & Replace(Me.LastName & "", "'", "''") & "',#" & CDate(Me.DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Me.Gender & "'," & Me.Age & ",'" & Me.AgeProof & "','" & Me.MaritalStatus & "','Yes')"
 
                 Else
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & Replace(Me.AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(Me.FirstName & "", "'", "''") & "','" & Replace(Me.LastName & "", "'", "''") & "',#" & Me.DateOfBirth & "#,'" & Me.Gender & "'," & Me.Age & ",'" & Me.AgeProof & "','" & Me.MaritalStatus & "','No')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & Replace(Me.AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(Me.FirstName & "", "'", "''") & "','" & Replace(Me.LastName & "", "'", "''") & "',#" & CDate(Me.DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Me.Gender & "'," & Me.Age & ",'" & Me.AgeProof & "','" & Me.MaritalStatus & "','No')"
                 End If
             Else
                 strInsertDataSQL(0) = ""
@@ -100,14 +100,14 @@ Partial Public Class LifeStageRPPension
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsAppDecision.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & dsAppDecision.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & Replace(dsAppDecision.Tables("finalApplicationDecision").Rows(0)("comment") & "", "'", "''") & "', Requirement = '" & Replace(dsAppDecision.Tables("finalApplicationDecision").Rows(0)("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(Me.AppNo, "'", "''") & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & Replace(dsAppDecision.Tables("finalApplicationDecision").Rows(0)("ruleName") & "", "'", "''") & "', Decision = '" & Replace(dsAppDecision.Tables("finalApplicationDecision").Rows(0)("decision") & "", "'", "''") & "', Comment ='" & Replace(dsAppDecision.Tables("finalApplicationDecision").Rows(0)("comment") & "", "'", "''") & "', Requirement = '" & Replace(dsAppDecision.Tables("finalApplicationDecision").Rows(0)("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(Me.AppNo, "'", "''") & "'"
         End If
 
 
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(3) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set RuleName = '" & dsAppDecision.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "', Decision = '" & dsAppDecision.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "', Comment ='" & Replace(dsAppDecision.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") & "", "'", "''") & "', Requirement = '" & Replace(dsAppDecision.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & "", "'", "''") & "', APPLICATION_NUMBER='" & Replace(dsAppDecision.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(Me.AppNo, "'", "''") & "' and PROD_SEQUENCE = " & ProdSeq
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set RuleName = '" & Replace(dsAppDecision.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "", "'", "''") & "', Decision = '" & Replace(dsAppDecision.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "", "'", "''") & "', Comment ='" & Replace(dsAppDecision.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") & "", "'", "''") & "', Requirement = '" & Replace(dsAppDecision.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & "", "'", "''") & "', APPLICATION_NUMBER='" & Replace(dsAppDecision.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(Me.AppNo, "'", "''") & "' and PROD_SEQUENCE = " & ProdSeq
         End If
 
         Me.objDB.ExecuteNonSql(strInsertDataSQL)
@@ -119,7 +119,7 @@ Partial Public Class LifeStageRPPension
 
             ElseIf QPEorPQS = "PQS" Then
                 If dsAppDecision.Tables("ruleDecisions").Rows(intCount)("products_Id") = ProdSeq - 1 Then
-                    strRuleReasons(0) = "Insert into PQS_BRE_DETAILS Values ('" & Replace(dsAppDecision.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "", "'", "''") & "','" & dsAppDecision.Tables("ruleDecisions").Rows(intCount)("ruleName") & "','" & dsAppDecision.Tables("ruleDecisions").Rows(intCount)("decision") & "','" & Replace(dsAppDecision.Tables("ruleDecisions").Rows(intCount)("comment") & "", "'", "''") & "','" & Replace(dsAppDecision.Tables("ruleDecisions").Rows(intCount)("requirement") & "", "'", "''") & "')"
+                    strRuleReasons(0) = "Insert into PQS_BRE_DETAILS Values ('" & Replace(dsAppDecision.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "", "'", "''") & "','" & Replace(dsAppDecision.Tables("ruleDecisions").Rows(intCount)("ruleName") & "", "'", "''") & "','" & Replace(dsAppDecision.Tables("ruleDecisions").Rows(intCount)("decision") & "", "'", "''") & "','" & Replace(dsAppDecision.Tables("ruleDecisions").Rows(intCount)("comment") & "", "'", "''") & "','" & Replace(dsAppDecision.Tables("ruleDecisions").Rows(intCount)("requirement") & "", "'", "''") & "')"
                 Else
                     strRuleReasons(0) = ""
                 End If
