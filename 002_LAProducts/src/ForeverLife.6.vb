@@ -65,7 +65,7 @@ Partial Public Class ForeverLife
                                     ") values('" & 1 & "','" & _
                                                         Replace(FirstName, "'", "''") & "','" & _
                                                         Replace(LastName, "'", "''") & "',#" & _
-                                                        DateOfBirth & "#,'" & _
+                                                        CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                                         Gender & "'," & _
                                                         Age & ",'" & _
                                                         Replace(AgeProof, "'", "''") & "','" & _
@@ -84,7 +84,7 @@ Partial Public Class ForeverLife
                                      ") values('" & 1 & "','" & _
                                                         Replace(FirstName, "'", "''") & "','" & _
                                                         Replace(LastName, "'", "''") & "',#" & _
-                                                        DateOfBirth & "#,'" & _
+                                                        CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                                         Gender & "'," & _
                                                         Age & ",'" & _
                                                         Replace(AgeProof, "'", "''") & "','" & _
@@ -98,7 +98,7 @@ Partial Public Class ForeverLife
                                             ") values('" & AppNo & "','" & Date.Today & "','" & _
                                                             Replace(FirstName, "'", "''") & "','" & _
                                                             Replace(LastName, "'", "''") & "',#" & _
-                                                            DateOfBirth & "#,'" & _
+                                                            CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                                             Gender & "'," & _
                                                             Age & ",'" & _
                                                             Replace(AgeProof, "'", "''") & "','" & _
@@ -109,7 +109,7 @@ Partial Public Class ForeverLife
                                             ") values('" & AppNo & "','" & Date.Today & "','" & _
                                                             Replace(FirstName, "'", "''") & "','" & _
                                                             Replace(LastName, "'", "''") & "',#" & _
-                                                            DateOfBirth & "#,'" & _
+                                                            CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                                             Gender & "'," & _
                                                             Age & ",'" & _
                                                             Replace(AgeProof, "'", "''") & "','" & _
@@ -202,7 +202,7 @@ Partial Public Class ForeverLife
                                                            txtFRDRiderSumAssured4.Text & "," & _
                                                            txtFRDRiderCoverageTerm4.Text & "," & _
                                                            txtFRDRiderCoverageAge4.Text & ",#" & _
-                                                           dtCommencement & "#," & _
+                                                           dtCommencement.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & _
                                                            dPremiumAmount & "," & _
                                                            dADBRPremDouble & "," & _
                                                            dABRPremDouble & "," & _
@@ -292,7 +292,7 @@ Partial Public Class ForeverLife
                                                            txtFRDRiderSumAssured4.Text & "," & _
                                                            txtFRDRiderCoverageTerm4.Text & "," & _
                                                            txtFRDRiderCoverageAge4.Text & ",#" & _
-                                                           dtCommencement & "#," & _
+                                                           dtCommencement.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & _
                                                            dPremiumAmount & "," & _
                                                            dADBRPremDouble & "," & _
                                                            dABRPremDouble & "," & _
@@ -343,7 +343,7 @@ Partial Public Class ForeverLife
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & dsProduct.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "', Decision = '" & dsProduct.Tables("finalApplicationDecision").Rows(0).Item("decision") & "', Comment ='" & Replace(dsProduct.Tables("finalApplicationDecision").Rows(0).Item("comment") & "", "'", "''") & "', Requirement = '" & Replace(dsProduct.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & AppNo & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & Replace(dsProduct.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "", "'", "''") & "', Decision = '" & Replace(dsProduct.Tables("finalApplicationDecision").Rows(0).Item("decision") & "", "'", "''") & "', Comment ='" & Replace(dsProduct.Tables("finalApplicationDecision").Rows(0).Item("comment") & "", "'", "''") & "', Requirement = '" & Replace(dsProduct.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & AppNo & "'"
         End If
 
         If QPEorPQS = "QPE" Then
@@ -356,7 +356,7 @@ Partial Public Class ForeverLife
             Else
                 strPanOrForm60 = ""
             End If
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPanOrForm60 & "',RuleName = '" & dsProduct.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "', Decision = '" & dsProduct.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "', Comment ='" & Replace(dsProduct.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "", "'", "''") & "', Requirement = '" & Replace(dsProduct.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "", "'", "''") & "', APPLICATION_NUMBER='" & dsProduct.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPanOrForm60 & "',RuleName = '" & Replace(dsProduct.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "", "'", "''") & "', Decision = '" & Replace(dsProduct.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "", "'", "''") & "', Comment ='" & Replace(dsProduct.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "", "'", "''") & "', Requirement = '" & Replace(dsProduct.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "", "'", "''") & "', APPLICATION_NUMBER='" & dsProduct.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
 
         End If
 
@@ -372,8 +372,8 @@ Partial Public Class ForeverLife
                 If dsProduct.Tables("ruleDecisions").Rows(i).Item("products_Id") = ProdSeq - 1 Then
                     strInsertRuleDetails(0) = "Insert into PQS_BRE_DETAILS Values ('" & _
                                                 dsProduct.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" & _
-                                                dsProduct.Tables("ruleDecisions").Rows(i).Item("ruleName") & "','" & _
-                                                dsProduct.Tables("ruleDecisions").Rows(i).Item("decision") & "','" & _
+                                                Replace(dsProduct.Tables("ruleDecisions").Rows(i).Item("ruleName") & "", "'", "''") & "','" & _
+                                                Replace(dsProduct.Tables("ruleDecisions").Rows(i).Item("decision") & "", "'", "''") & "','" & _
                                                 Replace(dsProduct.Tables("ruleDecisions").Rows(i).Item("comment") & "", "'", "''") & "','" & _
                                                 Replace(dsProduct.Tables("ruleDecisions").Rows(i).Item("requirement") & "", "'", "''") & "')"
                 Else
