@@ -55,7 +55,7 @@ Partial Public Class FutureSecure
                                 ") " & "values('" & 1 & "','" & _
                                 Replace(FirstName, "'", "''") & "','" & _
                                 Replace(LastName, "'", "''") & "',#" & _
-                                DateOfBirth & "#,'" & _
+                                CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                 Gender & "'," & _
                                 Age & ",'" & _
                                 AgeProof & "','" & _
@@ -76,7 +76,7 @@ Partial Public Class FutureSecure
                                 ") " & "values('" & 1 & "','" & _
                                 Replace(FirstName, "'", "''") & "','" & _
                                 Replace(LastName, "'", "''") & "',#" & _
-                                DateOfBirth & "#,'" & _
+                                CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                 Gender & "'," & _
                                 Age & ",'" & _
                                 AgeProof & "','" & _
@@ -103,7 +103,7 @@ Partial Public Class FutureSecure
                                     Date.Today & "','" & _
                                     Replace(FirstName, "'", "''") & "','" & _
                                     Replace(LastName, "'", "''") & "',#" & _
-                                    DateOfBirth & "#,'" & _
+                                    CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                     Gender & "'," & _
                                     Age & ",'" & _
                                     AgeProof & "','" & _
@@ -127,7 +127,7 @@ Partial Public Class FutureSecure
                                     Date.Today & "','" & _
                                     Replace(FirstName, "'", "''") & "','" & _
                                     Replace(LastName, "'", "''") & "',#" & _
-                                    DateOfBirth & "#,'" & _
+                                    CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                     Gender & "'," & _
                                     Age & ",'" & _
                                     AgeProof & "','" & _
@@ -210,7 +210,7 @@ Partial Public Class FutureSecure
                     txtFRDRiderSumAssured4.Text & "," & _
                     txtFRDRiderCoverageTerm4.Text & "," & _
                     txtFRDRiderCoverageAge4.Text & ",#" & _
-                    dt & "#," & _
+                    dt.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & _
                     dFSPremDouble & "," & _
                     dADBRPremDouble & "," & _
                     dIBRPremDouble & "," & _
@@ -279,7 +279,7 @@ Partial Public Class FutureSecure
                     txtFRDRiderSumAssured4.Text & "," & _
                     txtFRDRiderCoverageTerm4.Text & "," & _
                     txtFRDRiderCoverageAge4.Text & ",#" & _
-                    dt & "#," & _
+                    dt.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & _
                     dFSPremDouble & "," & _
                     dADBRPremDouble & "," & _
                     dIBRPremDouble & "," & _
@@ -313,8 +313,8 @@ Partial Public Class FutureSecure
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
             strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & _
-                     dsXML.Tables("finalApplicationDecision").Rows(0)("ruleName") & "', Decision = '" & _
-                     dsXML.Tables("finalApplicationDecision").Rows(0)("decision") & "', Comment ='" & _
+                     Replace(dsXML.Tables("finalApplicationDecision").Rows(0)("ruleName") & "", "'", "''") & "', Decision = '" & _
+                     Replace(dsXML.Tables("finalApplicationDecision").Rows(0)("decision") & "", "'", "''") & "', Comment ='" & _
                      Replace(dsXML.Tables("finalApplicationDecision").Rows(0)("comment") & "", "'", "''") & "', Requirement = '" & _
                      Replace(dsXML.Tables("finalApplicationDecision").Rows(0)("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & AppNo & "'"
         End If
@@ -332,8 +332,8 @@ Partial Public Class FutureSecure
                 temp = ""
             End If
             strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & temp & "',RuleName = '" & _
-                dsXML.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "', Decision = '" & _
-                dsXML.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "', Comment ='" & _
+                Replace(dsXML.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "", "'", "''") & "', Decision = '" & _
+                Replace(dsXML.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "", "'", "''") & "', Comment ='" & _
                 Replace(dsXML.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") & "", "'", "''") & "', Requirement = '" & _
                 Replace(dsXML.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & "", "'", "''") & "', APPLICATION_NUMBER='" & _
                 dsXML.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
@@ -348,8 +348,8 @@ Partial Public Class FutureSecure
                 If dsXML.Tables("ruleDecisions").Rows(i)("products_Id") = ProdSeq - 1 Then
                     strInsertRuleDecision(0) = "Insert into PQS_BRE_DETAILS Values ('" & _
                     dsXML.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','" & _
-                    dsXML.Tables("ruleDecisions").Rows(i)("ruleName") & "','" & _
-                    dsXML.Tables("ruleDecisions").Rows(i)("decision") & "','" & _
+                    Replace(dsXML.Tables("ruleDecisions").Rows(i)("ruleName") & "", "'", "''") & "','" & _
+                    Replace(dsXML.Tables("ruleDecisions").Rows(i)("decision") & "", "'", "''") & "','" & _
                     Replace(dsXML.Tables("ruleDecisions").Rows(i)("comment") & "", "'", "''") & "','" & _
                     Replace(dsXML.Tables("ruleDecisions").Rows(i)("requirement") & "", "'", "''") & "')"
                 Else
