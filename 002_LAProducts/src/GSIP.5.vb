@@ -40,7 +40,7 @@ Partial Public Class GSIP
                     & 1 & "','" _
                     & Replace(FirstName, "'", "''") & "','" _
                     & Replace(LastName, "'", "''") & "',#" _
-                    & DateOfBirth & "#,'" _
+                    & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" _
                     & Gender & "'," _
                     & Age & ",'" _
                     & AgeProof & "','" _
@@ -53,7 +53,7 @@ Partial Public Class GSIP
                     & 1 & "','" _
                     & Replace(FirstName, "'", "''") & "','" _
                     & Replace(LastName, "'", "''") & "',#" _
-                    & DateOfBirth & "#,'" _
+                    & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" _
                     & Gender & "'," _
                     & Age & ",'" _
                     & AgeProof & "','" _
@@ -71,7 +71,7 @@ Partial Public Class GSIP
                         & Date.Today & "','" _
                         & Replace(FirstName, "'", "''") & "','" _
                         & Replace(LastName, "'", "''") & "',#" _
-                        & DateOfBirth & "#,'" _
+                        & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" _
                         & Gender & "'," _
                         & Age & ",'" _
                         & AgeProof & "','" _
@@ -86,7 +86,7 @@ Partial Public Class GSIP
                         & Date.Today & "','" _
                         & Replace(FirstName, "'", "''") & "','" _
                         & Replace(LastName, "'", "''") & "',#" _
-                        & DateOfBirth & "#,'" _
+                        & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" _
                         & Gender & "'," _
                         & Age & ",'" _
                         & AgeProof & "','" _
@@ -166,7 +166,7 @@ Partial Public Class GSIP
                 & txtFRDRiderSumAssured4.Text & "," _
                 & txtFRDRiderCoverageTerm4.Text & "," _
                 & txtFRDRiderCoverageAge4.Text & "," _
-                & "#" & dtProposaldate & "#," _
+                & "#" & dtProposaldate.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," _
                 & txtPODModalPremium.Text & "," _
                 & dADBRPremDouble & "," _
                 & dABRPremDouble & "," _
@@ -236,7 +236,7 @@ Partial Public Class GSIP
                 & txtFRDRiderSumAssured4.Text & "," _
                 & txtFRDRiderCoverageTerm4.Text & "," _
                 & txtFRDRiderCoverageAge4.Text & "," _
-                & "#" & dtProposaldate & "#," _
+                & "#" & dtProposaldate.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," _
                 & txtPODModalPremium.Text & "," _
                 & dADBRPremDouble & "," _
                 & dABRPremDouble & "," _
@@ -272,8 +272,8 @@ Partial Public Class GSIP
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
             strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" _
-                                & dsProducts.Tables("finalApplicationDecision").Rows(0).Item("ruleName") _
-                                & "', Decision = '" & dsProducts.Tables("finalApplicationDecision").Rows(0).Item("decision") _
+                                & Replace(dsProducts.Tables("finalApplicationDecision").Rows(0).Item("ruleName") & "", "'", "''") _
+                                & "', Decision = '" & Replace(dsProducts.Tables("finalApplicationDecision").Rows(0).Item("decision") & "", "'", "''") _
                                 & "', Comment ='" & Replace(dsProducts.Tables("finalApplicationDecision").Rows(0).Item("comment") & "", "'", "''") _
                                 & "', Requirement = '" & Replace(dsProducts.Tables("finalApplicationDecision").Rows(0).Item("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
         End If
@@ -292,8 +292,8 @@ Partial Public Class GSIP
             End If
             strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPan _
                 & "',RuleName = '" _
-                                & dsProducts.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") _
-                                & "', Decision = '" & dsProducts.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") _
+                                & Replace(dsProducts.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName") & "", "'", "''") _
+                                & "', Decision = '" & Replace(dsProducts.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision") & "", "'", "''") _
                                 & "', Comment ='" & Replace(dsProducts.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment") & "", "'", "''") _
                                 & "', Requirement = '" & Replace(dsProducts.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement") & "", "'", "''") & "'" _
                                 & ", APPLICATION_NUMBER='" & dsProducts.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "'" _
@@ -308,8 +308,8 @@ Partial Public Class GSIP
                 If dsProducts.Tables("ruleDecisions").Rows(iCount).Item("products_Id") = ProdSeq - 1 Then
                     strInsertAppValue(0) = "Insert into PQS_BRE_DETAILS Values ('" _
                                             & dsProducts.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber") & "','" _
-                                            & dsProducts.Tables("ruleDecisions").Rows(iCount).Item("ruleName") & "','" _
-                                            & dsProducts.Tables("ruleDecisions").Rows(iCount).Item("decision") & "','" _
+                                            & Replace(dsProducts.Tables("ruleDecisions").Rows(iCount).Item("ruleName") & "", "'", "''") & "','" _
+                                            & Replace(dsProducts.Tables("ruleDecisions").Rows(iCount).Item("decision") & "", "'", "''") & "','" _
                                             & Replace(dsProducts.Tables("ruleDecisions").Rows(iCount).Item("comment") & "", "'", "''") & "','" _
                                             & Replace(dsProducts.Tables("ruleDecisions").Rows(iCount).Item("requirement") & "", "'", "''") & "')"
                 Else
