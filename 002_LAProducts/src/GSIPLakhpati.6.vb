@@ -51,7 +51,7 @@ Partial Public Class GSIPLakhpati
                                         ",STAFF" & _
                                         ",DISTANCEMARKET" & _
                                         ") values('" & 1 & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & _
-                                        Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & _
+                                        Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                         Gender & "'," & _
                                         Age & ",'" & _
                                         AgeProof & "','" & _
@@ -71,7 +71,7 @@ Partial Public Class GSIPLakhpati
                                         ",STAFF" & _
                                         ",DISTANCEMARKET" & _
                                         ") values('" & 1 & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & _
-                                        Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & _
+                                        Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                         Gender & "'," & _
                                         Age & ",'" & _
                                         AgeProof & "','" & _
@@ -94,7 +94,7 @@ Partial Public Class GSIPLakhpati
                                         ",STAFF" & _
                                         ",DISTANCEMARKET" & _
                                         ") values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & _
-                                        Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & _
+                                        Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                         Gender & "'," & _
                                         Age & ",'" & _
                                         AgeProof & "','" & _
@@ -114,7 +114,7 @@ Partial Public Class GSIPLakhpati
                                         ",STAFF" & _
                                         ",DISTANCEMARKET" & _
                                         ") values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & _
-                                        Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & _
+                                        Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                         Gender & "'," & _
                                         Age & ",'" & _
                                         AgeProof & "','" & _
@@ -147,7 +147,7 @@ Partial Public Class GSIPLakhpati
         ElseIf QPEorPQS = "PQS" Then
             strInsertDataSQL(1) = "insert into PQS_LA_PRODUCT_DETAILS (state,APPLICATION_FORM_NO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, BASEPLANSUMASSURED, PRODUCTTERM, T_AMOUNTOFCOVER, T_COVERAGETERM, CHILDAGEATENTRY, ADBR_SA, ADBR_TERM, T_ADBR_COVERAGE_TILL_AGE, ABR_SA, ABR_TERM, T_ABR_COVERAGE_TILL_AGE, CIR_SA, CIR_TERM, T_CIR_COVERAGE_TILL_AGE, POLICY_COMMENCE_DATE, BASEPREMIUM, T_ADBR_PREMIUM, T_ABR_PREMIUM, T_CIR_PREMIUM, NONSTDAGEPROOFEXTRA, T_PREMIUM_INSTALLMENT,SERVICETAX,EDUCESS,PREMIUMARREAR,STANDEDUCESSARREARS, INTERESTAMOUNT, TOTAL_FIRST_PREMIUM, ECSCITY_UI, SALESCHANNEL, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD) values(" & 1 & ",'" & Replace(AppNo, "'", "''") & "'," & ProdSeq & ",'" & Replace(AppNo, "'", "''") & _
                                          "','AQ','Lakhpati Solution','" & _
-                                         cmbPODPaymentMode.Text & "'," & txtPODSumAssured.Text & "," & txtPODTerm.Text & "," & txtFRDRiderSumAssured1.Text & "," & txtPODTerm.Text & "," & cmbPODPPT.Text & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & ",#" & strdatetoday & "#," & txtPODModalPremium.Text & "," & dADBRPremDouble & "," & dABRPremDouble & "," & dCIRPremDouble & "," & dNSAP & "," & dFinalPrem & "," & dServiceTax & "," & dEduCess & "," & dPremiumArrear & "," & dSTEduCessArrear & "," & dInterestAmount & "," & dtotalFP & ",'" & cmbPODECSCity.Text & "','" & cmbSalesChannel.Text & "'"
+                                         cmbPODPaymentMode.Text & "'," & txtPODSumAssured.Text & "," & txtPODTerm.Text & "," & txtFRDRiderSumAssured1.Text & "," & txtPODTerm.Text & "," & cmbPODPPT.Text & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & ",#" & strdatetoday.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & txtPODModalPremium.Text & "," & dADBRPremDouble & "," & dABRPremDouble & "," & dCIRPremDouble & "," & dNSAP & "," & dFinalPrem & "," & dServiceTax & "," & dEduCess & "," & dPremiumArrear & "," & dSTEduCessArrear & "," & dInterestAmount & "," & dtotalFP & ",'" & cmbPODECSCity.Text & "','" & cmbSalesChannel.Text & "'"
         End If
         If QPEorPQS = "PQS" Then
 
@@ -169,8 +169,8 @@ Partial Public Class GSIPLakhpati
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
             strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set " _
-                                & "RuleName = '" & dsCalculation.Tables("finalApplicationDecision").Rows(0)("ruleName") _
-                                & "', Decision = '" & dsCalculation.Tables("finalApplicationDecision").Rows(0)("decision") _
+                                & "RuleName = '" & Replace(dsCalculation.Tables("finalApplicationDecision").Rows(0)("ruleName") & "", "'", "''") _
+                                & "', Decision = '" & Replace(dsCalculation.Tables("finalApplicationDecision").Rows(0)("decision") & "", "'", "''") _
                                 & "', Comment ='" & Replace(dsCalculation.Tables("finalApplicationDecision").Rows(0)("comment") & "", "'", "''") _
                                 & "', Requirement = '" & Replace(dsCalculation.Tables("finalApplicationDecision").Rows(0)("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
         End If
@@ -187,8 +187,8 @@ Partial Public Class GSIPLakhpati
             Else
                 strPan = ""
             End If
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPan & "',RuleName = '" & dsCalculation.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") _
-                                & "', Decision = '" & dsCalculation.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") _
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPan & "',RuleName = '" & Replace(dsCalculation.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "", "'", "''") _
+                                & "', Decision = '" & Replace(dsCalculation.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "", "'", "''") _
                                 & "', Comment ='" & Replace(dsCalculation.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") & "", "'", "''") _
                                 & "', Requirement = '" & Replace(dsCalculation.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & "", "'", "''") & "', APPLICATION_NUMBER='" & dsCalculation.Tables("products").Rows(ProdSeq - 1)("applicationNumber") _
                                  & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "' and PROD_SEQUENCE = " & ProdSeq
@@ -204,8 +204,8 @@ Partial Public Class GSIPLakhpati
             ElseIf QPEorPQS = "PQS" Then
                 If dsCalculation.Tables("ruleDecisions").Rows(nDataRowCount)("products_Id") = ProdSeq - 1 Then
                     strInsertDataBRE(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsCalculation.Tables("products").Rows(ProdSeq - 1)("applicationNumber") _
-                                    & "','" & dsCalculation.Tables("ruleDecisions").Rows(nDataRowCount)("ruleName") _
-                                    & "','" & dsCalculation.Tables("ruleDecisions").Rows(nDataRowCount)("decision") _
+                                    & "','" & Replace(dsCalculation.Tables("ruleDecisions").Rows(nDataRowCount)("ruleName") & "", "'", "''") _
+                                    & "','" & Replace(dsCalculation.Tables("ruleDecisions").Rows(nDataRowCount)("decision") & "", "'", "''") _
                                     & "','" & Replace(dsCalculation.Tables("ruleDecisions").Rows(nDataRowCount)("comment") & "", "'", "''") _
                                     & "','" & Replace(dsCalculation.Tables("ruleDecisions").Rows(nDataRowCount)("requirement") & "", "'", "''") & "')"
                 Else
