@@ -62,13 +62,13 @@ Partial Public Class HomeProtect
                 ' 'Yes' or 'No'.
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME," & _
                                 "DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
-                                "values('" & 1 & "','" & SqlText(FirstName) & "','" & SqlText(LastName) & "',#" & DateOfBirth & "#,'" & _
+                                "values('" & 1 & "','" & SqlText(FirstName) & "','" & SqlText(LastName) & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                 SqlText(Gender) & "'," & Age & ",'" & _
                                 SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strStaffCurrSerTax & "')"
             Else
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME," & _
                                "DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
-                               "values('" & 1 & "','" & SqlText(FirstName) & "','" & SqlText(LastName) & "',#" & DateOfBirth & "#,'" & _
+                               "values('" & 1 & "','" & SqlText(FirstName) & "','" & SqlText(LastName) & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                SqlText(Gender) & "'," & Age & ",'" & _
                                SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strStaffCurrSerTax & "')"
             End If
@@ -77,11 +77,11 @@ Partial Public Class HomeProtect
             ' The customer row is written once per application, with the first product.
             If ProdSeq = 1 Then
                 If CBool(Staff) Then
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & SqlText(AppNo) & "','" & Date.Today & "','" & SqlText(FirstName) & "','" & SqlText(LastName) & "',#" & DateOfBirth & "#,'" & _
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & SqlText(AppNo) & "','" & Date.Today & "','" & SqlText(FirstName) & "','" & SqlText(LastName) & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                     SqlText(Gender) & "'," & Age & ",'" & _
                     SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strStaffCurrSerTax & "')"
                 Else
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & SqlText(AppNo) & "','" & Date.Today & "','" & SqlText(FirstName) & "','" & SqlText(LastName) & "',#" & DateOfBirth & "#,'" & _
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & SqlText(AppNo) & "','" & Date.Today & "','" & SqlText(FirstName) & "','" & SqlText(LastName) & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                     SqlText(Gender) & "'," & Age & ",'" & _
                     SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strStaffCurrSerTax & "')"
                 End If
@@ -129,7 +129,7 @@ Partial Public Class HomeProtect
         If QPEorPQS = "QPE" Then
             ' QPE rows always use form number '1' and application number "APP1". The ABR and CIR
             ' cover columns are written as zero.
-            strInsertDataSQL(1) = "insert into QPE_LA_PRODUCT_DETAILS (APPLICATION_FORM_NO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, BASEPLANSUMASSURED, PRODUCTTERM, T_AMOUNTOFCOVER, T_COVERAGETERM, T_COVERAGETILLAGE,  ABR_SA, ABR_TERM, T_ABR_COVERAGE_TILL_AGE, CIR_SA, CIR_TERM, T_CIR_COVERAGE_TILL_AGE, POLICY_COMMENCE_DATE, BASEPREMIUM, T_ADBR_PREMIUM, T_ABR_PREMIUM, T_CIR_PREMIUM, NONSTDAGEPROOFEXTRA, T_PREMIUM_INSTALLMENT,SERVICETAX,EDUCESS,PREMIUMARREAR,STANDEDUCESSARREARS, INTERESTAMOUNT, TOTAL_FIRST_PREMIUM, ECSCITY_UI,PRODUCTTYPE,SALESCHANNEL) values('" & 1 & "'," & ProdSeq & ",'" & "APP" & 1 & "','" & SqlText(strProductCode) & "','HomeProtect','" & SqlText(cmbPODPaymentMode.Text) & "'," & SqlNumber(txtPODSumAssured.Text) & "," & LoanTenure & "," & SqlNumber(txtFRDRiderSumAssured1.Text) & "," & SqlNumber(txtFRDRiderCoverageTerm1.Text) & "," & SqlNumber(txtFRDRiderCoverageAge1.Text) & "," & "0" & "," & "0" & "," & "0" & "," & "0" & "," & "0" & "," & "0" & ",#" & Now.Date & "#," & dBase_PremAmt & "," & dADBR_PremAmt & "," & dABR_PremAmt & "," & dCIBR_PremAmt & "," & NSAP & "," & Final & "," & dServiceTax & "," & dEduCess & "," & dPremiumArrear & "," & dSTEduCessArrear & "," & dInterestAmount & "," & TotalFirstPremXRT & ",'" & SqlText(cmbPODECSCity.Text) & "','" & SqlText(txtLoanTenure.Text) & "','" & SqlText(strSalesChannel) & "'"
+            strInsertDataSQL(1) = "insert into QPE_LA_PRODUCT_DETAILS (APPLICATION_FORM_NO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, BASEPLANSUMASSURED, PRODUCTTERM, T_AMOUNTOFCOVER, T_COVERAGETERM, T_COVERAGETILLAGE,  ABR_SA, ABR_TERM, T_ABR_COVERAGE_TILL_AGE, CIR_SA, CIR_TERM, T_CIR_COVERAGE_TILL_AGE, POLICY_COMMENCE_DATE, BASEPREMIUM, T_ADBR_PREMIUM, T_ABR_PREMIUM, T_CIR_PREMIUM, NONSTDAGEPROOFEXTRA, T_PREMIUM_INSTALLMENT,SERVICETAX,EDUCESS,PREMIUMARREAR,STANDEDUCESSARREARS, INTERESTAMOUNT, TOTAL_FIRST_PREMIUM, ECSCITY_UI,PRODUCTTYPE,SALESCHANNEL) values('" & 1 & "'," & ProdSeq & ",'" & "APP" & 1 & "','" & SqlText(strProductCode) & "','HomeProtect','" & SqlText(cmbPODPaymentMode.Text) & "'," & SqlNumber(txtPODSumAssured.Text) & "," & LoanTenure & "," & SqlNumber(txtFRDRiderSumAssured1.Text) & "," & SqlNumber(txtFRDRiderCoverageTerm1.Text) & "," & SqlNumber(txtFRDRiderCoverageAge1.Text) & "," & "0" & "," & "0" & "," & "0" & "," & "0" & "," & "0" & "," & "0" & ",#" & Now.Date.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & dBase_PremAmt & "," & dADBR_PremAmt & "," & dABR_PremAmt & "," & dCIBR_PremAmt & "," & NSAP & "," & Final & "," & dServiceTax & "," & dEduCess & "," & dPremiumArrear & "," & dSTEduCessArrear & "," & dInterestAmount & "," & TotalFirstPremXRT & ",'" & SqlText(cmbPODECSCity.Text) & "','" & SqlText(txtLoanTenure.Text) & "','" & SqlText(strSalesChannel) & "'"
         ElseIf QPEorPQS = "PQS" Then
             ' The last ten columns, ADDRESS_PROOF through SALESCHANNEL, get their values appended
             ' below in this exact order. The VALUES list is left open until the closing bracket is
