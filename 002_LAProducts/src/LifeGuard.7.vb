@@ -48,13 +48,13 @@ Partial Public Class LifeGuard
             If Staff Then
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS " & _
                 "(APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
-                "values('" & 1 & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & _
+                "values('" & 1 & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & _
                 "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & sDistanceMarket & "')"
 
             Else
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS " & _
                 "(APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
-                "values('" & 1 & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & _
+                "values('" & 1 & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & _
                 "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & sDistanceMarket & "')"
             End If
 
@@ -64,13 +64,13 @@ Partial Public Class LifeGuard
                 If Staff Then
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS " & _
                     "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
-                    "values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & _
+                    "values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & _
                     "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & sDistanceMarket & "')"
 
                 Else
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS " & _
                     "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
-                    "values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & DateOfBirth & "#,'" & Gender & _
+                    "values('" & Replace(AppNo, "'", "''") & "','" & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & _
                     "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & sDistanceMarket & "')"
                 End If
 
@@ -103,7 +103,7 @@ Partial Public Class LifeGuard
             " T_PREMIUM_INSTALLMENT, SERVICETAX, EDUCESS, PREMIUMARREAR, STANDEDUCESSARREARS," & _
             " INTERESTAMOUNT, TOTAL_FIRST_PREMIUM, ECSCITY_UI) " & _
             "values('" & 1 & "'," & ProdSeq & ",'" & "APP" & 1 & "','" & strProductCode & "','" & "LifeGuard" & "','" & cmbPODPaymentMode.Text & "','" & cmbPODProductType.Text & _
-            "'," & txtPODSumAssured.Text & "," & cmbPODTermofIllustration.Text & ",#" & ldtPODPolicyCommencementDate & _
+            "'," & txtPODSumAssured.Text & "," & cmbPODTermofIllustration.Text & ",#" & ldtPODPolicyCommencementDate.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & _
             "#," & txtPODRiderAmountCover1.Text & "," & txtPODRiderAmountCover2.Text & "," & dLifeGuardPremium & "," & _
             dADBRPremium & "," & dWOPRPremium & "," & dNSAPCharges & "," & dFinalPremium & "," & _
             dServiceTax & "," & dEduCess & "," & dPremiumArrear & "," & dSTEduCessArrear & "," & _
@@ -117,7 +117,7 @@ Partial Public Class LifeGuard
              " INTERESTAMOUNT, TOTAL_FIRST_PREMIUM, ECSCITY_UI, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD) " & _
              "values(" & 1 & ",'" & Replace(AppNo, "'", "''") & "'," & ProdSeq & ",'" & Replace(AppNo, "'", "''") & "','" & strProductCode & "','" & "LifeGuard" & _
              "','" & cmbPODPaymentMode.Text & "','" & cmbPODProductType.Text & "'," & txtPODSumAssured.Text & "," & cmbPODTermofIllustration.Text & _
-             ",#" & ldtPODPolicyCommencementDate & "#," & txtPODRiderAmountCover1.Text & "," & txtPODRiderAmountCover2.Text & "," & dLifeGuardPremium & "," & _
+             ",#" & ldtPODPolicyCommencementDate.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & txtPODRiderAmountCover1.Text & "," & txtPODRiderAmountCover2.Text & "," & dLifeGuardPremium & "," & _
              dADBRPremium & "," & dWOPRPremium & "," & dNSAPCharges & "," & dFinalPremium & "," & _
              dServiceTax & "," & dEduCess & "," & dPremiumArrear & "," & dSTEduCessArrear & "," & _
              dInterestAmount & "," & dTotalFirstPremium & ",'" & cmbPODECSCity.Text & "'"
@@ -147,8 +147,8 @@ Partial Public Class LifeGuard
 
         ElseIf QPEorPQS = "PQS" Then
 
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & DataSet.Tables("finalApplicationDecision").Rows(ProdSeq - 1)("ruleName") & "', " & _
-            "Decision = '" & DataSet.Tables("finalApplicationDecision").Rows(ProdSeq - 1)("decision") & "', " & _
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & Replace(DataSet.Tables("finalApplicationDecision").Rows(ProdSeq - 1)("ruleName") & "", "'", "''") & "', " & _
+            "Decision = '" & Replace(DataSet.Tables("finalApplicationDecision").Rows(ProdSeq - 1)("decision") & "", "'", "''") & "', " & _
             "Comment ='" & Replace(DataSet.Tables("finalApplicationDecision").Rows(ProdSeq - 1)("comment") & "", "'", "''") & "', " & _
             "Requirement = '" & Replace(DataSet.Tables("finalApplicationDecision").Rows(ProdSeq - 1)("requirement") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
 
@@ -174,8 +174,8 @@ Partial Public Class LifeGuard
                 strPan = ""
             End If
 
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPan & "',RuleName = '" & DataSet.Tables("finalProductDecision").Rows(0)("ruleName") & "', " & _
-            "Decision = '" & DataSet.Tables("finalProductDecision").Rows(0)("decision") & "', " & _
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & strPan & "',RuleName = '" & Replace(DataSet.Tables("finalProductDecision").Rows(0)("ruleName") & "", "'", "''") & "', " & _
+            "Decision = '" & Replace(DataSet.Tables("finalProductDecision").Rows(0)("decision") & "", "'", "''") & "', " & _
             "Comment ='" & Replace(DataSet.Tables("finalProductDecision").Rows(0)("comment") & "", "'", "''") & "', " & _
             "Requirement = '" & Replace(DataSet.Tables("finalProductDecision").Rows(0)("requirement") & "", "'", "''") & "', APPLICATION_NUMBER='" & Replace(DataSet.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "", "'", "''") & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "' and PROD_SEQUENCE = " & ProdSeq
         End If
@@ -193,8 +193,8 @@ Partial Public Class LifeGuard
             ElseIf QPEorPQS = "PQS" Then
                 If DataSet.Tables("ruleDecisions").Rows(i)("products_Id") = ProdSeq - 1 Then
                     sqlBREDetailProd(0) = "Insert into PQS_BRE_DETAILS Values ('" & Replace(DataSet.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "", "'", "''") & "','" & _
-                     DataSet.Tables("ruleDecisions").Rows(i)("ruleName") & "','" & _
-                     DataSet.Tables("ruleDecisions").Rows(i)("decision") & "','" & _
+                     Replace(DataSet.Tables("ruleDecisions").Rows(i)("ruleName") & "", "'", "''") & "','" & _
+                     Replace(DataSet.Tables("ruleDecisions").Rows(i)("decision") & "", "'", "''") & "','" & _
                      Replace(DataSet.Tables("ruleDecisions").Rows(i)("comment") & "", "'", "''") & "','" & _
                      Replace(DataSet.Tables("ruleDecisions").Rows(i)("requirement") & "", "'", "''") & "')"
                 Else
