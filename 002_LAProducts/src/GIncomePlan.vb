@@ -487,7 +487,7 @@ Public Class GIncomePlan
         '// If validation fails, returns False
 
 
-        If iAge < iMinAge And iAge > iMaxAge Then
+        If iAge < iMinAge Or iAge > iMaxAge Then
             If bShowMessage = True Then
                 MessageBox.Show("The minimum age at entry is " + iMinAge.ToString + " Years and the maximum age of entry " + iMaxAge.ToString + " Years", strProductName)
                 CalcModalPremium = False
@@ -1133,9 +1133,9 @@ Exit_Function:
             Me.TotalFPD = myReader("COLLECTEDPRODUCTFPD")
             Me.cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(myReader("MODEOFPAYMENTFPD"), Me.cmbLAPayModeFPD)
             ' "Submitted" matches the exact text InsertApplicantData writes for these three flags.
-            Me.IsSignedBI = IIf(myReader("EBI_PROOF") = "Submitted", True, False)
-            Me.IsHtWtSubmitted = IIf(myReader("HT_WT") = "Submitted", True, False)
-            Me.IsNomPropAppointee = IIf(myReader("NOM_AP") = "Submitted", True, False)
+            Me.IsSignedBI = IIf(myReader("EBI_PROOF").ToString = "Submitted", True, False)
+            Me.IsHtWtSubmitted = IIf(myReader("HT_WT").ToString = "Submitted", True, False)
+            Me.IsNomPropAppointee = IIf(myReader("NOM_AP").ToString = "Submitted", True, False)
         Loop
         Finally
             If myReader IsNot Nothing Then myReader.Close()
@@ -1165,17 +1165,17 @@ Exit_Function:
             If Me.Staff = True Then
                 ' The QPE rows always use form number '1', and the product row uses 'APP1'. The
                 ' date of birth goes in #...# date-literal delimiters.
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & 1 & "','" & Date.Today & "','" & SqlText(Me.FirstName) & "','" & SqlText(Me.LastName) & "',#" & Me.DateOfBirth & "#,'" & SqlText(Me.Gender) & "'," & Me.Age & ",'" & SqlText(Me.AgeProof) & "','" & SqlText(Me.MaritalStatus) & "','Yes')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & 1 & "','" & Date.Today & "','" & SqlText(Me.FirstName) & "','" & SqlText(Me.LastName) & "',#" & CDate(Me.DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & SqlText(Me.Gender) & "'," & Me.Age & ",'" & SqlText(Me.AgeProof) & "','" & SqlText(Me.MaritalStatus) & "','Yes')"
             Else
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & 1 & "','" & Date.Today & "','" & SqlText(Me.FirstName) & "','" & SqlText(Me.LastName) & "',#" & Me.DateOfBirth & "#,'" & SqlText(Me.Gender) & "'," & Me.Age & ",'" & SqlText(Me.AgeProof) & "','" & SqlText(Me.MaritalStatus) & "','No')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & 1 & "','" & Date.Today & "','" & SqlText(Me.FirstName) & "','" & SqlText(Me.LastName) & "',#" & CDate(Me.DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & SqlText(Me.Gender) & "'," & Me.Age & ",'" & SqlText(Me.AgeProof) & "','" & SqlText(Me.MaritalStatus) & "','No')"
             End If
 
         ElseIf QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
                 If Me.Staff = True Then
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & SqlText(Me.AppNo) & "','" & Date.Today & "','" & SqlText(Me.FirstName) & "','" & SqlText(Me.LastName) & "',#" & Me.DateOfBirth & "#,'" & SqlText(Me.Gender) & "'," & Me.Age & ",'" & SqlText(Me.AgeProof) & "','" & SqlText(Me.MaritalStatus) & "','Yes')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & SqlText(Me.AppNo) & "','" & Date.Today & "','" & SqlText(Me.FirstName) & "','" & SqlText(Me.LastName) & "',#" & CDate(Me.DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & SqlText(Me.Gender) & "'," & Me.Age & ",'" & SqlText(Me.AgeProof) & "','" & SqlText(Me.MaritalStatus) & "','Yes')"
                 Else
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & SqlText(Me.AppNo) & "','" & Date.Today & "','" & SqlText(Me.FirstName) & "','" & SqlText(Me.LastName) & "',#" & Me.DateOfBirth & "#,'" & SqlText(Me.Gender) & "'," & Me.Age & ",'" & SqlText(Me.AgeProof) & "','" & SqlText(Me.MaritalStatus) & "','No')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF) values('" & SqlText(Me.AppNo) & "','" & Date.Today & "','" & SqlText(Me.FirstName) & "','" & SqlText(Me.LastName) & "',#" & CDate(Me.DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & SqlText(Me.Gender) & "'," & Me.Age & ",'" & SqlText(Me.AgeProof) & "','" & SqlText(Me.MaritalStatus) & "','No')"
                 End If
             Else
                 strInsertDataSQL(0) = ""
