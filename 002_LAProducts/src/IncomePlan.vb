@@ -548,7 +548,7 @@ Public Class IncomePlan
 
         iMinHYPrem = objParameterToRead.getValueForSArray("PPC_MinHalfYearlyPremium", 0)
         iMinPMPrem = objParameterToRead.getValueForSArray("PPC_MinMonthlyPremium", 0)
-        If iAge < iMinAge And iAge > iMaxAge Then
+        If iAge < iMinAge Or iAge > iMaxAge Then
             If bShowMessage = True Then
                 MessageBox.Show("The minimum age at entry is " & iMinAge & " Years and the maximum age of entry " & iMaxAge & " Years", StrProductName)
                 CalcModalPremium = False
@@ -1033,9 +1033,9 @@ Public Class IncomePlan
             PinCode = LoadReader("PIN_CODE")
             TotalFPD = LoadReader("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(LoadReader("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
-            IsSignedBI = IIf(LoadReader("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(LoadReader("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(LoadReader("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(LoadReader("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(LoadReader("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(LoadReader("NOM_AP").ToString = "Submitted", True, False)
             cmbPODProductType.SelectedIndex = GetComboText(LoadReader("PRODUCTTYPE"), cmbPODProductType)
         End While
 
@@ -1076,12 +1076,12 @@ Public Class IncomePlan
             If Staff Then
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS " & _
                       "(APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
-                      "values('" & 1 & "','" & SqlText(FirstName) & "','" & SqlText(LastName) & "',#" & DateOfBirth & "#,'" & SqlText(Gender) & "'," & _
+                      "values('" & 1 & "','" & SqlText(FirstName) & "','" & SqlText(LastName) & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & SqlText(Gender) & "'," & _
                                      Age & ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistanceMarket & "')"
             Else
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS " & _
                       "(APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
-                      "values('" & 1 & "','" & SqlText(FirstName) & "','" & SqlText(LastName) & "',#" & DateOfBirth & "#,'" & SqlText(Gender) & "'," & _
+                      "values('" & 1 & "','" & SqlText(FirstName) & "','" & SqlText(LastName) & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & SqlText(Gender) & "'," & _
                                      Age & ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistanceMarket & "')"
             End If
         ElseIf QPEorPQS = "PQS" Then
@@ -1089,12 +1089,12 @@ Public Class IncomePlan
                 If Staff Then
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS " & _
                                          "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
-                                         "values('" & SqlText(AppNo) & "','" & Date.Today & "','" & SqlText(FirstName) & "','" & SqlText(LastName) & "',#" & DateOfBirth & "#,'" & SqlText(Gender) & "'," & _
+                                         "values('" & SqlText(AppNo) & "','" & Date.Today & "','" & SqlText(FirstName) & "','" & SqlText(LastName) & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & SqlText(Gender) & "'," & _
                                          Age & ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistanceMarket & "')"
                 Else
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS " & _
                                          "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
-                                         "values('" & SqlText(AppNo) & "','" & Date.Today & "','" & SqlText(FirstName) & "','" & SqlText(LastName) & "',#" & DateOfBirth & "#,'" & SqlText(Gender) & "'," & _
+                                         "values('" & SqlText(AppNo) & "','" & Date.Today & "','" & SqlText(FirstName) & "','" & SqlText(LastName) & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & SqlText(Gender) & "'," & _
                                          Age & ",'" & SqlText(AgeProof) & "','" & SqlText(MaritalStatus) & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistanceMarket & "')"
                 End If
             Else
