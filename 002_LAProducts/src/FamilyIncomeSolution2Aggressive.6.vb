@@ -42,9 +42,9 @@ Partial Public Class FamilyIncomeSolution2Aggressive
             TotalFPD = drSelect("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(drSelect("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
             ' Each flag is True only when the column holds "Submitted".
-            IsSignedBI = IIf(drSelect("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(drSelect("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(drSelect("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(drSelect("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(drSelect("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(drSelect("NOM_AP").ToString = "Submitted", True, False)
         End While
 
         Finally
