@@ -43,9 +43,9 @@ Partial Public Class FamilyIncomeSolution2Conservative
             TotalFPD = reader("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(CStr(reader("MODEOFPAYMENTFPD")), cmbLAPayModeFPD)
             ' Each flag is True only when the stored text is exactly "Submitted".
-            IsSignedBI = IIf(reader("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(reader("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(reader("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(reader("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(reader("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(reader("NOM_AP").ToString = "Submitted", True, False)
         End While
         Finally
         reader.Close()
