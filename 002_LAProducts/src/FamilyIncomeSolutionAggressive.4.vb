@@ -49,9 +49,9 @@ Partial Public Class FamilyIncomeSolutionAggressive
             TotalFPD = nReader("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(nReader("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
             ' Only the exact text "Submitted" sets the flag to True.
-            IsSignedBI = IIf(nReader("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(nReader("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(nReader("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(nReader("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(nReader("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(nReader("NOM_AP").ToString = "Submitted", True, False)
         End While
         Finally
         If nReader IsNot Nothing Then nReader.Close()
