@@ -46,9 +46,9 @@ Partial Public Class FamilyIncomeSolutionConservative
             TotalFPD = readerLMS("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(readerLMS("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
             ' Each flag is True only when the column holds exactly "Submitted".
-            IsSignedBI = IIf(readerLMS("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(readerLMS("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(readerLMS("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(readerLMS("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(readerLMS("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(readerLMS("NOM_AP").ToString = "Submitted", True, False)
         End While
         Finally
         If readerLMS IsNot Nothing Then readerLMS.Close()
