@@ -57,9 +57,9 @@ Partial Public Class FamilyIncomeSolutionModerate
             cmbLAPayModeFPD.SelectedIndex = GetComboText(oDr("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
 
             ' Only the exact text "Submitted" counts as True.
-            IsSignedBI = IIf(oDr("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(oDr("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(oDr("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(oDr("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(oDr("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(oDr("NOM_AP").ToString = "Submitted", True, False)
         Loop
 
         Finally
