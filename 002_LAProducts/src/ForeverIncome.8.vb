@@ -74,9 +74,9 @@ Partial Public Class ForeverIncome
             TotalFPD = oDr("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(oDr("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
 
-            IsSignedBI = IIf(oDr("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(oDr("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(oDr("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(oDr("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(oDr("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(oDr("NOM_AP").ToString = "Submitted", True, False)
             ' PAN is trimmed and uppercased before the exact matches, so at most one of these
             ' three flags can be true.
             IsPan = IIf(oDr("PAN").ToString().Trim().ToUpper() = "PAN", True, False)
