@@ -121,9 +121,9 @@ Partial Public Class ForeverLife  ''''''''''''''100707
         PinCode = objDR("PIN_CODE") ''''19/4/2009
         TotalFPD = objDR("COLLECTEDPRODUCTFPD")
         cmbLAPayModeFPD.SelectedIndex = GetComboText(CStr(objDR("MODEOFPAYMENTFPD")), cmbLAPayModeFPD)
-        IsSignedBI = IIf(objDR("EBI_PROOF") = "Submitted", True, False)
-        IsHtWtSubmitted = IIf(objDR("HT_WT") = "Submitted", True, False)
-        IsNomPropAppointee = IIf(objDR("NOM_AP") = "Submitted", True, False)
+        IsSignedBI = IIf(objDR("EBI_PROOF").ToString = "Submitted", True, False)
+        IsHtWtSubmitted = IIf(objDR("HT_WT").ToString = "Submitted", True, False)
+        IsNomPropAppointee = IIf(objDR("NOM_AP").ToString = "Submitted", True, False)
         ' The PAN value is trimmed and upper-cased before comparing, so "pan " still counts as
         ' PAN.
         IsPan = IIf(objDR("PAN").ToString().Trim().ToUpper() = "PAN", True, False) ''''02062010
