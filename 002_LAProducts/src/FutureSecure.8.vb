@@ -89,9 +89,9 @@ Partial Public Class FutureSecure
             cmbLAPayModeFPD.SelectedIndex = GetComboText(objDatareaderLoad("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
 
             ' Each flag is True only when the column reads exactly "Submitted".
-            IsSignedBI = IIf(objDatareaderLoad("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(objDatareaderLoad("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(objDatareaderLoad("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(objDatareaderLoad("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(objDatareaderLoad("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(objDatareaderLoad("NOM_AP").ToString = "Submitted", True, False)
 
             ' The PAN column is trimmed and upper-cased first, so at most one of these three flags
             ' is True.
