@@ -76,9 +76,9 @@ Partial Public Class GSIP
             Me.PinCode = _reader.Item("PIN_CODE")
             Me.TotalFPD = _reader.Item("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(_reader.Item("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
-            Me.IsSignedBI = IIf(_reader.Item("EBI_PROOF") = "Submitted", True, False)
-            Me.IsHtWtSubmitted = IIf(_reader.Item("HT_WT") = "Submitted", True, False)
-            Me.IsNomPropAppointee = IIf(_reader.Item("NOM_AP") = "Submitted", True, False)
+            Me.IsSignedBI = IIf(_reader.Item("EBI_PROOF").ToString = "Submitted", True, False)
+            Me.IsHtWtSubmitted = IIf(_reader.Item("HT_WT").ToString = "Submitted", True, False)
+            Me.IsNomPropAppointee = IIf(_reader.Item("NOM_AP").ToString = "Submitted", True, False)
             ' The commencement date is split into separate day, month and year combos.
             cmbPODPCDay.SelectedIndex = Common.GetComboText(Convert.ToDateTime(_reader.Item("POLICY_COMMENCE_DATE")).Day, cmbPODPCDay)
             cmbPODPCMonth.SelectedIndex = Common.GetComboText(Convert.ToDateTime(_reader.Item("POLICY_COMMENCE_DATE")).Month, cmbPODPCMonth)
