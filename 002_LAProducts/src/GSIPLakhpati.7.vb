@@ -45,9 +45,9 @@ Partial Public Class GSIPLakhpati
             TotalFPD = appReader("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(appReader("MODEOFPAYMENTFPD"), CType(cmbLAPayModeFPD, ComboBox))
             ' Only the exact text "Submitted" sets these flags. Any other value leaves them False.
-            IsSignedBI = IIf(appReader("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(appReader("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(appReader("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(appReader("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(appReader("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(appReader("NOM_AP").ToString = "Submitted", True, False)
         End While
         Finally
             If appReader IsNot Nothing Then appReader.Close()
