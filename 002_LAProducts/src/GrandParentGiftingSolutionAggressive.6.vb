@@ -53,9 +53,9 @@ Partial Public Class GrandParentGiftingSolutionAggressive
             Me.TotalFPD = dr("COLLECTEDPRODUCTFPD")
             Me.cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(dr("MODEOFPAYMENTFPD"), Me.cmbLAPayModeFPD)
             ' Only the exact text "Submitted" sets the flag; any other value clears it.
-            Me.IsSignedBI = IIf(dr("EBI_PROOF") = "Submitted", True, False)
-            Me.IsHtWtSubmitted = IIf(dr("HT_WT") = "Submitted", True, False)
-            Me.IsNomPropAppointee = IIf(dr("NOM_AP") = "Submitted", True, False)
+            Me.IsSignedBI = IIf(dr("EBI_PROOF").ToString = "Submitted", True, False)
+            Me.IsHtWtSubmitted = IIf(dr("HT_WT").ToString = "Submitted", True, False)
+            Me.IsNomPropAppointee = IIf(dr("NOM_AP").ToString = "Submitted", True, False)
 
         Loop
         Finally
