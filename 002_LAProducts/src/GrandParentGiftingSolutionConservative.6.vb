@@ -45,9 +45,9 @@ Partial Public Class GrandParentGiftingSolutionConservative
             cmbLAPayModeFPD.SelectedIndex = GetComboText(OleDbReaderLAProductDetails("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
             ' A flag is True only when the column holds exactly "Submitted". Any other text sets
             ' it to False.
-            IsSignedBI = IIf(OleDbReaderLAProductDetails("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(OleDbReaderLAProductDetails("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(OleDbReaderLAProductDetails("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(OleDbReaderLAProductDetails("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(OleDbReaderLAProductDetails("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(OleDbReaderLAProductDetails("NOM_AP").ToString = "Submitted", True, False)
         End While
         Finally
         If OleDbReaderLAProductDetails IsNot Nothing Then OleDbReaderLAProductDetails.Close()
