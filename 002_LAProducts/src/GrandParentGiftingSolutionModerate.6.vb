@@ -47,9 +47,9 @@ Partial Public Class GrandParentGiftingSolutionModerate
             TotalFPD = Reader("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(CType(Reader("MODEOFPAYMENTFPD"), String), cmbLAPayModeFPD)
             ' These flags are True only for the exact text "Submitted".
-            IsSignedBI = IIf(Reader("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(Reader("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(Reader("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(Reader("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(Reader("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(Reader("NOM_AP").ToString = "Submitted", True, False)
         End While
         Finally
         If Reader IsNot Nothing Then Reader.Close()
