@@ -43,9 +43,9 @@ Partial Public Class GrandParentSolutionConservative
             cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(rstat("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
             ' Each flag is True only when the column holds exactly "Submitted". Any other text
             ' gives False.
-            IsSignedBI = IIf(rstat("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(rstat("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(rstat("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(rstat("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(rstat("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(rstat("NOM_AP").ToString = "Submitted", True, False)
 
         End While
         Finally
