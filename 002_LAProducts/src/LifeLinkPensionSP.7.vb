@@ -372,9 +372,9 @@ Partial Public Class LifeLinkPensionSP
 
             cmbLAPayModeFPD.SelectedIndex = GetComboText(objOleDbDataReader("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
             ' Only the exact text "Submitted" gives True.
-            IsSignedBI = IIf(objOleDbDataReader("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(objOleDbDataReader("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(objOleDbDataReader("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(objOleDbDataReader("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(objOleDbDataReader("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(objOleDbDataReader("NOM_AP").ToString = "Submitted", True, False)
         End While
 
 
