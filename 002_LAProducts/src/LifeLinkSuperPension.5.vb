@@ -80,9 +80,9 @@ Partial Public Class LifeLinkSuperPension
             cmbLAPayModeFPD.SelectedIndex = GetComboText(dtrloaddata("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
 
             ' Only the exact text "Submitted" counts as true.
-            IsSignedBI = IIf(dtrloaddata("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(dtrloaddata("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(dtrloaddata("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(dtrloaddata("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(dtrloaddata("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(dtrloaddata("NOM_AP").ToString = "Submitted", True, False)
         Loop
 
         Finally
