@@ -48,9 +48,9 @@ Partial Public Class LifeLinkWealthSP
             TotalFPD = Read.Item("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(Read.Item("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
             ' Only the exact text "Submitted" counts. Any other value gives False.
-            IsSignedBI = IIf(Read.Item("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(Read.Item("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(Read.Item("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(Read.Item("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(Read.Item("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(Read.Item("NOM_AP").ToString = "Submitted", True, False)
             ' The PAN column holds one value, so at most one of the three flags is set after
             ' loading. The NRI text must match after Trim and ToUpper, including its typographic
             ' apostrophe.
