@@ -55,9 +55,9 @@ Partial Public Class LifeStageAssure
             cmbLAPayModeFPD.SelectedIndex = GetComboText(DtReader("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
 
             ' Only the exact text "Submitted" counts as provided.
-            IsSignedBI = IIf(DtReader("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(DtReader("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(DtReader("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(DtReader("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(DtReader("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(DtReader("NOM_AP").ToString = "Submitted", True, False)
         End While
         Finally
         If DtReader IsNot Nothing Then DtReader.Close()
