@@ -94,9 +94,9 @@ Partial Public Class LifeStageRPPension
             cmbLAPayModeFPD.SelectedIndex = GetComboText(CStr(objDr.Item("MODEOFPAYMENTFPD")), cmbLAPayModeFPD)
 
             ' Each flag is set only on an exact "Submitted" match.
-            Me.IsSignedBI = IIf(objDr.Item("EBI_PROOF") = "Submitted", True, False)
-            Me.IsHtWtSubmitted = IIf(objDr.Item("HT_WT") = "Submitted", True, False)
-            Me.IsNomPropAppointee = IIf(objDr.Item("NOM_AP") = "Submitted", True, False)
+            Me.IsSignedBI = IIf(objDr.Item("EBI_PROOF").ToString = "Submitted", True, False)
+            Me.IsHtWtSubmitted = IIf(objDr.Item("HT_WT").ToString = "Submitted", True, False)
+            Me.IsNomPropAppointee = IIf(objDr.Item("NOM_AP").ToString = "Submitted", True, False)
 
             ' PREMIUM_TYPE is trimmed and compared case-insensitively with "YES".
             chkFRDRGF.Checked = IIf(objDr.Item("PREMIUM_TYPE").ToString().Trim().ToUpper() = "YES", True, False)
