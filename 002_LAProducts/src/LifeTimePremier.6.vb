@@ -59,9 +59,9 @@ Partial Public Class LifeTimePremier
             PinCode = rst("PIN_CODE")
             TotalFPD = rst("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(rst("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
-            IsSignedBI = IIf(rst("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(rst("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(rst("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(rst("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(rst("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(rst("NOM_AP").ToString = "Submitted", True, False)
             ' Checking the box recalculates rider 3 only after LoadComplete is set.
             chkFRDRider3.Checked = IIf(rst("WOPR_SA") > 0, True, False)
             ' The PAN column is compared trimmed and in upper case, so at most one of these three
