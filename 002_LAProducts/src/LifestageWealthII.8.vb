@@ -83,9 +83,9 @@ Partial Public Class LifestageWealthII
             cmbLAPayModeFPD.SelectedIndex = GetComboText(rdProductPoint("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
             ' Only the exact text "Submitted" counts as provided. Any other value, including a
             ' different case, reads as not provided.
-            IsSignedBI = IIf(rdProductPoint("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(rdProductPoint("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(rdProductPoint("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(rdProductPoint("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(rdProductPoint("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(rdProductPoint("NOM_AP").ToString = "Submitted", True, False)
             cmbPortfolio.SelectedIndex = GetComboText(rdProductPoint("LSRP_PORTFOLIO").ToString, cmbPortfolio)
             chkFRDRGF.Checked = IIf((rdProductPoint("PREMIUM_TYPE").ToString.Trim.ToUpper = "YES"), True, False)
             ' PAN holds one choice, so at most one of these three flags ends up true. An
