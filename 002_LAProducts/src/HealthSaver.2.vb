@@ -352,11 +352,11 @@ Partial Public Class HealthSaver
     Public Sub UpdateMode()
 
         Dim iSelectedIdx As Int16
-        ' The index is saved before the list is rebuilt from the PayModeRP list, then mapped back
-        ' through SetPayModeIndex.
+        ' The index is saved before the list is rebuilt from the Health list used at load, then
+        ' mapped back through SetPayModeIndex.
         iSelectedIdx = CShort(Me.cmbPODPaymentMode.SelectedIndex)
 
-        Me.PopulatePayModeRP(cmbPODPaymentMode, Product.DropDownName.PayModeRP, blnShowDeleteButton)
+        Me.PopulatePayModeRP(cmbPODPaymentMode, Product.DropDownName.Health, blnShowDeleteButton)
         cmbPODPaymentMode.SelectedIndex = SetPayModeIndex(iSelectedIdx)
 
         cmbPODECSCity.Enabled = True
