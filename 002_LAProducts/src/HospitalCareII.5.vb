@@ -431,7 +431,7 @@ Partial Public Class HospitalCareII
         ' The index is saved before the list is repopulated, and SetPayModeIndex maps it back onto
         ' the new list.
         Dim temp As Short = cmbPODPaymentMode.SelectedIndex
-        PopulatePayModeRP(cmbPODPaymentMode, DropDownName.PayModeRP, blnShowDeleteButton)
+        PopulatePayModeRP(cmbPODPaymentMode, DropDownName.Health, blnShowDeleteButton)
         cmbPODPaymentMode.SelectedIndex = SetPayModeIndex(temp)
 
         ' The city is re-enabled first, then locked again only while the base product pays
