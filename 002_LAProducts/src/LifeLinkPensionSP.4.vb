@@ -371,7 +371,7 @@ Partial Public Class LifeLinkPensionSP
         Me.cmbFRDSpouseAge.Location = New System.Drawing.Point(680, 302)
         Me.cmbFRDSpouseAge.Name = "cmbFRDSpouseAge"
         Me.cmbFRDSpouseAge.Size = New System.Drawing.Size(64, 21)
-        Me.cmbFRDSpouseAge.TabIndex = intMinVestingAge
+        Me.cmbFRDSpouseAge.TabIndex = 45
         '
         'cmbFRDFrequencyofPension
         '
@@ -461,7 +461,7 @@ Partial Public Class LifeLinkPensionSP
         Me.lblFRDinfo2.Location = New System.Drawing.Point(368, 186)
         Me.lblFRDinfo2.Name = "lblFRDinfo2"
         Me.lblFRDinfo2.Size = New System.Drawing.Size(198, 16)
-        Me.lblFRDinfo2.TabIndex = intMinAge
+        Me.lblFRDinfo2.TabIndex = 35
         Me.lblFRDinfo2.Text = "Annuity"
         '
         'cmbLAPayModeFPD
@@ -519,7 +519,7 @@ Partial Public Class LifeLinkPensionSP
         Me.btnDelete.Location = New System.Drawing.Point(8, 467)
         Me.btnDelete.Name = "btnDelete"
         Me.btnDelete.Size = New System.Drawing.Size(66, 22)
-        Me.btnDelete.TabIndex = intMaxAge
+        Me.btnDelete.TabIndex = 70
         Me.btnDelete.Text = "Delete"
         '
         'cmbLAIncomeProof
