@@ -45,9 +45,9 @@ Partial Public Class HealthProtector
             TotalFPD = dr("COLLECTEDPRODUCTFPD")
             cmbLAPayModeFPD.SelectedIndex = GetComboText(dr("MODEOFPAYMENTFPD"), cmbLAPayModeFPD)
             ' Each proof flag is True only when its column holds exactly "Submitted".
-            IsSignedBI = IIf(dr("EBI_PROOF") = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(dr("HT_WT") = "Submitted", True, False)
-            IsNomPropAppointee = IIf(dr("NOM_AP") = "Submitted", True, False)
+            IsSignedBI = IIf(dr("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(dr("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(dr("NOM_AP").ToString = "Submitted", True, False)
             txtAnnualPremium.Text = dr("T_PREMIUM_INSTALLMENT")
             txtHolderIBR.Text = dr("PRODUCTTYPE")
             ' The tax-form column is compared trimmed and upper-cased. Any value other than "PAN"
@@ -220,7 +220,7 @@ Partial Public Class HealthProtector
         sarrdbsql(0) = sarrdbsql(0) & " values('" & strTitle & Replace(EbiTrad.FirstName, "'", "''") & "',' " & Replace(EbiTrad.LastName, "'", "''") & "','" & EbiTrad.Age & "','" & EbiTrad.Term & "','" & EbiTrad.PremiumOption & "',"
         sarrdbsql(0) = sarrdbsql(0) & " '" & EbiTrad.Gender & "'," & Math.Round(EbiTrad.SumAssured) & "," & Math.Round(EbiTrad.ModalPremium) & ",'" & Math.Round(EbiTrad.AnnualPremium) & "','" & Math.Round(EbiTrad.ADBRSumAssured) & "',"
         ' Jet reads a date literal between # signs.
-        sarrdbsql(0) = sarrdbsql(0) & " #" & DateOfBirth & "#,'" & iAge_Parent.ToString & "','" & EbiTrad.ServiceTaxFirstYear & "','" & EbiTrad.SinglePremium & "','" & EbiTrad.AnnualIncome_R1 & "','" & cmbCoverageOption.Text & "','0','0')"
+        sarrdbsql(0) = sarrdbsql(0) & " #" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & iAge_Parent.ToString & "','" & EbiTrad.ServiceTaxFirstYear & "','" & EbiTrad.SinglePremium & "','" & EbiTrad.AnnualIncome_R1 & "','" & cmbCoverageOption.Text & "','0','0')"
         objDB.ExecuteNonSql(sarrdbsql)
     End Sub
     Public Function getDeathBenefitRate(ByVal searchStringDBR As String, ByVal counterY As Integer, ByVal payType As String, ByVal policyTerm As Integer) As Double
