@@ -577,7 +577,7 @@ Partial Public Class ForeverIncome
             MessageBox.Show("The Date is not present on this month Please Select Another", StrProductName)
             cmbPODSPDay.Focus()
         Else
-            ' DateTime.Parse reads month/day/year under the current culture.
+            ' The date is built month first and read month first whatever the culture.
             txtPODSpouseAge.Text = Common.ageCalculation_IA(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
             Me.PopulateUpfront()
         End If

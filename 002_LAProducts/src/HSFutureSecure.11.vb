@@ -461,8 +461,7 @@ Partial Public Class HSFutureSecure
         If chkSpouse.Checked = True Then
             chkChild1.Enabled = True
             If CheckDOB(cmbSpouseDay.Text, cmbSpouseMonth.Text, cmbSpouseYear.Text) = True Then
-                ' The date string is built month first. DateTime.Parse reads it in the current
-                ' culture's date order.
+                ' The date string is built month first and read month first whatever the culture.
                 txtSpouseCurrentAge.Text = ageCalculation(DateTime.Parse(cmbSpouseMonth.Text + "/" + cmbSpouseDay.Text + "/" + cmbSpouseYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
             End If
         End If

@@ -48,8 +48,7 @@ Partial Public Class HSFutureSecure
         If chkSpouse.Checked = True Then
             strSpouseName = txtSpouse.Text
             strSpouseGender = cmbSpouseGender.Text
-            ' Built as month/day/year text and converted with the current culture's date order, so
-            ' a day-first culture swaps or rejects it; an impossible date throws.
+            ' Built from the year, month and day combos; an impossible date throws.
             dtSpouseDOB = New Date(Integer.Parse(cmbSpouseYear.Text), Integer.Parse(cmbSpouseMonth.Text), Integer.Parse(cmbSpouseDay.Text))
             ' Implicit string-to-Integer conversion throws on empty or non-numeric text.
             intSpouseAge = txtSpouseCurrentAge.Text

@@ -543,8 +543,7 @@ Partial Public Class HealthProtector
     Private Sub cmbPODSPDay_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbPODSPDay.SelectedIndexChanged, cmbPODSPMonth.SelectedIndexChanged, cmbPODSPYear.SelectedIndexChanged
 
         If LoadComplete Then
-            ' The date is built as month/day/year and parsed with the current culture's date
-            ' order.
+            ' The date is built month first and read month first whatever the culture.
             txtPODSpouseAge.Text = ageCalculation_IA(Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
             iAge_Parent = Convert.ToInt16(txtPODSpouseAge.Text)
             ValidateInputData()

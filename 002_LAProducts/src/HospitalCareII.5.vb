@@ -55,8 +55,7 @@ Partial Public Class HospitalCareII
         ' and children below use 25, 7, 6 and 5.
         cmbSelfYear.SelectedIndex = 26
         If CheckDOB(cmbSelfDay.Text, cmbSelfMonth.Text, cmbSelfYear.Text) Then
-            ' The string is built month first, so Date.Parse depends on a current culture that
-            ' reads month before day.
+            ' The string is built month first and read month first whatever the culture.
             txtSelfCurrentAge.Text = ageCalculation(Date.Parse(cmbSelfMonth.Text & "/" & cmbSelfDay.Text & "/" & cmbSelfYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
             Age = txtSelfCurrentAge.Text
         End If

@@ -89,8 +89,7 @@ Partial Public Class HospitalCareII
             ' CheckDOB runs first so an impossible day such as 31 in a 30-day month is rejected
             ' before Date.Parse sees it.
             If CheckDOB(CInt(cmbSpouseDay.Text), CInt(cmbSpouseMonth.Text), CInt(cmbSpouseYear.Text)) = True Then
-                ' The string is built month first and parsed with the current culture's date
-                ' order, so it matches only where that order is month/day/year.
+                ' The date is built month first and read month first whatever the culture.
                 txtSpouseCurrentAge.Text = ageCalculation(Date.Parse(cmbSpouseMonth.Text & "/" & cmbSpouseDay.Text & "/" & cmbSpouseYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
                 CalcModalPremium(True)
             Else

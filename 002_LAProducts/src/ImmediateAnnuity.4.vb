@@ -115,7 +115,7 @@ Partial Public Class ImmediateAnnuity
 
         Call cmbPODSPAge_SelectedIndexChanged(sender, e)
         LoadComplete = True
-        ' The date is built as month/day/year and read by Date.Parse in the current culture.
+        ' The date is built month first and read month first whatever the culture.
         txtPODSpouseAge.Text = AgeCalculation(Date.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture))
         MaritalChange()
         'Payment Mode Changes 20 August 2008

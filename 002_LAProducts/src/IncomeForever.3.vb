@@ -87,8 +87,7 @@ Partial Public Class IncomeForever
         cmbPODSPYear.SelectedIndex = 0
         cmbPODSPDay.SelectedIndex = Math.Min(cmbPODSPDay.SelectedIndex, DateTime.DaysInMonth(Integer.Parse(cmbPODSPYear.Text), cmbPODSPMonth.SelectedIndex + 1) - 1)
 
-        ' The date string is built month/day/year and must match the order DateTime.Parse expects
-        ' under the current culture.
+        ' The date is built month first and read month first whatever the culture.
         txtPODSpouseAge.Text = ageCalculation(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
 
         MaritalChange()
