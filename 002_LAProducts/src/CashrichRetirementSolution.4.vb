@@ -651,11 +651,11 @@ Partial Public Class CashrichRetirementSolution
             End If
         Else
             If SALES_CHNL = "CA" Then
-                If iYEAR = 1 Then COMM = 0.05 Else COMM = 0.05
+                COMM = 0.05
             ElseIf SALES_CHNL = "BR" Then
-                If iYEAR = 1 Then COMM = 0.05 Else COMM = 0.05
+                COMM = 0.05
             Else
-                If iYEAR = 1 Then COMM = 0.05 Else COMM = 0.05
+                COMM = 0.05
             End If
         End If
         Return COMM
