@@ -158,6 +158,9 @@ Partial Public Class ShubhLife
             If Age >= intMinRiderEntryAge And Age <= intMaxRiderEntryAge Then
                 txtFRDRiderTerm3.Text = (PopulateRiderTermWOP())
 
+            Else
+                chkFRDRider3.Checked = False
+                Exit Sub
             End If
             txtFRDRiderSA3.Text = txtModalPremium.Text
 
@@ -308,7 +311,7 @@ Partial Public Class ShubhLife
             cmbSumAssuredMultiple.Items.Add(10)
             cmbSumAssuredMultiple.SelectedIndex = 0
             cmbSumAssuredMultiple.Enabled = True
-        ElseIf cmbPremPayOption.SelectedItem = "Five Pay" And Age > 55 Then
+        ElseIf cmbPremPayOption.SelectedItem = "Five Pay" And Age >= 55 Then
             cmbSumAssuredMultiple.Items.Clear()
             cmbSumAssuredMultiple.Items.Add(7)
             cmbSumAssuredMultiple.SelectedIndex = 0
