@@ -133,7 +133,7 @@ Partial Public Class ShubhRetirementSP1
                         colEBI(intCurrentRow - 1, intCurrentColumn).FundBalValueScene1 = colEBI(intCurrentRow - 1, intCurrentColumn).AmountAvailableForInvestment - (colEBI(intCurrentRow - 1, intCurrentColumn).PolicyAdminCharge * (1 + dblTax_Prem * int_column)) + colEBI(intCurrentRow - 2, 12).Final_FV1
                         colEBI(intCurrentRow - 1, intCurrentColumn).FundBalValueScene2 = colEBI(intCurrentRow - 1, intCurrentColumn).AmountAvailableForInvestment - (colEBI(intCurrentRow - 1, intCurrentColumn).PolicyAdminCharge * (1 + dblTax_Prem * int_column)) + colEBI(intCurrentRow - 2, 12).Final_FV2
                         colEBI(intCurrentRow - 1, intCurrentColumn).FundValueForYieldScene1 = colEBI(intCurrentRow - 1, intCurrentColumn).AmountAvailableForInvestmentYeild - colEBI(intCurrentRow - 1, intCurrentColumn).PolicyAdminCharge + colEBI(intCurrentRow - 2, 12).Final_FVYield1
-                        colEBI(intCurrentRow - 1, intCurrentColumn).FundValueForYieldScene2 = colEBI(intCurrentRow - 1, intCurrentColumn).AmountAvailableForInvestmentYeild - colEBI(intCurrentRow - 1, intCurrentColumn).PolicyAdminCharge + colEBI(intCurrentRow - 2, 12).Final_FVYield1
+                        colEBI(intCurrentRow - 1, intCurrentColumn).FundValueForYieldScene2 = colEBI(intCurrentRow - 1, intCurrentColumn).AmountAvailableForInvestmentYeild - colEBI(intCurrentRow - 1, intCurrentColumn).PolicyAdminCharge + colEBI(intCurrentRow - 2, 12).Final_FVYield2
                     Else
                         ' Every other month carries forward the final values of the month just
                         ' before it. Those values are set near the end of the previous pass, so
@@ -141,7 +141,7 @@ Partial Public Class ShubhRetirementSP1
                         colEBI(intCurrentRow - 1, intCurrentColumn).FundBalValueScene1 = colEBI(intCurrentRow - 1, intCurrentColumn).AmountAvailableForInvestment - (colEBI(intCurrentRow - 1, intCurrentColumn).PolicyAdminCharge * (1 + dblTax_Prem * int_column)) + colEBI(intCurrentRow - 1, intCurrentColumn - 1).Final_FV1
                         colEBI(intCurrentRow - 1, intCurrentColumn).FundBalValueScene2 = colEBI(intCurrentRow - 1, intCurrentColumn).AmountAvailableForInvestment - (colEBI(intCurrentRow - 1, intCurrentColumn).PolicyAdminCharge * (1 + dblTax_Prem * int_column)) + colEBI(intCurrentRow - 1, intCurrentColumn - 1).Final_FV2
                         colEBI(intCurrentRow - 1, intCurrentColumn).FundValueForYieldScene1 = colEBI(intCurrentRow - 1, intCurrentColumn).AmountAvailableForInvestmentYeild - colEBI(intCurrentRow - 1, intCurrentColumn).PolicyAdminCharge + colEBI(intCurrentRow - 1, intCurrentColumn - 1).Final_FVYield1
-                        colEBI(intCurrentRow - 1, intCurrentColumn).FundValueForYieldScene2 = colEBI(intCurrentRow - 1, intCurrentColumn).AmountAvailableForInvestmentYeild - colEBI(intCurrentRow - 1, intCurrentColumn).PolicyAdminCharge + colEBI(intCurrentRow - 1, intCurrentColumn - 1).Final_FVYield1
+                        colEBI(intCurrentRow - 1, intCurrentColumn).FundValueForYieldScene2 = colEBI(intCurrentRow - 1, intCurrentColumn).AmountAvailableForInvestmentYeild - colEBI(intCurrentRow - 1, intCurrentColumn).PolicyAdminCharge + colEBI(intCurrentRow - 1, intCurrentColumn - 1).Final_FVYield2
                     End If
 
 
