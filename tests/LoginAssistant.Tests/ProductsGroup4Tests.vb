@@ -234,6 +234,22 @@ Public Class ProductsGroup4Tests
         End Sub)
     End Sub
 
+    ' The scenario 2 (4%) rows show the yield of scenario 2's own fund, below the 8% rows' yield.
+    <Fact>
+    Public Sub ShubhRetirementSP1_ScenarioTwoYieldIsOnItsOwnFund()
+        OnOwnThread(Sub()
+            Dim frm = Open("Shubh Retirement SP1", 36)
+            Try
+                ValidAndEbi(Prod(frm, "Shubh Retirement SP1"))
+                Dim y8 = CDbl(Scalar("select Yield from SRSP where IllustrationOption = 8 limit 1"))
+                Dim y4 = CDbl(Scalar("select Yield from SRSP where IllustrationOption = 4 limit 1"))
+                Assert.True(y8 - y4 > 3, y8 & " / " & y4)
+            Finally
+                Shut(frm)
+            End Try
+        End Sub)
+    End Sub
+
     <Fact>
     Public Sub SaveNProtect_PremiumFromSumAssuredAndIllustration()
         OnOwnThread(Sub()
