@@ -392,6 +392,22 @@ Public Class ProductsGroup4Tests
         End Sub)
     End Sub
 
+    ' At 55 the Five Pay option offers the multiple 7 alone, as for older lives.
+    <Fact>
+    Public Sub ShubhLife_FivePayAt55OffersMultipleSeven()
+        OnOwnThread(Sub()
+            Dim frm = Open("Shubh Life", 54)
+            Try
+                Dim p = Prod(frm, "Shubh Life")
+                Assert.Equal(55, CInt(p.Age))
+                Assert.Equal("Five Pay", Ctl(Of ComboBox)(p, "cmbPremPayOption").Text)
+                Assert.Equal({"7"}, Ctl(Of ComboBox)(p, "cmbSumAssuredMultiple").Items.Cast(Of Object).Select(Function(o) CStr(o)).ToArray())
+            Finally
+                Shut(frm)
+            End Try
+        End Sub)
+    End Sub
+
     ' Written as a later product of a combo, the products row carries the same sub-name as when
     ' written as the first product (the rules engine builds the application number from it).
     <Fact>
