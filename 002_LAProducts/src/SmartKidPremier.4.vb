@@ -1002,7 +1002,8 @@ Partial Public Class SmartKidPremier
             ar_EOPSKP(intYear - 2).YieldScene2 = ((1 + IRR(dblPremiumArr, 0)) ^ 12 - 1) * 100
             YieldForScene2 = ar_EOPSKP(intYear - 2).YieldScene2
         Catch ex As Exception
-            'do nothing
+            'tell the user the yield could not be worked out
+            MsgBox("Yield could not be calculated: " & ex.Message)
         End Try
         '**********************************************************************************
         'Round to '0 decimal
