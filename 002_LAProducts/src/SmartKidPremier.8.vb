@@ -41,7 +41,7 @@ Partial Public Class SmartKidPremier
                                      "GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
                                      "values('" & _
                                          1 & "','" & _
-                                         Replace(FirstName, "\'", "\'\'") & "','" & Replace(LastName, "\'", "\'\'") & "',#" & _
+                                         Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & _
                                          CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                          Gender & "'," & Age & ",'" & AgeProof & "','" & _
                                          MaritalStatus & "','Yes','" & _
@@ -54,7 +54,7 @@ Partial Public Class SmartKidPremier
                                      "GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
                                      "values('" & _
                                          1 & "','" & _
-                                         Replace(FirstName, "\'", "\'\'") & "','" & Replace(LastName, "\'", "\'\'") & "',#" & _
+                                         Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & _
                                          CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                          Gender & "'," & Age & ",'" & AgeProof & "','" & _
                                          MaritalStatus & "','No','" & _
@@ -69,8 +69,8 @@ Partial Public Class SmartKidPremier
                                             "GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
                                             "values('" & AppNo & "','" & _
                                                 Date.Today & "','" & _
-                                                Replace(FirstName, "\'", "\'\'") & "','" & _
-                                                Replace(LastName, "\'", "\'\'") & "',#" & _
+                                                Replace(FirstName, "'", "''") & "','" & _
+                                                Replace(LastName, "'", "''") & "',#" & _
                                                 CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                                 Gender & "'," & _
                                                 Age & ",'" & _
@@ -84,8 +84,8 @@ Partial Public Class SmartKidPremier
                                             "GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) " & _
                                             "values('" & AppNo & "','" & _
                                                 Date.Today & "','" & _
-                                                Replace(FirstName, "\'", "\'\'") & "','" & _
-                                                Replace(LastName, "\'", "\'\'") & "',#" & _
+                                                Replace(FirstName, "'", "''") & "','" & _
+                                                Replace(LastName, "'", "''") & "',#" & _
                                                 CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                                 Gender & "'," & _
                                                 Age & ",'" & _
@@ -177,7 +177,7 @@ Partial Public Class SmartKidPremier
         strInsertDataSQL(1) &= "," & Integer.Parse(txtPODAgeofChildMaturity.Text)
         strInsertDataSQL(1) &= ",'" & cmbSalesChannel.Text & "'"
         strInsertDataSQL(1) &= "," & IIf(ChkJointLife.Checked = False, 0, 1)
-        strInsertDataSQL(1) &= ",'" & txtSpouseName.Text & "'"
+        strInsertDataSQL(1) &= ",'" & Replace(txtSpouseName.Text, "'", "''") & "'"
         strInsertDataSQL(1) &= ",'" & cmbPDGender.Text & "'"
         strInsertDataSQL(1) &= "," & Integer.Parse(txtSpousAge.Text)
         strInsertDataSQL(1) &= ",'" & Convert.ToDateTime(cmbSpouseYear.Text.Trim & "/" & cmbSpouseMonth.Text.Trim & "/" & cmbSpouseDay.Text) & "'"
