@@ -93,8 +93,8 @@ Partial Public Class SmartKidRegularPremium
         chkFRDRider_CheckedChanged(sender, e) 'To disable/ enable corresponding textboxes
         txtPODSumAssured.Text = "200000"
         txtFRDRiderSumAssured1.Text = txtPODSumAssured.Text
-        txtFRDRiderCoverageTerm1.Text = iTerm.ToString()
-        txtFRDRiderCoverageAge1.Text = (iTerm + CInt(Age)).ToString()
+        txtFRDRiderCoverageTerm1.Text = txtPODTermofIllustration.Text
+        txtFRDRiderCoverageAge1.Text = CStr(Integer.Parse(txtPODTermofIllustration.Text) + CInt(Age))
 
         LoadComplete = True
 
