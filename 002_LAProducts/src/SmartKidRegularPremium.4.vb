@@ -230,9 +230,8 @@ Partial Public Class SmartKidRegularPremium
         ' This guard uses And, so it exits only when both flags are off. The rider 2 handler uses
         ' Or instead.
         If Not LoadComplete And LoadEXE = False Then Exit Sub
-        ' This sum adds rider 1's box, which mirrors the base sum assured once loading is
-        ' complete.
-        If (Integer.Parse(txtFRDRiderSumAssured3.Text) + Integer.Parse(txtFRDRiderSumAssured1.Text) > Integer.Parse(txtPODSumAssured.Text) Or _
+        ' This sum adds the ADBR rider's box (rider 2) to the ABR amount.
+        If (Integer.Parse(txtFRDRiderSumAssured3.Text) + Integer.Parse(txtFRDRiderSumAssured2.Text) > Integer.Parse(txtPODSumAssured.Text) Or _
         Integer.Parse(txtFRDRiderSumAssured3.Text) > Integer.Parse(txtPODSumAssured.Text)) And _
         Integer.Parse(txtFRDRiderSumAssured3.Text) > 2500000 Then MessageBox.Show("Minimum S.A. Rs. 1,00,000/- and Maximum S.A. is Base S.A or Rs. 25,00,000/- whichever is lower. ABR plus ADBR SA cannot be more than Base SA", StrProductName)
         If chkFRDRider3.Checked And ValidateSA(txtFRDRiderSumAssured3) Then PopulateUpfront()
