@@ -394,7 +394,7 @@ Partial Public Class SmartKidRegularPremium
                 ' After the loop iLoops is iTerm_SKRP + 1, so iLoops - 2 is the final year's row.
                 ' The last cash flow is that year's bonus, terminal bonus included, plus its
                 ' payout. IRR throws when it cannot converge or the flows never change sign; the
-                ' empty Catch then leaves the yield at its earlier value.
+                ' Catch then sets that scenario's yield to 0.
                 dIRREBI10_SKRP(iTerm_SKRP) = dTempEBI_SKRP(iLoops - 2, 6) + dTempEBI_SKRP(iLoops - 2, 11)
                 dYield10 = IRR(dIRREBI10_SKRP, 0.1)
             Else
@@ -403,7 +403,7 @@ Partial Public Class SmartKidRegularPremium
             End If
 
         Catch ex
-
+            If iScenario = 0 Then dYield10 = 0 Else dYield6 = 0
         End Try
 
         'Code For Showing New Rows Added On EBI Grid
