@@ -41,6 +41,7 @@ Partial Public Class SmartkidNewULRP
         Dim dRRBCharges As Double
         Dim dTotalCharges As Double
         Dim dbTopupSA As Double
+        Dim dTopupSAByYear(iTerm_SKUL) As Double
         Dim dDBTopupSA_SKUL As Double
         Dim dRiderRestrictionFactor_SKUL As Double
 
@@ -99,6 +100,7 @@ Partial Public Class SmartkidNewULRP
             Else
                 dDBTopupSA_SKUL = dbTopupSA
             End If
+            dTopupSAByYear(iTermCounter - 1) = dbTopupSA
             dTempEBI_SKUL(iTermCounter - 1, 14) = Math.Round(dbTopup)
 
             Dim dbWithdrawal As Double = Me.TheWithDrawlForTheYear_SKUL(iTermCounter)
@@ -434,7 +436,7 @@ Partial Public Class SmartkidNewULRP
 
                 sarrdbsql(0) = sarrdbsql(0) & " '" & Replace(cmbPODPaymentMode.Text, "'", "''") & "','" & Replace(txtPODModalPremium.Text, "'", "''") & "','" & dEBIof10_SKUL(iTermCounter, 26) & "','" & dEBIof10_SKUL(iTermCounter, 27) & "','" & dEBIof10_SKUL(iTermCounter, 28) & "','" & dEBIof10_SKUL(iTermCounter, 29) & "','" & dEBIof10_SKUL(iTermCounter, 30) & "','" & IIf(chkFRDRGF.Checked, "Yes", "No") & "'," & flgRGF & ","
 
-                sarrdbsql(0) = sarrdbsql(0) & " '" & dFBalPercent_LFTS * 100 & "','" & dMultPercent_LFTS * 100 & "','" & dRichPercent_LFTS * 100 & "','" & dbTopupSA & "','" & dEBIof10_SKUL(iTermCounter, 14) & "')"
+                sarrdbsql(0) = sarrdbsql(0) & " '" & dFBalPercent_LFTS * 100 & "','" & dMultPercent_LFTS * 100 & "','" & dRichPercent_LFTS * 100 & "','" & dTopupSAByYear(iTermCounter) & "','" & dEBIof10_SKUL(iTermCounter, 14) & "')"
 
                 objDB.ExecuteNonSql(sarrdbsql)
 
