@@ -40,8 +40,8 @@ Partial Public Class SmartkidNewULRP
                         "MARITAL_STATUS," & _
                         "STAFF) " & _
                         "values('" & 1 & "','" & _
-                        Replace(FirstName, "\'", "\'\'") & "','" & _
-                        Replace(LastName, "\'", "\'\'") & "',#" & _
+                        Replace(FirstName, "'", "''") & "','" & _
+                        Replace(LastName, "'", "''") & "',#" & _
                         CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                         Gender & "'," & _
                         Age & ",'" & _
@@ -59,8 +59,8 @@ Partial Public Class SmartkidNewULRP
                         "MARITAL_STATUS," & _
                         "STAFF) " & _
                         "values('" & 1 & "','" & _
-                        Replace(FirstName, "\'", "\'\'") & "','" & _
-                        Replace(LastName, "\'", "\'\'") & "',#" & _
+                        Replace(FirstName, "'", "''") & "','" & _
+                        Replace(LastName, "'", "''") & "',#" & _
                         CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                         Gender & "'," & _
                         Age & ",'" & _
@@ -83,8 +83,8 @@ Partial Public Class SmartkidNewULRP
                             "STAFF) " & _
                             "values('" & _
                             AppNo & "','" & Date.Today & "','" & _
-                            Replace(FirstName, "\'", "\'\'") & "','" & _
-                            Replace(LastName, "\'", "\'\'") & "',#" & _
+                            Replace(FirstName, "'", "''") & "','" & _
+                            Replace(LastName, "'", "''") & "',#" & _
                             CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                             Gender & "'," & _
                             Age & ",'" & _
@@ -104,8 +104,8 @@ Partial Public Class SmartkidNewULRP
                             "STAFF) " & _
                             "values('" & _
                             AppNo & "','" & Date.Today & "','" & _
-                            Replace(FirstName, "\'", "\'\'") & "','" & _
-                            Replace(LastName, "\'", "\'\'") & "',#" & _
+                            Replace(FirstName, "'", "''") & "','" & _
+                            Replace(LastName, "'", "''") & "',#" & _
                             CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                             Gender & "'," & _
                             Age & ",'" & _
