@@ -424,4 +424,19 @@ Public Class ProductsGroup5Tests
                 Assert.Equal("20028", Ctl(Of TextBox)(p, "txtPremInst").Text)
             End Sub)
     End Sub
+
+    ' A joint-life application whose spouse is named D'Souza is saved with that name.
+    <Fact>
+    Public Sub SmartKidPremier_SpouseNameWithApostropheSaved()
+        Const appNo As String = "55500015"
+        WriteRulesResponse(appNo)
+        WithProduct("SmartKid Premier", "products", 30,
+            Sub(frm, p, boxes)
+                Ctl(Of CheckBox)(p, "ChkJointLife").Checked = True
+                SetText(p, "txtSpouseName", "D'Souza")
+                p.AppNo = appNo
+                p.InsertApplicantData("PQS", 1)
+                Assert.Equal("D'Souza", CStr(Scalar("select MA_SPOUSENAME from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & appNo & "'")))
+            End Sub)
+    End Sub
 End Class
