@@ -294,7 +294,7 @@ Partial Public Class TaxFreeIncomeSolution
             ' The frame extends 5 points beyond the left and right margins and 5 points above the
             ' top margin. It sits exactly on the bottom margin.
             rect.Left += (document.LeftMargin - 5)
-            rect.Right -= (document.RightMargin + 5)
+            rect.Right -= (document.RightMargin - 5)
             rect.Top -= (document.TopMargin - 5)
             rect.Bottom += document.BottomMargin
             pdcb.SetColorStroke(iTextSharp.text.BaseColor.Black)
