@@ -179,6 +179,7 @@ Partial Public Class TaxFreeIncomeSolution
         Else
             iTerm = int32.Parse(cmbincomestartAge.Text) - Age
         End If
+        Return iTerm
 
     End Function
 
