@@ -68,6 +68,7 @@ Partial Public Class TaxFreeIncomeSolution
 			End If
 		End If
 		If QPEorPQS = "QPE" Then
+			strInsertDataSQL(1) = ""
 		Else
 
 			If QPEorPQS = "PQS" Then
@@ -110,7 +111,6 @@ Partial Public Class TaxFreeIncomeSolution
 			strInsertDataSQL(1) = strInsertDataSQL(1) & ",'" & EscapeSqlText(IncomeProof) & "'" & IIf(IsSignedBI, ",'Submitted'", ",'Not Submitted'") & IIf(IsNomPropAppointee, ",'Submitted'", ",'Not Submitted'")
 			strInsertDataSQL(1) = strInsertDataSQL(1) & "," & TotalFPD
 			strInsertDataSQL(1) = strInsertDataSQL(1) & ",'" & EscapeSqlText(PayModeFPD) & "'"
-		End If
 
 		strInsertDataSQL(1) = strInsertDataSQL(1) & "," & term
 		strInsertDataSQL(1) = strInsertDataSQL(1) & "," & Prem
@@ -126,9 +126,10 @@ Partial Public Class TaxFreeIncomeSolution
 		"", "")
 
 		strInsertDataSQL(1) = strInsertDataSQL(1) & "','" & IIf(cmbPODPaymentMode.Text = "Monthly-ECS", _
-		"", "'")
+		"'", "'")
 
 		strInsertDataSQL(1) = strInsertDataSQL(1) & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & ")"
+		End If
 
 		dsPol = New DataSet
 
