@@ -348,6 +348,23 @@ Public Class ProductsGroup5Tests
             End Sub)
     End Sub
 
+    ' Monthly-ECS: the PQS save closes the quote of the ECS city name, so the product row is written.
+    <Fact>
+    Public Sub SystematicRetirementSolution_MonthlyEcsSaveWritesProductRow()
+        Const appNo As String = "55500015"
+        WriteRulesResponse(appNo)
+        WithProduct("Systematic Retirement Solution", "combo", 30,
+            Sub(frm, p, boxes)
+                SetText(p, "cmbPODPaymentMode", "Monthly-ECS")
+                SetText(p, "txtPODModalPremium", "5000")
+                Assert.True(p.ValidateInputData(), String.Join(" / ", boxes.Texts))
+                p.AppNo = appNo
+                p.InsertApplicantData("PQS", 1)
+                Assert.Empty(boxes.Texts)
+                Assert.Equal("Monthly-ECS", CStr(Scalar("select MODEOFPAYMENT from PQS_LA_PRODUCT_DETAILS where APPLICATION_FORM_NO='" & appNo & "'")))
+            End Sub)
+    End Sub
+
     ' frmProduct's Print InstaQuote with the login section filled saves the application; FrmMain's
     ' retrieve by that number opens it again. entries ("box=value;...") are entered first; each box
     ' of checks shows again the text it had when the quote was printed.
