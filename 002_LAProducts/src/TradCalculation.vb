@@ -366,7 +366,7 @@ Public Class TRADCalculation
     Private Function getBonusRate(ByVal productId As String, ByVal ppt As Integer, ByVal scenario As Integer) As Double
         Dim output As Double
 
-        Select Case productId
+        Select Case productId.ToUpper
             Case "AB"
                 If scenario = 1 Then
                     output = IIf(ppt = 1, 0.028, 0.0125)
