@@ -169,11 +169,11 @@ Public Class ULIPCalculation
 
         If salesChannel.ToUpper().IndexOf("CA") > 0 Then
             salesChannel = "CA"
-        ElseIf salesChannel.ToUpper().IndexOf("Agency") > 0 Then
+        ElseIf salesChannel.ToUpper().IndexOf("AGENCY") > 0 Then
             salesChannel = "AGENCY"
-        ElseIf salesChannel.ToUpper().IndexOf("OBTERO") > 0 Or salesChannel.ToUpper().IndexOf("Bluechip") > 0 Or salesChannel.ToUpper().IndexOf("Brokers") > 0 Or salesChannel.ToUpper().IndexOf("Bajaj") > 0 Then
+        ElseIf salesChannel.ToUpper().IndexOf("OBTERO") > 0 Or salesChannel.ToUpper().IndexOf("BLUECHIP") > 0 Or salesChannel.ToUpper().IndexOf("BROKERS") > 0 Or salesChannel.ToUpper().IndexOf("BAJAJ") > 0 Then
             salesChannel = "OBTERO"
-        ElseIf salesChannel.ToUpper().IndexOf("Proprietary") > 0 Then
+        ElseIf salesChannel.ToUpper().IndexOf("PROPRIETARY") > 0 Then
             salesChannel = "PROPRIETARY"
         End If
         ' The instalment paid in each due month. Charges, admin and commission work from
@@ -1865,6 +1865,7 @@ Public Class ULIPCalculation
         Dim connection As New OleDbConnection(), command As OleDbCommand = New OleDbCommand(), commandGreaterThanAge2 As OleDbCommand = New OleDbCommand(), connectionString As String = dbUtility.getDbPath()
         Dim returnValue As Double
         connection.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + connectionString + ";Persist Security Info=False"
+        Try
         connection.Open()
         objParameterToRead = New EBIParameters
         Dim SAslab_WBII As Integer, SAslab_EBI As Integer, SAslab_EW2 As Integer, SAslab_GWP As Integer, SAslab_sksuper As Integer
@@ -2063,6 +2064,9 @@ Public Class ULIPCalculation
 
         End Select
         Return returnValue
+        Finally
+            connection.Dispose()
+        End Try
     End Function
     ''' <summary>
     ''' UA8 looks up the years of premium left, PPT + 1 - counterY, so PPT 10 in year 3 gives key 8
