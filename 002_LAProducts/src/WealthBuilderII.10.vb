@@ -44,13 +44,13 @@ Partial Public Class WealthBuilderII
                 & "ProposerNRI," _
                 & "DISTANCEMARKET) " _
                 & "values('" & 1 & "','" _
-                & Replace(FirstName, "\'", "\'\'") & "','" _
-                & Replace(LastName, "\'", "\'\'") & "'," _
+                & Replace(FirstName, "'", "''") & "','" _
+                & Replace(LastName, "'", "''") & "'," _
                 & "#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#" & ",'" _
                 & Gender & "'," _
                 & Age & ",'" _
-                & AgeProof & "','" _
-                & MaritalStatus & "'," _
+                & Replace(AgeProof, "'", "''") & "','" _
+                & Replace(MaritalStatus, "'", "''") & "'," _
                 & "'" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & installmentFlag & "')"
             Else
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (" _
@@ -66,13 +66,13 @@ Partial Public Class WealthBuilderII
                 & "ProposerNRI," _
                 & "DISTANCEMARKET) " _
                 & "values('" & 1 & "','" _
-                & Replace(FirstName, "\'", "\'\'") & "','" _
-                & Replace(LastName, "\'", "\'\'") & "'," _
+                & Replace(FirstName, "'", "''") & "','" _
+                & Replace(LastName, "'", "''") & "'," _
                 & "#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#" & ",'" _
                 & Gender & "'," _
                 & Age & ",'" _
-                & AgeProof & "','" _
-                & MaritalStatus & "'," _
+                & Replace(AgeProof, "'", "''") & "','" _
+                & Replace(MaritalStatus, "'", "''") & "'," _
                 & "'" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & installmentFlag & "')"
             End If
 
@@ -93,15 +93,15 @@ Partial Public Class WealthBuilderII
                             & "STAFF," _
                             & "ProposerNRI," _
                             & "DISTANCEMARKET) " _
-                            & "values('" & AppNo _
+                            & "values('" & Replace(AppNo, "'", "''") _
                             & "','" & Date.Today _
-                            & "','" & Replace(FirstName, "\'", "\'\'") & "','" _
-                            & Replace(LastName, "\'", "\'\'") & "'," _
+                            & "','" & Replace(FirstName, "'", "''") & "','" _
+                            & Replace(LastName, "'", "''") & "'," _
                             & "#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#" & ",'" _
                             & Gender & "'," _
                             & Age & ",'" _
-                            & AgeProof & "','" _
-                            & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & installmentFlag & "')"
+                            & Replace(AgeProof, "'", "''") & "','" _
+                            & Replace(MaritalStatus, "'", "''") & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & installmentFlag & "')"
 
                     Else
                         strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (" _
@@ -117,15 +117,15 @@ Partial Public Class WealthBuilderII
                             & "STAFF," _
                             & "ProposerNRI," _
                             & "DISTANCEMARKET) " _
-                            & "values('" & AppNo _
+                            & "values('" & Replace(AppNo, "'", "''") _
                             & "','" & Date.Today _
-                            & "','" & Replace(FirstName, "\'", "\'\'") & "','" _
-                            & Replace(LastName, "\'", "\'\'") & "'," _
+                            & "','" & Replace(FirstName, "'", "''") & "','" _
+                            & Replace(LastName, "'", "''") & "'," _
                             & "#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#" & ",'" _
                             & Gender & "'," _
                             & Age & ",'" _
-                            & AgeProof & "','" _
-                            & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & installmentFlag & "')"
+                            & Replace(AgeProof, "'", "''") & "','" _
+                            & Replace(MaritalStatus, "'", "''") & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & installmentFlag & "')"
 
                     End If
                 Else
