@@ -76,7 +76,7 @@ Partial Public Class WealthBuilderII
             newRow("products_Id") = ProductID
             newRow("productCode") = strProductCode
             newRow("productName") = StrProductName
-            newRow("productSubName") = ""
+            newRow("productSubName") = strSubName
             newRow("basePlanSumAssured") = Me.txtPODSumAssured.Text
             newRow("basePremium") = Me.txtPODModalPremium.Text
             newRow("totalPremiumWOXRT") = Me.txtPODModalPremium.Text
@@ -89,6 +89,7 @@ Partial Public Class WealthBuilderII
             newRow("collectedProductFPD") = TotalFPD
             newRow("singlePremium") = ""
             newRow("comboSeqNo") = ComboSeqNo
+            newRow("productTerm") = Me.cmbTerm.Text
             ' If the term fails to parse here, the exception comes before Rows.Add, so no
             ' partial row is added.
             newRow("productMaturityAge") = (Me.Age + Int32.Parse(Me.cmbTerm.Text))
