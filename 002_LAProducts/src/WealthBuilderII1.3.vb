@@ -107,7 +107,7 @@ Partial Public Class WealthBuilderII1
                 txtPODAnnualPremium.Text = Convert.ToString(Double.Parse(txtPODModalPremium.Text))
 
 
-            ElseIf cmbPODPaymentMode.Text = "Half Yearly" Then
+            ElseIf cmbPODPaymentMode.Text = "Half Yearly" Or cmbPODPaymentMode.Text = "Half-Yearly" Then
                 txtPODAnnualPremium.Text = Convert.ToString(Double.Parse(txtPODModalPremium.Text) * 2)
                 ' Sum assured is ten times the annual premium. For example, a 24000 half-yearly
                 ' premium gives 48000 a year and 480000 cover.
@@ -199,7 +199,7 @@ Partial Public Class WealthBuilderII1
             Case "Yearly"
                 dblTempMod = Double.Parse(intMinAnnualPremium)
                 dblTempVal = Double.Parse(intMaxAnnualPremium)
-            Case "Half-Yearly"
+            Case "Half Yearly", "Half-Yearly"
                 dblTempMod = Math.Floor(Double.Parse(intMinAnnualPremium) / 2)
                 dblTempVal = Math.Floor(Double.Parse(intMaxAnnualPremium) / 2)
             ' Every mode not named above is checked against one twelfth of the annual minimum. For
