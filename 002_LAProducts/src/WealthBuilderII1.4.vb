@@ -100,6 +100,7 @@ Partial Public Class WealthBuilderII1
                 .Item("collectedProductFPD") = TotalFPD
                 .Item("singlePremium") = ""
                 .Item("comboSeqNo") = ComboSeqNo
+                .Item("productTerm") = cmbTerm.Text
                 ' Same maturity-age rule as the first-product branch, with the same parse failure
                 ' on a non-numeric term.
                 .Item("productMaturityAge") = Age + Integer.Parse(cmbTerm.Text)
