@@ -201,6 +201,23 @@ Public Class ProductsGroup5Tests
             End Sub)
     End Sub
 
+    ' Written as a later product (Add Product), the products row carries the same sub-name and
+    ' term as when written as the first product.
+    <Fact>
+    Public Sub WealthBuilderII_LaterProductRowKeepsSubNameAndTerm()
+        WithProduct("Wealth Builder II", "products", 30,
+            Sub(frm, p, boxes)
+                SetText(p, "CmbPPo", "Regular Pay")
+                Dim ds As New DataSet
+                ds.ReadXml(LAProducts.dbUtility.getWorkingFolderPath() & "Sample.xml")
+                Dim t = ds.Tables("products")
+                p.WriteProductData(ds, 0)
+                p.WriteProductData(ds, 1)
+                Assert.Equal("UA6LP1", t.Rows(t.Rows.Count - 1)("productSubName"))
+                Assert.Equal(t.Rows(0)("productTerm"), t.Rows(t.Rows.Count - 1)("productTerm"))
+            End Sub)
+    End Sub
+
     ' Premium 50000 over 10 years: the sum assured must lie between 10 x premium and the age's
     ' multiple; a lower one is refused and raised to that minimum.
     <Fact>
