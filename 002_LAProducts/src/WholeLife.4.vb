@@ -315,21 +315,21 @@ Partial Public Class WholeLife
     End Sub
 
     ''' <summary>
-    ''' VB's And evaluates both sides, so ValidateSA runs, and can show its messages, even when the
-    ''' rider is unchecked. PopulateUpfront runs only when the rider is checked and ValidateSA
+    ''' AndAlso stops at the checkbox, so ValidateSA runs, and can show its messages, only when the
+    ''' rider is checked. PopulateUpfront runs only when the rider is checked and ValidateSA
     ''' passes.
     ''' </summary>
     Private Sub txtFRDRiderSumAssured_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFRDRiderSumAssured4.Validated, txtFRDRiderSumAssured3.Validated, txtFRDRiderSumAssured2.Validated
 
         Select Case sender.Name
             Case "txtFRDRiderSumAssured2"
-                If chkFRDRider2.Checked And ValidateSA(sender) Then PopulateUpfront()
+                If chkFRDRider2.Checked AndAlso ValidateSA(sender) Then PopulateUpfront()
 
             Case "txtFRDRiderSumAssured3"
-                If chkFRDRider3.Checked And ValidateSA(sender) Then PopulateUpfront()
+                If chkFRDRider3.Checked AndAlso ValidateSA(sender) Then PopulateUpfront()
 
             Case "txtFRDRiderSumAssured4"
-                If chkFRDRider4.Checked And ValidateSA(sender) Then PopulateUpfront()
+                If chkFRDRider4.Checked AndAlso ValidateSA(sender) Then PopulateUpfront()
         End Select
 
         ValidateRiderSumAssured(sender.Name)
