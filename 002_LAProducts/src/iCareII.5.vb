@@ -102,11 +102,11 @@ Partial Public Class iCareII
                 "INTERESTAMOUNT, TOTAL_FIRST_PREMIUM, ECSCITY_UI,PRODUCTTYPE,SALESCHANNEL,PREMIUM_TYPE,PAYMENT_MODE) " & _
                 "values('" & _
                 1 & "'," & ProdSeq & ",'APP" & 1 & "','" & SqlText(strProductCode) & "','iCare II','" & SqlText(cmbPayOption.Text) & "'," & _
-                txtPODSumAssured.Text & "," & iPPT & "," & txtPODSumAssured.Text & "," & cmbPODTermofIllustration.Text & "," & txtFRDRiderCoverageAge1.Text & "," & "0" & _
+                Convert.ToDouble(txtPODSumAssured.Text) & "," & iPPT & "," & Convert.ToDouble(txtPODSumAssured.Text) & "," & cmbPODTermofIllustration.Text & "," & Convert.ToDouble(txtFRDRiderCoverageAge1.Text) & "," & "0" & _
                 "," & "0" & "," & "0" & "," & "0" & "," & "0" & "," & "0" & _
                 ",#" & Now.Date.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & dBase_PremAmt & "," & dADBR_PremAmt & "," & dABR_PremAmt & "," & dCIBR_PremAmt & "," & _
                 dAOP & "," & dBase_PremAmt & "," & dServiceTaxOnMP & "," & dEduCessOnMP & "," & dPremiumArrear & "," & Math.Round(dServiceTaxOnMP + dEduCessOnMP) & "," & _
-                dInterestAmount & "," & txtTotFirstPrem.Text & ",'" & SqlText(cmbPODECSCity.Text) & "','" & SqlText(txtADB.Text) & "','" & SqlText(strSalesChannel) & "','" & SqlText(cmbCoverageOption.Text) & "','" & SqlText(IIf(cmbPremFreq.Visible = False, txtPPo.Text, cmbPremFreq.Text)) & "'"
+                dInterestAmount & "," & Convert.ToDouble(txtTotFirstPrem.Text) & ",'" & SqlText(cmbPODECSCity.Text) & "','" & SqlText(txtADB.Text) & "','" & SqlText(strSalesChannel) & "','" & SqlText(cmbCoverageOption.Text) & "','" & SqlText(IIf(cmbPremFreq.Visible = False, txtPPo.Text, cmbPremFreq.Text)) & "'"
         ElseIf (QPEorPQS = "PQS") Then
 
 
@@ -119,11 +119,11 @@ Partial Public Class iCareII
                     "NONSTDAGEPROOFEXTRA, T_PREMIUM_INSTALLMENT,SERVICETAX,EDUCESS,PREMIUMARREAR,STANDEDUCESSARREARS, " &
                     "INTERESTAMOUNT, TOTAL_FIRST_PREMIUM, ECSCITY_UI,PRODUCTTYPE, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD,SALESCHANNEL) " &
                     "values(" & 1 & ",#" & Now.Date.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & SqlText(cmbPremFreq.Text) & "','" & SqlText(txtADB.Text) & "','" & SqlText(cmbCoverageOption.Text) & "','" & SqlText(IIf(cmbPremFreq.Visible = False, txtPPo.Text, cmbPremFreq.Text)) & "','" & SqlText(AppNo) & "'," & ProdSeq & ",'" & SqlText(AppNo) & "','" & SqlText(strProductCode) & "','iCare II','" & SqlText(cmbPayOption.Text) & "'," & _
-                    txtPODSumAssured.Text & "," & iPPT & "," & txtPODSumAssured.Text & "," & cmbPODTermofIllustration.Text & "," & txtFRDRiderCoverageAge1.Text & "," & "0" & _
+                    Convert.ToDouble(txtPODSumAssured.Text) & "," & iPPT & "," & Convert.ToDouble(txtPODSumAssured.Text) & "," & cmbPODTermofIllustration.Text & "," & Convert.ToDouble(txtFRDRiderCoverageAge1.Text) & "," & "0" & _
                     "," & "0" & "," & "0" & "," & "0" & "," & "0" & "," & "0" & _
                     "," & dBase_PremAmt & "," & dADBR_PremAmt & "," & dABR_PremAmt & "," & dCIBR_PremAmt & "," & _
                     dAOP & "," & TempdBasePremAmt & "," & dServiceTaxOnMP & "," & dEduCessOnMP & "," & dPremiumArrear & "," & Math.Round(dServiceTaxOnMP + dEduCessOnMP) & "," & _
-                     dInterestAmount & "," & txtTotFirstPrem.Text & ",'" & SqlText(cmbPODECSCity.Text) & "','" & SqlText(txtADB.Text) & "'"
+                     dInterestAmount & "," & Convert.ToDouble(txtTotFirstPrem.Text) & ",'" & SqlText(cmbPODECSCity.Text) & "','" & SqlText(txtADB.Text) & "'"
         End If
         If (Not Common.B_OBTERO_SaleChannel) Then
             strSalesChannel = cmbSalesChannel.Text
