@@ -44,13 +44,13 @@ Inherits Product
                                         "(APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB" & _
                                         ",GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & _
                                         2 & "','" & _
-                                        Replace(Me.FirstName, "\'", "\'\'") & "','" & _
-                                        Replace(Me.LastName, "\'", "\'\'") & "',#" & _
+                                        Replace(Me.FirstName, "'", "''") & "','" & _
+                                        Replace(Me.LastName, "'", "''") & "',#" & _
                                         CDate(Me.DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                         Me.Gender & "'," & _
                                         Me.Age & ",'" & _
-                                        Me.AgeProof & "','" & _
-                                        Me.MaritalStatus & "','" & _
+                                        Replace(Me.AgeProof, "'", "''") & "','" & _
+                                        Replace(Me.MaritalStatus, "'", "''") & "','" & _
                                         "Yes" & "','" & _
                                         IIf(Me.NoServiceTax = True, "Yes", "No") & "','" & _
                                         strwacver & "')"
@@ -59,13 +59,13 @@ Inherits Product
                                         "(APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB" & _
                                         ",GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & _
                                         2 & "','" & _
-                                        Replace(Me.FirstName, "\'", "\'\'") & "','" & _
-                                        Replace(Me.LastName, "\'", "\'\'") & "',#" & _
+                                        Replace(Me.FirstName, "'", "''") & "','" & _
+                                        Replace(Me.LastName, "'", "''") & "',#" & _
                                         CDate(Me.DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                         Me.Gender & "'," & _
                                         Me.Age & ",'" & _
-                                        Me.AgeProof & "','" & _
-                                        Me.MaritalStatus & "','" & _
+                                        Replace(Me.AgeProof, "'", "''") & "','" & _
+                                        Replace(Me.MaritalStatus, "'", "''") & "','" & _
                                         "No" & "','" & _
                                         IIf(Me.NoServiceTax = True, "Yes", "No") & "','" & _
                                         strwacver & "')"
@@ -79,13 +79,13 @@ Inherits Product
                                             ",GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & _
                                             AppNo & "','" & _
                                             Date.Today & "','" & _
-                                            Replace(Me.FirstName, "\'", "\'\'") & "','" & _
-                                            Replace(Me.LastName, "\'", "\'\'") & "',#" & _
+                                            Replace(Me.FirstName, "'", "''") & "','" & _
+                                            Replace(Me.LastName, "'", "''") & "',#" & _
                                             CDate(Me.DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                             Me.Gender & "'," & _
                                             Me.Age & ",'" & _
-                                            Me.AgeProof & "','" & _
-                                            Me.MaritalStatus & "','" & _
+                                            Replace(Me.AgeProof, "'", "''") & "','" & _
+                                            Replace(Me.MaritalStatus, "'", "''") & "','" & _
                                             "Yes" & "','" & _
                                             IIf(Me.NoServiceTax = True, "Yes", "No") & "','" & _
                                             strwacver & "')"
@@ -95,13 +95,13 @@ Inherits Product
                                             ",GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & _
                                              AppNo & "','" & _
                                              Date.Today & "','" & _
-                                            Replace(Me.FirstName, "\'", "\'\'") & "','" & _
-                                            Replace(Me.LastName, "\'", "\'\'") & "',#" & _
+                                            Replace(Me.FirstName, "'", "''") & "','" & _
+                                            Replace(Me.LastName, "'", "''") & "',#" & _
                                             CDate(Me.DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                             Me.Gender & "'," & _
                                             Me.Age & ",'" & _
-                                            Me.AgeProof & "','" & _
-                                            Me.MaritalStatus & "','" & _
+                                            Replace(Me.AgeProof, "'", "''") & "','" & _
+                                            Replace(Me.MaritalStatus, "'", "''") & "','" & _
                                             "No" & "','" & _
                                             IIf(Me.NoServiceTax = True, "Yes", "No") & "','" & _
                                             strwacver & "')"
