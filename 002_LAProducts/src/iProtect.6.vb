@@ -64,7 +64,7 @@ Partial Public Class iProtect
                 strProductCode = "T27"
                 lblInfo.Text = "Sample Life iProtect (" + strProductCode + ")"
                 txtADB.Text = "0"
-                txtADB.Text = IIf(Convert.ToDouble(txtPODSumAssured.Text) < 5000000, txtPODSumAssured.Text, "5000000")
+                If txtPODSumAssured.Text <> "" Then txtADB.Text = IIf(Convert.ToDouble(txtPODSumAssured.Text) < 5000000, txtPODSumAssured.Text, "5000000")
                 txtADB.Visible = True
                 lblPODTermofIllustration.Visible = True
         End Select
