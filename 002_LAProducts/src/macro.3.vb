@@ -200,10 +200,17 @@ Partial Public Class macro
                     End If
 
                     ' The second pass reruns only the bonus-dependent recurrences. Asset share,
-                    ' deaths and ACC_TAX_TRFR come from the first pass. GAS_ACC_FAC_M is not
-                    ' recomputed here, so every month uses the value left from the final month of
-                    ' the first pass.
+                    ' deaths and ACC_TAX_TRFR come from the first pass. GAS_ACC_FAC_M is
+                    ' recomputed each month from that month's earned rate, as in the first pass.
                     For e = c To Pol_TERM_M
+
+                        If Pol_yr(c) = Pol_yr(e) Or Stochastic = 0 Or Pol_yr(c) <= DUR_IF Then
+                            G_BE_FER_M = BE_FER_M
+                        Else
+                            G_BE_FER_Y = Debt_Ret - BE_FME
+                            G_BE_FER_M = (1 + G_BE_FER_Y) ^ (1 / 12) - 1
+                        End If
+                        GAS_ACC_FAC_M = (1 + G_BE_FER_M) * (1 - AS_dedns_m)
 
                         ' Warning - this uses BE at Pol_TERM_M value and not Ben payment date
                         If e Mod 12 = 0 And e <= Pol_TERM_M And e / 12 >= first_bonyr Then
