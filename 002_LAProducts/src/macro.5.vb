@@ -672,7 +672,7 @@ Partial Public Class macro
                     guaranteedAddition(yearIndex) = ACRD_GA_PP(c)
                     guaranteedSurrenderValue(yearIndex) = GSV_SA(c)
                     estAccumulatedRevBonus(yearIndex) = ACCD_RB_PP(c)
-                    estDeathBenefit(yearIndex) = DTH_BEN_PP(c)
+                    estDeathBenefit(yearIndex) = Min_DTH_BEN_PP(c)
                     ' The table value for policy year yearIndex + 1 is scaled by premium over the
                     ' band default. Example: ape_input 80000 with ppt 7 scales by 80000 / 35000 ≈
                     ' 2.29.
