@@ -823,7 +823,7 @@ Partial Public Class macro
                     guaranteedAddition(n) = ACRD_GA_PP(c)
                     guaranteedSurrenderValue(n) = GSV_SA(c)
                     estAccumulatedRevBonus(n) = (ACCD_RB_PP(c))
-                    estDeathBenefit(n) = DTH_BEN_PP(c)
+                    estDeathBenefit(n) = Min_DTH_BEN_PP(c)
                     traditionalop(n).EstimatedTerminalBonus1 = estTerminalBonus
                     traditionalop(n).EstimatedTotalVestingAmtScene1 = estTotalMaturityBonus
                     traditionalop(n).GuaranteeMaturityBanefit = Math.Floor(SA)
