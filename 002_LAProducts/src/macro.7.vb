@@ -89,6 +89,7 @@ Partial Public Class macro
         Dim dbLocation As String = dbUtility.getDbPath
         myOleConnection.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & dbLocation & ";Persist Security Info=False"
         myOleConnection.Open()
+        Try
 
         Select Case productId
 
@@ -162,7 +163,9 @@ Partial Public Class macro
                 rates(3) = ((factor / 100000) * tableValue)
 
         End Select
-        myOleConnection.Close()
+        Finally
+            myOleConnection.Close()
+        End Try
         Return rates
     End Function
 
@@ -198,6 +201,7 @@ Partial Public Class macro
         Dim dbLocation As String = dbUtility.getDbPath
         myOleConnection.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & dbLocation & ";Persist Security Info=False"
         myOleConnection.Open()
+        Try
 
         Select Case productId
 
@@ -216,7 +220,9 @@ Partial Public Class macro
 
 
         End Select
-        myOleConnection.Close()
+        Finally
+            myOleConnection.Close()
+        End Try
 
         Return licValue
     End Function
@@ -239,6 +245,7 @@ Partial Public Class macro
         Dim dbLocation As String = dbUtility.getDbPath
         myOleConnection.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & dbLocation & ";Persist Security Info=False"
         myOleConnection.Open()
+        Try
 
         ' Four fields, each padded to two digits. For example, saM 10, age 35, ppt 5, term 10
         ' gives "10350510". A value of 100 or more adds digits and shifts the later fields.
@@ -267,7 +274,9 @@ Partial Public Class macro
             myOleCommand3.Dispose()
         End If
 
-        myOleConnection.Close()
+        Finally
+            myOleConnection.Close()
+        End Try
 
         Return tableValue
     End Function
@@ -290,6 +299,7 @@ Partial Public Class macro
         Dim dbLocation As String = dbUtility.getDbPath
         myOleConnection.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & dbLocation & ";Persist Security Info=False"
         myOleConnection.Open()
+        Try
 
         key = saM.ToString("00") & age.ToString("00") & ppt.ToString("00") & policyTerm.ToString("00")
         Select Case yield
@@ -313,7 +323,9 @@ Partial Public Class macro
 
         End Select
 
-        myOleConnection.Close()
+        Finally
+            myOleConnection.Close()
+        End Try
 
         ' Early years show no surrender value: year 1 always, and year 2 too when ppt is 10 or
         ' more. The lookup above runs first, so the counterY column must exist even for these
