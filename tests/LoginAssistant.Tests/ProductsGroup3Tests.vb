@@ -339,6 +339,21 @@ Public Class ProductsGroup3Tests
                                       End Sub)
     End Sub
 
+    ' A surname with an apostrophe is saved as typed (the customer row's insert doubles it).
+    <Fact>
+    Public Sub iCareIIAttachment_SavesSurnameWithApostrophe()
+        OnOwnThread(Sub()
+                        Using s = Host("iCareIIAttachment", 30)
+                            Ctl(s.Frm, "txtPDLastName").Text = "D'Souza"
+                            Enter(s.P, "txtPODSumAssured", "1000000")
+                            Dim again As Product = Nothing
+                            Using SaveAndReload(s.P, again)
+                                Assert.Equal("D'Souza", CStr(DbScalar("select LAST_NAME from PQS_LA_CUSTOMER_DETAILS where APPLICATION_FORM_NO='12345678'")))
+                            End Using
+                        End Using
+                    End Sub)
+    End Sub
+
     <Fact>
     Public Sub iProtect_PremiumFromRateTable()
         Run(Of iProtect)(30, Sub(p)
