@@ -32,9 +32,9 @@ Public Class dbUtility
         Return conn
     End Function
     Public Shared Function fetchColumn(ByVal query As String) As Double
+        Dim cn As OleDbConnection = connectionString()
+        Dim cmd As New OleDbCommand
         Try
-            Dim cn As OleDbConnection = connectionString()
-            Dim cmd As New OleDbCommand
             cn.Open()
             cmd.CommandText = query
             cmd.CommandType = CommandType.Text
@@ -43,13 +43,16 @@ Public Class dbUtility
             cn.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message, strMsgBoxHeaderInfo)
+        Finally
+            cmd.Dispose()
+            cn.Close()
         End Try
     End Function
     Private Shared Function fetchTable(ByVal query As String) As DataSet
+        Dim cn As OleDbConnection = connectionString()
+        Dim cmd As New OleDbCommand
         Try
             Dim ds As New DataSet
-            Dim cn As OleDbConnection = connectionString()
-            Dim cmd As New OleDbCommand
             Dim da As OleDbDataAdapter
             cn.Open()
             cmd.CommandText = query
@@ -63,6 +66,9 @@ Public Class dbUtility
             fetchTable = ds
         Catch ex As Exception
             MessageBox.Show(ex.Message, strMsgBoxHeaderInfo)
+        Finally
+            cmd.Dispose()
+            cn.Close()
         End Try
     End Function
     Public Shared Function getIARate(ByVal rateType As String, ByVal rowNo As Integer, ByVal colNo As Integer) As Double
