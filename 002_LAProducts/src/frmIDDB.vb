@@ -210,7 +210,7 @@ Public Class frmIDDB
         ElseIf GetRequiredAmount(Integer.Parse(btnAdd.Tag)).Text = "" Then
             MessageBox.Show("Please Enter the Amount")
             GetRequiredAmount(Integer.Parse(btnAdd.Tag)).Focus()
-        ElseIf Integer.Parse(btnAdd.Tag) >= 2 And Integer.Parse(GetRequiredPolicyYearNoCombo(Integer.Parse(btnAdd.Tag)).Text) = intProductTerm Then
+        ElseIf Integer.Parse(btnAdd.Tag) >= 11 Or Integer.Parse(GetRequiredPolicyYearNoCombo(Integer.Parse(btnAdd.Tag)).Text) = intProductTerm Then
             btnAdd.Enabled = False
         Else
             GetRequiredPolicyYearNoCombo(Integer.Parse(btnAdd.Tag) + 1).Items.Clear()
@@ -237,7 +237,7 @@ Public Class frmIDDB
         For intCounter As Integer = 2 To 11
             If GetRequiredAmount(intCounter).Visible = True Then
                 intArrayCounter = intCounter
-                dblAmount = Double.Parse(GetRequiredAmount(intCounter).Text)
+                Double.TryParse(GetRequiredAmount(intCounter).Text, dblAmount)
 
                 ' A zero amount passes this check and is handled by the row checks below.
                 If Math.Abs(dblAmount) < 100000 And dblAmount <> 0 Then
@@ -261,9 +261,9 @@ Public Class frmIDDB
                         GetRequiredAmount(intCounter).Focus()
                         Exit Sub
                     End If
-                ElseIf dblModulus >= 500 Then
-                    If MessageBox.Show("Change has been rounded off to Rs. " & dblAmount - dblModulus + 100000 & " Click OK to accept or Cancel to modify.", "Validation", MessageBoxButtons.OKCancel) = DialogResult.OK Then
-                        dblAmount = dblAmount - dblModulus + 100000
+                ElseIf Math.Abs(dblModulus) >= 50000 Then
+                    If MessageBox.Show("Change has been rounded off to Rs. " & dblAmount - dblModulus + 100000 * Math.Sign(dblModulus) & " Click OK to accept or Cancel to modify.", "Validation", MessageBoxButtons.OKCancel) = DialogResult.OK Then
+                        dblAmount = dblAmount - dblModulus + 100000 * Math.Sign(dblModulus)
                         GetRequiredAmount(intCounter).Text = dblAmount.ToString
                         GetRequiredAmount(intCounter).Refresh()
 
@@ -279,11 +279,11 @@ Public Class frmIDDB
                     GetRequiredPolicyYearNoCombo(intCounter).Focus()
                     Exit Sub
                 End If
-                ' A row with neither a year nor an amount has its year combo hidden and is taken
-                ' off the count used by the checks below.
+                ' A row with neither a year nor an amount has its year combo and amount box hidden
+                ' and is taken off the count used by the checks below.
                 If GetRequiredPolicyYearNoCombo(intCounter).SelectedIndex = -1 And dblAmount = 0 And GetRequiredPolicyYearNoCombo(intCounter).Visible = True Then
                     GetRequiredPolicyYearNoCombo(intCounter).Visible = False
-                    GetRequiredPolicyYearNoCombo(intCounter).Visible = False
+                    GetRequiredAmount(intCounter).Visible = False
                     intArrayCounter = intArrayCounter - 1
                 End If
                 If GetRequiredPolicyYearNoCombo(intCounter).SelectedIndex = -1 And GetRequiredPolicyYearNoCombo(intCounter).Visible = True Then
@@ -294,6 +294,11 @@ Public Class frmIDDB
                 If dblAmount = 0 And GetRequiredAmount(intCounter).Visible = True Then
                     MessageBox.Show("Please Enter Amount")
                     GetRequiredAmount(intCounter).Focus()
+                    Exit Sub
+                End If
+                If dblAmount <> 0 And GetRequiredRate(intCounter).SelectedIndex = -1 Then
+                    MessageBox.Show("Please Select Increase/Decrease")
+                    GetRequiredRate(intCounter).Focus()
                     Exit Sub
                 End If
 
@@ -337,8 +342,8 @@ Public Class frmIDDB
             If Double.Parse(GetRequiredAmount(intAmountCounter).Text) <> 0 Then
                 With mvarIDDB
                     ' Index 0 is "Increase" and index 1 is "Decrease", matching the designer item
-                    ' order. A decrease is stored as a negative amount. With no selection the
-                    ' amount is not assigned here.
+                    ' order. A decrease is stored as a negative amount. The checks above make sure
+                    ' one of them is selected.
                     If GetRequiredRate(intAmountCounter).SelectedIndex = 0 Then
                         .dAmountIDDB = Double.Parse(GetRequiredAmount(intAmountCounter).Text)
                     ElseIf GetRequiredRate(intAmountCounter).SelectedIndex = 1 Then
