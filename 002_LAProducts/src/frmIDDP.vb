@@ -307,10 +307,12 @@ Public Class frmIDDP
 
             ' The next row offers only the years after this row's year, up to the payment term.
             ' With a term of 10 and year 4 chosen, it lists 5 to 10.
-            GetRequiredPolicyYearNoCombo(Integer.Parse(btnAdd.Tag) + 1).Items.Clear()
-            For intCounter = Integer.Parse(GetRequiredPolicyYearNoCombo(Integer.Parse(btnAdd.Tag)).Text) + 1 To intPaymentTerm
-                GetRequiredPolicyYearNoCombo(Integer.Parse(btnAdd.Tag) + 1).Items.Add(intCounter)
-            Next
+            If Integer.Parse(btnAdd.Tag) < 11 Then
+                GetRequiredPolicyYearNoCombo(Integer.Parse(btnAdd.Tag) + 1).Items.Clear()
+                For intCounter = Integer.Parse(GetRequiredPolicyYearNoCombo(Integer.Parse(btnAdd.Tag)).Text) + 1 To intPaymentTerm
+                    GetRequiredPolicyYearNoCombo(Integer.Parse(btnAdd.Tag) + 1).Items.Add(intCounter)
+                Next
+            End If
             ShowICBControls()
             GetRequiredPolicyYearNoCombo(Integer.Parse(btnAdd.Tag)).Focus()
         End If
@@ -330,7 +332,7 @@ Public Class frmIDDP
 
         If strProductName = "Premier Life Pension" Then
             ' Only the year in the last shown row is checked here.
-            blnOption = CheckTopUp(Integer.Parse(GetRequiredPolicyYearNoCombo(Integer.Parse(btnAdd.Tag)).Text))
+            blnOption = CheckTopUp(CInt(Val(GetRequiredPolicyYearNoCombo(Integer.Parse(btnAdd.Tag)).Text)))
             If blnOption Then
                 MessageBox.Show("Decrease in premium not allowed if top-up has been done.", "", MessageBoxButtons.OK)
                 GetRequiredPolicyYearNoCombo(Integer.Parse(btnAdd.Tag)).Focus()
@@ -444,7 +446,7 @@ Public Class frmIDDP
         ' changed afterwards. This catches a later row that holds an earlier year.
         For intTemp2 = 2 To intLastSelectedIndex
             For intTemp3 = intTemp2 To intLastSelectedIndex
-                If (GetRequiredPolicyYearNoCombo(intTemp2).Text > GetRequiredPolicyYearNoCombo(intTemp3).Text) And intTemp3 <> intTemp2 Then
+                If (Val(GetRequiredPolicyYearNoCombo(intTemp2).Text) > Val(GetRequiredPolicyYearNoCombo(intTemp3).Text)) And intTemp3 <> intTemp2 Then
                     MsgBox("Not proper sequence", MsgBoxStyle.OkOnly, "Validation")
                     GetRequiredPolicyYearNoCombo(intTemp2).Focus()
                     Exit Sub
