@@ -110,7 +110,7 @@ Public Class frmMail
             txtTo.BackColor = Color.Red
             System.Windows.Forms.MessageBox.Show("Invalid Email Id", "Login Assistant")
             ValidateEmailIDs = False
-        ElseIf Not EmailAddressCheck(txtCC.Text) Then
+        ElseIf txtCC.Text.Trim() <> "" AndAlso Not EmailAddressCheck(txtCC.Text) Then
             txtCC.BackColor = Color.Red
             System.Windows.Forms.MessageBox.Show("Invalid Email Id", "Login Assistant")
             ValidateEmailIDs = False
