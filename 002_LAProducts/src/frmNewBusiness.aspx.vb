@@ -269,7 +269,6 @@ Partial Public Class MediAssure
             drproducts("annualPremium") = ""
             drproducts("annualPremiumEquivalent") = ""
             drproducts("multiplyingFactor") = ""
-            drproducts("productFPD") = ""
             drproducts("productAmountRequired") = ""
             drproducts("singlePremium") = ""
             drproducts("modeOfPaymentFrequency") = ""
