@@ -322,8 +322,9 @@ Public Class frmTopUpEasyRet
     End Sub
     Private Sub btnTopUpAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTopUpAdd.Click
         Dim intTopUpCounter As Integer
+        Dim dblTopUpAmount As Double
         ' The text is compared to 0 numerically, so "0" and "0.00" both match.
-        If GetRequiredTopUp_AmountTextBox(Integer.Parse(btnTopUpAdd.Tag)).Text = 0 Then
+        If Not Double.TryParse(GetRequiredTopUp_AmountTextBox(Integer.Parse(btnTopUpAdd.Tag)).Text, dblTopUpAmount) OrElse dblTopUpAmount = 0 Then
             MessageBox.Show("Please Enter TopUp Amount not less than Rs.2000.")
             GetRequiredTopUp_AmountTextBox(Integer.Parse(btnTopUpAdd.Tag)).Focus()
             Exit Sub
@@ -386,6 +387,7 @@ Public Class frmTopUpEasyRet
     Private Sub btnTopUpClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTopUpClear.Click
         Dim i As Int16
         i = Integer.Parse(btnTopUpAdd.Tag)
+        btnTopUpAdd.Enabled = True
         ' This walks back from the last row to row 2, hiding and zeroing each one. Row 1 always
         ' stays visible, and Tag ends at "1".
         Do While i > 1
@@ -414,11 +416,14 @@ Public Class frmTopUpEasyRet
         Dim intEditIndex As Integer
         intEditIndex = Integer.Parse(btnTopUpAdd.Tag)
 
-        If Double.Parse(GetRequiredTopUp_AmountTextBox(intEditIndex).Text) < 2000 Then
-            MessageBox.Show("Top-up can not less than Rs.2000.")
-            GetRequiredTopUp_AmountTextBox(intEditIndex).Focus()
-            Exit Sub
-        End If
+        ' Every shown row is checked, because an earlier row can be edited after Add left it.
+        For i = 1 To intEditIndex
+            If Double.Parse(GetRequiredTopUp_AmountTextBox(i).Text) < 2000 Then
+                MessageBox.Show("Top-up can not less than Rs.2000.")
+                GetRequiredTopUp_AmountTextBox(i).Focus()
+                Exit Sub
+            End If
+        Next
         ' Save only rejects totals above 100. Unlike Add, it does not require exactly 100.
         If Double.Parse(GetRequiredTopUp_BalancedFundTextBox(intEditIndex).Text) + _
             Double.Parse(GetRequiredTopUp_SecuredFundTextBox(intEditIndex).Text) > 100 Then
