@@ -339,7 +339,7 @@ Partial Public Class frmTopUpNew
 
         ' The comparison is numeric because Option Strict is Off. A row left at its default "0" is
         ' caught here before the 2000 minimum check below.
-        If GetRequiredTopUp_AmountTextBox(Integer.Parse(btnTopUpAdd.Tag)).Text = 0 Then
+        If GetRequiredTopUp_AmountTextBox(Integer.Parse(btnTopUpAdd.Tag)).Text = "" OrElse GetRequiredTopUp_AmountTextBox(Integer.Parse(btnTopUpAdd.Tag)).Text = 0 Then
             MessageBox.Show("Please Enter TopUp Amount not less than Rs.2000.")
             GetRequiredTopUp_AmountTextBox(Integer.Parse(btnTopUpAdd.Tag)).Focus()
             Exit Sub
@@ -411,58 +411,58 @@ Partial Public Class frmTopUpNew
 
     ''' <summary>
     ''' Each later row adds its own cover to the total shown on the row above. For example, 5000 at
-    ''' option 500 is 25000, and with 2500 above it the row shows 27500. This handler runs only when
-    ''' this row's amount or option changes.
+    ''' option 500 is 25000, and with 2500 above it the row shows 27500. This handler runs when
+    ''' this row's amount or option, or the total on the row above, changes.
     ''' </summary>
-    Private Sub cmbTopUpSumAssuredOption2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbTopUpSumAssuredOption2.SelectedIndexChanged, txtTopUpAmount2.TextChanged
+    Private Sub cmbTopUpSumAssuredOption2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbTopUpSumAssuredOption2.SelectedIndexChanged, txtTopUpAmount2.TextChanged, txtTopUpSumAssured1.TextChanged
         If txtTopUpAmount2.Text <> "" And cmbTopUpSumAssuredOption2.Text <> "" Then
             txtTopUpSumAssured2.Text = (Double.Parse(txtTopUpAmount2.Text) * (Double.Parse(cmbTopUpSumAssuredOption2.Text) / 100) + Double.Parse(txtTopUpSumAssured1.Text)).ToString
         End If
     End Sub
 
-    Private Sub cmbTopUpSumAssuredOption3_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbTopUpSumAssuredOption3.SelectedIndexChanged, txtTopUpAmount3.TextChanged
+    Private Sub cmbTopUpSumAssuredOption3_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbTopUpSumAssuredOption3.SelectedIndexChanged, txtTopUpAmount3.TextChanged, txtTopUpSumAssured2.TextChanged
         If txtTopUpAmount3.Text <> "" And cmbTopUpSumAssuredOption3.Text <> "" Then
             txtTopUpSumAssured3.Text = (Double.Parse(txtTopUpAmount3.Text) * (Double.Parse(cmbTopUpSumAssuredOption3.Text) / 100) + Double.Parse(txtTopUpSumAssured2.Text)).ToString
         End If
     End Sub
 
-    Private Sub cmbTopUpSumAssuredOption4_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbTopUpSumAssuredOption4.SelectedIndexChanged, txtTopUpAmount4.TextChanged
+    Private Sub cmbTopUpSumAssuredOption4_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbTopUpSumAssuredOption4.SelectedIndexChanged, txtTopUpAmount4.TextChanged, txtTopUpSumAssured3.TextChanged
         If txtTopUpAmount4.Text <> "" And cmbTopUpSumAssuredOption4.Text <> "" Then
             txtTopUpSumAssured4.Text = (Double.Parse(txtTopUpAmount4.Text) * (Double.Parse(cmbTopUpSumAssuredOption4.Text) / 100) + Double.Parse(txtTopUpSumAssured3.Text)).ToString
         End If
     End Sub
 
-    Private Sub cmbTopUpSumAssuredOption5_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbTopUpSumAssuredOption5.SelectedIndexChanged, txtTopUpAmount5.TextChanged
+    Private Sub cmbTopUpSumAssuredOption5_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbTopUpSumAssuredOption5.SelectedIndexChanged, txtTopUpAmount5.TextChanged, txtTopUpSumAssured4.TextChanged
         If txtTopUpAmount5.Text <> "" And cmbTopUpSumAssuredOption5.Text <> "" Then
             txtTopUpSumAssured5.Text = (Double.Parse(txtTopUpAmount5.Text) * (Double.Parse(cmbTopUpSumAssuredOption5.Text) / 100) + Double.Parse(txtTopUpSumAssured4.Text)).ToString
         End If
     End Sub
 
-    Private Sub cmbTopUpSumAssuredOption6_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbTopUpSumAssuredOption6.SelectedIndexChanged, txtTopUpAmount6.TextChanged
+    Private Sub cmbTopUpSumAssuredOption6_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbTopUpSumAssuredOption6.SelectedIndexChanged, txtTopUpAmount6.TextChanged, txtTopUpSumAssured5.TextChanged
         If txtTopUpAmount6.Text <> "" And cmbTopUpSumAssuredOption6.Text <> "" Then
             txtTopUpSumAssured6.Text = (Double.Parse(txtTopUpAmount6.Text) * (Double.Parse(cmbTopUpSumAssuredOption6.Text) / 100) + Double.Parse(txtTopUpSumAssured5.Text)).ToString
         End If
     End Sub
 
-    Private Sub cmbTopUpSumAssuredOption7_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbTopUpSumAssuredOption7.SelectedIndexChanged, txtTopUpAmount7.TextChanged
+    Private Sub cmbTopUpSumAssuredOption7_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbTopUpSumAssuredOption7.SelectedIndexChanged, txtTopUpAmount7.TextChanged, txtTopUpSumAssured6.TextChanged
         If txtTopUpAmount7.Text <> "" And cmbTopUpSumAssuredOption7.Text <> "" Then
             txtTopUpSumAssured7.Text = (Double.Parse(txtTopUpAmount7.Text) * (Double.Parse(cmbTopUpSumAssuredOption7.Text) / 100) + Double.Parse(txtTopUpSumAssured6.Text)).ToString
         End If
     End Sub
 
-    Private Sub cmbTopUpSumAssuredOption8_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbTopUpSumAssuredOption8.SelectedIndexChanged, txtTopUpAmount8.TextChanged
+    Private Sub cmbTopUpSumAssuredOption8_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbTopUpSumAssuredOption8.SelectedIndexChanged, txtTopUpAmount8.TextChanged, txtTopUpSumAssured7.TextChanged
         If txtTopUpAmount8.Text <> "" And cmbTopUpSumAssuredOption8.Text <> "" Then
             txtTopUpSumAssured8.Text = (Double.Parse(txtTopUpAmount8.Text) * (Double.Parse(cmbTopUpSumAssuredOption8.Text) / 100) + Double.Parse(txtTopUpSumAssured7.Text)).ToString
         End If
     End Sub
 
-    Private Sub cmbTopUpSumAssuredOption9_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbTopUpSumAssuredOption9.SelectedIndexChanged, txtTopUpAmount9.TextChanged
+    Private Sub cmbTopUpSumAssuredOption9_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbTopUpSumAssuredOption9.SelectedIndexChanged, txtTopUpAmount9.TextChanged, txtTopUpSumAssured8.TextChanged
         If txtTopUpAmount9.Text <> "" And cmbTopUpSumAssuredOption9.Text <> "" Then
             txtTopUpSumAssured9.Text = (Double.Parse(txtTopUpAmount9.Text) * (Double.Parse(cmbTopUpSumAssuredOption9.Text) / 100) + Double.Parse(txtTopUpSumAssured8.Text)).ToString
         End If
     End Sub
 
-    Private Sub cmbTopUpSumAssuredOption10_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbTopUpSumAssuredOption10.SelectedIndexChanged, txtTopUpAmount10.TextChanged
+    Private Sub cmbTopUpSumAssuredOption10_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbTopUpSumAssuredOption10.SelectedIndexChanged, txtTopUpAmount10.TextChanged, txtTopUpSumAssured9.TextChanged
         If txtTopUpAmount10.Text <> "" And cmbTopUpSumAssuredOption10.Text <> "" Then
             txtTopUpSumAssured10.Text = (Double.Parse(txtTopUpAmount10.Text) * (Double.Parse(cmbTopUpSumAssuredOption10.Text) / 100) + Double.Parse(txtTopUpSumAssured9.Text)).ToString
         End If
@@ -503,22 +503,26 @@ Partial Public Class frmTopUpNew
             ' The Add button is moved back beside the last row still shown.
             btnTopUpAdd.Top = GetRequiredTopUp_SumAssuredAmountTextBox(intTopUpCounter).Top
             btnTopUpAdd.Left = GetRequiredTopUp_SumAssuredAmountTextBox(intTopUpCounter).Left + GetRequiredTopUp_SumAssuredAmountTextBox(intTopUpCounter).Width + 5
-            GetRequiredTopUp_YearCombo(intTopUpCounter).Items.Clear()
+            GetRequiredTopUp_YearCombo(intTopUpCounter + 1).Items.Clear()
 
         End While
+        btnTopUpAdd.Enabled = True
     End Sub
 
     Private Sub btnTopUpSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTopUpSave.Click
         Dim intCounter, intTopUpCount As Integer
         intTopUpCount = Integer.Parse(btnTopUpAdd.Tag)
         Dim strYear As String
-        ' Only the last row is checked here. Every earlier row already passed the 2000 check when
-        ' Add moved past it.
-        If Double.Parse(GetRequiredTopUp_AmountTextBox(intTopUpCount).Text) < 2000 Then
-            MessageBox.Show("Top-up can not less than Rs.2000.")
-            GetRequiredTopUp_AmountTextBox(intTopUpCount).Focus()
-            Exit Sub
-        End If
+        Dim dblAmount As Double
+        ' Every shown row is checked here, because an earlier row can be edited after Add moved
+        ' past it.
+        For intCounter = 1 To intTopUpCount
+            If Not Double.TryParse(GetRequiredTopUp_AmountTextBox(intCounter).Text, dblAmount) OrElse dblAmount < 2000 Then
+                MessageBox.Show("Top-up can not less than Rs.2000.")
+                GetRequiredTopUp_AmountTextBox(intCounter).Focus()
+                Exit Sub
+            End If
+        Next
         htTopUp = New Hashtable
         ' Keys end in the row's year. Years rise strictly from row to row, so no key is written
         ' twice. Pension products store only the year and amount keys.
