@@ -176,6 +176,7 @@ Public Class frmWirhDrawalNew
         Loop
         ' Row 4 stays visible but its amount goes back to 0.
         GetRequired_WithdrawlAmountTextBox(intCounter).Text = 0
+        btnPLGAdd.Enabled = True
     End Sub
 
     Private Sub btnPLGAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPLGAdd.Click
@@ -219,6 +220,20 @@ Public Class frmWirhDrawalNew
         Dim intLimit As Integer
 
         intLimit = Integer.Parse(btnPLGAdd.Tag)
+
+        For iCounter = 4 To intLimit
+            If Integer.Parse(GetRequired_WithdrawlAmountTextBox(iCounter).Text) <> 0 Then
+                If GetRequired_WithDrawalCombo(iCounter).Text = "" Then
+                    MessageBox.Show("Please select the Withdrawl Year")
+                    GetRequired_WithDrawalCombo(iCounter).Focus()
+                    Exit Sub
+                ElseIf Integer.Parse(GetRequired_WithdrawlAmountTextBox(iCounter).Text) < 2000 Then
+                    MessageBox.Show("Minimum Withdrawl Amount is Rs. 2000")
+                    GetRequired_WithdrawlAmountTextBox(iCounter).Focus()
+                    Exit Sub
+                End If
+            End If
+        Next
 
         ' The collection is rebuilt on every save, so saving twice never duplicates entries. A
         ' reference taken from GetDesiredCollection before this point keeps the old contents.
