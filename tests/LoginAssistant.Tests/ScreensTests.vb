@@ -205,6 +205,22 @@ Public Class ScreensTests
     End Sub
 
     <Fact>
+    Public Sub TopUp_ChangingRow1_UpdatesTheLaterRowsTotals()
+        Dim topUp As frmTopUpNew = OpenTopUp()
+        Try
+            topUp.GetRequiredTopUp_AmountTextBox(1).Text = "5000"     ' year 3, option 500%
+            Find(Of Button)(topUp, "btnTopUpAdd").PerformClick()
+            topUp.GetRequiredTopUp_AmountTextBox(2).Text = "3000"     ' year 4, option 125%
+            topUp.GetRequiredTopUp_AmountTextBox(1).Text = "4000"
+            Find(Of Button)(topUp, "btnTopUpSave").PerformClick()
+            Assert.Equal("20000", topUp.GetDesiredData("TopUpSumAssured3"))
+            Assert.Equal("23750", topUp.GetDesiredData("TopUpSumAssured4"))
+        Finally
+            topUp.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TopUp_AmountBelow2000_IsRefused()
         Dim topUp As frmTopUpNew = OpenTopUp()
         Try
