@@ -221,6 +221,22 @@ Public Class ScreensTests
     End Sub
 
     <Fact>
+    Public Sub TopUp_AddAfterClear_ShowsRow2Again()
+        Dim topUp As frmTopUpNew = OpenTopUp()
+        Try
+            topUp.GetRequiredTopUp_AmountTextBox(1).Text = "5000"
+            Find(Of Button)(topUp, "btnTopUpAdd").PerformClick()
+            Find(Of Button)(topUp, "btnTopUpClear").PerformClick()
+            topUp.GetRequiredTopUp_AmountTextBox(1).Text = "5000"
+            Find(Of Button)(topUp, "btnTopUpAdd").PerformClick()
+            Assert.True(topUp.GetRequiredTopUp_YearCombo(2).Visible)
+            Assert.Equal("4", topUp.GetRequiredTopUp_YearCombo(2).Text)
+        Finally
+            topUp.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TopUp_AmountBelow2000_IsRefused()
         Dim topUp As frmTopUpNew = OpenTopUp()
         Try
