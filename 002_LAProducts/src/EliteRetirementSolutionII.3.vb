@@ -168,6 +168,7 @@ Partial Public Class EliteRetirementSolutionII
         Else
             iTerm = Int32.Parse(cmbPlannedAge.Text) - Age
         End If
+        Return iTerm
 
 
     End Function
