@@ -160,6 +160,7 @@ Partial Public Class EliteWealthRetirement
         Else
             iTerm = Int32.Parse(cmbPlannedAge.Text) - Age
         End If
+        Return iTerm
     End Function
 
     Private Sub EDRiders()
