@@ -482,8 +482,8 @@ Public Class frmTopUp
 
 
     ''' <summary>
-    ''' Only the newest row is validated here, because earlier rows passed the same checks when Add
-    ''' was clicked to leave them. The checks are kept in step with btnPLPAdd_Click.
+    ''' The 2000 minimum is checked on every row, because an earlier row can be edited after Add
+    ''' left it; the other checks look at the newest row. They are kept in step with btnPLPAdd_Click.
     ''' </summary>
     Private Sub btnPLPSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPLPSave.Click
 
@@ -505,13 +505,15 @@ Public Class frmTopUp
         ' Check For Topup Amount input has to be more than allowed limit
         ' ------------------------------------------------------------------------------------------
 
-        If Double.Parse(GetRequiredPLP_GrowthTextBox(Integer.Parse(btnPLPAdd.Tag)).Text) + Double.Parse(GetRequiredPLP_BalanceTextBox(Integer.Parse(btnPLPAdd.Tag)).Text) + Double.Parse(GetRequiredPLP_ProtecterTextBox(Integer.Parse(btnPLPAdd.Tag)).Text) + Double.Parse(GetRequiredPLP_PreserverTextBox(Integer.Parse(btnPLPAdd.Tag)).Text) < 2000 Then
+        For intCounter = 1 To intAddingCounter
+            If Double.Parse(GetRequiredPLP_GrowthTextBox(intCounter).Text) + Double.Parse(GetRequiredPLP_BalanceTextBox(intCounter).Text) + Double.Parse(GetRequiredPLP_ProtecterTextBox(intCounter).Text) + Double.Parse(GetRequiredPLP_PreserverTextBox(intCounter).Text) < 2000 Then
 
-            MessageBox.Show("Top-up can not less than Rs.2000.")
-            GetRequiredPLP_GrowthTextBox(Integer.Parse(btnPLPAdd.Tag)).Focus()
-            Exit Sub
+                MessageBox.Show("Top-up can not less than Rs.2000.")
+                GetRequiredPLP_GrowthTextBox(intCounter).Focus()
+                Exit Sub
 
-        End If
+            End If
+        Next
 
         ' Need to check for excaping the Top UP if the premium has been reduced in the Same year'08/12/2005
         If CheckPremiumDecrease(Integer.Parse(GetRequiredPLP_WithDrawalCombo(Integer.Parse(btnPLPAdd.Tag)).Text)) Then
