@@ -65,7 +65,7 @@ Partial Public Class iCareIIAttachment
         Else
             strProductCode = "T41"
             lblInfo.Text = "Northwind Life iCare II (T41)"
-            txtADB.Text = IIf(Convert.ToDouble(txtPODSumAssured.Text) < 5000000, txtPODSumAssured.Text, "5000000")
+            txtADB.Text = IIf(txtPODSumAssured.Text.Trim() = "" OrElse Convert.ToDouble(txtPODSumAssured.Text) < 5000000, txtPODSumAssured.Text, "5000000")
             txtADB.Visible = True
             lblPODTermofIllustration.Visible = True
         End If
