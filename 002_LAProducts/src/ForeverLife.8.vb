@@ -168,7 +168,9 @@ Partial Public Class ForeverLife
         dEstimatedTotalVestingAmt_FEL2 = dEstimatedAnnualAccumBonus_FEL + dDeathBenefit_FEL
 
         ' IRR raises an exception when the flows have no sign change or it cannot converge. The
-        ' Catch then leaves dYield10 and dYield6 holding whatever they held before.
+        ' yields are cleared first, so the Catch leaves 0 rather than an earlier run's yield.
+        dYield10 = 0
+        dYield6 = 0
         Try
             dIRR10_FEL(iTerm_FEL) = dEstimatedTotalVestingAmt_FEL1
             dYield10 = IRR(dIRR10_FEL, 0)
