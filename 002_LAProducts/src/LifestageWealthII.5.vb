@@ -1078,9 +1078,12 @@ EndCIR:
                 aobjEBIOutputParameters(i - 1).DeathBenefitScene3 = objEBIOutputParametersTotal.DeathBenefitScene3
             End If
         Next i
-        ' Any exception in this block is swallowed. YieldForScene1 to 3 then keep whatever
-        ' they held before, and the inserts below still run. A Term below 1 also ends up here,
+        ' Any exception in this block is swallowed. YieldForScene1 to 3 are cleared first, so
+        ' they are then 0, and the inserts below still run. A Term below 1 also ends up here,
         ' because i - 2 is then negative and the index is out of range.
+        YieldForScene1 = 0
+        YieldForScene2 = 0
+        YieldForScene3 = 0
         Try
             ' When both loops finish, i is Term + 1 and j is 13. That makes (i - 2) * 12 + j -
             ' 1 equal to Term * 12, the one slot the IRR array holds beyond the monthly
