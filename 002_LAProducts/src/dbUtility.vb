@@ -40,7 +40,6 @@ Public Class dbUtility
             cmd.CommandType = CommandType.Text
             cmd.Connection = cn
             fetchColumn = CDbl(cmd.ExecuteScalar())
-            cn.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message, strMsgBoxHeaderInfo)
         Finally
@@ -61,8 +60,6 @@ Public Class dbUtility
             da = New OleDbDataAdapter
             da.SelectCommand = cmd
             da.Fill(ds)
-            cmd.Dispose()
-            cn.Close()
             fetchTable = ds
         Catch ex As Exception
             MessageBox.Show(ex.Message, strMsgBoxHeaderInfo)
