@@ -190,18 +190,18 @@ Partial Public Class HospitalCareII
 
         dADHBPrimaryPremium = dADHBPrimaryPremium * dModal_Adjust_Factor
 
-        ' Staff pay 90% of the premium after the modal factor. isdf stays 0 when no discount
+        ' Staff pay 90% of the premium after the modal factor. dblDiscountFactor stays 0 when no discount
         ' applies.
         If Staff = True Then
-            isdf = 0.9
-            dPrimaryLifeBasePremium = dPrimaryLifeBasePremium * isdf
-            dADHBPrimaryPremium = dADHBPrimaryPremium * isdf
+            dblDiscountFactor = 0.9
+            dPrimaryLifeBasePremium = dPrimaryLifeBasePremium * dblDiscountFactor
+            dADHBPrimaryPremium = dADHBPrimaryPremium * dblDiscountFactor
         ElseIf blnInstitutionalSales = True Then
-            isdf = 0.9
-            dPrimaryLifeBasePremium = dPrimaryLifeBasePremium * isdf
-            dADHBPrimaryPremium = dADHBPrimaryPremium * isdf
+            dblDiscountFactor = 0.9
+            dPrimaryLifeBasePremium = dPrimaryLifeBasePremium * dblDiscountFactor
+            dADHBPrimaryPremium = dADHBPrimaryPremium * dblDiscountFactor
         Else
-            isdf = 0
+            dblDiscountFactor = 0
         End If
 
         ' Combo mode checks only the annual minimum, scaled by payment frequency.

@@ -5,7 +5,7 @@ Partial Public Class HospitalCareII
 
         Dim ds As DataSet
         Dim i As Integer
-        Dim justasec As XmlReadMode
+        Dim readMode As XmlReadMode
         Dim strDistanceMarket As String
 
         Dim strLifeAssured, strLifeAssuredGender, strLifeAssuredQuotation, strLifeAssuredQuotationGender As String
@@ -229,7 +229,7 @@ Partial Public Class HospitalCareII
         If QPEorPQS = "QPE" Then
             ds = dsQPE
         Else
-            justasec = ds.ReadXml(strFilePath)
+            readMode = ds.ReadXml(strFilePath)
         End If
 
 
@@ -245,20 +245,20 @@ Partial Public Class HospitalCareII
             strInsertDataSQL(3) = ""
 
         ElseIf QPEorPQS = "PQS" Then
-            Dim strPansdfsd As String
+            Dim strPanProof As String
 
             If IsPan = True Then
-                strPansdfsd = ChkPan.Text
+                strPanProof = ChkPan.Text
             ElseIf IsForm60 = True Then
-                strPansdfsd = chkFrm60.Text
+                strPanProof = chkFrm60.Text
             ElseIf IsPanDeclarationNRI = True Then
-                strPansdfsd = ChkNRI.Text
+                strPanProof = ChkNRI.Text
             Else
-                strPansdfsd = ""
+                strPanProof = ""
             End If
 
 
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" + SqlText(strPansdfsd) + "',RuleName = '" & SqlText(ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName")) & "', Decision = '" & SqlText(ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision")) & "', Comment ='" & SqlText(ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment")) & "', Requirement = '" & SqlText(ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement")) & "', APPLICATION_NUMBER='" & SqlText(ds.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber")) & "' Where APPLICATION_FORM_NO = '" & SqlText(AppNo) & "' and PROD_SEQUENCE = " & ProdSeq
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" + SqlText(strPanProof) + "',RuleName = '" & SqlText(ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("ruleName")) & "', Decision = '" & SqlText(ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("decision")) & "', Comment ='" & SqlText(ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("comment")) & "', Requirement = '" & SqlText(ds.Tables("finalProductDecision").Rows(ProdSeq - 1).Item("requirement")) & "', APPLICATION_NUMBER='" & SqlText(ds.Tables("products").Rows(ProdSeq - 1).Item("applicationNumber")) & "' Where APPLICATION_FORM_NO = '" & SqlText(AppNo) & "' and PROD_SEQUENCE = " & ProdSeq
         End If
 
 

@@ -36,7 +36,7 @@ Partial Public Class HospitalCareII
     Private dBasePremium As Double
     Private dADHBBasePremium As Double
     Private dBase_PremAmt As Double
-    Private isdf As Double
+    Private dblDiscountFactor As Double
     Private blnInstitutionalSales As Boolean
     Private LoadComplete As Boolean
     Private dFinalPremium As Double
