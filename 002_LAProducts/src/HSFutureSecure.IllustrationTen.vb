@@ -20,7 +20,7 @@ Partial Public Class HSFutureSecure
         Dim multiplier1, multiplier2 As Double
         Dim rgf1, rgf2, rgf3, rgf4, rgf3_1, rgf4_1 As Double
         Dim FundValRGF, FundValRGF1, GrossRGFGrowth As Double
-        Dim htABC As New Hashtable(), htABC_1 As New Hashtable()
+        Dim htYearValues As New Hashtable(), htYearValues_1 As New Hashtable()
         Dim ProductCharges, GetEBICharges, GetFBHCCharges, GetPermanentInsuranceCharges, GetAdditionalRiderCharges As Double
         Dim FundValuersGuralntedGrowth As Double
         Dim intAge1 As Integer
@@ -163,10 +163,10 @@ Partial Public Class HSFutureSecure
             ' the current year's value. This store must therefore run before the projection
             ' below in the same pass.
             If counter2 <= 5 Then
-                htABC("ChargesOtherThanFMC" & counter2) = ChargesOtherThanFMC
+                htYearValues("ChargesOtherThanFMC" & counter2) = ChargesOtherThanFMC
             End If
 
-            If counter2 <= 5 Then htABC_1("ChargesOtherThanFMC" & counter2) = ChargesOtherThanFMC
+            If counter2 <= 5 Then htYearValues_1("ChargesOtherThanFMC" & counter2) = ChargesOtherThanFMC
 
             ' No fund charge applies past the holder's age 100 or when the premium is zero.
             If counter2 > 100 - Me.Age Or CAPremium = 0 Then
@@ -232,10 +232,10 @@ Partial Public Class HSFutureSecure
                             End If
                         Case 4
                             multiplier1 = (rgf3 - ChargesOtherThanFMC * rgf3 / (FundValRGF + CAPremium - ChargesOtherThanFMC)) * 1.06 * 0.983455
-                            ChargesOtherThanFMC1 = CAPremium - htABC("ChargesOtherThanFMC1") - htABC("ChargesOtherThanFMC2") * htABC("RGFFV1") / (htABC("TotalFV1") + (CAPremium - htABC("ChargesOtherThanFMC2")))
-                            ChargesOtherThanFMC2 = htABC("ChargesOtherThanFMC3") * htABC("RGFFV2") / (htABC("TotalFV2") + (CAPremium - htABC("ChargesOtherThanFMC3")))
-                            ChargesOtherThanFMC3 = htABC("ChargesOtherThanFMC4") * htABC("RGFFV3") / (htABC("TotalFV3") + (CAPremium - htABC("ChargesOtherThanFMC4")))
-                            ChargesOtherThanFMC4 = htABC("ChargesOtherThanFMC5") * htABC("RGFFV4") / (htABC("TotalFV4") + (CAPremium - htABC("ChargesOtherThanFMC5")))
+                            ChargesOtherThanFMC1 = CAPremium - htYearValues("ChargesOtherThanFMC1") - htYearValues("ChargesOtherThanFMC2") * htYearValues("RGFFV1") / (htYearValues("TotalFV1") + (CAPremium - htYearValues("ChargesOtherThanFMC2")))
+                            ChargesOtherThanFMC2 = htYearValues("ChargesOtherThanFMC3") * htYearValues("RGFFV2") / (htYearValues("TotalFV2") + (CAPremium - htYearValues("ChargesOtherThanFMC3")))
+                            ChargesOtherThanFMC3 = htYearValues("ChargesOtherThanFMC4") * htYearValues("RGFFV3") / (htYearValues("TotalFV3") + (CAPremium - htYearValues("ChargesOtherThanFMC4")))
+                            ChargesOtherThanFMC4 = htYearValues("ChargesOtherThanFMC5") * htYearValues("RGFFV4") / (htYearValues("TotalFV4") + (CAPremium - htYearValues("ChargesOtherThanFMC5")))
                             multiplier2 = 1.469 * (ChargesOtherThanFMC1 - ChargesOtherThanFMC2 - ChargesOtherThanFMC3 - ChargesOtherThanFMC4)
                             chargesReducingOpenMarket = Math.Max(multiplier1, multiplier2)
                     End Select
@@ -248,8 +248,8 @@ Partial Public Class HSFutureSecure
                 ' folds into one pool.
                 If counter2 = 1 And chkRGF.Checked = True Then chargesReducingFixed = 0 Else chargesReducingFixed = ((IIf(counter2 <= 5, rgf4, FundValRGF) + CAPremium - ChargesOtherThanFMC * ((IIf(counter2 <= 5, rgf4, FundValRGF) + CAPremium - ChargesOtherThanFMC) / (FundValRGF + CAPremium - ChargesOtherThanFMC))) * 1.06) * (1 - (FundValuersGuralntedGrowth) * 1.103) 'Changes for Nigeria
                 If counter2 <= 5 Then
-                    htABC("RGFFV" & counter2) = chargesReducingOpenMarket
-                    htABC("FixedFV" & counter2) = chargesReducingFixed
+                    htYearValues("RGFFV" & counter2) = chargesReducingOpenMarket
+                    htYearValues("FixedFV" & counter2) = chargesReducingFixed
                 End If
                 rgf3 = IIf(counter2 <= 5, chargesReducingOpenMarket, 0)
                 rgf4 = chargesReducingFixed
@@ -260,9 +260,9 @@ Partial Public Class HSFutureSecure
                 ' TotalFV for years 1 to 4 is read by the year 5 formula, so it must be stored
                 ' after FundValRGF is set.
                 If counter2 <= 5 Then
-                    htABC("RGFFV" & counter2) = chargesReducingOpenMarket
-                    htABC("FixedFV" & counter2) = chargesReducingFixed
-                    htABC("TotalFV" & counter2) = FundValRGF
+                    htYearValues("RGFFV" & counter2) = chargesReducingOpenMarket
+                    htYearValues("FixedFV" & counter2) = chargesReducingFixed
+                    htYearValues("TotalFV" & counter2) = FundValRGF
                 End If
             Else
                 ' A lapsed account still writes zero entries for years 1 to 5, so the year 5
@@ -276,9 +276,9 @@ Partial Public Class HSFutureSecure
                 dTempEBI_HSFS10(counter2 - 1, 13) = Math.Round(FundValRGF)
 
                 If counter2 <= 5 Then
-                    htABC("RGFFV" & counter2) = chargesReducingOpenMarket
-                    htABC("FixedFV" & counter2) = chargesReducingFixed
-                    htABC("TotalFV" & counter2) = FundValRGF
+                    htYearValues("RGFFV" & counter2) = chargesReducingOpenMarket
+                    htYearValues("FixedFV" & counter2) = chargesReducingFixed
+                    htYearValues("TotalFV" & counter2) = FundValRGF
                 End If
 
             End If
@@ -326,10 +326,10 @@ Partial Public Class HSFutureSecure
                             End If
                         Case 4
                             multiplier1 = (rgf3_1 - ChargesOtherThanFMC * rgf3_1 / (FundValRGF1 + CAPremium - ChargesOtherThanFMC)) * 1.1 * 0.983455
-                            ChargesOtherThanFMC1 = CAPremium - htABC_1("ChargesOtherThanFMC1") - htABC_1("ChargesOtherThanFMC2") * htABC_1("RGFFV1") / (htABC_1("TotalFV1") + (CAPremium - htABC_1("ChargesOtherThanFMC2")))
-                            ChargesOtherThanFMC2 = htABC_1("ChargesOtherThanFMC3") * htABC_1("RGFFV2") / (htABC_1("TotalFV2") + (CAPremium - htABC_1("ChargesOtherThanFMC3")))
-                            ChargesOtherThanFMC3 = htABC_1("ChargesOtherThanFMC4") * htABC_1("RGFFV3") / (htABC_1("TotalFV3") + (CAPremium - htABC_1("ChargesOtherThanFMC4")))
-                            ChargesOtherThanFMC4 = htABC_1("ChargesOtherThanFMC5") * htABC_1("RGFFV4") / (htABC_1("TotalFV4") + (CAPremium - htABC_1("ChargesOtherThanFMC5")))
+                            ChargesOtherThanFMC1 = CAPremium - htYearValues_1("ChargesOtherThanFMC1") - htYearValues_1("ChargesOtherThanFMC2") * htYearValues_1("RGFFV1") / (htYearValues_1("TotalFV1") + (CAPremium - htYearValues_1("ChargesOtherThanFMC2")))
+                            ChargesOtherThanFMC2 = htYearValues_1("ChargesOtherThanFMC3") * htYearValues_1("RGFFV2") / (htYearValues_1("TotalFV2") + (CAPremium - htYearValues_1("ChargesOtherThanFMC3")))
+                            ChargesOtherThanFMC3 = htYearValues_1("ChargesOtherThanFMC4") * htYearValues_1("RGFFV3") / (htYearValues_1("TotalFV3") + (CAPremium - htYearValues_1("ChargesOtherThanFMC4")))
+                            ChargesOtherThanFMC4 = htYearValues_1("ChargesOtherThanFMC5") * htYearValues_1("RGFFV4") / (htYearValues_1("TotalFV4") + (CAPremium - htYearValues_1("ChargesOtherThanFMC5")))
                             multiplier2 = 1.469 * (ChargesOtherThanFMC1 - ChargesOtherThanFMC2 - ChargesOtherThanFMC3 - ChargesOtherThanFMC4)
                             chargesReducingOpenMarket = Math.Max(multiplier1, multiplier2)
                     End Select
@@ -337,8 +337,8 @@ Partial Public Class HSFutureSecure
 
                 If (counter2 = 1 And chkRGF.Checked = True) Then chargesReducingFixed = 0 Else chargesReducingFixed = ((IIf(counter2 <= 5, rgf4_1, FundValRGF1) + CAPremium - ChargesOtherThanFMC * ((IIf(counter2 <= 5, rgf4_1, FundValRGF1) + CAPremium - ChargesOtherThanFMC) / (FundValRGF1 + CAPremium - ChargesOtherThanFMC))) * 1.1) * (1 - (FundValuersGuralntedGrowth) * 1.103) 'Changes for Nigeria
                 If counter2 <= 5 Then
-                    htABC_1("RGFFV" & counter2) = chargesReducingOpenMarket
-                    htABC_1("FixedFV" & counter2) = chargesReducingFixed
+                    htYearValues_1("RGFFV" & counter2) = chargesReducingOpenMarket
+                    htYearValues_1("FixedFV" & counter2) = chargesReducingFixed
                 End If
                 rgf3_1 = IIf(counter2 <= 5, chargesReducingOpenMarket, 0)
                 rgf4_1 = chargesReducingFixed
@@ -346,9 +346,9 @@ Partial Public Class HSFutureSecure
                 FundValRGF1 = IIf(counter2 <= 5, chargesReducingOpenMarket, 0) + chargesReducingFixed
                 dTempEBI_HSFS10(counter2 - 1, 16) = Math.Max(Math.Round(FundValRGF1), 0)
                 If counter2 <= 5 Then
-                    htABC_1("RGFFV" & counter2) = chargesReducingOpenMarket
-                    htABC_1("FixedFV" & counter2) = chargesReducingFixed
-                    htABC_1("TotalFV" & counter2) = FundValRGF1
+                    htYearValues_1("RGFFV" & counter2) = chargesReducingOpenMarket
+                    htYearValues_1("FixedFV" & counter2) = chargesReducingFixed
+                    htYearValues_1("TotalFV" & counter2) = FundValRGF1
                 End If
             Else
                 chargesReducingOpenMarket = 0
@@ -360,9 +360,9 @@ Partial Public Class HSFutureSecure
                 dTempEBI_HSFS10(counter2 - 1, 16) = Math.Round(FundValRGF1)
 
                 If counter2 <= 5 Then
-                    htABC_1("RGFFV" & counter2) = chargesReducingOpenMarket
-                    htABC_1("FixedFV" & counter2) = chargesReducingFixed
-                    htABC_1("TotalFV" & counter2) = FundValRGF1
+                    htYearValues_1("RGFFV" & counter2) = chargesReducingOpenMarket
+                    htYearValues_1("FixedFV" & counter2) = chargesReducingFixed
+                    htYearValues_1("TotalFV" & counter2) = FundValRGF1
                 End If
 
             End If
