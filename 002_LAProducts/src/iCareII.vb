@@ -126,7 +126,7 @@ Partial Public Class iCareII
     ''' </summary>
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         ''Call the sub that handles Delete for Particular Product
-        CType(objFrmProduct, Object).SetControlsAfterDeleteButton(Me.Name)
+        objFrmProduct.SetControlsAfterDeleteButton(Me.Name)
     End Sub
 
     Private Sub txtLAApplicationNo_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtLAApplicationNo.KeyPress
