@@ -10,7 +10,7 @@ Inherits Product
         Dim iTerm As Int32
         Dim XmlReadMode As System.Data.XmlReadMode
         Dim dsTemp As New DataSet
-        Dim strwacver As String
+        Dim strDistanceMarket As String
 
 
         If QPEorPQS = "QPE" Then
@@ -19,9 +19,9 @@ Inherits Product
             XmlReadMode = dsTemp.ReadXml(strFilePath)
         End If
         If Convert.ToBoolean(Me.DistanceMarket) = True Then
-            strwacver = "Yes"
+            strDistanceMarket = "Yes"
         Else
-            strwacver = "No"
+            strDistanceMarket = "No"
         End If
 
         dTotalPremium = Math.Round(dBase_PremAmt)
@@ -53,7 +53,7 @@ Inherits Product
                                         Replace(Me.MaritalStatus, "'", "''") & "','" & _
                                         "Yes" & "','" & _
                                         IIf(Me.NoServiceTax = True, "Yes", "No") & "','" & _
-                                        strwacver & "')"
+                                        strDistanceMarket & "')"
             Else
                 strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS " & _
                                         "(APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB" & _
@@ -68,7 +68,7 @@ Inherits Product
                                         Replace(Me.MaritalStatus, "'", "''") & "','" & _
                                         "No" & "','" & _
                                         IIf(Me.NoServiceTax = True, "Yes", "No") & "','" & _
-                                        strwacver & "')"
+                                        strDistanceMarket & "')"
             End If
 
         ElseIf QPEorPQS = "PQS" Then
@@ -88,7 +88,7 @@ Inherits Product
                                             Replace(Me.MaritalStatus, "'", "''") & "','" & _
                                             "Yes" & "','" & _
                                             IIf(Me.NoServiceTax = True, "Yes", "No") & "','" & _
-                                            strwacver & "')"
+                                            strDistanceMarket & "')"
                 Else
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS " & _
                                             "(APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB" & _
@@ -104,7 +104,7 @@ Inherits Product
                                             Replace(Me.MaritalStatus, "'", "''") & "','" & _
                                             "No" & "','" & _
                                             IIf(Me.NoServiceTax = True, "Yes", "No") & "','" & _
-                                            strwacver & "')"
+                                            strDistanceMarket & "')"
                 End If
             Else
                 strInsertDataSQL(0) = ""
