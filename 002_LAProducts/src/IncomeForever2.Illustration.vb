@@ -137,7 +137,7 @@ Partial Public Class IncomeForever2
         Dim terminalBonus1(), terminalBonus2(), EbiOutput_8, EbiOutput_4 As Double 'terminal bonus values 
         Dim NGSV10_10, NGSV10_6, NGSV7_10, NGSV7_6 As Double
         Dim totalEstimatedAccumulatedBonus6, totalEstimatedAccumulatedBonus10, maxEstimatedAccumulatedBonus10, maxEstimatedAccumulatedBonus6 As Double
-        Dim variable3, rowNo As Integer 'variable to substitute age or gender for new generic functions.
+        Dim lookupAge, rowNo As Integer 'variable to substitute age or gender for new generic functions.
         Dim totalGCB As Double
         Dim total2GCB As Double
         Dim totGCB As Double
@@ -189,17 +189,17 @@ Partial Public Class IncomeForever2
 
             ' Female lookups use an age two years lower, so 40 reads as 38.
             If Me.Gender = "Male" Then
-                variable3 = Age
+                lookupAge = Age
             Else
-                variable3 = Age - 2
+                lookupAge = Age - 2
             End If
             ' SAOption 7 reads CADV_GMB6 at row max(45, age) − 45, so age 50 reads row 5. Other
             ' options read CADV_GMB10 at the age itself, with a minimum of 3, 1 or 0 for premium
             ' terms 5, 7 and any other. The column is pptt.
             If EbiInput.SAOption = 7 Then
-                gmb = EBIParam.getValueForDArray("CADV_GMB6", CShort(Math.Max(45, variable3) - 45), CShort(pptt))
+                gmb = EBIParam.getValueForDArray("CADV_GMB6", CShort(Math.Max(45, lookupAge) - 45), CShort(pptt))
             Else
-                gmb = EBIParam.getValueForDArray("CADV_GMB10", CShort(IIf(EbiInput.PremiumPaymentTerm = "5", Math.Max(variable3, 3), IIf(EbiInput.PremiumPaymentTerm = "7", Math.Max(variable3, 1), Math.Max(variable3, 0)))), CShort(pptt))
+                gmb = EBIParam.getValueForDArray("CADV_GMB10", CShort(IIf(EbiInput.PremiumPaymentTerm = "5", Math.Max(lookupAge, 3), IIf(EbiInput.PremiumPaymentTerm = "7", Math.Max(lookupAge, 1), Math.Max(lookupAge, 0)))), CShort(pptt))
             End If
 
             ' Annual premium is the modal premium times intPremiumFrequency, and sum assured is
