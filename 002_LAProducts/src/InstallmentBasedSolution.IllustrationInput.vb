@@ -257,7 +257,7 @@ Partial Public Class InstallmentBasedSolution
             Else
                 ' The unit-linked tax always comes out as zero here. Convert.ToInt32 rounds
                 ' the traditional tax to a whole number, with halves going to even.
-                dblServiceTax1 = Convert.ToInt32(Convert.ToDouble(dblProduct1Premium) * 0)
+                dblServiceTax1 = Convert.ToInt32(dblProduct1Premium * 0)
                 dblServiceTax2 = Convert.ToInt32(ebiOutput.ServiceTax_US)
                 dblEduCess1 = Convert.ToInt32(dblServiceTax1 * 0)
                 dblEduCess2 = Convert.ToInt32(ebiOutput.EducationCess_US)
@@ -272,8 +272,8 @@ Partial Public Class InstallmentBasedSolution
                 dblProduct1TotalPremium = (dblProduct1Premium + dblTotalTax1) * 2
                 dblProduct2TotalPremium = (dblProduct2Premium + dblTotalTax2) * 2
             Else
-                dblProduct1TotalPremium = Convert.ToDouble(dblProduct1Premium) + dblTotalTax1
-                dblProduct2TotalPremium = Convert.ToDouble(dblProduct2Premium) + dblTotalTax2
+                dblProduct1TotalPremium = dblProduct1Premium + dblTotalTax1
+                dblProduct2TotalPremium = dblProduct2Premium + dblTotalTax2
             End If
             dblProduct1SumAssured = ebiInputUlip.DeathBenefit
             dblProduct2SumAssured = ebiInput4.DeathBenefit
