@@ -114,7 +114,7 @@ Partial Public Class LifeLinkPensionSP : Inherits Product
     Private Function ValidateBaseSA() As Boolean
         Dim clsEBIParameters As New EBIParameters
         ValidateBaseSA = True
-        Dim kspart As Integer
+        Dim intSARemainder As Integer
         ' The cap is the age-based multiple times the annual premium. With a multiple of 10 and a
         ' premium of 25,000 it is 250,000. The premium box must hold a whole number here, because
         ' Integer.Parse runs before any other check.
@@ -131,19 +131,19 @@ Partial Public Class LifeLinkPensionSP : Inherits Product
         If Double.Parse(txtPODSumAssured.Text) > intMinSA Then
             ' The remainder below a thousand decides the rounding: 12,400 goes down to 12,000 and
             ' 12,600 goes up to 13,000. Rounding only happens when the amount is above intMinSA.
-            kspart = CInt(Double.Parse(txtPODSumAssured.Text) Mod 1000)
-            If kspart > 0 And kspart < 500 Then
-                If MessageBox.Show("Your Sum Assured has been rounded off to Rs. " & Double.Parse(txtPODSumAssured.Text) - kspart & " Click OK to accept or Cancel to modify.", StrProductName, MessageBoxButtons.OKCancel) = DialogResult.OK Then
-                    txtPODSumAssured.Text = (Double.Parse(txtPODSumAssured.Text) - kspart).ToString()
+            intSARemainder = CInt(Double.Parse(txtPODSumAssured.Text) Mod 1000)
+            If intSARemainder > 0 And intSARemainder < 500 Then
+                If MessageBox.Show("Your Sum Assured has been rounded off to Rs. " & Double.Parse(txtPODSumAssured.Text) - intSARemainder & " Click OK to accept or Cancel to modify.", StrProductName, MessageBoxButtons.OKCancel) = DialogResult.OK Then
+                    txtPODSumAssured.Text = (Double.Parse(txtPODSumAssured.Text) - intSARemainder).ToString()
                 Else
                     ValidateBaseSA = False
                     Exit Function
 
                 End If
-            ElseIf kspart >= 500 Then
+            ElseIf intSARemainder >= 500 Then
 
-                If MessageBox.Show("Your Sum Assured has been rounded off to Rs. " & Double.Parse(txtPODSumAssured.Text) - kspart + 1000 & " Click OK to accept or Cancel to modify.", StrProductName, MessageBoxButtons.OKCancel) = DialogResult.OK Then
-                    txtPODSumAssured.Text = (Double.Parse(txtPODSumAssured.Text) - kspart + 1000).ToString()
+                If MessageBox.Show("Your Sum Assured has been rounded off to Rs. " & Double.Parse(txtPODSumAssured.Text) - intSARemainder + 1000 & " Click OK to accept or Cancel to modify.", StrProductName, MessageBoxButtons.OKCancel) = DialogResult.OK Then
+                    txtPODSumAssured.Text = (Double.Parse(txtPODSumAssured.Text) - intSARemainder + 1000).ToString()
                 Else
                     ValidateBaseSA = False
                     Exit Function
