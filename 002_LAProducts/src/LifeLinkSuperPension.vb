@@ -102,9 +102,9 @@ Partial Public Class LifeLinkSuperPension
             Common.strApplicationNumber = AppNo
             ' An unselected combo is stored as -1. Validate_LA rejects that value, but this method
             ' does not check it.
-            Common.intAddressOrPhotoProof = CType(cmbLAAddressProof.SelectedIndex, Integer)
-            Common.intIdentityProof = CType(cmbLAIdentityProof.SelectedIndex, Integer)
-            Common.intIncomeProof = CType(cmbLAIncomeProof.SelectedIndex, Integer)
+            Common.intAddressOrPhotoProof = cmbLAAddressProof.SelectedIndex
+            Common.intIdentityProof = cmbLAIdentityProof.SelectedIndex
+            Common.intIncomeProof = cmbLAIncomeProof.SelectedIndex
             Common.blnEBIProof = CType(IsSignedBI, Boolean)
             Common.strMICRCode = MicrCode
             Common.strPINCode = PinCode
