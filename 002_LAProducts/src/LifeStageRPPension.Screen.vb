@@ -361,32 +361,32 @@ Partial Public Class LifeStageRPPension
 
     Private Function ValidateModalPremium() As Boolean
         Dim blnret As Boolean = True
-        Dim minmal As Double
-        Dim maxmal As Double
+        Dim minModal As Double
+        Dim maxModal As Double
         Select Case UCase(cmbPODPaymentMode.Text)
             Case Is = "YEARLY"
-                minmal = intMinAP
-                maxmal = intMaxAP
+                minModal = intMinAP
+                maxModal = intMaxAP
             Case Is = "HALF-YEARLY"
                 ' Bounds are rounded to two decimals. For example, an annual minimum of 24000
                 ' gives a monthly minimum of 2000.
-                minmal = Math.Round(intMinAP / 2, 2)
-                maxmal = Math.Round(intMaxAP / 2, 2)
+                minModal = Math.Round(intMinAP / 2, 2)
+                maxModal = Math.Round(intMaxAP / 2, 2)
             Case Else
-                minmal = Math.Round(intMinAP / 12, 2)
-                maxmal = Math.Round(intMaxAP / 12, 2)
+                minModal = Math.Round(intMinAP / 12, 2)
+                maxModal = Math.Round(intMaxAP / 12, 2)
 
         End Select
 
         ' A value out of range is replaced by the bound it broke and False is returned, so the
         ' user sees the corrected amount.
-        If Double.Parse(txtPODModalPremium.Text) < minmal Then
-            MessageBox.Show("Your Modal Premium cannot be less than Rs. " & minmal, StrProductName)
-            txtPODModalPremium.Text = minmal.ToString
+        If Double.Parse(txtPODModalPremium.Text) < minModal Then
+            MessageBox.Show("Your Modal Premium cannot be less than Rs. " & minModal, StrProductName)
+            txtPODModalPremium.Text = minModal.ToString
             blnret = False
-        ElseIf Double.Parse(txtPODModalPremium.Text) > maxmal Then
-            MessageBox.Show("Your Modal Premium cannot be greater than Rs. " & maxmal, StrProductName)
-            txtPODModalPremium.Text = maxmal.ToString
+        ElseIf Double.Parse(txtPODModalPremium.Text) > maxModal Then
+            MessageBox.Show("Your Modal Premium cannot be greater than Rs. " & maxModal, StrProductName)
+            txtPODModalPremium.Text = maxModal.ToString
             blnret = False
         Else
         End If
