@@ -184,7 +184,7 @@ Partial Public Class LifestageWealthII
         End If
 
         bCIR_LSWII = False : bMSAR_LSWII = False
-        bWOP_LSWII = CBool(chkFRDRider3.Checked)
+        bWOP_LSWII = chkFRDRider3.Checked
 
         ' Any gender other than "MALE", including empty, is treated as Female. This overwrites the
         ' FirstName set earlier with a titled one.
