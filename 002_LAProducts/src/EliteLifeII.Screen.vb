@@ -194,17 +194,17 @@ Partial Public Class EliteLifeII
             'NOTE: FOLLOWING PROC IS FOR EBI ONLY
             strMsg = cmbPODPaymentMode.Text
             If strMsg = "Yearly" Then
-                MinPremium = CDbl(Val(intMinAnnualPremium))
-                MaxPremium = CDbl(Val(intMaxAnnualPremium))
+                MinPremium = Val(intMinAnnualPremium)
+                MaxPremium = Val(intMaxAnnualPremium)
             ElseIf strMsg = "Half-Yearly" Or strMsg = "Half Yearly" Then
                 ' With the 200000 annual minimum, the half-yearly modal minimum is 100000.
-                MinPremium = Floor(CDbl(Val(intMinAnnualPremium) / 2))
-                MaxPremium = Floor(CDbl(Val(intMaxAnnualPremium) / 2))
+                MinPremium = Floor(Val(intMinAnnualPremium) / 2)
+                MaxPremium = Floor(Val(intMaxAnnualPremium) / 2)
             Else
                 ' Every mode other than Yearly and Half Yearly is treated as monthly here. A
                 ' 300000 annual minimum gives a modal minimum of 25000.
-                MinPremium = Floor(CDbl(Val(intMinAnnualPremium) / 12))
-                MaxPremium = Floor(CDbl(Val(intMaxAnnualPremium) / 12))
+                MinPremium = Floor(Val(intMinAnnualPremium) / 12)
+                MaxPremium = Floor(Val(intMaxAnnualPremium) / 12)
             End If
             ' IEEERemainder rounds the quotient to the nearest whole number, so mod_OK falls
             ' between -500 and 500. A positive remainder raises the premium to the next thousand
