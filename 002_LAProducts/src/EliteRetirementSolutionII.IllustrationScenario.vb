@@ -282,7 +282,7 @@ Partial Public Class EliteRetirementSolutionII
             .Rows(0)("PremiumInstallmentWithTax") = 0
             .Rows(0)("TotalFirstPremium") = 0
             .Rows(0)("PremiumPaymentTerm") = Math.Round(Integer.Parse(intPPT))
-            .Rows(0)("SalesChannel") = cmbSalesChannel.Text.ToString()
+            .Rows(0)("SalesChannel") = cmbSalesChannel.Text
             .Rows(0)("PortfolioStrategy") = ""
             .Rows(0)("Yield6") = objTempEBIOutput(EbiInput.Term - 1).annualIRR6
             .Rows(0)("Yield10") = objTempEBIOutput(EbiInput.Term - 1).annualIRR10
