@@ -92,7 +92,7 @@ Partial Public Class EliteWealthRetirement : Inherits Product
 		iAutomaticCoverC2_PINSUP = CShort(0)
 
 		' Premium payment term is fixed at 5, whatever the policy term.
-		EbiInput.PremiumPaymentTerm = Convert.ToInt32(5)
+		EbiInput.PremiumPaymentTerm = 5
 		EbiInput.PortfolioStratery = 1
 		EbiInput.ModalPremium = Double.Parse(Me.txtPODModalPremium.Text)
 		EbiInput.PremiumPaymentFrequencyDesc = Me.cmbPODPaymentMode.Text

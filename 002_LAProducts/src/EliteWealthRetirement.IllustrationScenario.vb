@@ -1530,7 +1530,7 @@ Partial Public Class EliteWealthRetirement
                 .Rows(0)("PremiumInstallmentWithTax") = 0
                 .Rows(0)("TotalFirstPremium") = 0
                 .Rows(0)("PremiumPaymentTerm") = Math.Round(Integer.Parse(intPPT))
-                .Rows(0)("SalesChannel") = cmbSalesChannel.Text.ToString
+                .Rows(0)("SalesChannel") = cmbSalesChannel.Text
                 .Rows(0)("PortfolioStrategy") = ""
                 .Rows(0)("Yield6") = Yield6
                 .Rows(0)("Yield10") = Yield6
