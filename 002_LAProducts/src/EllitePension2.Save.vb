@@ -63,7 +63,7 @@ Partial Public Class EllitePension2
         If QPEorPQS = "QPE" Then
             ds = dsQPE
         Else
-            Dim rea As XmlReadMode = ds.ReadXml(strFilePath)
+            Dim readMode As XmlReadMode = ds.ReadXml(strFilePath)
         End If
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
