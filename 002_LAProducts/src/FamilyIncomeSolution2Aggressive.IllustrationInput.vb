@@ -225,7 +225,7 @@ Partial Public Class FamilyIncomeSolution2Aggressive : Inherits Product
             Else
                 ' Both factors are zero, so the unit-linked plan's tax and cess always come out 0
                 ' and its total premium is the premium alone.
-                dblServiceTax1 = Convert.ToInt32(Convert.ToDouble(dblProduct1Premium) * (0))
+                dblServiceTax1 = Convert.ToInt32(dblProduct1Premium * (0))
                 dblServiceTax2 = Convert.ToInt32(ebiOutput.ServiceTax_US)
 
                 dblEduCess1 = Convert.ToInt32(dblServiceTax1 * (0))
@@ -239,11 +239,11 @@ Partial Public Class FamilyIncomeSolution2Aggressive : Inherits Product
                                                                  Or strModeOfPayment.ToLower.Contains("debit") _
                                                                  Or strModeOfPayment.ToLower.Contains("dd")) Then
                 ' For monthly ECS or direct debit modes, the total is two instalments.
-                dblProduct1TotalPremium = (Convert.ToDouble(dblProduct1Premium) + dblTotalTax1) * 2
-                dblProduct2TotalPremium = (Convert.ToDouble(dblProduct2Premium) + dblTotalTax2) * 2
+                dblProduct1TotalPremium = (dblProduct1Premium + dblTotalTax1) * 2
+                dblProduct2TotalPremium = (dblProduct2Premium + dblTotalTax2) * 2
             Else
-                dblProduct1TotalPremium = Convert.ToDouble(dblProduct1Premium) + dblTotalTax1
-                dblProduct2TotalPremium = Convert.ToDouble(dblProduct2Premium) + dblTotalTax2
+                dblProduct1TotalPremium = dblProduct1Premium + dblTotalTax1
+                dblProduct2TotalPremium = dblProduct2Premium + dblTotalTax2
             End If
 
             dblProduct1SumAssured = ebiInputUlip.DeathBenefit

@@ -109,7 +109,7 @@ Partial Public Class FamilyIncomeSolution2Aggressive
             Dim cb As PdfContentByte = canvas(PdfPTable.LINECANVAS)
             cb.RoundRectangle(rect.Left, rect.Bottom, rect.Width, rect.Height, 5)
             cb.SetLineWidth(1)
-            cb.SetCMYKColorStrokeF(0, 0, 0, CInt(255))
+            cb.SetCMYKColorStrokeF(0, 0, 0, 255)
 
             cb.Stroke()
         End Sub

@@ -180,7 +180,7 @@ Partial Public Class FamilyIncomeSolution2Aggressive
 										"'" & 1 & "'," & _
 										"0," & _
 										"0," & _
-										"" & Convert.ToInt64(0) & "," & _
+										"" & 0 & "," & _
 										"'Fixed'," & _
 										"" & ProdSeq & "," & _
 										"'APP" & 1 & "'," & _
@@ -267,7 +267,7 @@ Partial Public Class FamilyIncomeSolution2Aggressive
 										"'" & EscapeSqlLiteral(AppNo) & "'," & _
 										"0," & _
 										"0," & _
-										"" & Convert.ToInt64(0) & "," & _
+										"" & 0 & "," & _
 										"'Fixed'," & _
 										"" & ProdSeq & "," & _
 										"'" & EscapeSqlLiteral(AppNo) & "'," & _
