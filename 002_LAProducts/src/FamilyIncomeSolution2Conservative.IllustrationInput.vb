@@ -168,11 +168,11 @@ Partial Public Class FamilyIncomeSolution2Conservative
             ' "dd", "ecs", "direct" or "debit" doubles both totals.
             If strModeOfPayment.ToLower.Contains("monthly") And (strModeOfPayment.ToLower.Contains("ecs") Or strModeOfPayment.ToLower.Contains("direct") Or
                     strModeOfPayment.ToLower.Contains("debit") Or strModeOfPayment.ToLower.Contains("dd")) Then
-                dblProduct1TotalPremium = (Convert.ToDouble(dblProduct1Premium) + dblTotalTax1) * 2
-                dblProduct2TotalPremium = (Convert.ToDouble(dblProduct2Premium) + dblTotalTax2) * 2
+                dblProduct1TotalPremium = (dblProduct1Premium + dblTotalTax1) * 2
+                dblProduct2TotalPremium = (dblProduct2Premium + dblTotalTax2) * 2
             Else
-                dblProduct1TotalPremium = Convert.ToDouble(dblProduct1Premium) + dblTotalTax1
-                dblProduct2TotalPremium = Convert.ToDouble(dblProduct2Premium) + dblTotalTax2
+                dblProduct1TotalPremium = dblProduct1Premium + dblTotalTax1
+                dblProduct2TotalPremium = dblProduct2Premium + dblTotalTax2
             End If
             ' For example, a multiple of 10 with an annualised premium of 50000 gives a sum
             ' assured of 500000.

@@ -92,7 +92,7 @@ Partial Public Class FamilyIncomeSolution2Conservative
                 "FLEXIBAL2," + _
                 "MAXIMISER5," + _
                 "MAXIMISER52,CHILDAGEATENTRY,PREMIUMARREAR,T_PREMIUM_INSTALLMENT,SERVICETAX,EDUCESS) " + _
-                "values('" & 1 & "',0,0," & CStr(0) & ",'Fixed'," & ProdSeq & ",'APP" & 1 & "','" & strProductCode & "','" & StrProductName & "','" & strPayModeforFPDTable & "'," & txtModalPremium.Text & "," & (0) & "," & (0) & "," & (IncomeFundPer) & "," & (MoneyMarketPer) & "," & (0) & "," & (0) & "," & (0) & "," & (0) & "," & (0) & "," & (0) & "," & (0) & "," & (0) & "," & txtModalPremium.Text & "," & Integer.Parse(ppt) & "," & (0)
+                "values('" & 1 & "',0,0," & 0 & ",'Fixed'," & ProdSeq & ",'APP" & 1 & "','" & strProductCode & "','" & StrProductName & "','" & strPayModeforFPDTable & "'," & txtModalPremium.Text & "," & (0) & "," & (0) & "," & (IncomeFundPer) & "," & (MoneyMarketPer) & "," & (0) & "," & (0) & "," & (0) & "," & (0) & "," & (0) & "," & (0) & "," & (0) & "," & (0) & "," & txtModalPremium.Text & "," & Integer.Parse(ppt) & "," & (0)
         ElseIf QPEorPQS = "PQS" Then
             strInsertDataSQL(1) = "insert into " & QPEorPQS & "_LA_PRODUCT_DETAILS (" + _
                 "state," & _
@@ -162,7 +162,7 @@ Partial Public Class FamilyIncomeSolution2Conservative
                     "'" & Replace(AppNo, "'", "''") & "'," & _
                     "" & 0 & "," & _
                     "" & 0 & "," & _
-                    "" & CStr(0) & "," & _
+                    "" & 0 & "," & _
                     "'" & "Fixed" & "'," & _
                     "" & ProdSeq & "," & _
                     "'" & Replace(AppNo, "'", "''") & "'," & _
