@@ -188,7 +188,7 @@ Partial Public Class FamilyIncomeSolutionAggressive
             dblProduct2PPT = ebiInput4.PremiumPaymentTerm
             ' The market-linked part carries no service tax, so its cess is also 0.
             ' Convert.ToInt32 rounds halves to the even whole number.
-            dblServiceTax1 = Convert.ToInt32(Convert.ToDouble(dblProduct1Premium) * 0)
+            dblServiceTax1 = Convert.ToInt32(dblProduct1Premium * 0)
             dblServiceTax2 = Convert.ToInt32(ebiIcareOutput.ServiceTax_US)
             dblEduCess1 = Convert.ToInt32(dblServiceTax1 * 0.03)
             dblEduCess2 = Convert.ToInt32(ebiIcareOutput.EducationCess_US)
@@ -197,11 +197,11 @@ Partial Public Class FamilyIncomeSolutionAggressive
             ' Monthly totals cover two instalments. For example, a premium of 2000 with 360 tax
             ' gives 4720. This check is case-sensitive, unlike the one in GetAnnualPremium.
             If strModeOfPayment.Contains("Monthly") Then
-                dblProduct1TotalPremium = ((Convert.ToDouble(dblProduct1Premium) + dblTotalTax1) * 2)
-                dblProduct2TotalPremium = ((Convert.ToDouble(dblProduct2Premium) + dblTotalTax2) * 2)
+                dblProduct1TotalPremium = ((dblProduct1Premium + dblTotalTax1) * 2)
+                dblProduct2TotalPremium = ((dblProduct2Premium + dblTotalTax2) * 2)
             Else
-                dblProduct1TotalPremium = (Convert.ToDouble(dblProduct1Premium) + dblTotalTax1)
-                dblProduct2TotalPremium = (Convert.ToDouble(dblProduct2Premium) + dblTotalTax2)
+                dblProduct1TotalPremium = (dblProduct1Premium + dblTotalTax1)
+                dblProduct2TotalPremium = (dblProduct2Premium + dblTotalTax2)
             End If
             dblProduct1SumAssured = ebiInputUlip.DeathBenefit
             dblProduct2SumAssured = ebiInput4.DeathBenefit
