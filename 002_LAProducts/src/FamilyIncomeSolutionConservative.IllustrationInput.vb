@@ -153,7 +153,7 @@ Partial Public Class FamilyIncomeSolutionConservative
             dblProduct2PPT = ebiInput4.PremiumPaymentTerm
             ' Convert.ToInt32 rounds each tax amount to a whole number, with halves going to the
             ' nearest even number.
-            dblServiceTax1 = Convert.ToInt32(Product.GetServiceTax_Trad(Convert.ToDouble(dblProduct1Premium)))
+            dblServiceTax1 = Convert.ToInt32(Product.GetServiceTax_Trad(dblProduct1Premium))
             dblServiceTax2 = Convert.ToInt32(ebiIcareOutput.ServiceTax_US)
             dblEduCess1 = Convert.ToInt32(Product.GetEducationCess_Trad(dblServiceTax1))
             dblEduCess2 = Convert.ToInt32(ebiIcareOutput.EducationCess_US)
@@ -166,12 +166,12 @@ Partial Public Class FamilyIncomeSolutionConservative
                         (strModeOfPayment.ToLower.Contains("ecs") Or strModeOfPayment.ToLower.Contains("direct") Or _
                                 strModeOfPayment.ToLower.Contains("debit") Or strModeOfPayment.ToLower.Contains("dd")) Then
 
-                dblProduct1TotalPremium = (Convert.ToDouble(dblProduct1Premium) + dblTotalTax1) * 2
-                dblProduct2TotalPremium = (Convert.ToDouble(dblProduct2Premium) + dblTotalTax2) * 2
+                dblProduct1TotalPremium = (dblProduct1Premium + dblTotalTax1) * 2
+                dblProduct2TotalPremium = (dblProduct2Premium + dblTotalTax2) * 2
             Else
 
-                dblProduct1TotalPremium = Convert.ToDouble(dblProduct1Premium) + dblTotalTax1
-                dblProduct2TotalPremium = Convert.ToDouble(dblProduct2Premium) + dblTotalTax2
+                dblProduct1TotalPremium = dblProduct1Premium + dblTotalTax1
+                dblProduct2TotalPremium = dblProduct2Premium + dblTotalTax2
 
             End If
 

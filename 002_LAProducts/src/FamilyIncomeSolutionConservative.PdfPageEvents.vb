@@ -46,22 +46,22 @@ Partial Public Class FamilyIncomeSolutionConservative
             ' so each page gets the border.
             Dim cb As PdfContentByte = writer.DirectContent
             ' Add a rectangle, using the page size
-            Dim article As New Rectangle(document.PageSize)
+            Dim rect As New Rectangle(document.PageSize)
             ' Set the width of the border
             cb.SetLineWidth(3.0F)
             ' Set the background color to light gray
-            article.BackgroundColor = iTextSharp.text.BaseColor.LightGray
+            rect.BackgroundColor = iTextSharp.text.BaseColor.LightGray
             ' Create a smaller rectangle for the contents
-            article.Left += document.LeftMargin - 5
+            rect.Left += document.LeftMargin - 5
             ' The box sits 5 points outside the left and top margins, 5 points inside the right
             ' margin and on the bottom margin.
-            article.Right -= document.RightMargin + 5
-            article.Top -= document.TopMargin - 5
-            article.Bottom += document.BottomMargin
+            rect.Right -= document.RightMargin + 5
+            rect.Top -= document.TopMargin - 5
+            rect.Bottom += document.BottomMargin
             ' Set the color of the border to Black
             cb.SetColorStroke(iTextSharp.text.BaseColor.Black)
             ' Draw the rectangle
-            cb.Rectangle(article.Left, article.Bottom, article.Width, article.Height)
+            cb.Rectangle(rect.Left, rect.Bottom, rect.Width, rect.Height)
             cb.Stroke()
         End Sub
 

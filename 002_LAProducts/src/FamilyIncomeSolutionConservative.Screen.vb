@@ -127,7 +127,7 @@ Partial Public Class FamilyIncomeSolutionConservative
 
         'Validating LA Map controls and then returning True if everything is Fine.
 
-        Dim ibox As Integer
+        Dim intRemainder As Integer
         Dim blnStatus As Boolean = True
 
         ' Checks run in this order and stop at the first failure, so the user sees one message per
@@ -169,11 +169,11 @@ Partial Public Class FamilyIncomeSolutionConservative
             blnStatus = False
 
         ElseIf Double.Parse(txtModalPremium.Text) Mod 100 > 0 Then
-            ibox = Double.Parse(txtModalPremium.Text) Mod 100
-            If ibox > 0 Then
-                If MessageBox.Show("Your Modal Premium has been rounded off to Rs. " & Double.Parse(txtModalPremium.Text) - ibox + 100 & " Click OK to accept or Cancel to modify.", _
+            intRemainder = Double.Parse(txtModalPremium.Text) Mod 100
+            If intRemainder > 0 Then
+                If MessageBox.Show("Your Modal Premium has been rounded off to Rs. " & Double.Parse(txtModalPremium.Text) - intRemainder + 100 & " Click OK to accept or Cancel to modify.", _
                                    StrProductName, MessageBoxButtons.OKCancel) = Windows.Forms.DialogResult.OK Then
-                    txtModalPremium.Text = Double.Parse(txtModalPremium.Text) - ibox + 100
+                    txtModalPremium.Text = Double.Parse(txtModalPremium.Text) - intRemainder + 100
                 Else
                     txtModalPremium.Focus()
                 End If
