@@ -490,8 +490,8 @@ Partial Public Class SmartKidSuper
     Public Overrides Sub AgeorPCDChange()
         If LoadComplete Then
             If cmbTerm.SelectedIndex > -1 Then
-                Dim abc As Integer = 0
-                abc = CInt(cmbTerm.SelectedItem)
+                Dim intSelectedTerm As Integer = 0
+                intSelectedTerm = CInt(cmbTerm.SelectedItem)
             End If
 
             PopulateTerm()
