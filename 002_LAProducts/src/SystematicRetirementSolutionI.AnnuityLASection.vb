@@ -58,7 +58,7 @@ Partial Public Class SystematicRetirementSolutionI
     End Function
 
     Private Sub btnGenerateEBI_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnGenerateEBI.Click
-        Dim firstno As Integer
+        Dim intAnswer As Integer
         Product.Combo = False
 
 
@@ -72,9 +72,9 @@ Partial Public Class SystematicRetirementSolutionI
             If intModPrem > 0 Then
 
 
-                firstno = MessageBox.Show("Your Modal Premium has been rounded off to Rs. " & Double.Parse(txtPODModalPremium.Text) - intModPrem + 1000 & " Click OK to accept or Cancel to modify.", StrProductName, MessageBoxButtons.OKCancel)
+                intAnswer = MessageBox.Show("Your Modal Premium has been rounded off to Rs. " & Double.Parse(txtPODModalPremium.Text) - intModPrem + 1000 & " Click OK to accept or Cancel to modify.", StrProductName, MessageBoxButtons.OKCancel)
 
-                If firstno = Windows.Forms.DialogResult.OK Then
+                If intAnswer = Windows.Forms.DialogResult.OK Then
                     txtPODModalPremium.Text = Double.Parse(txtPODModalPremium.Text) - intModPrem + 1000
                 Else
                     ' Cancel leaves the typed premium unchanged. The validation and generation

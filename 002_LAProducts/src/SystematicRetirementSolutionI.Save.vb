@@ -46,7 +46,7 @@ Partial Public Class SystematicRetirementSolutionI
             " (APPLICATION_FORM_NO,T_ADBR_PREMIUM, T_ABR_PREMIUM, T_CIR_PREMIUM,LSRP_PORTFOLIO," & _
             " PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, TOTAL_FIRST_PREMIUM,MAXIMISER, BALANCER, PROTECTOR, PRESERVER,MULTIPLIER,RICH,FLEXIBAL,NAVA,NAVB,NAVC,RGF5,RGF10, ANNUALPREMIUM, PAYMENTTERM," & _
             "BASEPLANSUMASSURED, PRODUCTTERM, MODALPREMIUM, ADBR_SA, CIR_SA, WOPR_SA, ADBR_TERM, CIR_TERM, WOPR_TERM,SalesChannel,ECSCITY_UI, ECSCITY_NAME,MAXIMISER2, BALANCER2, PROTECTOR2, PRESERVER2,MULTIPLIER2,RICH2,FLEXIBAL2,MAXIMISER5,MAXIMISER52) values('" _
-            & 1 & "'," & 0 & "," & 0 & "," & Convert.ToInt64(0) & ",'" & "Fixed" & "'," & ProdSeq & ",'" & "APP" & 1 & "','" & strProductCode & "','" & "Systematic Retirement Solution" & "','" & strPODPaymentMode & "'," & txtPODModalPremium.Text & _
+            & 1 & "'," & 0 & "," & 0 & "," & 0 & ",'" & "Fixed" & "'," & ProdSeq & ",'" & "APP" & 1 & "','" & strProductCode & "','" & "Systematic Retirement Solution" & "','" & strPODPaymentMode & "'," & txtPODModalPremium.Text & _
             "," & 0 & "," & 0 & "," & IncomeFundPer & _
             "," & MoneyMarketPer & "," & 0 & "," & 0 & _
             "," & 0 & "," & 0 & "," & 0 & "," & 0 & _
@@ -56,7 +56,7 @@ Partial Public Class SystematicRetirementSolutionI
             " PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, TOTAL_FIRST_PREMIUM, ANNUALPREMIUM,MAXIMISER, BALANCER, PROTECTOR, PRESERVER,MULTIPLIER,RICH,FLEXIBAL,NAVA,NAVB,NAVC,RGF5,RGF10," & _
             " PAYMENTTERM,BASEPLANSUMASSURED, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD, PRODUCTTERM, MODALPREMIUM," & _
             " ADBR_SA, CIR_SA, WOPR_SA, ADBR_TERM, CIR_TERM, WOPR_TERM,SalesChannel,ECSCITY_UI, ECSCITY_NAME,MAXIMISER2, BALANCER2, PROTECTOR2, PRESERVER2,MULTIPLIER2,RICH2,FLEXIBAL2,MAXIMISER5,MAXIMISER52) values(" _
-            & 1 & ",'" & AppNo & "'," & 0 & "," & 0 & "," & Convert.ToInt64(0) & ",'" & "Fixed" & "'," & ProdSeq & ",'" & AppNo & "','" & "AP" & "','" & "Systematic Retirement Solution" & "','" & strPODPaymentMode & "'," & txtPODModalPremium.Text & "," & txtPODModalPremium.Text & "," & 0 & "," & 0 & "," & IncomeFundPer & "," & MoneyMarketPer & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & Int32.Parse(CmbPPT.Text) & "," & txtPODSumAssured.Text
+            & 1 & ",'" & AppNo & "'," & 0 & "," & 0 & "," & 0 & ",'" & "Fixed" & "'," & ProdSeq & ",'" & AppNo & "','" & "AP" & "','" & "Systematic Retirement Solution" & "','" & strPODPaymentMode & "'," & txtPODModalPremium.Text & "," & txtPODModalPremium.Text & "," & 0 & "," & 0 & "," & IncomeFundPer & "," & MoneyMarketPer & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & Int32.Parse(CmbPPT.Text) & "," & txtPODSumAssured.Text
         End If
         If QPEorPQS = "PQS" Then
             strInsertDataSQL(1) += ",'" & AddressPhotoProof & "'"
