@@ -294,7 +294,7 @@ Partial Public Class SystematicRetirementSolutionII
     ''' </summary>
     Private Function Calculation_Annuaty(ByVal purchaseprice As Double, ByVal EbiInput_term As Integer) As Double
         objParameterToRead = New EBIParameters
-        Dim dobAppSerObs As Date
+        Dim dobApplicant As Date
         Dim dobSpouse As Date
         Dim NumOfYear_ageDiffer As Integer = 0
         Dim GenderFactor As Integer
@@ -323,12 +323,12 @@ Partial Public Class SystematicRetirementSolutionII
 
         If UCase(MaritalStatus) = "MARRIED" Then
             If Not (cmbPODSPDay.Text = "" Or cmbPODSPMonth.Text = "" Or cmbPODSPYear.Text = "") Then
-                dobAppSerObs = DateOfBirth
+                dobApplicant = DateOfBirth
                 dobSpouse = Date.Parse(Me.cmbPODSPMonth.Text + "/" + Me.cmbPODSPDay.Text + "/" + Me.cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)
                 If iGender = 1 Then
-                    NumOfYear_ageDiffer = getAgeDifference(dobAppSerObs, dobSpouse, iGender)
+                    NumOfYear_ageDiffer = getAgeDifference(dobApplicant, dobSpouse, iGender)
                 Else
-                    NumOfYear_ageDiffer = getAgeDifference(dobAppSerObs, dobSpouse, iGender)
+                    NumOfYear_ageDiffer = getAgeDifference(dobApplicant, dobSpouse, iGender)
                 End If
                 On Error GoTo 0
             Else
