@@ -69,7 +69,7 @@ Partial Public Class TaxFreeIncomeSolution
             ElseIf intPTerm = 30 Then
                 sumTerm = 5
             End If
-            Dim tempincomerder As Double = 10
+            Dim dblIncomeMultiplier As Double = 10
             Dim IncomeAmount As Double
             Dim SumAssuredvale As Double
             If Age >= 0 And Age < 45 Then
@@ -81,7 +81,7 @@ Partial Public Class TaxFreeIncomeSolution
             Else
                 SumAssuredvale = Math.Max(Convert.ToInt64(txtPODModalPremium.Text) * 10, 0.25 * Convert.ToInt64(txtPODModalPremium.Text) * intPTerm)
             End If
-            IncomeAmount = Convert.ToInt64(txtPODModalPremium.Text) * tempincomerder
+            IncomeAmount = Convert.ToInt64(txtPODModalPremium.Text) * dblIncomeMultiplier
 
         End If
     End Function
