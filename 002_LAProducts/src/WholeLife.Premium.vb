@@ -351,8 +351,8 @@ Partial Public Class WholeLife
         ' multiplied by the number of installments. Example: SA 250000, rate 40.123, factor 4.3,
         ' half-yearly gives 35.82 × 250 = 8955, then × 0.5125 = 4589.44, rounded to 4589, then × 2
         ' = 9178.
-        dWLPremDouble = Math.Round((Prem_freq * Math.Round(((Double.Parse(txtPODSumAssured.Text)) / CType(1000, Double)) * Math.Round(((CType(dbaseRate, Double)) - CType(dSAFactor, Double)), 2) * CType(iPaymentModeFactor, Double))), 2)
-        dWLPremDouble_Freq = Math.Round(((Double.Parse(txtPODSumAssured.Text)) / CType(1000, Double)) * Math.Round(((CType(dbaseRate, Double)) - CType(dSAFactor, Double)), 2) * CType(iPaymentModeFactor, Double), 2)
+        dWLPremDouble = Math.Round((Prem_freq * Math.Round(((Double.Parse(txtPODSumAssured.Text)) / CType(1000, Double)) * Math.Round(((dbaseRate) - dSAFactor), 2) * iPaymentModeFactor)), 2)
+        dWLPremDouble_Freq = Math.Round(((Double.Parse(txtPODSumAssured.Text)) / CType(1000, Double)) * Math.Round(((dbaseRate) - dSAFactor), 2) * iPaymentModeFactor, 2)
         ' Mod 0.5 = 0 only for whole or exact-half amounts. Ceiling sends a half up, because
         ' Math.Round would round it to even. Example: 4588.5 becomes 4589, not 4588. Other amounts
         ' go to the nearest whole number.
