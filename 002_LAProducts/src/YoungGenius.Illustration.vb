@@ -179,7 +179,7 @@ Partial Public Class YoungGenius
 
         Dim countInterestSelect As Short
         Dim annuityPayingCode As Double
-        Dim coutcase2 As Integer
+        Dim intSurrenderTableRow As Integer
 
         Try
 
@@ -372,24 +372,24 @@ Partial Public Class YoungGenius
                 If EbiInput.PremiumPaymentTerm = 5 Then
                     cvf_value = ObjEBIpara.getValueForDArray("cvfFactor", CType((iAge - 3), System.Int16), _
                                            CType(EbiInput.Term - index, System.Int16))
-                    coutcase2 = CType(IIf(EbiInput.SAOption = 10, iAge - 3, iAge - 45), Integer)
+                    intSurrenderTableRow = CType(IIf(EbiInput.SAOption = 10, iAge - 3, iAge - 45), Integer)
                 ElseIf EbiInput.PremiumPaymentTerm = 7 Then
                     cvf_value = ObjEBIpara.getValueForDArray("cvfFactor", CType(52 + iAge - 1, System.Int16), _
                                            CType(EbiInput.Term - index, System.Int16))
-                    coutcase2 = CType(IIf(EbiInput.SAOption = 10, 52 + iAge - 1, iAge - 45 + 16), Integer)
+                    intSurrenderTableRow = CType(IIf(EbiInput.SAOption = 10, 52 + iAge - 1, iAge - 45 + 16), Integer)
                 ElseIf EbiInput.PremiumPaymentTerm = 10 Then
                     cvf_value = ObjEBIpara.getValueForDArray("cvfFactor", CType(iAge + 106, System.Int16), _
                                           CType(EbiInput.Term - index, System.Int16))
-                    coutcase2 = CType(IIf(EbiInput.SAOption = 10, 106 + iAge, iAge - 45 + 32), Integer)
+                    intSurrenderTableRow = CType(IIf(EbiInput.SAOption = 10, 106 + iAge, iAge - 45 + 32), Integer)
 
                 End If
 
                 ' All four tables are read every year, but only the pair matching the SA
                 ' multiple is used.
-                CADV_NGSV10_10 = ObjEBIpara.getValueForDArray("CADV_NGSV10_10", coutcase2, CType(index - 1, System.Int16))
-                CADV_NGSV10_6 = ObjEBIpara.getValueForDArray("CADV_NGSV10_6", coutcase2, CType(index - 1, System.Int16))
-                CADV_NGSV7_10 = ObjEBIpara.getValueForDArray("CADV_NGSV7_10", coutcase2, CType(index - 1, System.Int16))
-                CADV_NGSV7_6 = ObjEBIpara.getValueForDArray("CADV_NGSV7_6", coutcase2, CType(index - 1, System.Int16))
+                CADV_NGSV10_10 = ObjEBIpara.getValueForDArray("CADV_NGSV10_10", intSurrenderTableRow, CType(index - 1, System.Int16))
+                CADV_NGSV10_6 = ObjEBIpara.getValueForDArray("CADV_NGSV10_6", intSurrenderTableRow, CType(index - 1, System.Int16))
+                CADV_NGSV7_10 = ObjEBIpara.getValueForDArray("CADV_NGSV7_10", intSurrenderTableRow, CType(index - 1, System.Int16))
+                CADV_NGSV7_6 = ObjEBIpara.getValueForDArray("CADV_NGSV7_6", intSurrenderTableRow, CType(index - 1, System.Int16))
 
                 ' IIf evaluates all of its branches. The value is zero in year 1, and also in
                 ' year 2 when PPT is 10. In years up to 5 it is GSV plus cvf times the
