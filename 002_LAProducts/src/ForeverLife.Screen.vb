@@ -139,39 +139,39 @@ Partial Public Class ForeverLife
 
     Public Overrides Sub PopulateTerm()
         Dim iCount As Integer
-        Dim iHilf As Integer
+        Dim iFirstTerm As Integer
         EDRiders()
         iAge = Age
         ' The previous text is kept so the same term can be reselected after the list is rebuilt.
         ' If that term is no longer offered, index 0 is used.
-        Dim temp3 As String = cmbPODTermofIllustration.Text
+        Dim strPreviousTerm As String = cmbPODTermofIllustration.Text
         cmbPODTermofIllustration.Items.Clear()
         ' Above the maximum age the term list stays empty, and the rider terms are not
         ' recalculated.
         If iAge > iMaxAge Then Exit Sub
-        iHilf = iMinTerm
+        iFirstTerm = iMinTerm
         ' When the minimum term would end before age 50, the list starts at iMinVestingAge - age
         ' instead. Example: iMinTerm 10, age 35 gives 45, so with iMinVestingAge 50 the first term
         ' offered is 15.
-        If iHilf + iAge < 50 Then iHilf = iMinVestingAge - iAge
+        If iFirstTerm + iAge < 50 Then iFirstTerm = iMinVestingAge - iAge
         ' The highest term is the smaller of iMaxTerm and the years left to iMaxVestingAge.
         ' Example: iMaxVestingAge 70, age 40, iMaxTerm 35 gives terms up to 30.
         If iMaxVestingAge - iAge > iMaxTerm Then
-            iCount = iHilf
+            iCount = iFirstTerm
             While iCount <= iMaxTerm
                 cmbPODTermofIllustration.Items.Add(iCount)
                 iCount = iCount + 1
             End While
         Else
-            iCount = iHilf
+            iCount = iFirstTerm
             While iCount <= iMaxVestingAge - iAge
                 cmbPODTermofIllustration.Items.Add(iCount)
                 iCount = iCount + 1
             End While
         End If
-        If Not temp3 = "" And Not temp3 = "Select" Then
+        If Not strPreviousTerm = "" And Not strPreviousTerm = "Select" Then
             ' A result of -1 from GetComboText means the old term is not in the new list.
-            If cmbPODTermofIllustration.Items.Count > 0 Then cmbPODTermofIllustration.SelectedIndex = IIf(GetComboText(temp3, cmbPODTermofIllustration) = -1, 0, GetComboText(temp3, cmbPODTermofIllustration))
+            If cmbPODTermofIllustration.Items.Count > 0 Then cmbPODTermofIllustration.SelectedIndex = IIf(GetComboText(strPreviousTerm, cmbPODTermofIllustration) = -1, 0, GetComboText(strPreviousTerm, cmbPODTermofIllustration))
         Else
             If cmbPODTermofIllustration.Items.Count > 0 Then cmbPODTermofIllustration.SelectedIndex = 0
         End If
