@@ -297,7 +297,7 @@ Partial Public Class SaveNProtect
             strSQL(0) = strSQL(0) & "'" & dADBRPre_SnPR & "','" & EbiInput.IBRSumAssured & "','" & dABRPre_SnPR & "','" & EbiInput.CIRSumAssured & "','" & dCIRPre_SnPR & "',"
             ' The "%" format multiplies by 100, so 0.0523 becomes "5.23%". A yield under 1% has no
             ' leading digit, so 0.005 becomes ".50%".
-            strSQL(0) = strSQL(0) & "'" & EbiInput.Term & "','" & strProductCode & "','" & StrProductName & "','" & Replace(strSalesChannel.ToString(), "'", "''") & "','" & dTotFirstPrem & "','" & dPremInstallment & "','" & dServiceTax & "','" & dEduCess & "','" & Format(dYield6, "###.00%") & "','" & Format(dYield10, "###.00%") & "')"
+            strSQL(0) = strSQL(0) & "'" & EbiInput.Term & "','" & strProductCode & "','" & StrProductName & "','" & Replace(strSalesChannel, "'", "''") & "','" & dTotFirstPrem & "','" & dPremInstallment & "','" & dServiceTax & "','" & dEduCess & "','" & Format(dYield6, "###.00%") & "','" & Format(dYield10, "###.00%") & "')"
             objDB.ExecuteNonSql(strSQL)
         Next lYear
     End Sub
