@@ -358,7 +358,7 @@ Partial Public Class SavingSuraksha
                 ' the PPT lock and the premium reset for regular pay.
                 cmbPolicyTerm.SelectedIndex = 0
                 cmbPPT.Items.Clear()
-                cmbPPT.Items.AddRange(New Object() {CStr(cmbPolicyTerm.Text)})
+                cmbPPT.Items.AddRange(New Object() {cmbPolicyTerm.Text})
                 cmbPPT.SelectedIndex = 0
                 cmbPPT.Enabled = False
                 iMinAnnualPremium = 12000
@@ -445,7 +445,7 @@ Partial Public Class SavingSuraksha
         If cmbPPO.Text.ToUpper = "REGULAR PAY" Then
             iMinAnnualPremium = 12000
             cmbPPT.Items.Clear()
-            cmbPPT.Items.AddRange(New Object() {CStr(cmbPolicyTerm.Text)})
+            cmbPPT.Items.AddRange(New Object() {cmbPolicyTerm.Text})
             cmbPPT.SelectedIndex = 0
             cmbPPT.Enabled = False
             txtModalPremium.Text = CStr(iMinAnnualPremium / intPremiumFrequency)
