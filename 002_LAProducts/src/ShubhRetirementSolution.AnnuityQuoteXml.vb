@@ -145,7 +145,7 @@ Partial Public Class ShubhRetirementSolution
 
         ' Example: a price of 300000 with a table value of 10000 gives 30000, which is in the 0.4%
         ' band. A factor below 100 leaves Percentage at 0.
-        PriceFactor = Math.Round(CDbl(purchaseprice) / InitAnnuity * 1000)
+        PriceFactor = Math.Round(purchaseprice / InitAnnuity * 1000)
         If PriceFactor >= 100 And PriceFactor < 24000 Then
             Percentage = 0
         ElseIf PriceFactor >= 24000 And PriceFactor < 48000 Then
@@ -159,13 +159,13 @@ Partial Public Class ShubhRetirementSolution
         ' slightly.
         Percentage = 1 - Percentage
         ' Example: 300000 * 1000 / (10000 * 0.996) = 30120.48.
-        AnnuityValue = CDbl(purchaseprice) * 1000 / (InitAnnuity * Percentage)
+        AnnuityValue = purchaseprice * 1000 / (InitAnnuity * Percentage)
 
         ' The minimum check uses the rounded value, but the result below is rounded again from the
         ' unrounded one.
         MinAnnuityCheck = Math.Round(AnnuityValue)
         MinAnnuity = objParameterToRead.getValueForSArray("LTI_MinAnnuity", 0)
-        If CDbl(MinAnnuityCheck) < CDbl(MinAnnuity) Then
+        If MinAnnuityCheck < MinAnnuity Then
 
             MessageBox.Show("Premium cannot be less than " & CStr(objParameterToRead.getValueForSArray("LTI_MinAnnuity", 0)), StrProductName)
             Annuity_Final = 0
