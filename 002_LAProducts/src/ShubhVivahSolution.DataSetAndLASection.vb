@@ -363,16 +363,16 @@ Partial Public Class ShubhVivahSolution
                                  "  <ErrorCode>E00</ErrorCode>  <ErrorMessage>Success</ErrorMessage> </EBIResponse>"
         End If
 
-        Dim xlMa As XmlTextReader
+        Dim xmlDocReader As XmlTextReader
         Dim xmlReader As StringReader
         xmlReader = New StringReader(stringXML.Trim)
-        xlMa = New XmlTextReader(xmlReader)
+        xmlDocReader = New XmlTextReader(xmlReader)
         Dim dsXmlDoc As DataSet
         dsXmlDoc = New DataSet
         ' XmlReadMode.Auto infers the tables and columns from the elements themselves. Renaming,
         ' moving or nesting a tag differently changes the table and column names that readers of
         ' this DataSet see.
-        dsXmlDoc.ReadXml(xlMa, XmlReadMode.Auto)
+        dsXmlDoc.ReadXml(xmlDocReader, XmlReadMode.Auto)
         Return dsXmlDoc
     End Function
     ''' <summary>
