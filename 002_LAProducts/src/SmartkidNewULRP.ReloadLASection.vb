@@ -160,7 +160,7 @@ Partial Public Class SmartkidNewULRP
             ' CDbl throws when the annual premium text is empty or not numeric.
             frmtopup_SKNULRP.AnnualPremium = CDbl(Me.txtPODAnnualPremium.Text)
             frmtopup_SKNULRP.PensionProduct = False
-            Dim Rider, terminlize As Integer
+            Dim Rider, termYear As Integer
             For Rider = 1 To 10
                 If Me.frmtopup_SKNULRP.GetRequiredTopUp_YearCombo(Rider).Items.Count > 0 Then
                     ' An empty combo leaves selYear at its previous value: 0 for rider 1, the last
@@ -170,8 +170,8 @@ Partial Public Class SmartkidNewULRP
                 Me.frmtopup_SKNULRP.GetRequiredTopUp_YearCombo(Rider).Items.Clear()
                 ' This lists the years 1 to the term, so a term of 15 gives items 1 to 15.
                 ' Integer.Parse throws if the term text is not a whole number.
-                For terminlize = 1 To Integer.Parse(Me.cmbPODTermOfIllustration.Text)
-                    Me.frmtopup_SKNULRP.GetRequiredTopUp_YearCombo(Rider).Items.Add(terminlize)
+                For termYear = 1 To Integer.Parse(Me.cmbPODTermOfIllustration.Text)
+                    Me.frmtopup_SKNULRP.GetRequiredTopUp_YearCombo(Rider).Items.Add(termYear)
                 Next
                 Me.frmtopup_SKNULRP.GetRequiredTopUp_YearCombo(Rider).SelectedIndex = Math.Min(selYear, Me.frmtopup_SKNULRP.GetRequiredTopUp_YearCombo(Rider).Items.Count - 1)
             Next
