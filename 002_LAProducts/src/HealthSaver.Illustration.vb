@@ -27,23 +27,23 @@ Partial Public Class HealthSaver
         Dim DblTotalCharges As Double = 0.0
         Dim DblFmaDN As Double = 0.0
         Dim DblFmaNPP As Double = 0.0
-        Dim DblRGFjhvreg As Double = 0.0
-        Dim DblRGFjhvpp As Double = 0.0
-        Dim DblRGFJhv As Double = 0.0
-        Dim DblPjtregFundFmc As Double = 0.0
-        Dim DblPjtppFundFmc As Double = 0.0
-        Dim DblFixJhvreg As Double = 0.0
+        Dim DblRGFFmcAt6 As Double = 0.0
+        Dim DblRGFFmcAt10 As Double = 0.0
+        Dim DblRGFChargeShare As Double = 0.0
+        Dim DblFixedFundFmcAt6 As Double = 0.0
+        Dim DblFixedFundFmcAt10 As Double = 0.0
+        Dim DblFixedChargeShare As Double = 0.0
         Dim DblRGFfv As Double = 0.0
         Dim DblRGFfvPP As Double = 0.0
         Dim DblFVfmcWithAAI As Double = 0.0
         Dim DblFVfmcWithNPP As Double = 0.0
         Dim DblppFundDeduc As Double = 0.0
-        Dim DblJhvreg As Double = 0.0
-        Dim DblJhvwithoutregpp As Double = 0.0
-        Dim DblTotjhvreg As Double = 0.0
-        Dim DblJhvpp As Double = 0.0
-        Dim DblJhvwithoutpppp As Double = 0.0
-        Dim DblTotjhvpp As Double = 0.0
+        Dim DblRGFFundAt6 As Double = 0.0
+        Dim DblFixedFundAt6 As Double = 0.0
+        Dim DblTotalFundAt6 As Double = 0.0
+        Dim DblRGFFundAt10 As Double = 0.0
+        Dim DblFixedFundAt10 As Double = 0.0
+        Dim DblTotalFundAt10 As Double = 0.0
         Dim DblRGFfv1 As Double = 0.0
         Dim DblRGFfvNPP5 As Double = 0.0
         Dim DblRGFfv2 As Double = 0.0
@@ -247,25 +247,25 @@ Partial Public Class HealthSaver
             If FMADeducInEveryPeriod Then
                 If chkRGF.Checked And j <= 5 Then
                     If j = 1 Then
-                        DblRGFJhv = DblTotalCharges
+                        DblRGFChargeShare = DblTotalCharges
                     Else
-                        DblRGFJhv = DblTotalCharges * DblJhvreg / (DblTotjhvreg + (DblPolicyPrem - DblTotalCharges))
+                        DblRGFChargeShare = DblTotalCharges * DblRGFFundAt6 / (DblTotalFundAt6 + (DblPolicyPrem - DblTotalCharges))
                     End If
                     ' This is the RGF part's fund charge for years 1 to 5, on last year's RGF
                     ' balance plus the year-1 premium, net of its share of charges.
-                    DblRGFjhvreg = (0.015 + 0.0135 * FMCPercent) * ((DblJhvreg + IIf(j = 1, DblPolicyPrem, 0)) - DblRGFJhv) * 1.06
+                    DblRGFFmcAt6 = (0.015 + 0.0135 * FMCPercent) * ((DblRGFFundAt6 + IIf(j = 1, DblPolicyPrem, 0)) - DblRGFChargeShare) * 1.06
                 End If
                 If chkRGF.Checked And j = 1 Then
-                    DblFixJhvreg = 0
+                    DblFixedChargeShare = 0
                 Else
-                    DblFixJhvreg = DblTotalCharges * (IIf(j <= 5, DblJhvwithoutregpp, DblTotjhvreg) + DblPolicyPrem - DblTotalCharges) / (DblTotjhvreg + DblPolicyPrem - DblTotalCharges)
+                    DblFixedChargeShare = DblTotalCharges * (IIf(j <= 5, DblFixedFundAt6, DblTotalFundAt6) + DblPolicyPrem - DblTotalCharges) / (DblTotalFundAt6 + DblPolicyPrem - DblTotalCharges)
                 End If
 
                 ' With RGF in year 1 the whole premium goes to the RGF part, so the fixed part
                 ' gets no premium and no charges that year.
-                DblPjtregFundFmc = ((IIf(j <= 5, DblJhvwithoutregpp, DblTotjhvreg) + IIf(chkRGF.Checked And j = 1, 0, DblPolicyPrem)) - DblFixJhvreg) * 1.06 * (FMC + FixRGF * FMCPercent)
+                DblFixedFundFmcAt6 = ((IIf(j <= 5, DblFixedFundAt6, DblTotalFundAt6) + IIf(chkRGF.Checked And j = 1, 0, DblPolicyPrem)) - DblFixedChargeShare) * 1.06 * (FMC + FixRGF * FMCPercent)
 
-                DblFmaDN = IIf(chkRGF.Checked And j <= 5, DblRGFjhvreg + DblPjtregFundFmc, DblPjtregFundFmc)
+                DblFmaDN = IIf(chkRGF.Checked And j <= 5, DblRGFFmcAt6 + DblFixedFundFmcAt6, DblFixedFundFmcAt6)
                 arry(j - 1, 7) = Math.Round(DblFmaDN)
             Else
                 DblFmaDN = 0
@@ -282,25 +282,25 @@ Partial Public Class HealthSaver
             If FMCDeducInEveryPeriod Then
                 If chkRGF.Checked And j <= 5 Then
                     If j = 1 Then
-                        DblRGFJhv = DblTotalCharges
+                        DblRGFChargeShare = DblTotalCharges
                     Else
-                        DblRGFJhv = DblTotalCharges * DblJhvpp / (DblTotjhvpp + (DblPolicyPrem - DblTotalCharges))
+                        DblRGFChargeShare = DblTotalCharges * DblRGFFundAt10 / (DblTotalFundAt10 + (DblPolicyPrem - DblTotalCharges))
                     End If
-                    ' Same as the 6% path but grown at 10%. DblFixJhvreg is shared by both paths,
+                    ' Same as the 6% path but grown at 10%. DblFixedChargeShare is shared by both paths,
                     ' so it is recomputed below before use.
-                    DblRGFjhvpp = (0.015 + 0.0135 * FMCPercent) * ((DblJhvpp + IIf(j = 1, DblPolicyPrem, 0)) - DblRGFJhv) * 1.1
+                    DblRGFFmcAt10 = (0.015 + 0.0135 * FMCPercent) * ((DblRGFFundAt10 + IIf(j = 1, DblPolicyPrem, 0)) - DblRGFChargeShare) * 1.1
                 End If
 
                 If chkRGF.Checked And j = 1 Then
-                    DblFixJhvreg = 0
+                    DblFixedChargeShare = 0
                 Else
-                    DblFixJhvreg = DblTotalCharges * (IIf(j <= 5, DblJhvwithoutpppp, DblTotjhvpp) + DblPolicyPrem - DblTotalCharges) / (DblTotjhvpp + DblPolicyPrem - DblTotalCharges)
+                    DblFixedChargeShare = DblTotalCharges * (IIf(j <= 5, DblFixedFundAt10, DblTotalFundAt10) + DblPolicyPrem - DblTotalCharges) / (DblTotalFundAt10 + DblPolicyPrem - DblTotalCharges)
                 End If
 
-                DblPjtppFundFmc = ((IIf(j <= 5, DblJhvwithoutpppp, DblTotjhvpp) + IIf(chkRGF.Checked And j = 1, 0, DblPolicyPrem)) - DblFixJhvreg) * 1.1 * (FMC + FixRGF * FMCPercent)
+                DblFixedFundFmcAt10 = ((IIf(j <= 5, DblFixedFundAt10, DblTotalFundAt10) + IIf(chkRGF.Checked And j = 1, 0, DblPolicyPrem)) - DblFixedChargeShare) * 1.1 * (FMC + FixRGF * FMCPercent)
 
 
-                DblFmaNPP = IIf(chkRGF.Checked And j <= 5, DblRGFjhvpp + DblPjtppFundFmc, DblPjtppFundFmc)
+                DblFmaNPP = IIf(chkRGF.Checked And j <= 5, DblRGFFmcAt10 + DblFixedFundFmcAt10, DblFixedFundFmcAt10)
                 arry(j - 1, 8) = Math.Round(DblFmaNPP)
 
             Else
@@ -315,26 +315,26 @@ Partial Public Class HealthSaver
             End If
 
             ' This must run after columns 7 and 9, because those use last year's balances in
-            ' DblJhvreg, DblJhvwithoutregpp and DblTotjhvreg, and this block replaces them with
+            ' DblRGFFundAt6, DblFixedFundAt6 and DblTotalFundAt6, and this block replaces them with
             ' this year's values.
             If FMADeducInEveryPeriod Then
                 If chkRGF.Checked And j <= 5 Then
                     Select Case j
                         Case 1, 2, 3, 4
                             If j = 1 Then
-                                DblRGFJhv = DblTotalCharges
+                                DblRGFChargeShare = DblTotalCharges
                             Else
-                                DblRGFJhv = DblTotalCharges * DblJhvreg / (DblTotjhvreg + (DblPolicyPrem - DblTotalCharges))
+                                DblRGFChargeShare = DblTotalCharges * DblRGFFundAt6 / (DblTotalFundAt6 + (DblPolicyPrem - DblTotalCharges))
                             End If
 
-                            DblRGFfv = (DblJhvreg + IIf(j = 1, DblPolicyPrem, 0) - DblRGFJhv) * 1.06 * (1 - (0.015 + 0.0135 * FMCPercent))
+                            DblRGFfv = (DblRGFFundAt6 + IIf(j = 1, DblPolicyPrem, 0) - DblRGFChargeShare) * 1.06 * (1 - (0.015 + 0.0135 * FMCPercent))
 
 
                         ' In year 5 the RGF value is the larger of last year's RGF rolled forward
                         ' and RGFFactor applied to figures from years 1 to 4. So the hash entries
                         ' for years 1 to 4 must already exist when this case runs.
                         Case 5
-                            DblRGFfv1 = (DblJhvreg - (DblTotalCharges * (DblJhvreg) / (DblTotjhvreg + (DblPolicyPrem - DblTotalCharges)))) * 1.06 * (1 - (0.015 + 0.0135 * FMCPercent))
+                            DblRGFfv1 = (DblRGFFundAt6 - (DblTotalCharges * (DblRGFFundAt6) / (DblTotalFundAt6 + (DblPolicyPrem - DblTotalCharges)))) * 1.06 * (1 - (0.015 + 0.0135 * FMCPercent))
 
                             DblRGFfv2 = DblPolicyPrem - hashAAI("ChargesOtherThanFMC1") - hashAAI("ChargesOtherThanFMC2") * hashAAI("RGFFV1") / (hashAAI("TotalFV1") + (DblPolicyPrem - hashAAI("ChargesOtherThanFMC2")))
 
@@ -356,10 +356,10 @@ Partial Public Class HealthSaver
                     ' Charges are split in proportion to fund share. For years 1 to 5 the fixed
                     ' part bears the share of the fixed balance; after that it bears the share of
                     ' the total.
-                    DblppFundDeduc = DblPolicyPrem - DblTotalCharges * ((IIf(j <= 5, DblJhvwithoutregpp, DblTotjhvreg) + DblPolicyPrem - DblTotalCharges) / (DblTotjhvreg + DblPolicyPrem - DblTotalCharges))
+                    DblppFundDeduc = DblPolicyPrem - DblTotalCharges * ((IIf(j <= 5, DblFixedFundAt6, DblTotalFundAt6) + DblPolicyPrem - DblTotalCharges) / (DblTotalFundAt6 + DblPolicyPrem - DblTotalCharges))
                 End If
 
-                DblFVfmcWithAAI = (IIf(j <= 5, DblJhvwithoutregpp, DblTotjhvreg) + DblppFundDeduc) * 1.06 * (1 - (FMC + FixRGF * FMCPercent))
+                DblFVfmcWithAAI = (IIf(j <= 5, DblFixedFundAt6, DblTotalFundAt6) + DblppFundDeduc) * 1.06 * (1 - (FMC + FixRGF * FMCPercent))
 
                 If j <= 5 Then
                     hashAAI("RGFFV" & j) = DblRGFfv
@@ -370,27 +370,27 @@ Partial Public Class HealthSaver
 
                 ' After year 5 the RGF balance is set to 0, so from year 6 the whole fund is the
                 ' fixed part and the total equals DblFVfmcWithAAI.
-                DblJhvreg = IIf(j <= 5, DblRGFfv, 0)
+                DblRGFFundAt6 = IIf(j <= 5, DblRGFfv, 0)
 
 
-                DblJhvwithoutregpp = DblFVfmcWithAAI
+                DblFixedFundAt6 = DblFVfmcWithAAI
 
-                DblTotjhvreg = IIf(j <= 5, DblRGFfv, 0) + DblFVfmcWithAAI
-                arry(j - 1, 11) = Math.Round(DblTotjhvreg)
+                DblTotalFundAt6 = IIf(j <= 5, DblRGFfv, 0) + DblFVfmcWithAAI
+                arry(j - 1, 11) = Math.Round(DblTotalFundAt6)
 
                 If j <= 5 Then
-                    hashAAI("TotalFV" & j) = DblTotjhvreg
+                    hashAAI("TotalFV" & j) = DblTotalFundAt6
 
                 End If
             Else
-                DblJhvreg = 0
+                DblRGFFundAt6 = 0
 
 
-                DblJhvwithoutregpp = 0
-                DblTotjhvreg = 0
-                arry(j - 1, 11) = Math.Round(DblTotjhvreg)
+                DblFixedFundAt6 = 0
+                DblTotalFundAt6 = 0
+                arry(j - 1, 11) = Math.Round(DblTotalFundAt6)
                 If j <= 5 Then
-                    hashAAI("TotalFV" & j) = DblTotjhvreg
+                    hashAAI("TotalFV" & j) = DblTotalFundAt6
 
                 End If
             End If
@@ -401,13 +401,13 @@ Partial Public Class HealthSaver
 
                             'RGF FV for 1, 2, 3, 4 (with FMC)
                             If j = 1 Then
-                                DblRGFJhv = DblTotalCharges
+                                DblRGFChargeShare = DblTotalCharges
                             Else
-                                DblRGFJhv = DblTotalCharges * DblJhvpp / (DblTotjhvpp + (DblPolicyPrem - DblTotalCharges))
+                                DblRGFChargeShare = DblTotalCharges * DblRGFFundAt10 / (DblTotalFundAt10 + (DblPolicyPrem - DblTotalCharges))
                             End If
-                            DblRGFfvPP = ((DblJhvpp + IIf(j = 1, DblPolicyPrem, 0) - DblRGFJhv) * 1.1) * (1 - (0.015 + 0.0135 * FMCPercent))
+                            DblRGFfvPP = ((DblRGFFundAt10 + IIf(j = 1, DblPolicyPrem, 0) - DblRGFChargeShare) * 1.1) * (1 - (0.015 + 0.0135 * FMCPercent))
                         Case 5
-                            DblRGFfv1 = (DblJhvpp - (DblTotalCharges * (DblJhvpp) / (DblTotjhvpp + (DblPolicyPrem - DblTotalCharges)))) * 1.1 * (1 - (0.015 + 0.0135 * FMCPercent))
+                            DblRGFfv1 = (DblRGFFundAt10 - (DblTotalCharges * (DblRGFFundAt10) / (DblTotalFundAt10 + (DblPolicyPrem - DblTotalCharges)))) * 1.1 * (1 - (0.015 + 0.0135 * FMCPercent))
 
                             DblRGFfv2 = DblPolicyPrem - hashNAAI("ChargesOtherThanFMC1") - hashNAAI("ChargesOtherThanFMC2") * hashNAAI("RGFFV1") / (hashNAAI("TotalFV1") + (DblPolicyPrem - hashNAAI("ChargesOtherThanFMC2")))
 
@@ -427,10 +427,10 @@ Partial Public Class HealthSaver
                 If j = 1 And chkRGF.Checked Then
                     DblppFundDeduc = 0
                 Else
-                    DblppFundDeduc = DblPolicyPrem - DblTotalCharges * ((IIf(j <= 5, DblJhvwithoutpppp, DblTotjhvpp) + DblPolicyPrem - DblTotalCharges) / (DblTotjhvpp + DblPolicyPrem - DblTotalCharges))
+                    DblppFundDeduc = DblPolicyPrem - DblTotalCharges * ((IIf(j <= 5, DblFixedFundAt10, DblTotalFundAt10) + DblPolicyPrem - DblTotalCharges) / (DblTotalFundAt10 + DblPolicyPrem - DblTotalCharges))
                 End If
 
-                DblFVfmcWithNPP = (IIf(j <= 5, DblJhvwithoutpppp, DblTotjhvpp) + DblppFundDeduc) * 1.1 * (1 - (FMC + FixRGF * FMCPercent))
+                DblFVfmcWithNPP = (IIf(j <= 5, DblFixedFundAt10, DblTotalFundAt10) + DblppFundDeduc) * 1.1 * (1 - (FMC + FixRGF * FMCPercent))
 
                 If j <= 5 Then
                     hashNAAI("RGFFV" & j) = DblRGFfvPP
@@ -439,24 +439,24 @@ Partial Public Class HealthSaver
                     hashNAAI("FixedFV" & j) = DblFVfmcWithNPP
                 End If
 
-                DblJhvpp = IIf(j <= 5, DblRGFfvPP, 0)
-                DblJhvwithoutpppp = DblFVfmcWithNPP
-                DblTotjhvpp = IIf(j <= 5, DblRGFfvPP, 0) + DblFVfmcWithNPP
+                DblRGFFundAt10 = IIf(j <= 5, DblRGFfvPP, 0)
+                DblFixedFundAt10 = DblFVfmcWithNPP
+                DblTotalFundAt10 = IIf(j <= 5, DblRGFfvPP, 0) + DblFVfmcWithNPP
 
-                arry(j - 1, 12) = Math.Round(DblTotjhvpp)
+                arry(j - 1, 12) = Math.Round(DblTotalFundAt10)
 
                 If j <= 5 Then
-                    hashNAAI("TotalFV" & j) = DblTotjhvpp
+                    hashNAAI("TotalFV" & j) = DblTotalFundAt10
                 End If
 
             Else
 
-                DblJhvpp = 0
-                DblJhvwithoutpppp = 0
-                DblTotjhvpp = 0
-                arry(j - 1, 12) = Math.Round(DblTotjhvpp)
+                DblRGFFundAt10 = 0
+                DblFixedFundAt10 = 0
+                DblTotalFundAt10 = 0
+                arry(j - 1, 12) = Math.Round(DblTotalFundAt10)
                 If j <= 5 Then
-                    hashNAAI("TotalFV" & j) = DblTotjhvpp
+                    hashNAAI("TotalFV" & j) = DblTotalFundAt10
                 End If
 
             End If
