@@ -320,15 +320,15 @@ Partial Public Class WealthBuilderII
          & "','" & IIf(cmbPODPaymentMode.Text = "Monthly-ECS", cmbPODECSCity.Text, "")
 
         strInsertDataSQL(1) = strInsertDataSQL(1) & "'," _
-         & CInt(0) & "," _
-         & CInt(0) & "," _
-         & CInt(0) & "," _
-         & CInt(0) & "," _
-         & CInt(0) & "," _
-         & CInt(0) & "," _
-         & CInt(0) & "," _
-         & CInt(0) & "," _
-         & CInt(0) & ")"
+         & 0 & "," _
+         & 0 & "," _
+         & 0 & "," _
+         & 0 & "," _
+         & 0 & "," _
+         & 0 & "," _
+         & 0 & "," _
+         & 0 & "," _
+         & 0 & ")"
 
         Dim dsTemp As New DataSet
         If QPEorPQS = "QPE" Then
