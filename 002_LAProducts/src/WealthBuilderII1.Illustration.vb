@@ -149,13 +149,13 @@ Partial Public Class WealthBuilderII1
             sarrdbsql(0) = sarrdbsql(0) & "0','0','0','0',"
             sarrdbsql(0) = sarrdbsql(0) & " '" & EbiInput.MultiCapGrowthPCT2 & "','0','" & EbiInput.BluechipPCT2 & "','" & EbiInput.OpportunityPCT2 & "','" & EbiInput.MaximizerPCT2 & "','" & EbiInput.MultiCapBalPCT2 & "','" & EbiInput.IncomePCT2 & "','" & EbiInput.MoneyMarketPCT2 & "',0,0,0,0,0,"
             sarrdbsql(0) = sarrdbsql(0) & "' " & EbiInput.ADBRSumAssured & "','" & EbiInput.IBRSumAssured & "','" & EbiInput.ADBRTerm _
-                           & "','" & EbiInput.IBRTerm & "','" & CStr(EbiInput.salesChannel).Replace("'", "''") & "',"
+                           & "','" & EbiInput.IBRTerm & "','" & EbiInput.salesChannel.Replace("'", "''") & "',"
             ' For One Pay the mode column takes txtPPo; otherwise it takes the payment mode combo.
             ' Text values double their quotes so that names with apostrophes still insert.
-            sarrdbsql(0) = sarrdbsql(0) & "' " & CStr(EbiInput.PortfolioStrategy).Replace("'", "''") & "','" & EbiInput.AnnualPremium & "','" & EbiInput.ModalPremium & "' ,'" & CStr(IIf(CmbPPo.Text.ToUpper = "ONE PAY", txtPPo.Text, cmbPODPaymentMode.Text)).Replace("'", "''") & "',"
+            sarrdbsql(0) = sarrdbsql(0) & "' " & EbiInput.PortfolioStrategy.Replace("'", "''") & "','" & EbiInput.AnnualPremium & "','" & EbiInput.ModalPremium & "' ,'" & CStr(IIf(CmbPPo.Text.ToUpper = "ONE PAY", txtPPo.Text, cmbPODPaymentMode.Text)).Replace("'", "''") & "',"
             sarrdbsql(0) = sarrdbsql(0) & "' " & EbiInput.Term & "','" & EbiInput.PremiumPaymentTerm & "','" & EbiInput.SumAssured & "','0',"
-            sarrdbsql(0) = sarrdbsql(0) & "' " & CStr(EbiInput.Gender).Replace("'", "''") & "','" & EbiInput.Age & "','" & EbiInput.FirstName.Replace("'", "''") & "','" & EbiInput.LastName.Replace("'", "''") & "',"
-            sarrdbsql(0) = sarrdbsql(0) & "' " & 12.36 & "','" & 0 & "','" & CStr(EbiInput.PremiumOption).Replace("'", "''") & "'," & NoServiceTax & ","
+            sarrdbsql(0) = sarrdbsql(0) & "' " & EbiInput.Gender.Replace("'", "''") & "','" & EbiInput.Age & "','" & EbiInput.FirstName.Replace("'", "''") & "','" & EbiInput.LastName.Replace("'", "''") & "',"
+            sarrdbsql(0) = sarrdbsql(0) & "' " & 12.36 & "','" & 0 & "','" & EbiInput.PremiumOption.Replace("'", "''") & "'," & NoServiceTax & ","
             sarrdbsql(0) = sarrdbsql(0) & "' " & (op(j)).Year & "','" & 8 & "','" & EbiInput.FirstName.Replace("'", "''") & " " & EbiInput.LastName.Replace("'", "''") & "','1','" & op(j).premiumAllocationCharge_Scene1 & "')"
             objDB.ExecuteNonSql(sarrdbsql)
 
@@ -170,11 +170,11 @@ Partial Public Class WealthBuilderII1
             sarrdbsql(0) = sarrdbsql(0) & "0','0','0','0',"
             sarrdbsql(0) = sarrdbsql(0) & " '" & EbiInput.MultiCapGrowthPCT2 & "','0','" & EbiInput.BluechipPCT2 & "','" & EbiInput.OpportunityPCT2 & "','" & EbiInput.MaximizerPCT2 & "','" & EbiInput.MultiCapBalPCT2 & "','" & EbiInput.IncomePCT2 & "','" & EbiInput.MoneyMarketPCT2 & "',0,0,0,0,0,"
             sarrdbsql(0) = sarrdbsql(0) & "' " & EbiInput.ADBRSumAssured & "','" & EbiInput.IBRSumAssured & "','" & EbiInput.ADBRTerm _
-                           & "','" & EbiInput.IBRTerm & "','" & CStr(EbiInput.salesChannel).Replace("'", "''") & "',"
-            sarrdbsql(0) = sarrdbsql(0) & "' " & CStr(EbiInput.PortfolioStrategy).Replace("'", "''") & "','" & EbiInput.AnnualPremium & "','" & EbiInput.ModalPremium & "' ,'" & CStr(IIf(CmbPPo.Text.ToUpper = "ONE PAY", txtPPo.Text, cmbPODPaymentMode.Text)).Replace("'", "''") & "',"
+                           & "','" & EbiInput.IBRTerm & "','" & EbiInput.salesChannel.Replace("'", "''") & "',"
+            sarrdbsql(0) = sarrdbsql(0) & "' " & EbiInput.PortfolioStrategy.Replace("'", "''") & "','" & EbiInput.AnnualPremium & "','" & EbiInput.ModalPremium & "' ,'" & CStr(IIf(CmbPPo.Text.ToUpper = "ONE PAY", txtPPo.Text, cmbPODPaymentMode.Text)).Replace("'", "''") & "',"
             sarrdbsql(0) = sarrdbsql(0) & "' " & EbiInput.Term & "','" & EbiInput.PremiumPaymentTerm & "','" & EbiInput.SumAssured & "','0',"
-            sarrdbsql(0) = sarrdbsql(0) & "' " & CStr(EbiInput.Gender).Replace("'", "''") & "','" & EbiInput.Age & "','" & EbiInput.FirstName.Replace("'", "''") & "','" & EbiInput.LastName.Replace("'", "''") & "',"
-            sarrdbsql(0) = sarrdbsql(0) & "' " & 12.36 & "','" & 0 & "','" & CStr(EbiInput.PremiumOption).Replace("'", "''") & "',false,"
+            sarrdbsql(0) = sarrdbsql(0) & "' " & EbiInput.Gender.Replace("'", "''") & "','" & EbiInput.Age & "','" & EbiInput.FirstName.Replace("'", "''") & "','" & EbiInput.LastName.Replace("'", "''") & "',"
+            sarrdbsql(0) = sarrdbsql(0) & "' " & 12.36 & "','" & 0 & "','" & EbiInput.PremiumOption.Replace("'", "''") & "',false,"
             sarrdbsql(0) = sarrdbsql(0) & "' " & (op(j)).Year & "','" & 4 & "','" & EbiInput.FirstName.Replace("'", "''") & " " & EbiInput.LastName.Replace("'", "''") & "','2','" & op(j).premiumAllocationCharge_Scene2 & "')"
             objDB.ExecuteNonSql(sarrdbsql)
         Next
