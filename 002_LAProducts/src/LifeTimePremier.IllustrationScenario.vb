@@ -1100,11 +1100,11 @@ Partial Public Class LifeTimePremier
             ' the concatenation. TailSA here is the final year's value, the same on every row.
             strSQL(0) = strSQL(0) + " '" & EbiInput.DeathBenefit + TailSA & "','" & CStr(YearlyDRF(YearNumber - 1).SAOption) & "',"
             ' Yield_fund2 is the whole-term yield, so the same value appears on every row.
-            strSQL(0) = strSQL(0) + " '" & CStr(6) & "','" & CStr(Yield_fund2) & "', '" & Replace(EbiInput.PremiumPaymentFrequencyDesc, "'", "''") & "',"
+            strSQL(0) = strSQL(0) + " '" & 6 & "','" & CStr(Yield_fund2) & "', '" & Replace(EbiInput.PremiumPaymentFrequencyDesc, "'", "''") & "',"
             ' The rider text boxes go through Convert.ToInt64, which throws on empty or decimal
             ' text. The text does not change between years, so a bad value fails while the first
             ' row is being built, before anything is inserted.
-            strSQL(0) = strSQL(0) + " '" & CStr(EbiInput.ModalPremium) & "'," & CStr(10) & ",'" & IIf(EbiInput.PortfolioStratery = 0, "Trigger", "Fixed") & "','" & IIf(EbiInput.RGF = True, "Yes", "No") & "','" & CStr(2) & "'," & "'" & Replace(EbiInput.ProductName, "'", "''") & "'," & "'" & Replace(EbiInput.ProductCode, "'", "''") & "','" & CStr(YearlyDRF(YearNumber - 1).AgentCommisiondScene2) & "','" & Replace(cmbSalesChannel.Text, "'", "''") & "'," & CStr(YearlyDRF(YearNumber - 1).AgentPayout2) & ",'" & PaymentTerm & "'," & EbiInput.RGFTerm & "," & Convert.ToInt64(txtFRDRiderSA3.Text) & "," & Convert.ToInt64(txtFRDRiderTerm3.Text) & "," & Convert.ToInt64(txtFRDRiderTotalPremium.Text) & "," & Convert.ToInt64(EbiInput.GenderID) & ")"
+            strSQL(0) = strSQL(0) + " '" & CStr(EbiInput.ModalPremium) & "'," & 10 & ",'" & IIf(EbiInput.PortfolioStratery = 0, "Trigger", "Fixed") & "','" & IIf(EbiInput.RGF = True, "Yes", "No") & "','" & 2 & "'," & "'" & Replace(EbiInput.ProductName, "'", "''") & "'," & "'" & Replace(EbiInput.ProductCode, "'", "''") & "','" & CStr(YearlyDRF(YearNumber - 1).AgentCommisiondScene2) & "','" & Replace(cmbSalesChannel.Text, "'", "''") & "'," & CStr(YearlyDRF(YearNumber - 1).AgentPayout2) & ",'" & PaymentTerm & "'," & EbiInput.RGFTerm & "," & Convert.ToInt64(txtFRDRiderSA3.Text) & "," & Convert.ToInt64(txtFRDRiderTerm3.Text) & "," & Convert.ToInt64(txtFRDRiderTotalPremium.Text) & "," & Convert.ToInt64(EbiInput.GenderID) & ")"
 
             objDB.ExecuteNonSql(strSQL)
 
@@ -1122,8 +1122,8 @@ Partial Public Class LifeTimePremier
             strSQL(0) = strSQL(0) + " '" & Replace(Fund2, "'", "''") & "','" & Replace(Fund3, "'", "''") & "', '" & Replace(Fund4, "'", "''") & "',"
             strSQL(0) = strSQL(0) + " '" & Replace(Fund5, "'", "''") & "','" & Replace(Fund6, "'", "''") & "', '" & Replace(Fund7, "'", "''") & "',"
             strSQL(0) = strSQL(0) + " '" & EbiInput.DeathBenefit + TailSA & "','" & CStr(YearlyDRF(YearNumber - 1).SAOption) & "',"
-            strSQL(0) = strSQL(0) + " '" & CStr(10) & "','" & CStr(yield_fund1) & "', '" & Replace(EbiInput.PremiumPaymentFrequencyDesc, "'", "''") & "',"
-            strSQL(0) = strSQL(0) + " '" & CStr(EbiInput.ModalPremium) & "'," & CStr(10) & ",'" & IIf(EbiInput.PortfolioStratery = 0, "Trigger", "Fixed") & "','" & IIf(EbiInput.RGF = True, "Yes", "No") & "','" & CStr(1) & "'," & "'" & Replace(EbiInput.ProductName, "'", "''") & "'," & "'" & Replace(EbiInput.ProductCode, "'", "''") & "','" & CStr(YearlyDRF(YearNumber - 1).AgentCommisiondScene1) & "','" & Replace(cmbSalesChannel.Text, "'", "''") & "'," & CStr(YearlyDRF(YearNumber - 1).AgentPayout1) & ",'" & PaymentTerm & "'," & EbiInput.RGFTerm & "," & Convert.ToInt64(txtFRDRiderSA3.Text) & "," & Convert.ToInt64(txtFRDRiderTerm3.Text) & "," & Convert.ToInt64(txtFRDRiderTotalPremium.Text) & "," & Convert.ToInt64(EbiInput.GenderID) & ")"
+            strSQL(0) = strSQL(0) + " '" & 10 & "','" & CStr(yield_fund1) & "', '" & Replace(EbiInput.PremiumPaymentFrequencyDesc, "'", "''") & "',"
+            strSQL(0) = strSQL(0) + " '" & CStr(EbiInput.ModalPremium) & "'," & 10 & ",'" & IIf(EbiInput.PortfolioStratery = 0, "Trigger", "Fixed") & "','" & IIf(EbiInput.RGF = True, "Yes", "No") & "','" & 1 & "'," & "'" & Replace(EbiInput.ProductName, "'", "''") & "'," & "'" & Replace(EbiInput.ProductCode, "'", "''") & "','" & CStr(YearlyDRF(YearNumber - 1).AgentCommisiondScene1) & "','" & Replace(cmbSalesChannel.Text, "'", "''") & "'," & CStr(YearlyDRF(YearNumber - 1).AgentPayout1) & ",'" & PaymentTerm & "'," & EbiInput.RGFTerm & "," & Convert.ToInt64(txtFRDRiderSA3.Text) & "," & Convert.ToInt64(txtFRDRiderTerm3.Text) & "," & Convert.ToInt64(txtFRDRiderTotalPremium.Text) & "," & Convert.ToInt64(EbiInput.GenderID) & ")"
 
             objDB.ExecuteNonSql(strSQL)
 
