@@ -27,22 +27,22 @@ Partial Public Class LoanProtect
             ' they come before the term.
             cmbLoantype.SelectedIndex = IIf(rs("PRODUCT_CODE") = "T34" Or rs("PRODUCT_CODE") = "T35", 0, 1)
             cmbPayOption.SelectedIndex = IIf(rs("PRODUCT_CODE") = "T34" Or rs("PRODUCT_CODE") = "T36", 0, 1)
-            cmbDeathBenefit.SelectedIndex = GetComboText(rs("PREMIUM_TYPE").ToString, CType(cmbDeathBenefit, ComboBox))
+            cmbDeathBenefit.SelectedIndex = GetComboText(rs("PREMIUM_TYPE").ToString, cmbDeathBenefit)
             txtLoanTenure.Text = rs("PRODUCTTYPE")
-            cmbPODTermofIllustration.SelectedIndex = GetComboText(rs("PRODUCTTERM"), CType(cmbPODTermofIllustration, ComboBox))
+            cmbPODTermofIllustration.SelectedIndex = GetComboText(rs("PRODUCTTERM"), cmbPODTermofIllustration)
             txtFRDRiderSumAssured1.Text = rs("T_AMOUNTOFCOVER")
             txtFRDRiderCoverageTerm1.Text = rs("T_COVERAGETERM")
             txtFRDRiderCoverageAge1.Text = rs("T_COVERAGETILLAGE")
             AppNo = rs("APPLICATION_FORM_NO")
             ' Setting SelectedIndex here raises SelectedIndexChanged when the index changes. That
             ' pushes the LA data to all products during loading.
-            cmbLAAddressProof.SelectedIndex = GetComboText(rs("ADDRESS_PROOF").ToString, CType(cmbLAAddressProof, ComboBox))
-            cmbLAIdentityProof.SelectedIndex = GetComboText(rs("IDENTITY_PROOF").ToString, CType(cmbLAIdentityProof, ComboBox))
-            cmbLAIncomeProof.SelectedIndex = GetComboText(rs("INCOME_PROOF").ToString, CType(cmbLAIncomeProof, ComboBox))
+            cmbLAAddressProof.SelectedIndex = GetComboText(rs("ADDRESS_PROOF").ToString, cmbLAAddressProof)
+            cmbLAIdentityProof.SelectedIndex = GetComboText(rs("IDENTITY_PROOF").ToString, cmbLAIdentityProof)
+            cmbLAIncomeProof.SelectedIndex = GetComboText(rs("INCOME_PROOF").ToString, cmbLAIncomeProof)
             MicrCode = rs("MICR_CODE")
             PinCode = rs("PIN_CODE")
             TotalFPD = rs("COLLECTEDPRODUCTFPD")
-            cmbLAPayModeFPD.SelectedIndex = GetComboText(CType(rs("MODEOFPAYMENTFPD"), String), CType(cmbLAPayModeFPD, ComboBox))
+            cmbLAPayModeFPD.SelectedIndex = GetComboText(CType(rs("MODEOFPAYMENTFPD"), String), cmbLAPayModeFPD)
             ' Only the exact text "Submitted" counts as provided.
             IsSignedBI = IIf(rs("EBI_PROOF").ToString = "Submitted", True, False)
             IsHtWtSubmitted = IIf(rs("HT_WT").ToString = "Submitted", True, False)
@@ -66,7 +66,7 @@ Partial Public Class LoanProtect
         Dim iLoanTenure As Integer = Convert.ToInt32(txtLoanTenure.Text)
         Dim iTerm As Integer
         Dim bln As Boolean = True
-        iTerm = Integer.Parse(CStr(cmbPODTermofIllustration.Text))
+        iTerm = Integer.Parse(cmbPODTermofIllustration.Text)
 
         ' A term longer than the loan tenure fails without a message of its own.
         If iLoanTenure < iTerm Then
