@@ -169,14 +169,14 @@ Partial Public Class MediAssure
         End If
         ' Staff get 15% off the modal base premium.
         If Staff = True Then
-            isdf = 0.15
+            dStaffDiscountRate = 0.15
         Else
-            isdf = 0.0
+            dStaffDiscountRate = 0.0
         End If
         dBase_PremAmt = dBasePremium * dModal_Adjust_Factor
         ' Example: a base of 12000 on Half-Yearly gives 12000 * 0.55 = 6600, and a staff member
         ' pays 6600 * 0.85 = 5610. Math.Round with no mode rounds halves to the even number.
-        dBase_PremAmt = System.Math.Round(dBase_PremAmt * Double.Parse(CStr(1 - isdf)))
+        dBase_PremAmt = System.Math.Round(dBase_PremAmt * Double.Parse(CStr(1 - dStaffDiscountRate)))
 
         'Minimum Base Premium Amount check
         If Combo = False Then

@@ -42,7 +42,7 @@ Partial Public Class MediAssure
     Dim dBasePremium As Double
     Dim dBase_PremAmt As Double
 
-    Dim isdf As Double
+    Dim dStaffDiscountRate As Double
 
     Dim LoadComplete As Boolean
 
