@@ -15,7 +15,7 @@ Partial Public Class MoneyBackSolution
     Public Function GenerateIllustrationforBJ(ByVal ebiInput As TradInputParameter, ByVal ebiOutput_8 As TraditionalOutputParameters(,), ByVal ebiOutput_4 As TraditionalOutputParameters(,), ByVal counter As Integer) As System.Text.StringBuilder
 
         Dim str As New StringBuilder
-        Dim strrr As New StringBuilder
+        Dim combinedOutput As New StringBuilder
         Dim j As Short = 1
 
         Dim sumAssured As Double
@@ -42,10 +42,10 @@ Partial Public Class MoneyBackSolution
         Else
             ' With a modal premium of 10,000 this gives 150 here and 300 below. Cess at 3% of
             ' each is 4.5 and 9, so TotalPremium_US is 10,154.5 and TotalPremium is 10,309.
-            combo1.ServiceTax_US = (Convert.ToDouble(0.015) * ebiInput.ModalPremium)
-            combo1.ServiceTax = (Convert.ToDouble(0.03) * ebiInput.ModalPremium)
+            combo1.ServiceTax_US = (0.015 * ebiInput.ModalPremium)
+            combo1.ServiceTax = (0.03 * ebiInput.ModalPremium)
         End If
-        combo1.EducationCess = (Convert.ToDouble(0.03) * combo1.ServiceTax)
+        combo1.EducationCess = (0.03 * combo1.ServiceTax)
 
         ' A monthly first payment covers two instalments, the same as SinglePremiumAmount in
         ' CalculateTotalfirstPrem. For example, 10,309 becomes 20,618.
@@ -56,7 +56,7 @@ Partial Public Class MoneyBackSolution
         End If
 
 
-        combo1.EducationCess_US = (Convert.ToDouble(0.03) * combo1.ServiceTax_US)
+        combo1.EducationCess_US = (0.03 * combo1.ServiceTax_US)
         combo1.TotalPremium_US = combo1.ServiceTax_US + ebiInput.ModalPremium + combo1.EducationCess_US
         combo1.TotalPremium = combo1.ServiceTax + ebiInput.ModalPremium + combo1.EducationCess
         combo1.AnnualPremium_US = (Math.Round(ebiInput.AnnualPremium) + (Math.Round(Me.GetServiceTax_Trad(ebiInput.AnnualPremium))) + (Math.Round(GetServiceTax_Trad(ebiInput.AnnualPremium))))
@@ -236,10 +236,10 @@ Partial Public Class MoneyBackSolution
 
         ' The output order is illustrations, then premium summaries, then combo details and
         ' summary.
-        strrr.Append(str)
-        strrr.Append(InvestmentReturn)
-        strrr.Append(ComboSummary)
-        Return strrr
+        combinedOutput.Append(str)
+        combinedOutput.Append(InvestmentReturn)
+        combinedOutput.Append(ComboSummary)
+        Return combinedOutput
 
     End Function
 
