@@ -285,7 +285,7 @@ Partial Public Class MultipleWealthBuilder
     ''' </summary>
     Public Sub UpdateMode()
         Dim iTempModeIndex As Int16
-        iTempModeIndex = CType(cmbPODPaymentMode.SelectedIndex, Integer)
+        iTempModeIndex = cmbPODPaymentMode.SelectedIndex
 
 
         PopulatePayModeRP(cmbPODPaymentMode, DropDownName.PayModeRP, blnShowDeleteButton)
