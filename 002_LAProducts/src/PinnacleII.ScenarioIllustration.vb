@@ -63,8 +63,8 @@ Partial Public Class PinnacleII
         Dim AnnualPremium As Double
         'End PINII
 
-        Dim incremento As Double = 0
-        Dim increment As Double = 0
+        Dim finalYieldScene1 As Double = 0
+        Dim finalYieldScene2 As Double = 0
         Dim premiuminflation As Double
         Dim PIN1premium As Double
         Dim PIN2premium As Double
@@ -578,8 +578,8 @@ Partial Public Class PinnacleII
 
 
             ' Only the final year's yields are kept. Every inserted row carries them.
-            incremento = ObjEBIYearlyOutPut(T - 2).YieldScene1
-            increment = ObjEBIYearlyOutPut(T - 2).YieldScene2
+            finalYieldScene1 = ObjEBIYearlyOutPut(T - 2).YieldScene1
+            finalYieldScene2 = ObjEBIYearlyOutPut(T - 2).YieldScene2
 
             ' Rounding runs after the yields are taken, so IRR sees unrounded fund values.
             For Each ObjOutPutParameters As EBIOutputParameters In ObjEBIYearlyOutPut
@@ -622,7 +622,7 @@ Partial Public Class PinnacleII
             sarrdbsql(0) = sarrdbsql(0) + " '" & EbiInput.Term & "','" & _
                            EbiInput.PremiumPaymentTerm & "','" & Replace(EbiInput.PremiumPaymentFrequencyDesc, "'", "''") & "','" & _
                            Replace(cmbSalesChannel.Text, "'", "''") & "','" & 1 & "','" & ObjEBIYearlyOutPut(T).FundBeforeFMCScene1 & "','" & ObjEBIYearlyOutPut(T).AgentCommisiondScene1 & "','" & _
-                           incremento & "',6," & _
+                           finalYieldScene1 & "',6," & _
                            System.Convert.ToInt64(txtFRDRiderSA3.Text) & "," & _
                            System.Convert.ToInt64(txtFRDRiderTerm3.Text) & "," & _
                            System.Convert.ToInt64(txtFRDRiderTotalPremium.Text) & "," & _
@@ -654,7 +654,7 @@ Partial Public Class PinnacleII
             sarrdbsql(0) = sarrdbsql(0) + " '" & EbiInput.Term & "','" & _
                            EbiInput.PremiumPaymentTerm & "','" & Replace(EbiInput.PremiumPaymentFrequencyDesc, "'", "''") & "','" & _
                            Replace(cmbSalesChannel.Text, "'", "''") & "','" & 0 & "','" & ObjEBIYearlyOutPut(T).FundBeforeFMCScene2 & "','" & ObjEBIYearlyOutPut(T).AgentCommisiondScene2 & "','" & _
-                           increment & "',10," & _
+                           finalYieldScene2 & "',10," & _
                            System.Convert.ToInt64(txtFRDRiderSA3.Text) & "," & _
                            System.Convert.ToInt64(txtFRDRiderTerm3.Text) & "," & _
                            System.Convert.ToInt64(txtFRDRiderTotalPremium.Text) & "," & _
