@@ -23,7 +23,7 @@ Partial Public Class PureProtect
         Dim dModalDisc_AdjFactor, dFinalSA As Double
         Dim dPremium_Percent, dVolumeDiscount As Double
         Dim dModalGroup, dADBRGroup As Double
-        Dim dddd As Double = 0
+        Dim dADBRRiderPremium As Double = 0
 
         dRider2Premium = 0
         dPureProtectPremium = 0
@@ -170,7 +170,7 @@ Partial Public Class PureProtect
             If txtPODRiderAmountCover2.Text <> "" AndAlso Integer.Parse(txtPODRiderAmountCover2.Text) <> 0 Then
                 ' ADB rider premium = rider SA × (ADBR value × 100) × group / 100000. For example,
                 ' 500,000 × (0.5 × 100) × 1 / 100000 = 250.
-                dddd = ((Integer.Parse(txtPODRiderAmountCover2.Text) * (objParameterToRead.getValueForSArray("PPC_ADBR_Value", 0) * 100) * (dModalGroup / 100000)))
+                dADBRRiderPremium = ((Integer.Parse(txtPODRiderAmountCover2.Text) * (objParameterToRead.getValueForSArray("PPC_ADBR_Value", 0) * 100) * (dModalGroup / 100000)))
             End If
             If Staff = True Then
                 dStaffDiscount = objParameterToRead.getValueForSArray("PPC_StaffDiscount", 0)
@@ -209,7 +209,7 @@ Partial Public Class PureProtect
 
             ' The combined rider premium may not exceed 30% of the base premium. For example, a
             ' base of 1,000 allows up to 300.
-            If System.Math.Round(CDbl(dRider2Premium + dddd), 0) > 0.3 * (dTempPremium) Then
+            If System.Math.Round(dRider2Premium + dADBRRiderPremium, 0) > 0.3 * (dTempPremium) Then
                 If bShowMessage = True Then
                     MsgBox("Rider Premium cannot be greater that 30% of the base premium", MsgBoxStyle.Information, "Modal Premium")
                     CalcModalPremium = False
@@ -222,12 +222,12 @@ Partial Public Class PureProtect
 
         ' If the riders reach the 30% cap, the ADB premium is dropped, so the final premium never
         ' carries an ADB charge at or over the cap. Equality also drops it.
-        If dRider2Premium + dddd < dTempPremium * 0.3 Then
-            dddd = dddd
+        If dRider2Premium + dADBRRiderPremium < dTempPremium * 0.3 Then
+            dADBRRiderPremium = dADBRRiderPremium
         Else
-            dddd = 0
+            dADBRRiderPremium = 0
         End If
-        dADBRPremium = System.Math.Round(dddd, 0)
+        dADBRPremium = System.Math.Round(dADBRRiderPremium, 0)
         dFinalPremium = dADBRPremium + dWOPRPremium + dPureProtectPremium
 
         dNSAPCharges = 0
