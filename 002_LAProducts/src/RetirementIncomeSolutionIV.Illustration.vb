@@ -86,10 +86,10 @@ Partial Public Class RetirementIncomeSolutionIV
             ' The month abbreviation follows the current culture.
             .Rows(0).Item("DateOfBirth") = Format(DateOfBirth, "dd-MMM-yyyy")
             .Rows(0).Item("Gender") = TI.Gender
-            .Rows(0).Item("MaritalStatus") = CInt(0)
+            .Rows(0).Item("MaritalStatus") = 0
             .Rows(0).Item("Staff") = False
             .Rows(0).Item("Age") = Age
-            .Rows(0).Item("AgeProof") = CInt(0)
+            .Rows(0).Item("AgeProof") = 0
         End With
 
         ' This fixed amount is added to both vesting totals below.
