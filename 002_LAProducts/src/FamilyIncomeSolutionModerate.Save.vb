@@ -169,7 +169,7 @@ Partial Public Class FamilyIncomeSolutionModerate
                             "MAXIMISER52" & _
                               ") values('" & 1 & "'," & _
                               "0,0," & _
-                              Convert.ToInt64(0) & ",'" & "Fixed" & "'," & _
+                              0 & ",'" & "Fixed" & "'," & _
                               ProdSeq & ",'" & _
                               "APP" & 1 & "','" & _
                               strProductCode & "','" & _
@@ -258,7 +258,7 @@ Partial Public Class FamilyIncomeSolutionModerate
                                        ") values(" & 1 & ",'" & _
                                        AppNo & "'," & _
                                        "0,0," & _
-                                       Convert.ToInt64(0) & ",'" & _
+                                       0 & ",'" & _
                                        "Fixed" & "'," & _
                                        ProdSeq & ",'" & _
                                        AppNo & "','" & _

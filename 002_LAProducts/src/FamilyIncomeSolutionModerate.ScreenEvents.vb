@@ -61,7 +61,7 @@ Partial Public Class FamilyIncomeSolutionModerate
         End If
         ' Checks that the day exists in the chosen month and year, for example day 30 with month
         ' 2, before building the date, so the date parse never gets an impossible day.
-        If DateTime.DaysInMonth(Int32.Parse(CType(cmbPODSPYear.Text, String)), Int32.Parse(CType(cmbPODSPMonth.Text, String))) < Int32.Parse(CType(cmbPODSPDay.Text, String)) Then
+        If DateTime.DaysInMonth(Int32.Parse(cmbPODSPYear.Text), Int32.Parse(cmbPODSPMonth.Text)) < Int32.Parse(cmbPODSPDay.Text) Then
 
             MessageBox.Show("The Date is not present on this month Please Select Another", StrProductName)
             cmbPODSPDay.Focus()
