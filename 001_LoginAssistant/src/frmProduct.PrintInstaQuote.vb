@@ -165,7 +165,7 @@ Partial Public Class frmProduct
                         objProduct.WriteApplicantData(ds)
                         objProduct.WriteProductData(ds, 0, 1)
                     Else
-                        objProduct.WriteProductData(ds, CInt(Int32.Parse(dr(3)) - 1), Int32.Parse(dr(3)))
+                        objProduct.WriteProductData(ds, Int32.Parse(dr(3)) - 1, Int32.Parse(dr(3)))
                     End If
                 End If
             End While
@@ -248,7 +248,7 @@ Partial Public Class frmProduct
                                 objIcare2.InsertApplicantData("PQS", 1)
                             End If
                         Else
-                            objProduct.InsertApplicantData("PQS", CInt(Int32.Parse(drcombo(3))))
+                            objProduct.InsertApplicantData("PQS", Int32.Parse(drcombo(3)))
                         End If
                     End If
                 End While
