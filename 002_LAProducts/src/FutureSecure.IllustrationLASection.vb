@@ -200,7 +200,7 @@ Partial Public Class FutureSecure
             strSQL(0) += "'" & CStr(arrTraditionalOutput(iRider - 1).EstimatedAccumulatedBonusNonGuaranteedScene1) & "','" & CStr(arrTraditionalOutput(iRider - 1).EstimatedAccumulatedBonusNonGuaranteedScene2 - dAccumGA_FS) & "',"
             ' Every row also repeats the final-year bonus totals, taken from index Term - 1.
             strSQL(0) += "'" & CStr(arrTraditionalOutput(iRider - 1).EstimatedLoanAvailable1) & "','" & CStr(arrTraditionalOutput(iRider - 1).EstimatedLoanAvailable2) & "','" & CStr(arrTraditionalOutput(EbiInput.Term - 1).EstimatedAccumulatedBonusScene1) & "','" & CStr(arrTraditionalOutput(EbiInput.Term - 1).EstimatedAccumulatedBonusScene2) & "',"
-            strSQL(0) += "'" & CStr(arrTraditionalOutput(EbiInput.Term - 1).EstimatedTerminalBonus1) & "','" & CStr(arrTraditionalOutput(EbiInput.Term - 1).EstimatedTerminalBonus2) & "','" & Replace(CStr(EbiInput.PremiumPaymentFrequencyDesc), "'", "''") & "',"
+            strSQL(0) += "'" & CStr(arrTraditionalOutput(EbiInput.Term - 1).EstimatedTerminalBonus1) & "','" & CStr(arrTraditionalOutput(EbiInput.Term - 1).EstimatedTerminalBonus2) & "','" & Replace(EbiInput.PremiumPaymentFrequencyDesc, "'", "''") & "',"
             strSQL(0) += "'" & CStr(EbiInput.DeathBenefit) & "','" & CStr(EbiInput.ADBRSumAssured) & "',"
             strSQL(0) += "'" & CStr(dADBRPremDouble) & "','" & CStr(EbiInput.IBRSumAssured) & "','" & CStr(dIBRPremDouble) & "','" & CStr(EbiInput.CIRSumAssured) & "','" & CStr(dCIRPremDouble) & "',"
             strSQL(0) += "'" & CStr(EbiInput.PremiumPaymentTerm) & "','" & Replace(strProductCode, "'", "''") & "','Future Secure','" & Replace(strSalesChannel.ToString(), "'", "''") & "')"
