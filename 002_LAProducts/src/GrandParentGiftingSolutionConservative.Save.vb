@@ -66,7 +66,7 @@ Partial Public Class GrandParentGiftingSolutionConservative
             "WOPR_SA, ADBR_TERM, CIR_TERM, WOPR_TERM,SalesChannel,ECSCITY_UI, ECSCITY_NAME," + _
             "MAXIMISER2, BALANCER2, PROTECTOR2, PRESERVER2,MULTIPLIER2,RICH2,FLEXIBAL2,MAXIMISER5,MAXIMISER52,CHILDAGEATENTRY,PREMIUMARREAR,T_PREMIUM_INSTALLMENT,SERVICETAX,EDUCESS)" + _
             " values(" & _
-            "'" & 1 & "',0,0," & Convert.ToInt64(0) & ",'" & "Fixed" & "'," & ProdSeq & ",'" & "APP" & 1 & "','" & Replace(strProductCode & "", "'", "''") & "','" & Replace(StrProductName & "", "'", "''") & "','" & Replace(strPaymentMode & "", "'", "''") & "'," & _
+            "'" & 1 & "',0,0," & 0 & ",'" & "Fixed" & "'," & ProdSeq & ",'" & "APP" & 1 & "','" & Replace(strProductCode & "", "'", "''") & "','" & Replace(StrProductName & "", "'", "''") & "','" & Replace(strPaymentMode & "", "'", "''") & "'," & _
             "" & txtModalPremium.Text & "," & 0 & "," & 0 & "," & IncomeFundPer & "," & MoneyMarketPer & "," & _
             "" & 0 & "," & 0 & "," & 0 & "," & 0 & "," & _
             "" & 0 & "," & 0 & "," & 0 & "," & 0 & "," & _
@@ -83,7 +83,7 @@ Partial Public Class GrandParentGiftingSolutionConservative
             "WOPR_SA, ADBR_TERM, CIR_TERM, WOPR_TERM,SalesChannel,ECSCITY_UI, ECSCITY_NAME," + _
             "MAXIMISER2, BALANCER2, PROTECTOR2, PRESERVER2,MULTIPLIER2,RICH2,FLEXIBAL2,MAXIMISER5,MAXIMISER52,CHILDAGEATENTRY,PREMIUMARREAR,T_PREMIUM_INSTALLMENT,SERVICETAX,EDUCESS)" + _
             " values(" & _
-            "" & 1 & ",'" & Replace(AppNo & "", "'", "''") & "',0,0," & Convert.ToInt64(0) & ",'" & "Fixed" & "'," & ProdSeq & ",'" & Replace(AppNo & "", "'", "''") & "','" & Replace(strProductCode & "", "'", "''") & "','" & Replace(StrProductName & "", "'", "''") & "','" & Replace(strPaymentMode & "", "'", "''") & "'," & _
+            "" & 1 & ",'" & Replace(AppNo & "", "'", "''") & "',0,0," & 0 & ",'" & "Fixed" & "'," & ProdSeq & ",'" & Replace(AppNo & "", "'", "''") & "','" & Replace(strProductCode & "", "'", "''") & "','" & Replace(StrProductName & "", "'", "''") & "','" & Replace(strPaymentMode & "", "'", "''") & "'," & _
             "" & dblProduct1TotalPremium + dblProduct2TotalPremium & "," & txtAnnualPremium.Text & "," & EbiInput.MultiCapGrowthPCT * 100 & "," & EbiInput.MultiCapBalPCT * 100 & "," & EbiInput.IncomePCT * 100 & "," & _
             "" & EbiInput.MoneyMarketPCT * 100 & "," & EbiInput.BluechipPCT * 100 & "," & EbiInput.OpportunityPCT * 100 & "," & EbiInput.MaximizerPCT * 100 & "," & _
             "" & 0 & "," & 0 & "," & 0 & "," & 0 & "," & _
