@@ -48,13 +48,13 @@ Partial Public Class GrandParentGiftingSolutionModerate
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(1) = "insert into QPE_LA_PRODUCT_DETAILS (APPLICATION_FORM_NO,T_ADBR_PREMIUM, T_ABR_PREMIUM, T_CIR_PREMIUM,LSRP_PORTFOLIO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, TOTAL_FIRST_PREMIUM," _
                         & "MAXIMISER, BALANCER, PROTECTOR, PRESERVER,MULTIPLIER,RICH,FLEXIBAL,NAVA,NAVB,NAVC,RGF5,RGF10, ANNUALPREMIUM, PAYMENTTERM,BASEPLANSUMASSURED, PRODUCTTERM, MODALPREMIUM, ADBR_SA, CIR_SA, WOPR_SA, ADBR_TERM, CIR_TERM, WOPR_TERM,SalesChannel,ECSCITY_UI, ECSCITY_NAME,MAXIMISER2, BALANCER2, PROTECTOR2, PRESERVER2,MULTIPLIER2,RICH2,FLEXIBAL2,MAXIMISER5,MAXIMISER52,WITHDB) values('" _
-                        & 1 & "',0,0," & System.Convert.ToInt64(0) & ",'Fixed'," & ProdSeq & ",'" & "APP" & 1 & "','" & strProductCode & "','" & StrProductName & "','" & strPayMode _
+                        & 1 & "',0,0," & 0 & ",'Fixed'," & ProdSeq & ",'" & "APP" & 1 & "','" & strProductCode & "','" & StrProductName & "','" & strPayMode _
                         & "'," & txtModalPremium.Text & "," & 0 & "," & 0 & "," & IncomeFundPer & "," & MoneyMarketPer & "," & 0 & "," & 0 & "," & 0 & "," & 0 & _
                         "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & txtModalPremium.Text & "," & Integer.Parse(ppt) & "," & 0
         ElseIf QPEorPQS = "PQS" Then
             strInsertDataSQL(1) = "insert into PQS_LA_PRODUCT_DETAILS (state,APPLICATION_FORM_NO,T_ADBR_PREMIUM, T_ABR_PREMIUM, T_CIR_PREMIUM,LSRP_PORTFOLIO, PROD_SEQUENCE, APPLICATION_NUMBER, PRODUCT_CODE, PROD_NAME, MODEOFPAYMENT, TOTAL_FIRST_PREMIUM, ANNUALPREMIUM," _
                        & "MAXIMISER, BALANCER, PROTECTOR, PRESERVER,MULTIPLIER,RICH,FLEXIBAL,NAVA,NAVB,NAVC,RGF5,RGF10, PAYMENTTERM,BASEPLANSUMASSURED, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD, PRODUCTTERM, MODALPREMIUM, ADBR_SA, CIR_SA, WOPR_SA, ADBR_TERM, CIR_TERM, WOPR_TERM,SalesChannel,ECSCITY_UI, ECSCITY_NAME,MAXIMISER2, BALANCER2, PROTECTOR2, PRESERVER2,MULTIPLIER2,RICH2,FLEXIBAL2,MAXIMISER5,MAXIMISER52,WITHDB) values(" _
-                        & 1 & ",'" & Replace(AppNo, "'", "''") & "',0,0," & System.Convert.ToInt64(0) & ",'" & "Fixed" & "'," & ProdSeq & ",'" & Replace(AppNo, "'", "''") _
+                        & 1 & ",'" & Replace(AppNo, "'", "''") & "',0,0," & 0 & ",'" & "Fixed" & "'," & ProdSeq & ",'" & Replace(AppNo, "'", "''") _
                         & "','" & strProductCode & "','" & StrProductName & "','" & strPayMode & "'," & dblProduct1TotalPremium + dblProduct2TotalPremium & "," & txtAnnualPremium.Text & "," & EbiInput.MultiCapGrowthPCT * 100 & "," & EbiInput.MultiCapBalPCT * 100 _
                         & "," & EbiInput.IncomePCT * 100 & "," & EbiInput.MoneyMarketPCT * 100 & "," & EbiInput.BluechipPCT * 100 & "," & EbiInput.OpportunityPCT * 100 & "," & EbiInput.MaximizerPCT * 100 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & "," & Integer.Parse(EbiInput.PremiumPaymentTerm) & "," & dblProduct1SumAssured + dblProduct2SumAssured
         End If
