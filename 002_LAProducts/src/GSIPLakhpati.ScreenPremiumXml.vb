@@ -93,7 +93,7 @@ Partial Public Class GSIPLakhpati
         Dim lTotalPremium As Double = 0.0, fServiceTax As Double, fEduCess As Double
         Dim lAnnualPremium As Double = 0.0
         Dim iQty As Int32 = 1
-        Dim iAnLBulityQty As Integer = 1 ' contain annual Quantity for sa calculation
+        Dim iPaymentsPerYear As Integer = 1 ' contain annual Quantity for sa calculation
 
         fServiceTax = 0.03
         fEduCess = 1.03
@@ -112,26 +112,26 @@ Partial Public Class GSIPLakhpati
             txtSTCess.Text = Val(txtServiceTax.Text) + Val(txtEduCess.Text)
 
             ' iQty is the number of instalments collected with the first premium, and
-            ' iAnLBulityQty is instalments per year. Monthly cash, cheque, draft and PDC collect 4
+            ' iPaymentsPerYear is instalments per year. Monthly cash, cheque, draft and PDC collect 4
             ' up front. Any other mode not named here, such as Monthly-ECS, collects 2.
             If cmbPODPaymentMode.Text = "Yearly" Then
                 iQty = 1
-                iAnLBulityQty = 1
+                iPaymentsPerYear = 1
             ElseIf cmbPODPaymentMode.Text = "Half-Yearly" Then
                 iQty = 1
-                iAnLBulityQty = 2
+                iPaymentsPerYear = 2
             ElseIf cmbPODPaymentMode.Text = "Monthly-Cash" Or cmbPODPaymentMode.Text = "Monthly-Cheque" Or cmbPODPaymentMode.Text = "Monthly-Demand Draft" Or cmbPODPaymentMode.Text = "Monthly-PDC" Then
                 iQty = 4
-                iAnLBulityQty = 12
+                iPaymentsPerYear = 12
             Else
                 iQty = 2
-                iAnLBulityQty = 12
+                iPaymentsPerYear = 12
             End If
             ' First premium = (modal + tax + cess) * iQty, e.g. yearly 18000 gives 18000 + 540 +
             ' cess.
             lTotalPremium = (dSNPPremDouble * iQty) + (Convert.ToDouble(txtServiceTax.Text) * iQty) + (Convert.ToDouble(txtEduCess.Text) * iQty)
             txtTotFirstPrem.Text = Math.Round(lTotalPremium).ToString
-            txtAnnualPremium.Text = iAnLBulityQty * Convert.ToDouble(txtPODModalPremium.Text)
+            txtAnnualPremium.Text = iPaymentsPerYear * Convert.ToDouble(txtPODModalPremium.Text)
         End If
     End Sub
 
