@@ -233,10 +233,10 @@ Partial Public Class Ace
 #Region "KeyPress"
     Private Sub txtLA_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtLACollectedFirstPremium.KeyPress, txtLAPinCode.KeyPress, txtLAMICRCode.KeyPress, txtLAApplicationNo.KeyPress
 
-        Dim strednumber As Integer = Asc(e.KeyChar)
+        Dim intKeyAscii As Integer = Asc(e.KeyChar)
         ' Setting Handled to True drops the typed character. Pasted text does not raise KeyPress,
         ' so Validate_LA still has to check the values.
-        e.Handled = Common.onlynumber(strednumber)
+        e.Handled = Common.onlynumber(intKeyAscii)
     End Sub
 
 
