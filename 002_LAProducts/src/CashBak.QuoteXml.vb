@@ -74,7 +74,7 @@ Partial Public Class CashBak
             dt.Tables("products").Rows(0)("basePremium") = dBase_PremAmt
             dt.Tables("products").Rows(0)("totalPremiumWOXRT") = dTotalPremiumWOXRT
             dt.Tables("products").Rows(0)("totalPremiumXRT") = dTotalPremiumXRT
-            dt.Tables("products").Rows(0)("modeOfPayment") = CType(cmbPODPaymentMode.Text, String)
+            dt.Tables("products").Rows(0)("modeOfPayment") = cmbPODPaymentMode.Text
             dt.Tables("products").Rows(0)("modeOfPaymentFPD") = PayModeFPD
             dt.Tables("products").Rows(0)("totalFirstPremiumWOXRT") = dTotalFirstPremWOXRT
             dt.Tables("products").Rows(0)("totalFirstPremiumXRT") = dTotalFirstPremXRT

@@ -25,7 +25,7 @@ Partial Public Class CashBak
         Else
             ' The proposal stage takes its applicant, product and rule decision tables from this
             ' XML file, not from dsQPE.
-            Dim trclient As System.Data.XmlReadMode = dstLocal.ReadXml(strFilePath)
+            Dim readMode As System.Data.XmlReadMode = dstLocal.ReadXml(strFilePath)
         End If
 
         If QPEorPQS = "PQS" Then

@@ -99,7 +99,7 @@ Partial Public Class CashBak
 		
 		txtFRDRiderCoverageTerm1.Text = iTerm.ToString
 		
-		txtFRDRiderCoverageAge1.Text = (CInt(iTerm) + Age).ToString
+		txtFRDRiderCoverageAge1.Text = (iTerm + Age).ToString
 		
 		
 		dMinAP = 6000
@@ -185,7 +185,7 @@ Partial Public Class CashBak
 		If (((iAge > i20MaxAge) Or (iAge < i20MinAge)) And (iTerm = 20)) Or (((iAge > i15MaxAge) Or (iAge < i15MinAge)) And (iTerm = 15)) Then
 			txtFRDRiderCoverageAge1.Text = "Overaged"
 		Else
-			txtFRDRiderCoverageAge1.Text = (CInt(iTerm) + Age).ToString
+			txtFRDRiderCoverageAge1.Text = (iTerm + Age).ToString
 		End If
 	End Sub
 	
