@@ -316,11 +316,11 @@ Partial Public Class CashrichRetirementSolution
                     presentValueFactor = clsEBIParameters.getValueForDArray("cvfFactor", iAge + 106, EbiInput.Term - year)
                     pvfIndex = IIf(EbiInput.SAOption = 10, 106 + iAge, iAge - 45 + 32)
                 End If
-                NGSV10 = clsEBIParameters.getValueForDArray("CADV_NGSV10_10", CInt(pvfIndex), year - 1)
-                NGSV6 = clsEBIParameters.getValueForDArray("CADV_NGSV10_6", CInt(pvfIndex), year - 1)
+                NGSV10 = clsEBIParameters.getValueForDArray("CADV_NGSV10_10", pvfIndex, year - 1)
+                NGSV6 = clsEBIParameters.getValueForDArray("CADV_NGSV10_6", pvfIndex, year - 1)
 
-                NGSV7_10 = clsEBIParameters.getValueForDArray("CADV_NGSV7_10", CInt(pvfIndex), year - 1)
-                NGSV7_6 = clsEBIParameters.getValueForDArray("CADV_NGSV7_6", CInt(pvfIndex), year - 1)
+                NGSV7_10 = clsEBIParameters.getValueForDArray("CADV_NGSV7_10", pvfIndex, year - 1)
+                NGSV7_6 = clsEBIParameters.getValueForDArray("CADV_NGSV7_6", pvfIndex, year - 1)
 
                 ' And binds tighter than Or, so the zero case is year 1, or year 2 when the paying
                 ' term is 10. Through year 5 the value is the guaranteed surrender value plus the

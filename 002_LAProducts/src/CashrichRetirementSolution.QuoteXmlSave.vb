@@ -65,11 +65,11 @@ Partial Public Class CashrichRetirementSolution
             ' box is empty or not a number.
             dt.Tables("products").Rows(0)("basePlanSumAssured") = Math.Round(Math.Round(Double.Parse(txtSumAssured.Text)))
 
-            dt.Tables("products").Rows(0)("basePremium") = Math.Round(CDbl(Val(txtPODModalPremium.Text)) * 0.4)
+            dt.Tables("products").Rows(0)("basePremium") = Math.Round(Val(txtPODModalPremium.Text) * 0.4)
 
-            dt.Tables("products").Rows(0)("totalPremiumWOXRT") = Math.Round(CDbl(Val(txtPODModalPremium.Text)) * 0.4)
+            dt.Tables("products").Rows(0)("totalPremiumWOXRT") = Math.Round(Val(txtPODModalPremium.Text) * 0.4)
 
-            dt.Tables("products").Rows(0)("totalPremiumXRT") = Math.Round(CDbl(Val(txtPODModalPremium.Text)) * 0.4)
+            dt.Tables("products").Rows(0)("totalPremiumXRT") = Math.Round(Val(txtPODModalPremium.Text) * 0.4)
 
             dt.Tables("products").Rows(0)("modeOfPayment") = "Yearly"
             dt.Tables("products").Rows(0)("modeOfPaymentFPD") = PayModeFPD
@@ -87,10 +87,10 @@ Partial Public Class CashrichRetirementSolution
             ' Maturity age is entry age plus term, for example 35 + 15 = 50.
             dt.Tables("products").Rows(0)("productMaturityAge") = Age + productTerm
             dt.Tables("products").Rows(0)("productVestingAge") = ""
-            dt.Tables("products").Rows(0)("modalPremium") = Math.Round(CDbl(Val(txtPODModalPremium.Text)) * 0.4)
-            dt.Tables("products").Rows(0)("productFPD") = Math.Round(CDbl(Val(txtPODModalPremium.Text)) * 0.4)
-            dt.Tables("products").Rows(0)("totalPremium") = Math.Round(CDbl(Val(txtPODModalPremium.Text)) * 0.4)
-            dt.Tables("products").Rows(0)("annualPremium") = Math.Round(CDbl(Val(txtPODModalPremium.Text)) * 0.4)
+            dt.Tables("products").Rows(0)("modalPremium") = Math.Round(Val(txtPODModalPremium.Text) * 0.4)
+            dt.Tables("products").Rows(0)("productFPD") = Math.Round(Val(txtPODModalPremium.Text) * 0.4)
+            dt.Tables("products").Rows(0)("totalPremium") = Math.Round(Val(txtPODModalPremium.Text) * 0.4)
+            dt.Tables("products").Rows(0)("annualPremium") = Math.Round(Val(txtPODModalPremium.Text) * 0.4)
             dt.Tables("products").Rows(0)("frequency") = "Yearly"
 
         Else
@@ -113,18 +113,18 @@ Partial Public Class CashrichRetirementSolution
             ' non-numeric text, where Val would give 0.
             LAProducts("basePlanSumAssured") = Math.Round(Math.Round(Double.Parse(txtPODModalPremium.Text) / 2) * 7)
 
-            LAProducts("basePremium") = Math.Round(CDbl(Val(txtPODModalPremium.Text)) / 2)
+            LAProducts("basePremium") = Math.Round(Val(txtPODModalPremium.Text) / 2)
 
-            LAProducts("totalPremiumWOXRT") = Math.Round(CDbl(Val(txtPODModalPremium.Text)) / 2)
+            LAProducts("totalPremiumWOXRT") = Math.Round(Val(txtPODModalPremium.Text) / 2)
 
-            LAProducts("totalPremiumXRT") = Math.Round(CDbl(Val(txtPODModalPremium.Text)) / 2)
+            LAProducts("totalPremiumXRT") = Math.Round(Val(txtPODModalPremium.Text) / 2)
 
             LAProducts("modeOfPayment") = "Yearly"
             LAProducts("modeOfPaymentFPD") = PayModeFPD
 
-            LAProducts("totalFirstPremiumWOXRT") = Math.Round(CDbl(Val(txtPODModalPremium.Text)) / 2)
+            LAProducts("totalFirstPremiumWOXRT") = Math.Round(Val(txtPODModalPremium.Text) / 2)
 
-            LAProducts("totalFirstPremiumXRT") = Math.Round(CDbl(Val(txtPODModalPremium.Text)) / 2)
+            LAProducts("totalFirstPremiumXRT") = Math.Round(Val(txtPODModalPremium.Text) / 2)
 
             LAProducts("collectedProductFPD") = TotalFPD
 
@@ -133,11 +133,11 @@ Partial Public Class CashrichRetirementSolution
             LAProducts("productTerm") = productTerm
             LAProducts("productMaturityAge") = Age + productTerm
             LAProducts("productVestingAge") = ""
-            LAProducts("modalPremium") = Math.Round(CDbl(Val(txtPODModalPremium.Text)) / 2)
-            LAProducts("totalPremium") = Math.Round(CDbl(Val(txtPODModalPremium.Text)) / 2)
-            LAProducts("annualPremium") = Math.Round(CDbl(Val(txtPODModalPremium.Text)) / 2)
+            LAProducts("modalPremium") = Math.Round(Val(txtPODModalPremium.Text) / 2)
+            LAProducts("totalPremium") = Math.Round(Val(txtPODModalPremium.Text) / 2)
+            LAProducts("annualPremium") = Math.Round(Val(txtPODModalPremium.Text) / 2)
             LAProducts("frequency") = "Yearly"
-            LAProducts("productFPD") = Math.Round(CDbl(Val(txtPODModalPremium.Text)) / 2)
+            LAProducts("productFPD") = Math.Round(Val(txtPODModalPremium.Text) / 2)
 
             ' Add the new row created to the Products Table's rows collection.
             dt.Tables("products").Rows.Add(LAProducts)
@@ -149,7 +149,7 @@ Partial Public Class CashrichRetirementSolution
 
         Dim SubProdSA As Double = 0
         Dim dTotalFirstPremWOXRT As Double
-        dTotalFirstPremWOXRT = Math.Round(CDbl(Val(txtPODModalPremium.Text)) * 0.6)
+        dTotalFirstPremWOXRT = Math.Round(Val(txtPODModalPremium.Text) * 0.6)
         ' This runs after both branches, so an AT02 row with zero sum assured is always appended.
         WriteProductData1(dt, productTerm, New Double, dTotalFirstPremWOXRT)
 
@@ -278,7 +278,7 @@ Partial Public Class CashrichRetirementSolution
         ProdCount = 0
         Dim dModalPrem As Double
         'modal premium is round up value is divided by 2 for calculating First year and Second year premium
-        dModalPrem = Math.Round(CDbl(Val(txtPODModalPremium.Text)) / 2)
+        dModalPrem = Math.Round(Val(txtPODModalPremium.Text) / 2)
 
         Dim dRegSA As Double
         dRegSA = Math.Round(Math.Round(Double.Parse(txtPODModalPremium.Text) / 2) * 7)
