@@ -325,19 +325,19 @@ Partial Public Class CashrichWealthSolution
                 ' rate.
                 dblDeathBenefit(intProjYr) = dblDeathBenefitRate / 12
 
-                Dim yearqq As Integer
+                Dim premiumDue As Integer
                 ' And binds tighter than Or, so this reads (month on the interval And before the
                 ' last PPT month) Or (monthly And within PPT). Annual pays in months 1, 13, 25 and
                 ' quarterly in months 1, 4, 7. Monthly needs the second clause because anything
                 ' Mod 1 is 0.
                 If intProjYr Mod (12 / dblPremFreq) = 1 And intProjYr < dblLA_PPTinMonths Or dblPremFreq = 12 And intProjYr <= dblLA_PPTinMonths Then
-                    yearqq = 1
+                    premiumDue = 1
                 Else
-                    yearqq = 0
+                    premiumDue = 0
                 End If
 
-                dblLAAnnualPremiumOpt12(intProjYr) = (dblLifeAnnPrem / dblPremFreq) * yearqq
-                dblNCPremiums(intProjYr) = (dblLifeAnnPrem / dblPremFreq) * yearqq
+                dblLAAnnualPremiumOpt12(intProjYr) = (dblLifeAnnPrem / dblPremFreq) * premiumDue
+                dblNCPremiums(intProjYr) = (dblLifeAnnPrem / dblPremFreq) * premiumDue
 
                 If intProjYr = 1 Then
                     dblPremFund(intProjYr) = dblNCPremiums(intProjYr)
@@ -353,7 +353,7 @@ Partial Public Class CashrichWealthSolution
                 ' COMM tells only year 1 apart from later years, so the cap at 5 does not change
                 ' the rate. Commission falls only in premium months.
                 dblComm_ANNPREM(intProjYr) = (COMM(strCommType, intLA_PPT, Math.Min(Yr, 5))) * dblLAAnnualPremiumOpt12(intProjYr)
-                dblCommComm(intProjYr) = COMM(strCommType, intLA_PPT, Math.Min(Yr, 5)) * dblLifeAnnPrem / dblPremFreq * yearqq
+                dblCommComm(intProjYr) = COMM(strCommType, intLA_PPT, Math.Min(Yr, 5)) * dblLifeAnnPrem / dblPremFreq * premiumDue
                 ' Every month holds the sum assured, so each ratio with it below is 1.
                 dblAllPremiums(intProjYr) = dblSAPostWOPRider
 
