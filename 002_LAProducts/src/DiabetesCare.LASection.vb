@@ -11,7 +11,7 @@ Partial Public Class DiabetesCare
         Dim objCmd As OleDbCommand
         objCmd = New OleDbCommand
 
-        Dim dsda As OleDbDataReader
+        Dim objDataReader As OleDbDataReader
 
         Dim strDatabasepath As String = dbUtility.getDbPath()
         objCon.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strDatabasepath & ";Persist Security Info=False"
@@ -24,47 +24,47 @@ Partial Public Class DiabetesCare
         ' empty application number.
         objCmd.Parameters.AddWithValue("@APPLICATION_NUMBER", If(strAppNo, String.Empty))
         objCmd.Connection = objCon
-        dsda = objCmd.ExecuteReader()
+        objDataReader = objCmd.ExecuteReader()
 
         ' If several rows match, each overwrites the controls and the last row wins. With no rows,
         ' every control keeps its previous value.
-        While dsda.Read
+        While objDataReader.Read
             'Loading Plan
-            cmbPODPaymentMode.SelectedIndex = Common.GetComboText(dsda("MODEOFPAYMENT").ToString(), cmbPODPaymentMode)
-            cmbPODProductType.SelectedIndex = Common.GetComboText(dsda("PRODUCTTYPE").ToString(), cmbPODProductType)
-            cmbPODSumAssured.SelectedIndex = Common.GetComboText(dsda("BASEPLANSUMASSURED").ToString(), cmbPODSumAssured)
-            cmbPODTermofIllustration.SelectedIndex = Common.GetComboText(dsda("PRODUCTTERM").ToString(), cmbPODTermofIllustration)
+            cmbPODPaymentMode.SelectedIndex = Common.GetComboText(objDataReader("MODEOFPAYMENT").ToString(), cmbPODPaymentMode)
+            cmbPODProductType.SelectedIndex = Common.GetComboText(objDataReader("PRODUCTTYPE").ToString(), cmbPODProductType)
+            cmbPODSumAssured.SelectedIndex = Common.GetComboText(objDataReader("BASEPLANSUMASSURED").ToString(), cmbPODSumAssured)
+            cmbPODTermofIllustration.SelectedIndex = Common.GetComboText(objDataReader("PRODUCTTERM").ToString(), cmbPODTermofIllustration)
             ' Setting Checked raises chkRiderPremium_CheckedChanged, which calls PopulateUpfront.
             ' That call does nothing until LoadComplete and Product.LoadEXE are both true.
-            chkRiderPremium.Checked = (dsda("H_DIABETIS_ENCD_BNFT_RIDER"))
+            chkRiderPremium.Checked = (objDataReader("H_DIABETIS_ENCD_BNFT_RIDER"))
             'LA Section Reterival
-            AppNo = dsda("APPLICATION_FORM_NO")
+            AppNo = objDataReader("APPLICATION_FORM_NO")
 
-            cmbLAAddressProof.SelectedIndex = Common.GetComboText(dsda("ADDRESS_PROOF").ToString(), cmbLAAddressProof)
-            cmbLAIdentityProof.SelectedIndex = Common.GetComboText(dsda("IDENTITY_PROOF").ToString(), cmbLAIdentityProof)
-            cmbLAIncomeProof.SelectedIndex = Common.GetComboText(dsda("INCOME_PROOF").ToString(), cmbLAIncomeProof)
+            cmbLAAddressProof.SelectedIndex = Common.GetComboText(objDataReader("ADDRESS_PROOF").ToString(), cmbLAAddressProof)
+            cmbLAIdentityProof.SelectedIndex = Common.GetComboText(objDataReader("IDENTITY_PROOF").ToString(), cmbLAIdentityProof)
+            cmbLAIncomeProof.SelectedIndex = Common.GetComboText(objDataReader("INCOME_PROOF").ToString(), cmbLAIncomeProof)
 
-            MicrCode = dsda("MICR_CODE")
-            PinCode = dsda("PIN_CODE")
+            MicrCode = objDataReader("MICR_CODE")
+            PinCode = objDataReader("PIN_CODE")
             ' The comparison is exact, so a stored value of "submitted" or " Submitted" reads as
             ' not submitted.
-            IsSignedBI = IIf(dsda("EBI_PROOF").ToString = "Submitted", True, False)
-            IsHtWtSubmitted = IIf(dsda("HT_WT").ToString = "Submitted", True, False)
-            IsNomPropAppointee = IIf(dsda("NOM_AP").ToString = "Submitted", True, False)
+            IsSignedBI = IIf(objDataReader("EBI_PROOF").ToString = "Submitted", True, False)
+            IsHtWtSubmitted = IIf(objDataReader("HT_WT").ToString = "Submitted", True, False)
+            IsNomPropAppointee = IIf(objDataReader("NOM_AP").ToString = "Submitted", True, False)
 
-            TotalFPD = dsda("COLLECTEDPRODUCTFPD")
-            cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(dsda("MODEOFPAYMENTFPD").ToString(), cmbLAPayModeFPD)
+            TotalFPD = objDataReader("COLLECTEDPRODUCTFPD")
+            cmbLAPayModeFPD.SelectedIndex = Common.GetComboText(objDataReader("MODEOFPAYMENTFPD").ToString(), cmbLAPayModeFPD)
 
             ' This only shows the ECS city controls. Nothing in this loop hides them again for
             ' other payment modes.
-            If dsda("MODEOFPAYMENT").ToString().ToUpper = "MONTHLY-ECS" Then
+            If objDataReader("MODEOFPAYMENT").ToString().ToUpper = "MONTHLY-ECS" Then
                 lblPODECSCity.Visible = True
                 cmbPODECSCity.Visible = True
-                cmbPODECSCity.SelectedIndex = Common.GetComboText(dsda("ECSCITY_UI").ToString(), cmbPODECSCity)
+                cmbPODECSCity.SelectedIndex = Common.GetComboText(objDataReader("ECSCITY_UI").ToString(), cmbPODECSCity)
             End If
         End While
         Finally
-        If dsda IsNot Nothing Then dsda.Close()
+        If objDataReader IsNot Nothing Then objDataReader.Close()
         objCmd.Dispose()
         objCon.Close()
         End Try
