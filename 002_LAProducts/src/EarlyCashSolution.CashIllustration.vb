@@ -24,7 +24,7 @@ Partial Public Class EarlyCashSolution
             Dim ear As Double
             Dim loopVar As Integer
             Dim i As Integer
-            Dim newageda As Integer
+            Dim ratedAge As Integer
             Dim intPayOption As Integer
             Dim B_TerminalBonusNeed1 As Double
             Dim B_TerminalBonusNeed2 As Double
@@ -45,19 +45,19 @@ Partial Public Class EarlyCashSolution
 
             ' Any Gender other than exactly "Male" is rated two years younger for table lookups.
             If Gender = "Male" Then
-                newageda = CType(Age, Integer)
+                ratedAge = CType(Age, Integer)
             Else
-                newageda = Age - 2
+                ratedAge = Age - 2
             End If
 
             ' SAOption 7 reads CADV_GMB6 with rows counted from age 45, so every age up to 45 uses
             ' row 0. Otherwise CADV_GMB10 is read with the age floored at 3, 1 or 0 by payment
             ' term.
             If EbiInput.SAOption = 7 Then
-                gmb = ebiParams.getValueForDArray("CADV_GMB6", Math.Max(45, newageda) - 45, i)
+                gmb = ebiParams.getValueForDArray("CADV_GMB6", Math.Max(45, ratedAge) - 45, i)
 
             Else
-                gmb = ebiParams.getValueForDArray("CADV_GMB10", IIf(EbiInput.PremiumPaymentTerm = 5, Math.Max(newageda, 3), IIf(EbiInput.PremiumPaymentTerm = 7, Math.Max(newageda, 1), Math.Max(newageda, 0))), i)
+                gmb = ebiParams.getValueForDArray("CADV_GMB10", IIf(EbiInput.PremiumPaymentTerm = 5, Math.Max(ratedAge, 3), IIf(EbiInput.PremiumPaymentTerm = 7, Math.Max(ratedAge, 1), Math.Max(ratedAge, 0))), i)
 
             End If
 
