@@ -361,7 +361,7 @@ Partial Public Class EasyRetirement
         EbiInput.PremiumPaymentTerm = CType(Val(txtPPTerm.Text), Int16)
         EbiInput.PremiumPaymentFrequencyDesc = UCase(cmbPODPaymentMode.Text)
         EbiInput.ModalPremium = CType(Val(txtModalPremium.Text), Double)
-        EbiInput.PremiumAmount = CType(dblAnnualPremium, Double)
+        EbiInput.PremiumAmount = dblAnnualPremium
         EbiInput.SalesChannel = cmbSalesChannel.Text
         EbiInput.Term = CType(Val(cmbPolicyTerm.Text), Integer)
         If cmbPODPaymentMode.Text = "Yearly" Then
