@@ -75,7 +75,7 @@ Partial Public Class EasyRetirementSP
                            "  ECSCITY_UI,PAYMENTTERM,Premium_Option, ADBR_SA, CIR_SA, WOPR_SA, ADBR_TERM, CIR_TERM, WOPR_TERM, CHILDAGEATENTRY, CHILDAGEATMATURITY,SalesChannel,RGFTerm) " & _
                            "values('" & 1 & "'," & _
                            Convert.ToInt16(TxtBalancedFund.Text) & "," & Convert.ToInt16(TxtSecureFund.Text) & ",'" & _
-                           cmbAnnuityOption.Text & "'," & TPDAge & ",'','',0,0," & Convert.ToInt64(0) & "," & ProdSeq & ",'APP" & 1 & "','" & strProductCode & "','" & _
+                           cmbAnnuityOption.Text & "'," & TPDAge & ",'','',0,0," & 0 & "," & ProdSeq & ",'APP" & 1 & "','" & strProductCode & "','" & _
                            StrProductName & "'," & cmbPolicyTerm.Text & "," & _
                                  Convert.ToDouble(txtModalPremium.Text) & "," & Convert.ToDouble(txtModalPremium.Text) & ",'" & "Single Premium" & "'," & 0 & "," & Convert.ToDouble(txtModalPremium.Text) & ",'" & 0 & "'," & cmbPolicyTerm.Text & ",'" & cmbPolicyTerm.Text & "'"
 
@@ -88,7 +88,7 @@ Partial Public Class EasyRetirementSP
                                         "values(" & 1 & ",'" & _
                                         Replace(AppNo, "'", "''") & "'," & Convert.ToInt16(TxtBalancedFund.Text) & "," & Convert.ToInt16(TxtSecureFund.Text) & ",'" & _
                                         cmbAnnuityOption.Text & "'," & TPDAge & ",'" & _
-                                        "" & "','" & "" & "',0,0," & Convert.ToInt64(0) & "," & ProdSeq & ",'" & _
+                                        "" & "','" & "" & "',0,0," & 0 & "," & ProdSeq & ",'" & _
                                         Replace(AppNo, "'", "''") & "','" & strProductCode & "','" & _
                                         StrProductName & "'," & cmbPolicyTerm.Text & "," & _
                                         Convert.ToDouble(txtModalPremium.Text) & "," & Convert.ToDouble(txtModalPremium.Text) & ",'" & _
