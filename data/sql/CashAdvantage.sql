@@ -1,4 +1,4 @@
--- Cash Advantage tables (CashAdvantage.6/.7): non-guaranteed surrender values per 1000 of annual
+-- Cash Advantage tables (CashAdvantage.IllustrationLASection/.MaturityProjection): non-guaranteed surrender values per 1000 of annual
 -- premium by policy year (NGSV_CA_1 scenario 1, NGSV_CA_2 scenario 2), cash value factors by years
 -- left (cvfFactor_ca) and the mortality rates of the monthly projection (lic_ca_2, CA_Version 2).
 -- Illustrative values.
