@@ -578,9 +578,9 @@ Public Class CRV
 
 
         If strProductType.ToUpper.Trim = "ULIP" Then
-            ' After the loop, i equals the number of products. With two products this sets the
-            ' main report's ProdSeq to 3.
-            rd.SetParameterValue("ProdSeq", i + 1)
+            ' After the loop, i equals the number of products, which is the last product's
+            ' position. With two products this sets the main report's ProdSeq to 2.
+            rd.SetParameterValue("ProdSeq", i)
             rd.SetParameterValue("ApplicationNumber", strApplicationFormNumber)
         ElseIf strProductType.ToUpper.Trim = "HEALTH" And strProductList(0) = "MediAssure" Then
             rd.SetParameterValue("ApplicationNumber", strApplicationFormNumber, "PQS_MA.rpt")

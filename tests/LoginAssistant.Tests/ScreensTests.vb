@@ -164,6 +164,11 @@ Public Class ScreensTests
             Assert.Contains("To: adviser@example.com", mail)
             Assert.Contains("Subject: Your quotation", mail)
             Assert.Contains("exported.pdf", mail)
+            ' A ULIP quotation points its main report at the product's own position.
+            viewer.LoadPQSULIP1Report()
+            viewer.GeneratePQS("12345678", "Wealth Builder II", False, "")
+            Dim shown As String = Find(Of CrystalDecisions.Windows.Forms.CrystalReportViewer)(viewer, "CrystalReportViewer1").Controls(0).Text
+            Assert.Contains("  ProdSeq = 1" & Environment.NewLine, shown & Environment.NewLine)
         Finally
             viewer.Close()
         End Try
