@@ -16,7 +16,8 @@ Public Class DBSQL
     Private Sub CloseConnection()
         conn.Close()
     End Sub
-    Public Function ExecuteNonSql(ByVal strsql() As String) As Boolean
+    ' Where sParameter is given, the ? marks of strsql(i) take the values of sParameter(i) in order.
+    Public Function ExecuteNonSql(ByVal strsql() As String, Optional ByVal sParameter()() As Object = Nothing) As Boolean
         Dim i As Integer
         Try
             CreateConnection()
@@ -24,6 +25,11 @@ Public Class DBSQL
             For i = 0 To strsql.GetUpperBound(0) Step 1
                 If strsql(i) <> "" Then
                     sqlCmd = New OleDbCommand(strsql(i), conn, trans)
+                    If sParameter IsNot Nothing AndAlso sParameter(i) IsNot Nothing Then
+                        For Each value As Object In sParameter(i)
+                            sqlCmd.Parameters.AddWithValue("?", If(value, ""))
+                        Next
+                    End If
                     sqlCmd.ExecuteNonQuery()
                 End If
             Next i

@@ -46,18 +46,18 @@ Partial Public Class HSFutureSecure
         ''for First Product
         If QPEorPQS = "QPE" Then
             If Staff Then
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistancemarket & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "',?,?,#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistancemarket & "')"
             Else
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistancemarket & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "',?,?,#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistancemarket & "')"
             End If
         ElseIf QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
                 If Staff Then
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & Replace(AppNo, "'", "''") & "','" _
-                        & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistancemarket & "')"
+                        & Date.Today & "',?,?,#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "Yes" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistancemarket & "')"
                 Else
                     strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & Replace(AppNo, "'", "''") & "','" _
-                                            & Date.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistancemarket & "')"
+                                            & Date.Today & "',?,?,#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','" & "No" & "','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & strDistancemarket & "')"
                 End If
             Else
                 strInsertDataSQL(0) = ""
@@ -130,15 +130,15 @@ Partial Public Class HSFutureSecure
 
             strInsertDataSQL(1) &= ",'" & cmbPODPortfolioStratergy.Text & "'," & txtFRDGrowth.Text & "," & txtFRDBalance.Text & "," & txtFRDProtecter.Text & "," & txtFRDPreserver.Text
 
-            strInsertDataSQL(1) &= "," & bchkSpouse & ",'" & strSpouseName & "','" & strSpouseGender & "',#" & dtSpouseDOB.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & intSpouseAge & "," & bchkChild1 & ",'" & strChild1Name & "','" & strChild1Gender & "',#" & dtChild1DOB.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & intChild1Age & "," & bchkChild2 & ",'" & strChild2Name & "','" & strChild2Gender & "',#" & dtChild2DOB.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & intChild2Age & "," & bchkChild3 & ",'" & strChild3Name & "','" & strChild3Gender & "',#" & dtChild3DOB.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & intChild3Age & ",'" & IIf(chkRGF.Checked, "Yes", "No") & "')"
+            strInsertDataSQL(1) &= "," & bchkSpouse & ",?,'" & strSpouseGender & "',#" & dtSpouseDOB.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & intSpouseAge & "," & bchkChild1 & ",?,'" & strChild1Gender & "',#" & dtChild1DOB.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & intChild1Age & "," & bchkChild2 & ",?,'" & strChild2Gender & "',#" & dtChild2DOB.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & intChild2Age & "," & bchkChild3 & ",?,'" & strChild3Gender & "',#" & dtChild3DOB.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & intChild3Age & ",'" & IIf(chkRGF.Checked, "Yes", "No") & "')"
         ElseIf QPEorPQS = "PQS" Then
             strInsertDataSQL(1) = "insert into PQS_LA_PRODUCT_DETAILS (state,APPLICATION_FORM_NO, PROD_SEQUENCE, APPLICATION_NUMBER, PROD_NAME, PRODUCT_CODE, MODEOFPAYMENT, ECSCITY_UI, BASEPLANSUMASSURED, PRODUCTTERM, ANNUAL_PREMIUM, MODALPREMIUM, TOTAL_FIRST_PREMIUM, VESTINGAGE, SUM_ASSURED, TERMOFILLUSTRATION, PRODUCTTYPE, HABP1, HABP2, LSRP_PORTFOLIO, MAXIMISER, BALANCER, PROTECTOR, PRESERVER, MA_SPOUSE, MA_SPOUSENAME, MA_SPOUSEGENDER, MA_SPOUSEDOB, MA_SPOUSEAGE, MA_CHILD1, MA_CHILD1NAME, MA_CHILD1GENDER, MA_CHILD1DOB, MA_CHILD1AGE, MA_CHILD2, MA_CHILD2NAME, MA_CHILD2GENDER, MA_CHILD2DOB, MA_CHILD2AGE, MA_CHILD3, MA_CHILD3NAME, MA_CHILD3GENDER, MA_CHILD3DOB, MA_CHILD3AGE, PREMIUM_TYPE, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD)" _
                                                 & "values(1,'" & Replace(AppNo, "'", "''") & "'," & ProdSeq & ",'" & Replace(AppNo, "'", "''") & "','" & StrProductName & "','" & strProductCode & "','" & cmbPODPaymentMode.Text & "','" & IIf(cmbPODPaymentMode.Text = "Monthly-ECS", cmbPODECSCity.Text, "") & "'," _
                                                 & cmbPODAnnualLimit.Text & ",'" & txtPODTerm.Text & "'," & txtPODAnnualPremium.Text & "," & txtmodalpremium.Text & "," & txttotalfirstpremium.Text & "," _
                                                 & cmbVestingAge.Text & "," & txtAnnualLimitatVesting.Text & ",'" & txtTerm.Text & "','" & cmbOption.Text & "'," & txtAnnualLimit.Text & "," & txtLifetimeLimit.Text & ",'" & cmbPODPortfolioStratergy.Text & "'," & txtFRDGrowth.Text & "," _
-                                                & txtFRDBalance.Text & "," & txtFRDProtecter.Text & "," & txtFRDPreserver.Text & "," & bchkSpouse & ",'" & strSpouseName & "','" & strSpouseGender & "',#" & dtSpouseDOB.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & intSpouseAge & "," & bchkChild1 & ",'" _
-                                                & strChild1Name & "','" & strChild1Gender & "',#" & dtChild1DOB.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & intChild1Age & "," _
-                                                & bchkChild2 & ",'" & strChild2Name & "','" & strChild2Gender & "',#" & dtChild2DOB.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & intChild2Age & "," & bchkChild3 & ",'" & strChild3Name & "','" _
+                                                & txtFRDBalance.Text & "," & txtFRDProtecter.Text & "," & txtFRDPreserver.Text & "," & bchkSpouse & ",?,'" & strSpouseGender & "',#" & dtSpouseDOB.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & intSpouseAge & "," & bchkChild1 & ",?,'" _
+                                                & strChild1Gender & "',#" & dtChild1DOB.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & intChild1Age & "," _
+                                                & bchkChild2 & ",?,'" & strChild2Gender & "',#" & dtChild2DOB.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & intChild2Age & "," & bchkChild3 & ",?,'" _
                                                 & strChild3Gender & "',#" & dtChild3DOB.ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#," & intChild3Age & ",'" & IIf(chkRGF.Checked, "Yes", "No")
 
             strInsertDataSQL(1) = strInsertDataSQL(1) & "','" & AddressPhotoProof & "'"
@@ -195,7 +195,7 @@ Partial Public Class HSFutureSecure
             & "' and PROD_SEQUENCE = " & ProdSeq
         End If
 
-        objDB.ExecuteNonSql(strInsertDataSQL)
+        objDB.ExecuteNonSql(strInsertDataSQL, New Object()() {New Object() {FirstName, LastName}, New Object() {strSpouseName, strChild1Name, strChild2Name, strChild3Name}, Nothing, Nothing, Nothing})
 
         '=========================for writing bre details for first/second  time =========================================
 

@@ -1491,8 +1491,11 @@ Public Class ProductsGroup2Tests
             Try
                 Enter(p, "cmbVestingAge", "50")
                 Enter(p, "cmbOption", "No")
+                CType(Ctl(p, "chkSpouse"), CheckBox).Checked = True
+                Enter(p, "txtSpouse", "D'Souza")
                 Dim modal = Ctl(p, "txtmodalpremium").Text
                 Dim again = SaveAndReload(p, 30, s2)
+                Assert.Equal("D'Souza", Ctl(again, "txtSpouse").Text)
                 Assert.Equal("50", Ctl(again, "cmbVestingAge").Text)
                 Assert.Equal("No", Ctl(again, "cmbOption").Text)
                 Assert.Equal(modal, Ctl(again, "txtmodalpremium").Text)
