@@ -9,6 +9,7 @@ Partial Public Class WholeLife
         Dim dTotalFPD_WithOut_XRT As Double
         Dim dsTemp As XmlReadMode
         Dim bDisMarket As String
+        Dim sqlValues(4)() As Object
 
         '--For distance marketing BRD
         If Convert.ToBoolean(DistanceMarket) = True Then
@@ -37,21 +38,22 @@ Partial Public Class WholeLife
 
         If QPEorPQS = "QPE" Then
             If Staff Then
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & bDisMarket & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "',?,?,#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & bDisMarket & "')"
             Else
-                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & bDisMarket & "')"
+                strInsertDataSQL(0) = "insert into QPE_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & 1 & "',?,?,#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & bDisMarket & "')"
             End If
         ElseIf QPEorPQS = "PQS" Then
             If ProdSeq = 1 Then
                 If Staff Then
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & AppNo & "','" & System.DateTime.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & bDisMarket & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & AppNo & "','" & System.DateTime.Today & "',?,?,#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','Yes','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & bDisMarket & "')"
                 Else
-                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & AppNo & "','" & System.DateTime.Today & "','" & Replace(FirstName, "'", "''") & "','" & Replace(LastName, "'", "''") & "',#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & bDisMarket & "')"
+                    strInsertDataSQL(0) = "insert into PQS_LA_CUSTOMER_DETAILS (APPLICATION_FORM_NO,APPLICATION_DATE,FIRST_NAME,LAST_NAME,DOB,GENDER,AGE,AGE_PROOF,MARITAL_STATUS,STAFF,ProposerNRI,DISTANCEMARKET) values('" & AppNo & "','" & System.DateTime.Today & "',?,?,#" & CDate(DateOfBirth).ToString("MM\/dd\/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & Gender & "'," & Age & ",'" & AgeProof & "','" & MaritalStatus & "','No','" & IIf(NoServiceTax = True, "Yes", "No") & "','" & bDisMarket & "')"
                 End If
             Else
                 strInsertDataSQL(0) = ""
             End If
         End If
+        sqlValues(0) = New Object() {FirstName, LastName}
 
         datePODPCDate = Date.Parse(cmbPODPCMonth.Text & "/" & cmbPODPCDay.Text & "/" & cmbPODPCYear.Text, System.Globalization.CultureInfo.InvariantCulture)
 
@@ -108,7 +110,8 @@ Partial Public Class WholeLife
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" & Replace(dsFinal.Tables("finalApplicationDecision").Rows(0)("ruleName").ToString(), "'", "''") & "', Decision = '" & Replace(dsFinal.Tables("finalApplicationDecision").Rows(0)("decision").ToString(), "'", "''") & "', Comment ='" & Replace(dsFinal.Tables("finalApplicationDecision").Rows(0)("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(dsFinal.Tables("finalApplicationDecision").Rows(0)("requirement").ToString(), "'", "''") & "' Where APPLICATION_FORM_NO = '" & AppNo & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = ?, Decision = ?, Comment = ?, Requirement = ? Where APPLICATION_FORM_NO = '" & AppNo & "'"
+            sqlValues(2) = New Object() {dsFinal.Tables("finalApplicationDecision").Rows(0)("ruleName").ToString(), dsFinal.Tables("finalApplicationDecision").Rows(0)("decision").ToString(), dsFinal.Tables("finalApplicationDecision").Rows(0)("comment").ToString(), dsFinal.Tables("finalApplicationDecision").Rows(0)("requirement").ToString()}
         End If
 
         If QPEorPQS = "QPE" Then
@@ -126,29 +129,32 @@ Partial Public Class WholeLife
                 astrPan = ""
             End If
 
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & astrPan & "', RuleName = '" & Replace(dsFinal.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName").ToString(), "'", "''") & "', Decision = '" & Replace(dsFinal.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision").ToString(), "'", "''") & "', Comment ='" & Replace(dsFinal.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment").ToString(), "'", "''") & "', Requirement = '" & Replace(dsFinal.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement").ToString(), "'", "''") & "', APPLICATION_NUMBER='" & dsFinal.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "' Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set Pan='" & astrPan & "', RuleName = ?, Decision = ?, Comment = ?, Requirement = ?, APPLICATION_NUMBER = ? Where APPLICATION_FORM_NO = '" & AppNo & "' and PROD_SEQUENCE = " & ProdSeq
+            sqlValues(3) = New Object() {dsFinal.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName").ToString(), dsFinal.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision").ToString(), dsFinal.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment").ToString(), dsFinal.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement").ToString(), dsFinal.Tables("products").Rows(ProdSeq - 1)("applicationNumber").ToString()}
         End If
 
-        objDB.ExecuteNonSql(strInsertDataSQL)
+        objDB.ExecuteNonSql(strInsertDataSQL, sqlValues)
 
         Dim strInsertBRESQL(1) As String
+        Dim breValues(1)() As Object
         For iCount As Int32 = 0 To dsFinal.Tables("ruleDecisions").Rows.Count - 1
             If QPEorPQS = "QPE" Then
             ElseIf QPEorPQS = "PQS" Then
                 If dsFinal.Tables("ruleDecisions").Rows(iCount).Item("products_Id") = ProdSeq - 1 Then
-                    strInsertBRESQL(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsFinal.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','" & Replace(dsFinal.Tables("ruleDecisions").Rows(iCount).Item("ruleName").ToString(), "'", "''") & "','" & Replace(dsFinal.Tables("ruleDecisions").Rows(iCount).Item("decision").ToString(), "'", "''") & "','" & Replace(dsFinal.Tables("ruleDecisions").Rows(iCount).Item("comment").ToString(), "'", "''") & "','" & Replace(dsFinal.Tables("ruleDecisions").Rows(iCount).Item("requirement").ToString(), "'", "''") & "')"
+                    strInsertBRESQL(0) = "Insert into PQS_BRE_DETAILS Values (?,?,?,?,?)"
+                    breValues(0) = New Object() {dsFinal.Tables("products").Rows(ProdSeq - 1)("applicationNumber").ToString(), dsFinal.Tables("ruleDecisions").Rows(iCount).Item("ruleName").ToString(), dsFinal.Tables("ruleDecisions").Rows(iCount).Item("decision").ToString(), dsFinal.Tables("ruleDecisions").Rows(iCount).Item("comment").ToString(), dsFinal.Tables("ruleDecisions").Rows(iCount).Item("requirement").ToString()}
                 Else
                     strInsertBRESQL(0) = ""
                 End If
-                objDB.ExecuteNonSql(strInsertBRESQL)
+                objDB.ExecuteNonSql(strInsertBRESQL, breValues)
             End If
         Next
 
         Dim strInsertBRESQL1(1) As String
         If QPEorPQS = "QPE" Then
         ElseIf QPEorPQS = "PQS" Then
-            strInsertBRESQL1(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsFinal.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "','','ACCEPTED','Total First Premium','" & dsFinal.Tables("products").Rows(ProdSeq - 1)("productFPD") & "')"
-            objDB.ExecuteNonSql(strInsertBRESQL1)
+            strInsertBRESQL1(0) = "Insert into PQS_BRE_DETAILS Values (?,'','ACCEPTED','Total First Premium',?)"
+            objDB.ExecuteNonSql(strInsertBRESQL1, New Object()() {New Object() {dsFinal.Tables("products").Rows(ProdSeq - 1)("applicationNumber").ToString(), dsFinal.Tables("products").Rows(ProdSeq - 1)("productFPD").ToString()}, Nothing})
         End If
 
         SetSummaryFPD(dsFinal.Tables("products").Rows(ProdSeq - 1)("productFPD"), AppNo)
