@@ -85,7 +85,7 @@ Partial Public Class WealthBuilderII1
                         "MAXIMISER, BALANCER, PROTECTOR, PRESERVER,MULTIPLIER,RICH, " & _
                         "PAYMENTTERM,BASEPLANSUMASSURED, ADDRESS_PROOF,IDENTITY_PROOF,PIN_CODE,MICR_CODE,HT_WT,INCOME_PROOF,EBI_PROOF,NOM_AP, " & _
                         "COLLECTEDPRODUCTFPD, MODEOFPAYMENTFPD, " & _
-                        "PRODUCTTERM, MODALPREMIUM, ADBR_SA, CIR_SA, WOPR_SA, ADBR_TERM, CIR_TERM, WOPR_TERM,SalesChannel,ECSCITY_UI, ECSCITY_NAME,MAXIMISER2, BALANCER2, PROTECTOR2, PRESERVER2,MULTIPLIER2,RICH2,FLEXIBAL2,MAXIMISER5,MAXIMISER52) values('" _
+                        "PRODUCTTERM, MODALPREMIUM, ADBR_SA, CIR_SA, WOPR_SA, ADBR_TERM, CIR_TERM, WOPR_TERM,SalesChannel,ECSCITY_UI, ECSCITY_NAME,MAXIMISER2, BALANCER2, PROTECTOR2, PRESERVER2,MULTIPLIER2,RICH2,FLEXIBAL2,MAXIMISER5,MAXIMISER52) values(1,'" _
                         & AppNo & "','" & CmbPPo.Text & "',0,0," & Convert.ToInt64(txtFRDRiderTotalPremium.Text) & ",'" & cmbPortfolio.Text & "'," & ProdSeq & ",'" & AppNo & "','" & _
                         strProductCode & "','Wealth Builder II','" & PayMode & "'," & txtPODTotalFirstpremium.Text & "," & txtPODAnnualPremium.Text & "," & _
                          txtFRDGrowth.Text & "," & txtFRDBalance.Text & "," & _
