@@ -350,8 +350,8 @@ Partial Public Class ImmediateAnnuity
         nDaysFrmDt = 30 - Convert.ToInt64(FrmDt.Day)
         If nDaysFrmDt < 0 Then nDaysFrmDt = 0
         If nDays < 0 Then nDays = 0
-        ' Under one calendar year apart, DateDiff minus 1 is -1 and is clamped to 0.
-        If nFullYear < 0 Then nFullYear = 0
+        ' Within one calendar year DateDiff minus 1 is -1, which takes off the twelve months that
+        ' nMonth and nMonthToDate then count twice.
         nMonth = 12 - Convert.ToInt64(FrmDt.Month)
         nMonthToDate = 12 - (12 - Convert.ToInt64(ToDt.Month) + 1)
 

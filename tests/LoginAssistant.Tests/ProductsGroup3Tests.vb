@@ -213,6 +213,9 @@ Public Class ProductsGroup3Tests
                                          Dim price = CDbl(DbScalar("select LTI_Yearly_12_2 from IARate where age = 55"))
                                          Assert.Equal(Math.Round(200000 / price * 1000), CDbl(Ctl(p, "txtPODAnnuityAmount").Text), 0)
                                          Assert.Equal(1, ValidThenIllustrate(p, "IA"))
+                                         ' 30/360 year fraction: 15 Mar to 10 Jun of one year is 85 days; of the next year, 445.
+                                         Assert.Equal(85 / 360, p.YearFRAC(#3/15/2015#, #6/10/2015#, "Male"), 6)
+                                         Assert.Equal(445 / 360, p.YearFRAC(#3/15/2015#, #6/10/2016#, "Male"), 6)
                                      End Sub)
     End Sub
 
