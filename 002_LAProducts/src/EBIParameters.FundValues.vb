@@ -55,7 +55,7 @@ Partial Public Class EBIParameters
             End If
 
             If intSpouseAge - 2 < 18 Then
-                dblTemp = 0
+                dblTemp = dblTemp + 0
             Else
                 dblTemp = dblTemp + getValueLookUp(tblName, intTerm, intSpouseAge - 2)
             End If

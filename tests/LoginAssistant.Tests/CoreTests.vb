@@ -55,6 +55,20 @@ Public Class CoreTests
         End Try
     End Sub
 
+    ' Joint payer waiver (SmartKid Premier): a spouse of 19, rated two years younger, is below
+    ' the table's 18, so the charge is the primary's rate alone, less 5%.
+    <Fact>
+    Public Sub PayerWaiver_JointCoverKeepsThePrimaryShare()
+        Dim ebi As New EBIParameters()
+        Try
+            Dim primary As Double = ebi.getValueLookUp("SKP_Payer_SL_Annual", 10, 30)
+            Assert.True(primary > 0)
+            Assert.Equal(0.95 * primary, CDbl(ebi.GetPayerWaiverCharges(30, 19, 3, 10, "JOINT", "SKP_Payer_SL_Annual")), 6)
+        Finally
+            ebi.Class_Terminate_Renamed()
+        End Try
+    End Sub
+
     ' Common is a Friend module of each assembly; the products and frmProduct call it by name.
     Private Shared Function Age(asm As Reflection.Assembly, rule As String, dob As Date) As Integer
         Return CInt(asm.GetType(asm.GetName().Name & ".Common").GetMethod(rule).Invoke(Nothing, New Object() {dob}))
