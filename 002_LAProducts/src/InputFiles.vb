@@ -1880,11 +1880,11 @@ Public Class InputFiles
             ValueF = value
         End Set
     End Property
-    Public Property F_Name() As Double
+    Public Property F_Name() As String
         Get
             Return NameF
         End Get
-        Set(ByVal value As Double)
+        Set(ByVal value As String)
             NameF = value
         End Set
     End Property
