@@ -89,7 +89,7 @@ Partial Public Class CashrichRetirementSolution
         ' earlier results are discarded.
         ReDim EbiOutputER(EbiInput.Term - 1)
 
-        ' Any exception in the body ends the calculation without a message. That covers a bad
+        ' Any exception in the body ends the calculation and is rethrown. That covers a bad
         ' top-up entry, a null frequency description or an index out of range. Rows already
         ' written to EbiOutputER stay as they are.
         Try
@@ -945,7 +945,7 @@ Partial Public Class CashrichRetirementSolution
             ' the final premium month.
             FundArray((term - 2) * 12 + J - 1) = EbiOutputER(term - 2).FundValueForYieldScene1
             ' IRR needs at least one negative and one positive entry. If it fails, the Catch
-            ' takes over and netYield keeps its earlier value. The monthly rate is annualised
+            ' rethrows and netYield keeps its earlier value. The monthly rate is annualised
             ' by compounding: a monthly 0.5% gives (1.005^12 - 1) × 100 ≈ 6.17.
             EbiOutputER(term - 2).YieldScene1 = ((1 + IRR(FundArray, 0)) ^ 12 - 1) * 100
             Dim netYieldTmp As Double = EbiOutputER(term - 2).YieldScene1
@@ -960,6 +960,7 @@ Partial Public Class CashrichRetirementSolution
             Next
 
         Catch ex As Exception
+            Throw ex
 
         End Try
 
