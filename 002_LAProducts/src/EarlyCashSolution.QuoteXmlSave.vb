@@ -86,7 +86,7 @@ Partial Public Class EarlyCashSolution
         SARAV2 = BasePremAnnualAV2 * System.Convert.ToDouble(Me.cmbSAMult.Text)
 
         ' ProductID 0 overwrites the existing first products row with AV01. Any other ID appends a
-        ' new AV02 row instead.
+        ' new AV01 row instead.
         If ProductID = 0 Then
             dt.Tables("products").Rows(0).Item("productCode") = Me.strProductCode
             dt.Tables("products").Rows(0).Item("productName") = Me.StrProductName
@@ -125,11 +125,11 @@ Partial Public Class EarlyCashSolution
             drProducts("Application_Id") = 0
             drProducts.Item("productCode") = Me.strProductCode
             drProducts.Item("productName") = Me.StrProductName
-            drProducts.Item("productSubName") = "AV02"
-            drProducts.Item("basePlanSumAssured") = Math.Round(SARAV2)
-            drProducts.Item("basePremium") = Math.Round(BasePremAV2)
-            drProducts.Item("totalPremiumWOXRT") = Math.Round(BasePremAV2)
-            drProducts.Item("totalPremiumXRT") = Math.Round(BasePremAV2)
+            drProducts.Item("productSubName") = "AV01"
+            drProducts.Item("basePlanSumAssured") = Math.Round(SARAV1)
+            drProducts.Item("basePremium") = Math.Round(BasePremAV1)
+            drProducts.Item("totalPremiumWOXRT") = Math.Round(BasePremAV1)
+            drProducts.Item("totalPremiumXRT") = Math.Round(BasePremAV1)
             drProducts.Item("modeOfPayment") = Me.cmbPODPaymentMode.Text
             drProducts.Item("modeOfPaymentFPD") = Me.PayModeFPD
             drProducts.Item("totalFirstPremiumWOXRT") = Math.Round(Me.dTotalFirstPremWOXRT)
@@ -142,12 +142,12 @@ Partial Public Class EarlyCashSolution
             drProducts.Item("productTerm") = Me.productTerm
             drProducts.Item("productMaturityAge") = Age + Me.productTerm
             drProducts.Item("productVestingAge") = ""
-            drProducts.Item("modalPremium") = Math.Round(BasePremAV2)
-            drProducts.Item("productFPD") = Math.Round(BasePremAV2)
-            drProducts.Item("totalPremium") = Math.Round(BasePremAV2)
-            drProducts.Item("annualPremium") = Math.Round(BasePremAnnualAV2)
+            drProducts.Item("modalPremium") = Math.Round(BasePremAV1)
+            drProducts.Item("productFPD") = Math.Round(BasePremAV1)
+            drProducts.Item("totalPremium") = Math.Round(BasePremAV1)
+            drProducts.Item("annualPremium") = Math.Round(BasePremAnnualAV1)
             drProducts.Item("frequency") = Me.cmbPODPaymentMode.Text
-            drProducts.Item("productFPD") = Math.Round(BasePremAV2)
+            drProducts.Item("productFPD") = Math.Round(BasePremAV1)
             dt.Tables("products").Rows.Add(drProducts)
 
         End If

@@ -748,6 +748,24 @@ Public Class ProductsGroup1Tests
                     End Sub)
     End Sub
 
+    ' Written as a later product of a combo, Early Cash Solution adds both its parts, AV01 and AV02.
+    <Fact>
+    Public Sub EarlyCashSolution_ComboRowsHoldBothParts()
+        OnOwnThread(Sub()
+            Dim f = Ready(Open(Of EarlyCashSolution)(40))
+            Try
+                Dim ds As New DataSet
+                ds.ReadXml(LAProducts.dbUtility.getWorkingFolderPath() & "Sample.xml")
+                Dim t = ds.Tables("products")
+                t.Clear()
+                f.P.WriteProductData(ds, 1, 2)
+                Assert.Equal({"AV01", "AV02"}, t.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("productSubName"))))
+            Finally
+                f.Dispose()
+            End Try
+                    End Sub)
+    End Sub
+
     <Fact>
     Public Sub EliteRetirementSolutionII_IllustrationPdf()
         OnOwnThread(Sub()
