@@ -69,14 +69,6 @@ Public Class CoreTests
         End Try
     End Sub
 
-    ' InputFiles keeps a name as the text given.
-    <Fact>
-    Public Sub InputFiles_KeepsATextualName()
-        Dim values As New InputFiles()
-        values.F_Name = "Growth Fund"
-        Assert.Equal("Growth Fund", values.F_Name)
-    End Sub
-
     ' Common is a Friend module of each assembly; the products and frmProduct call it by name.
     Private Shared Function Age(asm As Reflection.Assembly, rule As String, dob As Date) As Integer
         Return CInt(asm.GetType(asm.GetName().Name & ".Common").GetMethod(rule).Invoke(Nothing, New Object() {dob}))

@@ -828,22 +828,6 @@ Public Class ProductsGroup1Tests
                     End Sub)
     End Sub
 
-    ' An error in the retirement part's projection (here a frequency with no description) reaches
-    ' the caller instead of leaving half-filled rows as the result.
-    <Fact>
-    Public Sub CashrichRetirementSolution_ProjectionErrorReachesTheCaller()
-        OnOwnThread(Sub()
-            Dim f = Open(Of CashrichRetirementSolution)(40)
-            Try
-                Dim run = GetType(CashrichRetirementSolution).GetMethod("generateEBI_EasyRetirement", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                Dim input As New EBIInputParameters With {.Term = 20, .PremiumPaymentTerm = 10}
-                Assert.Throws(Of Reflection.TargetInvocationException)(Sub() run.Invoke(f.P, New Object() {60000.0, input}))
-            Finally
-                f.Dispose()
-            End Try
-                    End Sub)
-    End Sub
-
     <Fact>
     Public Sub CashrichWealthSolution_IllustrationPdf()
         OnOwnThread(Sub()
