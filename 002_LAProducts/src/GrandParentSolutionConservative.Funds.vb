@@ -226,6 +226,10 @@ Partial Public Class GrandParentSolutionConservative
         ElseIf Me.EbiInput.HighNAVCPCT > 0 Then
             Me.Fund10 = "Highest NAV Fund C :" & Me.EbiInput.HighNAVCPCT * 100
         End If
+        Me.Fund_allocation.Append("<Fund>")
+        Me.Fund_allocation.Append("<Name>Highest NAV Fund C</Name>")
+        Me.Fund_allocation.Append("<Value>" & CStr(Me.EbiInput.HighNAVCPCT * 100) & "</Value>")
+        Me.Fund_allocation.Append("</Fund>")
 
         ' Return Guarantee
         If Me.EbiInput.RGF5PCT > 0 And Len(Fund1) = 0 And Len(Fund2) = 0 And Len(Fund3) = 0 And Len(Fund4) = 0 And Len(Fund5) = 0 And Len(Fund6) = 0 And Len(Fund7) = 0 And Len(Fund8) = 0 And Len(Fund9) = 0 And Len(Fund10) = 0 Then
@@ -251,6 +255,10 @@ Partial Public Class GrandParentSolutionConservative
         ElseIf Me.EbiInput.RGF5PCT > 0 Then
             Me.Fund11 = "Return Guarantee Fund 5 :" & Me.EbiInput.RGF5PCT * 100
         End If
+        Me.Fund_allocation.Append("<Fund>")
+        Me.Fund_allocation.Append("<Name>Return Guarantee Fund 5</Name>")
+        Me.Fund_allocation.Append("<Value>" & CStr(Me.EbiInput.RGF5PCT * 100) & "</Value>")
+        Me.Fund_allocation.Append("</Fund>")
 
         ' Return Guarantee Fund 10 comes after Return Guarantee Fund 5 in the order. When both
         ' have positive shares, Fund 5 always takes the lower slot.
@@ -279,6 +287,10 @@ Partial Public Class GrandParentSolutionConservative
         ElseIf Me.EbiInput.RGF10PCT > 0 Then
             Me.Fund12 = "Return Guarantee Fund 10 :" & Me.EbiInput.RGF10PCT * 100
         End If
+        Me.Fund_allocation.Append("<Fund>")
+        Me.Fund_allocation.Append("<Name>Return Guarantee Fund 10</Name>")
+        Me.Fund_allocation.Append("<Value>" & CStr(Me.EbiInput.RGF10PCT * 100) & "</Value>")
+        Me.Fund_allocation.Append("</Fund>")
 
         If Me.EbiInput.MaximizerPCT > 0 And Len(Fund1) = 0 And Len(Fund2) = 0 And Len(Fund3) = 0 And Len(Fund4) = 0 And Len(Fund5) = 0 And Len(Fund6) = 0 And Len(Fund7) = 0 And Len(Fund8) = 0 And Len(Fund9) = 0 And Len(Fund10) = 0 And Len(Fund11) = 0 And Len(Fund12) = 0 And Len(Fund13) = 0 Then
             Me.Fund1 = "Maximiser V :" & Me.EbiInput.MaximizerPCT * 100
