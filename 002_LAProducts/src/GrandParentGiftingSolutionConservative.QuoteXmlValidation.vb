@@ -119,10 +119,10 @@ Partial Public Class GrandParentGiftingSolutionConservative
             End If
 
             If cmbBackDation.Text.ToUpper().Contains("YES") Then
-                ' The backdated date must fall after the cutoff, and dates on or before it are
-                ' rejected. The cutoff is built from its year, month and day. Run in 2024,
-                ' the cutoff is 1 April 2023.
-                If Common.dtBackDatedDate(cmbPODPCDay.Text, cmbPODPCMonth.Text, cmbPODPCYear.Text) <= New Date(DatePart("yyyy", Now) - 1, 4, 1) Then
+                ' The backdated date must fall on or after the cutoff, and dates before it are
+                ' rejected. The cutoff is April 1 that starts the current financial year: run in
+                ' May 2024 it is 1 April 2024, run in February 2024 it is 1 April 2023.
+                If Common.dtBackDatedDate(cmbPODPCDay.Text, cmbPODPCMonth.Text, cmbPODPCYear.Text) < New Date(DatePart("yyyy", Now.AddMonths(-3)), 4, 1) Then
                     MsgBox("The BackDated Policy should not beyond Financial Year")
                     cmbPODPCYear.Focus()
                     Return False

@@ -95,10 +95,10 @@ Partial Public Class GrandParentGiftingSolutionConservative
 
         ' Any mode text containing "YES", in any case, turns backdating on.
         If cmbBackDation.Text.ToUpper.Contains("YES") Then
-            ' The backdated date must fall strictly after April 1 of the previous calendar year,
-            ' whatever the culture. If it does not, only the message shows, and the
-            ' date controls and amount to collect stay as they were.
-            If Not (Common.dtBackDatedDate(cmbPODPCDay.Text, cmbPODPCMonth.Text, cmbPODPCYear.Text) > New Date(DatePart("yyyy", Now) - 1, 4, 1)) Then
+            ' The backdated date must fall on or after April 1 that starts the current financial
+            ' year (April 1 of the year three months back), whatever the culture. If it does not,
+            ' only the message shows, and the date controls and amount to collect stay as they were.
+            If Not (Common.dtBackDatedDate(cmbPODPCDay.Text, cmbPODPCMonth.Text, cmbPODPCYear.Text) >= New Date(DatePart("yyyy", Now.AddMonths(-3)), 4, 1)) Then
 
                 MsgBox("The BackDated Policy should not beyond Financial Year")
             Else

@@ -1103,6 +1103,37 @@ Public Class ProductsGroup2Tests
         End Sub)
     End Sub
 
+    ' A back date may go back to 1 April that starts the current financial year, not before it.
+    <Fact>
+    Public Sub GrandParentGiftingSolutionConservative_BackDateKeepsToFinancialYear()
+        OnOwnThread(Sub()
+            Dim p As GrandParentGiftingSolutionConservative = Nothing
+            Dim f = Host(p, 40)
+            Try
+                Const msg As String = "|The BackDated Policy should not beyond Financial Year"
+                ' The financial year in force began on 1 April of the year three months back.
+                Enter(p, "cmbPODPCYear", Date.Today.AddMonths(-3).Year.ToString())
+                Enter(p, "cmbPODPCMonth", "3")
+                Enter(p, "cmbPODPCDay", "31")
+                Using mc As New MessageCatcher
+                    CType(Ctl(p, "cmbBackDation"), ComboBox).Text = "Yes"
+                    Application.DoEvents()
+                    Assert.Contains(mc.Seen, Function(m) m.EndsWith(msg))
+                End Using
+                Assert.Contains(Refused(p), Function(m) m.EndsWith(msg))
+                Enter(p, "cmbPODPCDay", "1")
+                Using mc As New MessageCatcher
+                    CType(Ctl(p, "cmbPODPCMonth"), ComboBox).Text = "4"
+                    Application.DoEvents()
+                    Assert.True(p.ValidateInputData())
+                    Assert.DoesNotContain(mc.Seen, Function(m) m.EndsWith(msg))
+                End Using
+            Finally
+                f.Dispose()
+            End Try
+        End Sub)
+    End Sub
+
     <Fact>
     Public Sub GSIP_RefusesTermAboveMaximum()
         OnOwnThread(Sub()
