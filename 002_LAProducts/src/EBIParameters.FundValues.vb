@@ -55,7 +55,7 @@ Partial Public Class EBIParameters
             End If
 
             If intSpouseAge - 2 < 18 Then
-                dblTemp = dblTemp + 0
+                ' A spouse rated under 18 adds nothing to the primary's rate.
             Else
                 dblTemp = dblTemp + getValueLookUp(tblName, intTerm, intSpouseAge - 2)
             End If
