@@ -220,6 +220,10 @@ Partial Public Class ShubhVivahSolution : Inherits Product
         ElseIf EbiInput_PinSup.HighNAVCPCT > 0 Then
             Fund10 = "Highest NAV Fund C :" & EbiInput_PinSup.HighNAVCPCT * 100
         End If
+        Fund_allocation.Append("<Fund>")
+        Fund_allocation.Append("<Name>" & "Highest NAV Fund C" & "</Name>")
+        Fund_allocation.Append("<Value>" & EbiInput_PinSup.HighNAVCPCT * 100 & "</Value>")
+        Fund_allocation.Append("</Fund>")
         ' Fund11 is the lowest slot this fund can take, reached only when all ten earlier funds
         ' are chosen.
         If EbiInput_PinSup.RGF5PCT > 0 And Len(Fund1) = 0 And Len(Fund2) = 0 And Len(Fund3) = 0 And Len(Fund4) = 0 And Len(Fund5) = 0 And Len(Fund6) = 0 And Len(Fund7) = 0 And Len(Fund8) = 0 And Len(Fund9) = 0 And Len(Fund10) = 0 Then
@@ -245,6 +249,10 @@ Partial Public Class ShubhVivahSolution : Inherits Product
         ElseIf EbiInput_PinSup.RGF5PCT > 0 Then
             Fund11 = "Return Guarantee Fund 5 :" & EbiInput_PinSup.RGF5PCT * 100
         End If
+        Fund_allocation.Append("<Fund>")
+        Fund_allocation.Append("<Name>" & "Return Guarantee Fund 5" & "</Name>")
+        Fund_allocation.Append("<Value>" & EbiInput_PinSup.RGF5PCT * 100 & "</Value>")
+        Fund_allocation.Append("</Fund>")
         If EbiInput_PinSup.RGF10PCT > 0 And Len(Fund1) = 0 And Len(Fund2) = 0 And Len(Fund3) = 0 And Len(Fund4) = 0 And Len(Fund5) = 0 And Len(Fund6) = 0 And Len(Fund7) = 0 And Len(Fund8) = 0 And Len(Fund9) = 0 And Len(Fund10) = 0 And Len(Fund11) = 0 Then
             Fund1 = "Return Guarantee Fund 10 :" & EbiInput_PinSup.RGF10PCT * 100
         ElseIf EbiInput_PinSup.RGF10PCT > 0 And Len(Fund2) = 0 Then
@@ -270,6 +278,10 @@ Partial Public Class ShubhVivahSolution : Inherits Product
         ElseIf EbiInput_PinSup.RGF10PCT > 0 Then
             Fund12 = "Return Guarantee Fund 10 :" & EbiInput_PinSup.RGF10PCT * 100
         End If
+        Fund_allocation.Append("<Fund>")
+        Fund_allocation.Append("<Name>" & "Return Guarantee Fund 10" & "</Name>")
+        Fund_allocation.Append("<Value>" & EbiInput_PinSup.RGF10PCT * 100 & "</Value>")
+        Fund_allocation.Append("</Fund>")
         ' The Maximiser check is last in the first set. Its first branch requires all of
         ' Fund1..Fund13 to be empty before it uses Fund1. Once Fund1..Fund11 are full it takes
         ' Fund12, or Fund13 when Fund12 is full too.
