@@ -260,6 +260,10 @@ Partial Public Class SystematicRetirementSolutionII
         ElseIf EbiInput.HighNAVCPCT > 0.0# Then
             Fund10 = "Highest NAV Fund C :" & (EbiInput.HighNAVCPCT * 100.0#)
         End If
+        Fund_allocation.Append("<Fund>")
+        Fund_allocation.Append("<Name>Highest NAV Fund C</Name>")
+        Fund_allocation.Append("<Value>" & (EbiInput.HighNAVCPCT * 100.0#) & "</Value>")
+        Fund_allocation.Append("</Fund>")
 
         If EbiInput.RGF5PCT > 0.0# And Len(Fund1) = 0 And Len(Fund2) = 0 And Len(Fund3) = 0 And Len(Fund4) = 0 And Len(Fund5) = 0 And Len(Fund6) = 0 And Len(Fund7) = 0 And Len(Fund8) = 0 And Len(Fund9) = 0 And Len(Fund10) = 0 Then
             Fund1 = "Return Guarantee Fund 5 :" & (EbiInput.RGF5PCT * 100.0#)
@@ -294,6 +298,10 @@ Partial Public Class SystematicRetirementSolutionII
         ElseIf EbiInput.RGF5PCT > 0.0# Then
             Fund11 = "Return Guarantee Fund 5 :" & (EbiInput.RGF5PCT * 100.0#)
         End If
+        Fund_allocation.Append("<Fund>")
+        Fund_allocation.Append("<Name>Return Guarantee Fund 5</Name>")
+        Fund_allocation.Append("<Value>" & (EbiInput.RGF5PCT * 100.0#) & "</Value>")
+        Fund_allocation.Append("</Fund>")
         If EbiInput.RGF10PCT > 0.0# And Len(Fund1) = 0 And Len(Fund2) = 0 And Len(Fund3) = 0 And Len(Fund4) = 0 And Len(Fund5) = 0 And Len(Fund6) = 0 And Len(Fund7) = 0 And Len(Fund8) = 0 And Len(Fund9) = 0 And Len(Fund10) = 0 And Len(Fund11) = 0 Then
             Fund1 = "Return Guarantee Fund 10 :" & (EbiInput.RGF10PCT * 100.0#)
 
@@ -330,6 +338,10 @@ Partial Public Class SystematicRetirementSolutionII
         ElseIf EbiInput.RGF10PCT > 0.0# Then
             Fund12 = "Return Guarantee Fund 10 :" & (EbiInput.RGF10PCT * 100.0#)
         End If
+        Fund_allocation.Append("<Fund>")
+        Fund_allocation.Append("<Name>Return Guarantee Fund 10</Name>")
+        Fund_allocation.Append("<Value>" & (EbiInput.RGF10PCT * 100.0#) & "</Value>")
+        Fund_allocation.Append("</Fund>")
         If EbiInput.MaximizerPCT > 0.0# And Len(Fund1) = 0 And Len(Fund2) = 0 And Len(Fund3) = 0 And Len(Fund4) = 0 And Len(Fund5) = 0 And Len(Fund6) = 0 And Len(Fund7) = 0 And Len(Fund8) = 0 And Len(Fund9) = 0 And Len(Fund10) = 0 And Len(Fund11) = 0 And Len(Fund12) = 0 And Len(Fund13) = 0 Then
             Fund1 = "Maximiser V :" & (EbiInput.MaximizerPCT * 100.0#)
 
