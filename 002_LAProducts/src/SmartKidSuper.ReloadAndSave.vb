@@ -508,19 +508,23 @@ Partial Public Class SmartKidSuper
     End Sub
     Private Sub cmbRider_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbRider.SelectedIndexChanged
         If LoadComplete Then
-            ' Choosing Yes shows the income rider controls and resets every rider value to 0, with
-            ' the checkbox unchecked. Choosing No hides them and also zeroes the values, so no
-            ' earlier rider amounts carry over.
+            ' Choosing Yes shows the accident and income rider controls and resets every rider value
+            ' to 0, with both checkboxes unchecked. Choosing No hides them and also zeroes the
+            ' values, so no earlier rider amounts carry over.
             If cmbRider.Text.ToUpper = "YES" Then
+                chkAccidentrider.Visible = True
                 chkIncomeRider.Visible = True
                 lblFRDinfo2.Visible = True
                 lblFRDinfo3.Visible = True
+                txtFRDRiderSA3.Visible = True
+                txtFRDRiderTerm3.Visible = True
                 txtIncomeSArider.Visible = True
                 txtIncomeriderTerm.Visible = True
                 txtFRDRiderSA3.Clear()
                 txtFRDRiderTerm3.Clear()
                 txtIncomeSArider.Clear()
                 txtIncomeriderTerm.Clear()
+                chkAccidentrider.CheckState = CheckState.Unchecked
                 chkIncomeRider.CheckState = CheckState.Unchecked
                 txtFRDRiderSA3.Text = 0
                 txtFRDRiderTerm3.Text = 0

@@ -307,6 +307,26 @@ Public Class ProductsGroup5Tests
             End Sub)
     End Sub
 
+    ' Rider Yes (after the default No) shows both rider rows: accident and income, each with its
+    ' rider sum assured and term. A rider ticked before No and Yes again starts unticked, at 0.
+    <Fact>
+    Public Sub SmartLife_RiderYesShowsAccidentAndIncomeRiderRows()
+        WithProduct("Smart Life", "products", 30,
+            Sub(frm, p, boxes)
+                Ctl(Of ComboBox)(p, "cmbRider").SelectedIndex = 0
+                Application.DoEvents()
+                For Each name In {"chkAccidentrider", "txtFRDRiderSA3", "txtFRDRiderTerm3", "chkIncomeRider", "txtIncomeSArider", "txtIncomeriderTerm"}
+                    Assert.True(Ctl(Of Control)(p, name).Visible, name)
+                Next
+                Ctl(Of CheckBox)(p, "chkAccidentrider").Checked = True
+                Ctl(Of ComboBox)(p, "cmbRider").SelectedIndex = 1
+                Ctl(Of ComboBox)(p, "cmbRider").SelectedIndex = 0
+                Application.DoEvents()
+                Assert.False(Ctl(Of CheckBox)(p, "chkAccidentrider").Checked)
+                Assert.Equal("0", Ctl(Of TextBox)(p, "txtFRDRiderSA3").Text)
+            End Sub)
+    End Sub
+
     ' Young Genius saves its two component products (U94 and E05, half the premium each, the
     ' second with seven times that as sum assured) and reads the premium back.
     <Fact>
