@@ -159,6 +159,7 @@ Partial Public Class HSFutureSecure
 
         Dim dsReadXML_RULE As New DataSet
         Dim FileReadMode As System.Data.XmlReadMode
+        Dim sqlValues(4)() As Object
 
         'for First Product
         If QPEorPQS = "QPE" Then
@@ -173,29 +174,29 @@ Partial Public Class HSFutureSecure
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(2) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = '" _
-                & Replace(dsReadXML_RULE.Tables("finalApplicationDecision").Rows(0)("ruleName") & "", "'", "''") _
-                & "', Decision = '" & Replace(dsReadXML_RULE.Tables("finalApplicationDecision").Rows(0)("decision") & "", "'", "''") _
-                & "', Comment ='" & Replace(dsReadXML_RULE.Tables("finalApplicationDecision").Rows(0)("comment") & "", "'", "''") _
-                & "', Requirement = '" & Replace(dsReadXML_RULE.Tables("finalApplicationDecision").Rows(0)("requirement") & "", "'", "''") _
-                & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
+            strInsertDataSQL(2) = "Update PQS_LA_CUSTOMER_DETAILS set RuleName = ?, Decision = ?, Comment = ?, Requirement = ?" _
+                & " Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") & "'"
+            sqlValues(2) = New Object() {dsReadXML_RULE.Tables("finalApplicationDecision").Rows(0)("ruleName") & "", _
+                dsReadXML_RULE.Tables("finalApplicationDecision").Rows(0)("decision") & "", _
+                dsReadXML_RULE.Tables("finalApplicationDecision").Rows(0)("comment") & "", _
+                dsReadXML_RULE.Tables("finalApplicationDecision").Rows(0)("requirement") & ""}
         End If
 
         'for First Product
         If QPEorPQS = "QPE" Then
             strInsertDataSQL(3) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set RuleName = '" _
-            & Replace(dsReadXML_RULE.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "", "'", "''") _
-            & "', Decision = '" & Replace(dsReadXML_RULE.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "", "'", "''") _
-            & "', Comment ='" & Replace(dsReadXML_RULE.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") & "", "'", "''") _
-            & "', Requirement = '" & Replace(dsReadXML_RULE.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & "", "'", "''") _
-            & "', APPLICATION_NUMBER='" & dsReadXML_RULE.Tables("products").Rows(ProdSeq - 1)("applicationNumber") _
-            & "' Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") _
+            strInsertDataSQL(3) = "Update PQS_LA_PRODUCT_DETAILS set RuleName = ?, Decision = ?, Comment = ?, Requirement = ?, APPLICATION_NUMBER = ?" _
+            & " Where APPLICATION_FORM_NO = '" & Replace(AppNo, "'", "''") _
             & "' and PROD_SEQUENCE = " & ProdSeq
+            sqlValues(3) = New Object() {dsReadXML_RULE.Tables("finalProductDecision").Rows(ProdSeq - 1)("ruleName") & "", _
+            dsReadXML_RULE.Tables("finalProductDecision").Rows(ProdSeq - 1)("decision") & "", _
+            dsReadXML_RULE.Tables("finalProductDecision").Rows(ProdSeq - 1)("comment") & "", _
+            dsReadXML_RULE.Tables("finalProductDecision").Rows(ProdSeq - 1)("requirement") & "", _
+            dsReadXML_RULE.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & ""}
         End If
 
-        objDB.ExecuteNonSql(strInsertDataSQL, New Object()() {New Object() {FirstName, LastName}, New Object() {strSpouseName, strChild1Name, strChild2Name, strChild3Name}, Nothing, Nothing, Nothing})
+        objDB.ExecuteNonSql(strInsertDataSQL, New Object()() {New Object() {FirstName, LastName}, New Object() {strSpouseName, strChild1Name, strChild2Name, strChild3Name}, sqlValues(2), sqlValues(3), Nothing})
 
         '=========================for writing bre details for first/second  time =========================================
 
@@ -203,6 +204,7 @@ Partial Public Class HSFutureSecure
 
         Dim iRuleCount As Integer
         Dim strInsertData1(1) As String
+        Dim breValues(1)() As Object
 
         For iRuleCount = 0 To dsReadXML_RULE.Tables("ruleDecisions").Rows.Count - 1
 
@@ -211,15 +213,16 @@ Partial Public Class HSFutureSecure
                 strInsertData1(0) = ""
             ElseIf QPEorPQS = "PQS" Then
                 If dsReadXML_RULE.Tables("ruleDecisions").Rows(iRuleCount)("products_Id") = ProdSeq - 1 Then
-                    strInsertData1(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsReadXML_RULE.Tables("products").Rows(ProdSeq - 1)("applicationNumber") _
-                                 & "','" & Replace(dsReadXML_RULE.Tables("ruleDecisions").Rows(iRuleCount)("ruleName") & "", "'", "''") & "','" _
-                                 & Replace(dsReadXML_RULE.Tables("ruleDecisions").Rows(iRuleCount)("decision") & "", "'", "''") & "','" _
-                                 & Replace(dsReadXML_RULE.Tables("ruleDecisions").Rows(iRuleCount)("comment") & "", "'", "''") & "','" _
-                                 & Replace(dsReadXML_RULE.Tables("ruleDecisions").Rows(iRuleCount)("requirement") & "", "'", "''") & "')"
+                    strInsertData1(0) = "Insert into PQS_BRE_DETAILS Values (?,?,?,?,?)"
+                    breValues(0) = New Object() {dsReadXML_RULE.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "", _
+                                 dsReadXML_RULE.Tables("ruleDecisions").Rows(iRuleCount)("ruleName") & "", _
+                                 dsReadXML_RULE.Tables("ruleDecisions").Rows(iRuleCount)("decision") & "", _
+                                 dsReadXML_RULE.Tables("ruleDecisions").Rows(iRuleCount)("comment") & "", _
+                                 dsReadXML_RULE.Tables("ruleDecisions").Rows(iRuleCount)("requirement") & ""}
                 Else
                     strInsertData1(0) = ""
                 End If
-                objDB.ExecuteNonSql(strInsertData1)
+                objDB.ExecuteNonSql(strInsertData1, breValues)
             End If
         Next
 
@@ -232,10 +235,9 @@ Partial Public Class HSFutureSecure
         If QPEorPQS = "QPE" Then
             strInsertDataTpfpd(0) = ""
         ElseIf QPEorPQS = "PQS" Then
-            strInsertDataTpfpd(0) = "Insert into PQS_BRE_DETAILS Values ('" & dsReadXML_RULE.Tables("products").Rows(ProdSeq - 1)("applicationNumber") _
-                        & "','','ACCEPTED','Total First Premium','" & dsReadXML_RULE.Tables("products").Rows(ProdSeq - 1)("productFPD") & "')"
+            strInsertDataTpfpd(0) = "Insert into PQS_BRE_DETAILS Values (?,'','ACCEPTED','Total First Premium',?)"
 
-            objDB.ExecuteNonSql(strInsertDataTpfpd)
+            objDB.ExecuteNonSql(strInsertDataTpfpd, New Object()() {New Object() {dsReadXML_RULE.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & "", dsReadXML_RULE.Tables("products").Rows(ProdSeq - 1)("productFPD") & ""}, Nothing})
         End If
 
         SetSummaryFPD(dsReadXML_RULE.Tables("products").Rows(ProdSeq - 1)("productFPD"), AppNo)
