@@ -13,7 +13,7 @@ Partial Public Class EliteAdvantage
     ''' </summary>
     Private Function generateEBI()
 
-        sarrdbsql(0) = "Delete * from EA"
+        sarrdbsql(0) = "Delete * from EWII"
         objDB.ExecuteNonSql(sarrdbsql)
 
         Dim navOpen8T1, navOpen8T2, navOpen8T3, navOpen8T4, navOpen8T5, navOpen8N1, navOpen8N2, navOpen8N3, navOpen8N4, navOpen8N5 As Double
