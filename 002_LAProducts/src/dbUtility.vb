@@ -42,6 +42,7 @@ Public Class dbUtility
             fetchColumn = CDbl(cmd.ExecuteScalar())
         Catch ex As Exception
             MessageBox.Show(ex.Message, strMsgBoxHeaderInfo)
+            Throw
         Finally
             cmd.Dispose()
             cn.Close()
@@ -73,7 +74,7 @@ Public Class dbUtility
             Dim sql As String = "select " & rateType & "_" & colNo & " from IARate where age=" & rowNo
             getIARate = fetchColumn(sql)
         Catch ex As Exception
-            MessageBox.Show(ex.Message, strMsgBoxHeaderInfo)
+            Throw
         End Try
     End Function
     Public Shared Function getNGSVRate(ByVal scenario As String, ByVal productCode As String, ByVal saOption As Integer, ByVal ppt As Integer, ByVal term As Integer, ByVal age As Integer, ByVal policyYear As Integer) As Double
@@ -81,7 +82,7 @@ Public Class dbUtility
             Dim sql As String = "select NGSV_CA_" & scenario & ".[" & policyYear & "] from NGSV_CA_" & scenario & " where age= " & age & " and  ppt=" & ppt & " and  term= " & term
             getNGSVRate = fetchColumn(sql)
         Catch ex As Exception
-            MessageBox.Show(ex.Message, strMsgBoxHeaderInfo)
+            Throw
         End Try
     End Function
     Public Shared Function fillDataset(ByVal tableName As String, Optional ByVal strCondition As String = "") As DataSet
@@ -97,7 +98,7 @@ Public Class dbUtility
             Dim sql As String = "select " & productCode & "_IBRRate.[" & term & "] from " & productCode & "_IBRRate where age= " & age
             getIBRCharge = fetchColumn(sql)
         Catch ex As Exception
-            MessageBox.Show(ex.Message, strMsgBoxHeaderInfo)
+            Throw
         End Try
     End Function
 End Class

@@ -139,6 +139,10 @@ Public Class DatabaseTests
     Public Sub FetchColumn_ReadsOneValue()
         Assert.Equal(3000.0, dbUtility.fetchColumn("select ShowOrder from Product where ProductName = '----- Select iSolutions ----------'"))
         Assert.Equal(0.0, dbUtility.fetchColumn("select ShowOrder from Product where ProductName = 'no such product'"))
+        ' A query that fails is an error, not a value of 0; the message box that shows it is closed here.
+        Using New MessageBoxCloser()
+            Assert.ThrowsAny(Of Exception)(Function() dbUtility.fetchColumn("select NoSuchColumn from Product"))
+        End Using
     End Sub
 
     <Fact>
@@ -158,6 +162,10 @@ Public Class DatabaseTests
         Assert.True(dbUtility.getIARate("LTI_Yearly_12", 60, 2) > dbUtility.getIARate("LTI_Yearly_12", 60, 1))
         ' No row for the age: no value.
         Assert.Equal(0.0, dbUtility.getIARate("LTI_Yearly_12", 5, 1))
+        ' No column for the option: an error, not a rate of 0.
+        Using New MessageBoxCloser()
+            Assert.ThrowsAny(Of Exception)(Function() dbUtility.getIARate("LTI_Yearly_12", 60, 14))
+        End Using
     End Sub
 
     ''' <summary>Closes the message boxes that open on this thread while it is in use.</summary>
