@@ -25,13 +25,13 @@ Partial Public Class RetirementIncomeSolutionIV
         RIS4.name = dsEBI.Tables("EBIResponse").Rows(0)("FirstName").ToString & " " & dsEBI.Tables("EBIResponse").Rows(0)("LastName").ToString
         RIS4.Gender = dsEBI.Tables("EBIResponse").Rows(0)("Gender").ToString
 
-        RIS4.benef2a4Term = dsEBI.Tables("Annuity10").Rows(0)("AnnuityAmount").ToString
-        RIS4.benef2a8Term = dsEBI.Tables("Annuity6").Rows(0)("AnnuityAmount").ToString
+        RIS4.benef2a4Term = dsEBI.Tables("Annuity6").Rows(0)("AnnuityAmount").ToString
+        RIS4.benef2a8Term = dsEBI.Tables("Annuity10").Rows(0)("AnnuityAmount").ToString
         RIS4.CurrntAge = dsEBI.Tables("EBIResponse").Rows(0)("Age").ToString
         RIS4.SpouseAge = dsEBI.Tables("PremiumSummary").Rows(0)("SpouseAge").ToString
 
-        RIS4.image14maturityvalue = dsEBI.Tables("PremiumSummary").Rows(0)("EstimatedTotalMaturityBenefit10").ToString
-        RIS4.image18maturityvalue = dsEBI.Tables("PremiumSummary").Rows(0)("EstimatedTotalMaturityBenefit6").ToString
+        RIS4.image14maturityvalue = dsEBI.Tables("PremiumSummary").Rows(0)("EstimatedTotalMaturityBenefit6").ToString
+        RIS4.image18maturityvalue = dsEBI.Tables("PremiumSummary").Rows(0)("EstimatedTotalMaturityBenefit10").ToString
         RIS4.image1Age = dsEBI.Tables("EBIResponse").Rows(0)("Age").ToString
         RIS4.image1PPT = dsEBI.Tables("PremiumSummary").Rows(0)("PremiumPaymentTerm").ToString
         RIS4.image1premium = dsEBI.Tables("PremiumSummary").Rows(0)("TotalAmountPaid").ToString
