@@ -790,9 +790,11 @@ Partial Public Class frmProduct
 
 
         ' The picker is rebuilt with the same rules as UpdateProductList, keyed on the last loaded
-        ' product. The Cancer Care branches check the whole loaded list, not only the previous
-        ' entry.
-        If strAddedProduct(i - 1) = "Diabetes" Then
+        ' product; with none left every product is offered. The Cancer Care branches check the
+        ' whole loaded list, not only the previous entry.
+        If i = 0 Then
+            cmd.CommandText = "select * from Product WHERE (ProductAlreadyLoaded = False) and (ProductAdd = True)"
+        ElseIf strAddedProduct(i - 1) = "Diabetes" Then
             cmd.CommandText = "select * from Product WHERE (ProductAlreadyLoaded = False) and (ProductAdd = True) and ((ProductName='Cancer Care') or (ProductName like 'Diabetes%'))"
         ElseIf strAddedProduct(i - 1) = "Health Assure" Or strAddedProduct(i - 1) = "Hospital Care" Or strAddedProduct(i - 1) = "Hospital Care II" Or strAddedProduct(i - 1) = "Crisis Cover" Then
             cmd.CommandText = "select * from Product WHERE (ProductAlreadyLoaded = False) and (ProductAdd = True) and (ProductName not like 'Diabetes%')"

@@ -362,6 +362,19 @@ Public Class ProgramTests
                 frm.Close()
                 main.Close()
             End Try
+            ' Deleting the only product offers every product again.
+            main = OpenMain()
+            frm = OpenProduct(main, "Cash Advantage")
+            Try
+                frm.SetControlsAfterDeleteButton("Cash Advantage")
+                Dim offered = Ctl(Of ComboBox)(frm, "cmbProduct").Items.Cast(Of Object).Select(Function(o) CStr(o)).ToList()
+                Assert.Contains("Cash Advantage", offered)
+                Assert.Contains("Diabetes Care", offered)
+                Assert.Empty(OwnErrors())
+            Finally
+                frm.Close()
+                main.Close()
+            End Try
                     End Sub)
     End Sub
 
