@@ -794,7 +794,7 @@ Partial Public Class frmProduct
         ' whole loaded list, not only the previous entry.
         If i = 0 Then
             cmd.CommandText = "select * from Product WHERE (ProductAlreadyLoaded = False) and (ProductAdd = True)"
-        ElseIf strAddedProduct(i - 1) = "Diabetes" Then
+        ElseIf strAddedProduct(i - 1) = "Diabetes Care" Or strAddedProduct(i - 1) = "Diabetes Assure" Or strAddedProduct(i - 1) = "Diabetes Care Active" Then
             cmd.CommandText = "select * from Product WHERE (ProductAlreadyLoaded = False) and (ProductAdd = True) and ((ProductName='Cancer Care') or (ProductName like 'Diabetes%'))"
         ElseIf strAddedProduct(i - 1) = "Health Assure" Or strAddedProduct(i - 1) = "Hospital Care" Or strAddedProduct(i - 1) = "Hospital Care II" Or strAddedProduct(i - 1) = "Crisis Cover" Then
             cmd.CommandText = "select * from Product WHERE (ProductAlreadyLoaded = False) and (ProductAdd = True) and (ProductName not like 'Diabetes%')"

@@ -357,6 +357,11 @@ Public Class ProgramTests
                 Dim fs2 As Control = frm.getObject("Future Secure", "", "")
                 Assert.NotSame(fs, fs2)
                 Assert.Equal(3, CInt(Scalar("select ProductSequence from Product where ProductName = 'Future Secure' and ProductAlreadyLoaded = True")))
+                ' With a Diabetes product last after the delete, only the other Diabetes products are
+                ' offered, as after adding it.
+                AddProduct(frm, "Diabetes Care")
+                frm.SetControlsAfterDeleteButton("Future Secure")
+                Assert.Equal({"Diabetes Assure", "Diabetes Care Active"}, Ctl(Of ComboBox)(frm, "cmbProduct").Items.Cast(Of Object).Select(Function(o) CStr(o)).OrderBy(Function(n) n))
                 Assert.Empty(OwnErrors())
             Finally
                 frm.Close()
