@@ -295,7 +295,7 @@ Partial Public Class frmProduct
             ' The date text is built month first from the three combos, for example "1/15/1990".
             ' If it does not parse, the empty Catch skips the next line, so blnLoadDateFirstTime
             ' stays False.
-            txtPDCurrentAge.Text = ageCalculation_IA(System.DateTime.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & cmbPDYear.Text)).ToString()
+            txtPDCurrentAge.Text = ageCalculation_IA(System.DateTime.Parse(cmbPDMonth.Text & "/" & cmbPDDay.Text & "/" & cmbPDYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString()
             blnLoadDateFirstTime = True
         Catch ex As Exception
         End Try

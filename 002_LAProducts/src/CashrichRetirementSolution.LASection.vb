@@ -293,9 +293,9 @@ Partial Public Class CashrichRetirementSolution : Inherits Product
             cmbPODSPDay.Focus()
             Exit Sub
         End If
-        ' The date text is built as month/day/year and parsed with the current culture, so that
-        ' culture must read it in this order.
-        txtPODSpouseAge.Text = ageCalculation_IA(System.DateTime.Parse(cmbPODSPMonth.Text + "/" + cmbPODSPDay.Text + "/" + cmbPODSPYear.Text)).ToString()
+        ' The date text is built as month/day/year and read in that order, whatever the machine's
+        ' date format.
+        txtPODSpouseAge.Text = ageCalculation_IA(System.DateTime.Parse(cmbPODSPMonth.Text + "/" + cmbPODSPDay.Text + "/" + cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString()
 
     End Sub
     Public Overrides Sub MaritalChange()

@@ -75,9 +75,9 @@ Partial Public Class CashrichRetirementSolution
         ' Index 0 is the oldest year, so the default spouse birth year is 99 years back.
         cmbPODSPYear.SelectedIndex = 0
 
-        ' The date string is built as month/day/year and DateTime.Parse reads it by the current
-        ' culture's rules.
-        txtPODSpouseAge.Text = ageCalculation(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text)).ToString
+        ' The date string is built as month/day/year and read in that order, whatever the
+        ' machine's date format.
+        txtPODSpouseAge.Text = ageCalculation(DateTime.Parse(cmbPODSPMonth.Text & "/" & cmbPODSPDay.Text & "/" & cmbPODSPYear.Text, System.Globalization.CultureInfo.InvariantCulture)).ToString
         Call MaritalChange()
         objParameterToRead = Nothing
         ' Handlers check LoadComplete, so PopulateUpfront does not run while the controls are

@@ -828,6 +828,29 @@ Public Class ProductsGroup1Tests
                     End Sub)
     End Sub
 
+    ' On a machine whose dates are written day first, the spouse's birth date keeps its day and
+    ' month, at load (today's day) and when the spouse's date is chosen.
+    <Fact>
+    Public Sub CashrichRetirementSolution_SpouseAgeOnDayFirstMachine()
+        OnOwnThread(Sub()
+            Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+            Dim f As Session = Nothing
+            Try
+                f = Open(Of CashrichRetirementSolution)(40)
+                Dim born As New Date(Date.Today.Year - 50, 1, 20)
+                Ctl(f.P, "cmbPODSPYear").Text = born.Year.ToString()
+                Ctl(f.P, "cmbPODSPMonth").Text = "1"
+                Ctl(f.P, "cmbPODSPDay").Text = "20"
+                Application.DoEvents()
+                Assert.Equal(If(Date.Today < born.AddYears(50), 49, 50), CInt(Ctl(f.P, "txtPODSpouseAge").Text))
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = culture
+                If f IsNot Nothing Then f.Dispose()
+            End Try
+                    End Sub)
+    End Sub
+
     <Fact>
     Public Sub CashrichWealthSolution_IllustrationPdf()
         OnOwnThread(Sub()
