@@ -159,7 +159,7 @@ Partial Public Class HSFutureSecure
 
         Dim dsReadXML_RULE As New DataSet
         Dim FileReadMode As System.Data.XmlReadMode
-        Dim sqlValues(4)() As Object
+        Dim sqlValues()() As Object = {New Object() {FirstName, LastName}, New Object() {strSpouseName, strChild1Name, strChild2Name, strChild3Name}, Nothing, Nothing, Nothing}
 
         'for First Product
         If QPEorPQS = "QPE" Then
@@ -196,7 +196,7 @@ Partial Public Class HSFutureSecure
             dsReadXML_RULE.Tables("products").Rows(ProdSeq - 1)("applicationNumber") & ""}
         End If
 
-        objDB.ExecuteNonSql(strInsertDataSQL, New Object()() {New Object() {FirstName, LastName}, New Object() {strSpouseName, strChild1Name, strChild2Name, strChild3Name}, sqlValues(2), sqlValues(3), Nothing})
+        objDB.ExecuteNonSql(strInsertDataSQL, sqlValues)
 
         '=========================for writing bre details for first/second  time =========================================
 
